@@ -1,0 +1,4 @@
+Partial Class CustomerForm
+    Inherits Torritix.Journal.BaseForm
+
+End Class

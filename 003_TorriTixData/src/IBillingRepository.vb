@@ -1,0 +1,5 @@
+''' <summary>
+''' Interface for the BillingRepository class.
+''' </summary>
+Public Interface IBillingRepository
+End Interface

@@ -1,0 +1,17 @@
+Imports Torritix.Binaries.CustomReportBinaries
+Imports Torritix.Binaries.CustomReportFdfBinaries
+Imports Torritix.Binaries.GNCBinaries
+Imports Torritix.Binaries.ICD10Binaries
+Imports Torritix.Binaries.ICPCBinaries
+Imports Torritix.Binaries.InterviewBinaries
+Imports Torritix.Binaries.JournalTemplateTemplateRtfTemplateBinaries
+Imports Torritix.Binaries.LibraryBinaries
+Imports Torritix.Binaries.ObjectTypeBinaries
+Imports Torritix.Binaries.PaymentCodeBinaries
+Imports Torritix.Binaries.PYSkadeanmalanBinaries
+Imports Torritix.Binaries.ReportTemplateBinaries
+Imports Torritix.Binaries.SelectionBinaries
+Imports Torritix.Binaries.SQLScriptBinaries
+Imports Torritix.Binaries.SQLVyBinaries
+Imports Torritix.Binaries.TemplateBinaries
+Imports Torritix.Binaries.TextTemplateBinaries

@@ -1,0 +1,7 @@
+Partial Public Class tbl_MultiPaymentCodeRow
+End Class
+
+Partial Public Class tbl_PaymentCodeInIcd10Code
+End Class
+Partial Public Class tbl_PaymentCodeInIcpcCode
+End Class

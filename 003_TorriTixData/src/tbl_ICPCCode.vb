@@ -1,0 +1,2 @@
+Partial Public Class tbl_ICPCCode
+End Class

@@ -1,0 +1,101 @@
+Imports System
+Imports System.Data.Linq.Mapping
+
+''' <summary>
+''' One result row of the stored procedure, one per date, batch and location. Edits to this object
+''' are not tracked.
+''' </summary>
+Public Class usp_InventoryGetAverageAggregatedCostUnitMovementsResult
+    
+    Private _Date As System.Nullable(Of Date)
+    
+    Private _Cost As System.Nullable(Of Decimal)
+    
+    Private _Stock As System.Nullable(Of Decimal)
+    
+    Private _Batch As String
+    
+    Private _Location As System.Nullable(Of Integer)
+    
+    Public Sub New()
+        MyBase.New
+    End Sub
+    
+    ''' <summary>
+    ''' The column is named explicitly because Date is a VB keyword, hence the bracketed property
+    ''' name.
+    ''' </summary>
+    <Global.System.Data.Linq.Mapping.ColumnAttribute(Name:="Date", Storage:="_Date", DbType:="DateTime")>  _
+    Public Property [Date]() As System.Nullable(Of Date)
+        Get
+            Return Me._Date
+        End Get
+        Set
+            If (Me._Date.Equals(value) = false) Then
+                Me._Date = value
+            End If
+        End Set
+    End Property
+    
+    ''' <summary>
+    ''' Unlike the FIFO and LIFO rows, Cost here is Decimal(29,12) and nullable. It keeps 12
+    ''' fractional digits, for example 10 divided by 3 gives 3.333333333333. Callers must handle
+    ''' Nothing.
+    ''' </summary>
+    <Global.System.Data.Linq.Mapping.ColumnAttribute(Storage:="_Cost", DbType:="Decimal(29,12)")>  _
+    Public Property Cost() As System.Nullable(Of Decimal)
+        Get
+            Return Me._Cost
+        End Get
+        Set
+            If (Me._Cost.Equals(value) = false) Then
+                Me._Cost = value
+            End If
+        End Set
+    End Property
+    
+    ''' <summary>
+    ''' Two decimal places. The value may be Nothing.
+    ''' </summary>
+    <Global.System.Data.Linq.Mapping.ColumnAttribute(Storage:="_Stock", DbType:="Decimal(38,2)")>  _
+    Public Property Stock() As System.Nullable(Of Decimal)
+        Get
+            Return Me._Stock
+        End Get
+        Set
+            If (Me._Stock.Equals(value) = false) Then
+                Me._Stock = value
+            End If
+        End Set
+    End Property
+    
+    ''' <summary>
+    ''' At most 150 characters. The value may be Nothing.
+    ''' </summary>
+    <Global.System.Data.Linq.Mapping.ColumnAttribute(Storage:="_Batch", DbType:="NVarChar(150)")>  _
+    Public Property Batch() As String
+        Get
+            Return Me._Batch
+        End Get
+        Set
+            If (String.Equals(Me._Batch, value) = false) Then
+                Me._Batch = value
+            End If
+        End Set
+    End Property
+    
+    ''' <summary>
+    ''' Nullable, so a row may carry no location.
+    ''' </summary>
+    <Global.System.Data.Linq.Mapping.ColumnAttribute(Storage:="_Location", DbType:="Int")>  _
+    Public Property Location() As System.Nullable(Of Integer)
+        Get
+            Return Me._Location
+        End Get
+        Set
+            If (Me._Location.Equals(value) = false) Then
+                Me._Location = value
+            End If
+        End Set
+    End Property
+End Class
