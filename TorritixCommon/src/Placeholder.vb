@@ -1,0 +1,2 @@
+Namespace Torritix.Common
+End Namespace
