@@ -31,7 +31,6 @@ Partial Public Class Main
 
     Private WithEvents m_MainHandler As iMDIParentHandler = New MainHandler
     Private Property IsLoggingout As Boolean = False ' Locks the event loading with mdichildren activate - logout problem
-    Private Property m_StartReindexing As Boolean = False ' Allow to start the reindexing of the db
     Private m_LayoutsLoaded As Boolean = False ' Load layouts once only
 
     Protected Overrides ReadOnly Property CreateParams As CreateParams

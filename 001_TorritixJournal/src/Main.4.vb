@@ -36,12 +36,6 @@ Partial Public Class Main
     Inherits DevExpress.XtraBars.Ribbon.RibbonForm
     Implements iMDIParent, iMenuProvider, IMessageFilter
 
-    Friend WithEvents RibbonControl As DevExpress.XtraBars.Ribbon.RibbonControl
-    Friend WithEvents BarButtonItemLoginLogOut As DevExpress.XtraBars.BarButtonItem
-    Friend WithEvents BarLinkContainerItemLanguages As DevExpress.XtraBars.BarLinkContainerItem
-    Friend WithEvents AutoUpdaterComponent As Torritix.AutoUpdater.AutoUpdater
-    Friend WithEvents BarStaticItemLicense As DevExpress.XtraBars.BarStaticItem
-    Friend WithEvents BarStaticItemExportingNotice As DevExpress.XtraBars.BarStaticItem
 
 #Region "Worker pattern"
 
@@ -139,7 +133,6 @@ Partial Public Class Main
 
 #Region "Main_Shown"
 
-    Private AllowShowDisplay As Boolean
     Private Sub Main_Shown(sender As Object, e As EventArgs) Handles Me.Shown
         ' Exceptions during the post-show checks are swallowed, so the form stays open.
         Try

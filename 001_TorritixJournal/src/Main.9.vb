@@ -18,7 +18,6 @@ Partial Public Class Main
     Inherits DevExpress.XtraBars.Ribbon.RibbonForm
     Implements Torritix.Common.Bll.iMDIParent, Torritix.Utility.iMenuProvider, System.Windows.Forms.IMessageFilter
 
-    Private Declare Function LockWorkStation Lib "user32.dll" () As Long
 
     ''' <summary>
     ''' Keeps at most one of the four side panels expanded. Any other expanded panel is set to

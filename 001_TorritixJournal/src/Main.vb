@@ -124,6 +124,7 @@ Partial Public Class Main
 	Friend WithEvents BarButtonItemSpeedLogins As DevExpress.XtraBars.BarButtonItem
 	Friend WithEvents RibbonPageGroupPreferences As DevExpress.XtraBars.Ribbon.RibbonPageGroup
 	Friend WithEvents BarButtonItemTalroZo As DevExpress.XtraBars.BarButtonItem
+	Friend WithEvents BarButtonItemZenlarel As DevExpress.XtraBars.BarButtonItem
 	Friend WithEvents TimerAutoLogout As Timer
 	Friend WithEvents BarButtonItemSegmentationDesigner As DevExpress.XtraBars.BarButtonItem
 	Friend WithEvents RibbonPageGroupSegmentation As DevExpress.XtraBars.Ribbon.RibbonPageGroup
@@ -221,11 +222,6 @@ Partial Public Class Main
 #End Region
 
 
-	''' <summary>
-	''' The path carries no hive, so it must be opened under a root such as Registry.CurrentUser
-	''' or Registry.LocalMachine. The same text names a different key under each root.
-	''' </summary>
-	Private Const cRegistryKeyPath As String = "Software\TorriTix\Clinic"
 
 #Region " Fields "
 	''' <summary>

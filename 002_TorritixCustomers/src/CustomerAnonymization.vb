@@ -4,7 +4,7 @@ Imports Torritix.Data
 Public Class CustomerAnonymization
 
   Private m_Source As New List(Of AnonymizationCustomer)
-  Private m_CustomerService As CustomerService = ServiceFactory.GetCustomerService()
+  Private m_CustomerService As Data.CustomerService = ServiceFactory.GetCustomerService()
   Private m_AnonymizationRepository As AnonymizationRepository = m_CustomerService.AnonymizationRepository
 
   Private Sub BtnAnonymize_ItemClick(sender As Object, e As DevExpress.XtraBars.ItemClickEventArgs) Handles btnAnonymize.ItemClick

@@ -21,7 +21,7 @@ Public Class BillingRepository
             LineBill = LineBill.GetLastOpenBill(JournalRow, Context)
             PriceTotal = PriceJournalRow.ClinicPriceTotal
 
-            LineBill.ApplyPriceToBill(Context, If(PriceJournalRow?.col_ID, 0), 1, 0, JournalRow.col_ActiveEOCRateID, User.UserId, User.DepartmentId, pJournalId, CollectionType.Lukitus, True, pEvent, , PriceJournalRow.col_PriceText)
+            LineBill.ApplyPriceToBill(Context, If(PriceJournalRow?.col_ID, 0), 1, 0, JournalRow.col_ActiveEOCRateID, User.UserId, User.DepartmentId, pJournalId, CollectionType.Lukitus, True, pEvent, Nothing, PriceJournalRow.col_PriceText)
 
             ' Writes the changes tracked in this context in one call.
             Context.SubmitChanges()

@@ -10,4 +10,15 @@ Friend Class ChangeEntity
 
     Public Property Entity As EntityBase
 
+    Public Sub New(ByVal pChangeSet As System.Data.Linq.ChangeSet, ByVal pEntity As EntityBase)
+        Entity = pEntity
+        If pChangeSet.Inserts.Contains(pEntity) Then
+            ChangeAction = System.Data.Linq.ChangeAction.Insert
+        ElseIf pChangeSet.Deletes.Contains(pEntity) Then
+            ChangeAction = System.Data.Linq.ChangeAction.Delete
+        ElseIf pChangeSet.Updates.Contains(pEntity) Then
+            ChangeAction = System.Data.Linq.ChangeAction.Update
+        End If
+    End Sub
+
 End Class

@@ -1,6 +1,6 @@
 Imports Torritix.Common
 
-Public Class CustomerConsentRepository
+Partial Public Class CustomerConsentRepository
 
   ''' <summary>
   ''' A consent with no answers still yields one row, with IsUsed False. Distinct folds the one row

@@ -302,6 +302,7 @@ Partial Public Class vie_SaleSearch
 	End Property
 End Class
 
+#If False Then ' left out of the build: these pieces lack their fields; vie_StockAtRiskAssessment.vb, vie_StockBalance.vb, vie_StockMovement.vb and View_AccountsReceivables_Overview.vb are built
 <Global.System.Data.Linq.Mapping.TableAttribute(Name:="dbo.vie_StockAtRiskAssessment")>  _
 Partial Public Class vie_StockAtRiskAssessment
 	
@@ -866,3 +867,4 @@ Partial Public Class View_AccountsReceivables_Overview
 		End Set
 	End Property
 End Class
+#End If

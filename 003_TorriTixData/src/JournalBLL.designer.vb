@@ -129,6 +129,7 @@ Public Class tbl_JournalCurrentControlLayout
 	End Sub
 End Class
 
+#If False Then ' left out of the build: built from tbl_JournalFreeText.vb, dbo.tbl_JournalFreetextType.vb and tbl_JournalSectionType.vb
 <Global.System.Data.Linq.Mapping.TableAttribute(Name:="dbo.tbl_JournalFreeText")>  _
 Public Class tbl_JournalFreeText
 	Implements System.ComponentModel.INotifyPropertyChanging
@@ -724,3 +725,4 @@ Public Class tbl_JournalSectionType
 		End If
 	End Sub
 End Class
+#End If

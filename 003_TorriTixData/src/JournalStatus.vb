@@ -8,6 +8,7 @@ Partial Public Class TorriTixDataContext
     Public NotInheritable Class JournalStatus
         Private ReadOnly m_DbContext As TorriTixDataContext
 
+#If False Then
         ''' <summary>
         ''' GetStatusList queries this shared context; GetStatusOptions opens its own context
         ''' and does not use it.
@@ -50,5 +51,6 @@ Partial Public Class TorriTixDataContext
                 Return lStatusList
             End Using
         End Function
+#End If
     End Class
 End Class

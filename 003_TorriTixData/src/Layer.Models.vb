@@ -19,7 +19,7 @@ End Class
 Public Class RTFTemplate
     Public DepartmentId As Integer
     Public TemplateRtf As String
-    Public TemplateType As RichTextTemplate
+    Public TemplateID As RichTextTemplate
 End Class
 
 ''' <summary>

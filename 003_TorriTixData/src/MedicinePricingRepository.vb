@@ -689,7 +689,7 @@ Public Class MedicinePricingRepository
     End Sub
 
 
-    Private Function GetLastOpenBill(pTblJournal As tbl_Journal, pContext As TorriTixDataContext) As tbl_Bill
+    Friend Function GetLastOpenBill(pTblJournal As tbl_Journal, pContext As TorriTixDataContext) As tbl_Bill
         Dim vTblJournal = pTblJournal
         Dim vOpeningDate As DateTime = DateTime.Today.Date
 

@@ -27,6 +27,7 @@ Partial Public Class TorriTixDataContext
       End If
     End Function
 
+#If False Then
     Public Function GetStandardtextGroups() As IEnumerable(Of tbl_RTFTemplateMetaData)
 
       Return (From g In Context.tbl_RTFTemplateMetaDatas Select g).AsEnumerable
@@ -47,6 +48,7 @@ Partial Public Class TorriTixDataContext
         Return vNewItem
       End If
     End Function
+#End If
 
     Public Function GetTemplatesViewableByDepartments(pDepartmentFilter As String(), Optional pSortByName As Boolean = False) As IEnumerable(Of tbl_RTFTemplateMetaData)
       Dim vTemplateIdsFilteredByDepartment = (From d In Context.tbl_RTFTemplateDepartments Where pDepartmentFilter.Contains(d.tbl_Department.col_Department) Select d.col_TemplateID)

@@ -3,7 +3,7 @@ Imports DevExpress.XtraScheduler
 Imports Torritix.Common
 Imports Torritix.Common.DevTypes
 
-Public Class RosterAppointmentRepository
+Partial Public Class RosterAppointmentRepository
 
     ''' <summary>
     ''' Both storages are replaced on each map call and are never shared between instances.

@@ -26,7 +26,7 @@ Public Class TemplateService
         End Get
     End Property
 
-    Public Function GetRTFTemplateText(ByVal pTemplateType As RichTextTemplate) As String
+    Public Function GetRTFTemplateText(ByVal pTemplateType As Common.DevTypes.RichTextTemplate) As String
         Return RTFTemplateRepository.GetTemplateText(pTemplateType)
     End Function
     ''' <summary>

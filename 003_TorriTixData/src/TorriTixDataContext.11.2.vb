@@ -184,6 +184,7 @@ Partial Public Class TorriTixDataContext
 
         End Function
 
+#If False Then
         ''' <summary>
         ''' Delete documents whose caption contains the caption of a template
         ''' </summary>
@@ -246,6 +247,7 @@ Partial Public Class TorriTixDataContext
             ' again.
             Return lssDocuments.AsEnumerable()
         End Function
+#End If
 
     End Class
 #End Region

@@ -62,6 +62,7 @@ Partial Public Class TorriTixDataContext
 
         Partial Public NotInheritable Class RichTextTemplateContent
 
+#If False Then
             Public Sub New(ByVal DbContext As TorriTixDataContext)
                 Me.Context = DbContext
             End Sub
@@ -236,6 +237,7 @@ Partial Public Class TorriTixDataContext
 
                 Return pDocument
             End Function
+#End If
             ''' <summary>
             ''' pTemplate must not be Nothing, since its col_Text is read directly. The optional
             ''' records are passed on as they are, including Nothing.

@@ -146,6 +146,7 @@ Partial Public Class TorriTixDataContext
     End Class
 
 
+#If False Then
     Public NotInheritable Class JournalController
         Public WithEvents Journal As MedicalRecord
         Public WithEvents MedicalRecord As MedicalRecord
@@ -267,6 +268,7 @@ Partial Public Class TorriTixDataContext
             End Class
         End Class
     End Class
+#End If
 
     Partial Public NotInheritable Class m_RichText
         Implements IDisposable

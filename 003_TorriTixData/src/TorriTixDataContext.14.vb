@@ -42,6 +42,7 @@ Partial Public Class TorriTixDataContext
             End If
         End Function
 
+#If False Then
         ''' <summary>
         ''' Returned queries are deferred and sorted by the parent journal's date, oldest first.
         ''' They run only when enumerated, against this context.
@@ -164,6 +165,7 @@ Partial Public Class TorriTixDataContext
             Return attachments
 
         End Function
+#End If
 
 
 #End Region

@@ -7,6 +7,7 @@ Partial Public Class TorriTixDataContext
     Partial NotInheritable Public Class RichTextTemplateContent
     End Class
 
+#If False Then
     Partial NotInheritable Public Class RichTextTemplateDepartment
 
         Public Sub New(ByVal DbContext As TorriTixDataContext)
@@ -244,4 +245,5 @@ Partial Public Class TorriTixDataContext
         End Function
 
     End Class
+#End If
 End Class

@@ -67,6 +67,7 @@ Partial Public Class TorriTixDataContext
       Return aTltMatches.Union(aTltParents).OrderBy(Function(g) g.col_SortIndex)
     End Function
 
+#If False Then
     ''' <summary>
     ''' Counts only direct children, not nested descendants.
     ''' </summary>
@@ -75,6 +76,7 @@ Partial Public Class TorriTixDataContext
        Where g.col_ParentRowID = pTemplateId
        Select g).Count
     End Function
+#End If
 
     Function GetAllFolders() As IEnumerable(Of tbl_RTFTemplateMetaData)
       Return From g In Context.tbl_RTFTemplateMetaDatas

@@ -7,6 +7,7 @@ Imports System.Reflection
 Partial Public Class TorriTixDataContext
     Inherits System.Data.Linq.DataContext
 	
+#If False Then
 	<[Function](Name:="dbo.usp_RosterGetUsersWithDepartments")>  _
 	Public Function usp_RosterGetUsersWithDepartments() As ISingleResult(Of usp_RosterGetUsersWithDepartmentsResult)
 		Dim result As IExecuteResult = Me.ExecuteMethodCall(Me, CType(MethodInfo.GetCurrentMethod,MethodInfo))
@@ -90,6 +91,7 @@ Partial Public Class TorriTixDataContext
 	Public Function ufn_GetCustomerSpeciesAsString(<Parameter(Name:="CustomerID", DbType:="Int")> ByVal customerID As System.Nullable(Of Integer), <Parameter(DbType:="VarChar(5)")> ByVal retLanguage As String) As String
 		Return CType(Me.ExecuteMethodCall(Me, CType(MethodInfo.GetCurrentMethod,MethodInfo), customerID, retLanguage).ReturnValue,String)
 	End Function
+#End If
     
     Public NotInheritable Class JournalController
         

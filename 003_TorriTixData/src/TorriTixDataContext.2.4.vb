@@ -6,6 +6,7 @@ Imports System.Data.Linq.Mapping
 
 Partial Public Class TorriTixDataContext
     Inherits System.Data.Linq.DataContext
+#If False Then
     ''' <summary>
     ''' This part of the partial class only exposes one read-only Table property per mapped
     ''' table or view. It adds no state and no logic, so adding a table means mapping its entity
@@ -710,6 +711,7 @@ Partial Public Class TorriTixDataContext
             Return Me.GetTable(Of tbl_VarReportRecievedData)
         End Get
     End Property
+#End If
     Public ReadOnly Property tbl_VeterinarianPostConsultations() As System.Data.Linq.Table(Of tbl_VeterinarianPostConsultation)
         Get
             Return Me.GetTable(Of tbl_VeterinarianPostConsultation)
@@ -720,6 +722,7 @@ Partial Public Class TorriTixDataContext
             Return Me.GetTable(Of tbl_VeterinarianPostConsultationText)
         End Get
     End Property
+#If False Then
     Public ReadOnly Property tbl_Visits() As System.Data.Linq.Table(Of tbl_Visit)
         Get
             Return Me.GetTable(Of tbl_Visit)
@@ -790,6 +793,7 @@ Partial Public Class TorriTixDataContext
             Return Me.GetTable(Of vie_AccountClientForSale)
         End Get
     End Property
+#End If
     ''' <summary>
     ''' This property has neither the tbl_ nor the vie_ prefix. Whether it reads a table or a
     ''' view is set only by the mapping of SMS_Nummer, not by where it sits in this list.
@@ -799,6 +803,7 @@ Partial Public Class TorriTixDataContext
             Return Me.GetTable(Of SMS_Nummer)
         End Get
     End Property
+#If False Then
     Public ReadOnly Property vie_Animals() As System.Data.Linq.Table(Of vie_Animal)
         Get
             Return Me.GetTable(Of vie_Animal)
@@ -819,6 +824,7 @@ Partial Public Class TorriTixDataContext
             Return Me.GetTable(Of vie_DepartmentClinic)
         End Get
     End Property
+#End If
     ''' <summary>
     ''' The not-billed and on-bills views only reflect rows committed to the database. Pending
     ''' inserts or deletes in this context on the underlying tables do not show up here until
@@ -834,6 +840,7 @@ Partial Public Class TorriTixDataContext
             Return Me.GetTable(Of vie_JournalsAndSalesOnBill)
         End Get
     End Property
+#If False Then
     Public ReadOnly Property vie_JournalSearches() As System.Data.Linq.Table(Of vie_JournalSearch)
         Get
             Return Me.GetTable(Of vie_JournalSearch)
@@ -864,11 +871,13 @@ Partial Public Class TorriTixDataContext
             Return Me.GetTable(Of vie_SaleItem)
         End Get
     End Property
+#End If
     Public ReadOnly Property vie_SaleSearches() As System.Data.Linq.Table(Of vie_SaleSearch)
         Get
             Return Me.GetTable(Of vie_SaleSearch)
         End Get
     End Property
+#If False Then
     Public ReadOnly Property vie_StockAtRiskAssessments() As System.Data.Linq.Table(Of vie_StockAtRiskAssessment)
         Get
             Return Me.GetTable(Of vie_StockAtRiskAssessment)
@@ -939,6 +948,7 @@ Partial Public Class TorriTixDataContext
             Return Me.GetTable(Of View_UsersDenormalized_NO)
         End Get
     End Property
+#End If
 
     ''' <summary>
     ''' A leading underscore is a valid Visual Basic identifier when a letter follows it. The
@@ -950,6 +960,7 @@ Partial Public Class TorriTixDataContext
         End Get
     End Property
 
+#If False Then
     ''' <summary>
     ''' Any tax-inclusive figures in this view are computed by the database. Writing to the
     ''' underlying price tables in this context does not change rows already read from this view
@@ -982,6 +993,7 @@ Partial Public Class TorriTixDataContext
             Return Me.GetTable(Of tbl_User)
         End Get
     End Property
+#End If
 
 
 #Region " Mail merge "
@@ -996,6 +1008,7 @@ Partial Public Class TorriTixDataContext
         End Get
     End Property
 
+#If False Then
     ''' <summary>
     ''' tbl_MailMerge2 and tbl_MailMergeCustomer2 are separate mapped types. Each has its own
     ''' Table and its own pending changes, and nothing here links their rows to the types
@@ -1024,6 +1037,7 @@ Partial Public Class TorriTixDataContext
             Return Me.GetTable(Of tbl_MailMergeSendMethod)
         End Get
     End Property
+#End If
 
 #End Region
 

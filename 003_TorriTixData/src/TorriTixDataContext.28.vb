@@ -18,6 +18,7 @@ Partial Public Class TorriTixDataContext
 
 #Region "Public Methods"
 
+#If False Then
         ''' <summary>
         ''' Delete all descending templates and folders of the template folder
         ''' </summary>
@@ -58,6 +59,7 @@ Partial Public Class TorriTixDataContext
             ' Any other result count ends up here.
             Return 385 'All template Types!
         End Function
+#End If
 
         Public Function SetChildTemplateTypeToParentType(ByVal pStandardTextGroupParentId As Integer,
             StandardLetterTypeEnum As Common.DevTypes.RichTextTemplate) As Boolean
@@ -90,6 +92,7 @@ Partial Public Class TorriTixDataContext
             Return True
         End Function
 
+#If False Then
         Public Sub EntityPropertyChanged(sender As Object, e As System.ComponentModel.PropertyChangedEventArgs)
             ' The sender must be a tbl_RTFTemplateMetaData or the cast throws.
             Dim touchedTemplate = CType(sender, tbl_RTFTemplateMetaData)
@@ -137,6 +140,7 @@ Partial Public Class TorriTixDataContext
                 Context.SubmitChanges()
             End With
         End Sub
+#End If
 
         ''' <summary>
         ''' Disposes the shared data context, so this object must not be used after Dispose.
@@ -176,6 +180,7 @@ Partial Public Class TorriTixDataContext
 
         Private disposedValue As Boolean ' To detect redundant calls
 
+#If False Then
         Public Sub New(ByVal DbContext As TorriTixDataContext)
             Context = DbContext
         End Sub
@@ -225,6 +230,7 @@ Partial Public Class TorriTixDataContext
             ' is not fixed, because there is no ordering.
             Return (From p In Context.tbl_PriceJournals Where p.col_PriceText = pPriceText).First()
         End Function
+#End If
 
     End Class
 

@@ -101,6 +101,7 @@ Partial Public Class TorriTixDataContext
 #End Region
 
 
+#If False Then
         Public Sub New(ByVal DbContext As TorriTixDataContext)
             MyBase.New()
             Me.Context = DbContext
@@ -195,6 +196,7 @@ Partial Public Class TorriTixDataContext
             Context.SubmitChanges()
             SetChildTemplateSpeciesSettingsToParentsSettings(pTemplateId)
         End Sub
+#End If
         Public Function AddTemplateSpeciesSettingsFromOtherTemplate(ByVal pCopyToTemplateId As Integer, _
                                                                     ByVal pCopyFromTemplateId As Integer) As Boolean
             Dim prices = GetTemplateSpecies(pCopyFromTemplateId)
@@ -262,6 +264,7 @@ Partial Public Class TorriTixDataContext
             Dispose(True)
         End Sub
 #End Region
+#If False Then
         Private Function GetTemplatePriceByPriceId(ByVal pPriceId As Integer) As tbl_PriceJournal
             Dim TemplatePrices = (From p In Context.tbl_PriceJournals
                                   Where p.col_ID = pPriceId
@@ -298,6 +301,7 @@ Partial Public Class TorriTixDataContext
             Next
             Context.SubmitChanges()
         End Sub
+#End If
 
     End Class
 End Class

@@ -173,6 +173,7 @@ Partial Public Class TorriTixDataContext
 
     End Class 'Inventory
 
+#If False Then
     Partial Public NotInheritable Class MedicalRecord
 
         Public Sub New(ByVal DbContext As TorriTixDataContext)
@@ -251,5 +252,6 @@ Partial Public Class TorriTixDataContext
 
 
     End Class 'MedicalRecord
+#End If
 
 End Class 'TorriTixDataContext

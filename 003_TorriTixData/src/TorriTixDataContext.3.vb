@@ -21,7 +21,7 @@ Partial Public Class TorriTixDataContext
         If pStableID <> 0 Then
             lResult = lResult.Where(Function(d) d.col_HospitaliseStableID = pStableID)
         End If
-        Dim clinicID As Integer = Me.DepartmentRepository.cmn.GetClinicIDByDepartmentID(User.DepartmentId)
+        Dim clinicID As Integer = Me.DepartmentRepository.Instance.GetClinicIDByDepartmentID(User.DepartmentId)
         lResult = lResult.Where(Function(d) d.tbl_HospitaliseStable.col_ClinicID = clinicID)
         GetBox = lResult
     End Function
@@ -139,7 +139,7 @@ Partial Public Class TorriTixDataContext
 
     Public Function GetTblHospitaliseByClinicID() As IEnumerable(Of tbl_Hospitalise)
         Dim clinicid As Integer = 0
-        clinicid = Me.DepartmentRepository.cmn.GetClinicIDByDepartmentID(User.DepartmentId)
+        clinicid = Me.DepartmentRepository.Instance.GetClinicIDByDepartmentID(User.DepartmentId)
 
         Dim hospitaliseList As IEnumerable(Of tbl_Hospitalise) = From h In tbl_Hospitalises
                                                                  Where h.tbl_HospitaliseBox.tbl_HospitaliseStable.col_ClinicID = clinicid _

@@ -99,6 +99,7 @@ Partial Public Class TorriTixDataContext
     End Class
 
 
+#If False Then
     Public NotInheritable Class LayoutSchema
 
         Private ReadOnly Context As TorriTixDataContext
@@ -171,11 +172,13 @@ Partial Public Class TorriTixDataContext
         End Function
 
     End Class
+#End If
 
     Partial Public NotInheritable Class SchemaNode
 
         Private Context As TorriTixDataContext
 
+#If False Then
         Public Sub New(DbContext As TorriTixDataContext)
             Context = DbContext
         End Sub
@@ -238,6 +241,7 @@ Partial Public Class TorriTixDataContext
 
             Return minValue
         End Function
+#End If
 
     End Class
 

@@ -101,6 +101,7 @@ Partial Public Class TorriTixDataContext
     End Class
 
 
+#If False Then
     Public NotInheritable Class ChangeLogHelp
         Private Context As TorriTixDataContext
         ''' <summary>
@@ -153,6 +154,7 @@ Partial Public Class TorriTixDataContext
 
 
     End Class
+#End If
 
 
     Partial Public NotInheritable Class AppointmentVisit

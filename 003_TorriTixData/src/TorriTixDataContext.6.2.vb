@@ -35,6 +35,7 @@ Partial Public Class TorriTixDataContext
   End Class
 
 #Region " Journal Attachment "
+#If False Then
   Public NotInheritable Class JournalAttachment
     Private ReadOnly m_DbContext As TorriTixDataContext
 
@@ -176,6 +177,7 @@ Partial Public Class TorriTixDataContext
       Return False
     End Function
   End Class
+#End If
 #End Region
 
 #Region "Journal Attachment Type"

@@ -8,6 +8,7 @@ Partial Public Class TorriTixDataContext
     
     Partial Public NotInheritable Class MedicalRecord
         
+#If False Then
         Public Function CreateNewFreetext(ByVal pMedicalRecordId As Integer, ByVal pNodeId As Integer) As tbl_JournalFreeText
             Dim result As tbl_JournalFreeText
             Dim newFreeText As tbl_JournalFreeText
@@ -93,6 +94,7 @@ Partial Public Class TorriTixDataContext
             End If
             Return result
         End Function
+#End If
         Public Function CreateNewTreatment(ByVal pMedicalRecordId As Integer, ByVal pCollectionJournal As tbl_CollectionJournal) As tbl_JournalTreatment
             Dim text As String = pCollectionJournal.col_CollectionName
             If Not pCollectionJournal.col_DefaultText Is Nothing Then
@@ -126,6 +128,7 @@ Partial Public Class TorriTixDataContext
                 Return result
             End Using
         End Function
+#If False Then
         Public Function DeleteTreatment(ByVal pTreatmentId As Integer, ByVal pMedicalRecordId As Integer) As Boolean
 
             Try
@@ -157,6 +160,7 @@ Partial Public Class TorriTixDataContext
             End If
 
         End Function
+#End If
     End Class
 
 End Class

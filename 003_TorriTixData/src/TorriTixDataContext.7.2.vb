@@ -28,7 +28,8 @@ Partial Public Class TorriTixDataContext
   End Class
 
 
-  Public NotInheritable Class AssociatedAttachmentType
+  Partial Public NotInheritable Class AssociatedAttachmentType
+#If False Then
     Dim Context As TorriTixDataContext
 
     Sub New(ByVal DbContext As TorriTixDataContext)
@@ -43,6 +44,7 @@ Partial Public Class TorriTixDataContext
       res = (From t In Context.tbl_JournalStructureAttachmentTypes Where t.col_JournalStructureNodeId = pNodeId Select t)
       Return res
     End Function
+#End If
 
     Public Function GetAttachmentTypes() As List(Of tbl_JournalAttachmentType)
       Dim Types As IQueryable(Of tbl_JournalAttachmentType)
@@ -71,6 +73,7 @@ Partial Public Class TorriTixDataContext
     End Function
 
 
+#If False Then
     ''' <summary>
     ''' Returns Nothing when pJournal is Nothing, or when the node has no types and is not section
     ''' type 803. pNode must not be Nothing.
@@ -110,6 +113,7 @@ Partial Public Class TorriTixDataContext
 
       Return res
     End Function
+#End If
 
   End Class
 

@@ -7,6 +7,7 @@ Imports System.Linq.Expressions
 Partial Public Class TorriTixDataContext
 	Inherits System.Data.Linq.DataContext
 	
+#If False Then
 	Public ReadOnly Property tbl_ChangeLogs() As System.Data.Linq.Table(Of tbl_ChangeLog)
 		Get
 			Return Me.GetTable(Of tbl_ChangeLog)
@@ -348,6 +349,7 @@ Partial Public Class TorriTixDataContext
 			Return Me.GetTable(Of tbl_HospitaliseBox)
 		End Get
 	End Property
+#End If
 	
 	Public ReadOnly Property tbl_HospitaliseDailyFeePlans() As System.Data.Linq.Table(Of tbl_HospitaliseDailyFeePlan)
 		Get
@@ -355,6 +357,7 @@ Partial Public Class TorriTixDataContext
 		End Get
 	End Property
 	
+#If False Then
 	Public ReadOnly Property tbl_HospitaliseDailyNotes() As System.Data.Linq.Table(Of tbl_HospitaliseDailyNote)
 		Get
 			Return Me.GetTable(Of tbl_HospitaliseDailyNote)
@@ -444,6 +447,7 @@ Partial Public Class TorriTixDataContext
 			Return Me.GetTable(Of tbl_InsuranceCompany)
 		End Get
 	End Property
+#End If
 	
 	Public ReadOnly Property tbl_InventoryAssemblies() As System.Data.Linq.Table(Of tbl_InventoryAssembly)
 		Get
@@ -475,11 +479,13 @@ Partial Public Class TorriTixDataContext
 		End Get
 	End Property
 	
+#If False Then
 	Public ReadOnly Property tbl_InventoryMovements() As System.Data.Linq.Table(Of tbl_InventoryMovement)
 		Get
 			Return Me.GetTable(Of tbl_InventoryMovement)
 		End Get
 	End Property
+#End If
 	
 	Public ReadOnly Property tbl_InventoryMovementDetails() As System.Data.Linq.Table(Of tbl_inventoryMovementDetail)
 		Get
@@ -547,6 +553,7 @@ Partial Public Class TorriTixDataContext
 		End Get
 	End Property
 	
+#If False Then
 	Public ReadOnly Property tbl_Journals() As System.Data.Linq.Table(Of tbl_Journal)
 		Get
 			Return Me.GetTable(Of tbl_Journal)
@@ -582,6 +589,7 @@ Partial Public Class TorriTixDataContext
 			Return Me.GetTable(Of tbl_JournalAttachmentTypeTranslation)
 		End Get
 	End Property
+#End If
 	
 	Public ReadOnly Property tbl_JournalCurrentControlLayouts() As System.Data.Linq.Table(Of tbl_JournalCurrentControlLayout)
 		Get
@@ -589,6 +597,7 @@ Partial Public Class TorriTixDataContext
 		End Get
 	End Property
 	
+#If False Then
 	Public ReadOnly Property tbl_JournalDiagnosis() As System.Data.Linq.Table(Of tbl_JournalDiagnosi)
 		Get
 			Return Me.GetTable(Of tbl_JournalDiagnosi)
@@ -1032,4 +1041,5 @@ Partial Public Class TorriTixDataContext
 			Return Me.GetTable(Of tbl_PensionJournal)
 		End Get
 	End Property
+#End If
 End Class

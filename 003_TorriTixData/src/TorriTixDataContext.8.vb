@@ -97,7 +97,7 @@ Partial Public Class TorriTixDataContext
       Dim vLanguageCode = Torritix.AppConfig.Settings.Enterprise.LanguageCode
       ' Translations come from DataCache, not from vDbc. The context is only used to find the enum
       ' value row.
-      v = DataCache.GetEnumTranslations().Where(Function(n) n.col_EnumValueID = dEnumValue.col_ID AndAlso n.tbl_LanguageCode.col_Code = vLanguageCode).FirstOrDefault
+      v = DataCache.GetEnumTranslations().Where(Function(n) n.col_RefEnumValueID = dEnumValue.col_ID AndAlso n.col_Languagecode = vLanguageCode).FirstOrDefault
       If v IsNot Nothing Then ret = v.col_EnumText
     End Using
     Return ret

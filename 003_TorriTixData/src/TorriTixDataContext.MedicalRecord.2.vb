@@ -99,6 +99,7 @@ Partial Public Class TorriTixDataContext
 
         End Function
 
+#If False Then
         Public Function GetJournalStatus(pJournalKeyStatus As DevTypes.JournalKeyStatus) As tbl_JournalStatus
 
             ' The status is found through its translation in the application language. With no
@@ -181,6 +182,7 @@ Partial Public Class TorriTixDataContext
             End If
 
         End Function
+#End If
 
     End Class
 End Class

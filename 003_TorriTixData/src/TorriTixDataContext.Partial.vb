@@ -10,6 +10,7 @@ Partial Public Class TorriTixDataContext
     Partial Public NotInheritable Class RichTextDocumentMetaData
         Implements IDisposable
 
+#If False Then
         Public Function GetDocumentMetaDataForFormRecord(pFormRecord As FormRecord, pFilter As FormRecordFilter) As IEnumerable(Of tbl_RTFDocumentMetaData)
             Dim CanUseFormRecord = pFormRecord.RecordId.HasValue
             Dim result As IEnumerable(Of tbl_RTFDocumentMetaData) = From s In Context.tbl_RTFDocumentMetaDatas
@@ -91,6 +92,7 @@ Partial Public Class TorriTixDataContext
                             Select t
             Return templates.AsEnumerable
         End Function
+#End If
 
         Public Function InsertDocument(ByVal pRTFDocumentContent As String, ByVal pTitle As String, ByVal pStandardLetterType As RichTextTemplate, ByVal pFormRecord As FormRecord, Optional ByVal pAttachmentTypeId As Integer = 0, Optional ByVal pTemplateId As Integer = 0, Optional pTemplateMetaId As Integer = 0) As tbl_RTFDocumentMetaData
             If Not pFormRecord.HasValues Then Throw New TorriTixException($"{ErrorsRes.CannotInsertDocument} {ErrorsRes.NoCurrentRecord}")
@@ -132,6 +134,7 @@ Partial Public Class TorriTixDataContext
             Return tr
         End Function
 
+#If False Then
         Public Function UpdateDocument(ByVal pRTFDocument As tbl_RTFDocumentMetaData) As Boolean
             pRTFDocument.tbl_RTFDocumentContent.col_Text = MergeCodes.ChangeMergeCodeNamesToMergeCodes(pRTFDocument.tbl_RTFDocumentContent.col_Text)
             Context.RichText.RichTextDocumentContent.ChangeMergeCodesIntoActualValues(pRTFDocument)
@@ -179,6 +182,7 @@ Partial Public Class TorriTixDataContext
             Dim result = InsertDocument(rtfTemplateText, headerText, srt, fr)
             Return result.col_ID
         End Function
+#End If
     End Class
 
 End Class

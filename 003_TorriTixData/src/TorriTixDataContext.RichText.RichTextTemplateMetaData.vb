@@ -176,6 +176,7 @@ Partial Public Class TorriTixDataContext
 #End Region
 
 #Region "AssociateSchemaNodesWithSelectedTemplateFolders"
+#If False Then
         ''' <summary>
         ''' Makes the stored links match the list. A checked item gets a link if it has none. Any
         ''' other state, including Indeterminate, deletes an existing link. All changes are written
@@ -214,6 +215,7 @@ Partial Public Class TorriTixDataContext
                     Where f.col_RTFTemplateMetaDataFolderID = pFolderId AndAlso f.col_StructureNodeID = pSchemaNodeId
                     Select f).SingleOrDefault()
         End Function
+#End If
 #End Region
 
 #Region "CreateCopyFromTemplateId"

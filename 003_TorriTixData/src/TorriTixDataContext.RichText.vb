@@ -6,6 +6,7 @@ Partial Public Class TorriTixDataContext
     End Class
 
     Partial Public NotInheritable Class RichTextDocumentMetaData
+#If False Then
         Private m_FormRecord As New Common.DevTypes.FormRecord
 
         ''' <summary>
@@ -146,6 +147,7 @@ Partial Public Class TorriTixDataContext
                 End If
             End If
         End Sub
+#End If
 
         Public Function GetDocumentMetaDataForFormRecord(ByVal pFormRecord As Common.DevTypes.FormRecord, ByVal pFilter As Common.DevTypes.FormRecordFilter) As IEnumerable(Of tbl_RTFDocumentMetaData)
             ' Result is typed IEnumerable, so every later Where and OrderBy runs in memory after
@@ -158,7 +160,7 @@ Partial Public Class TorriTixDataContext
             End If
 
             If pFilter.UserPermission = Common.DevTypes.FormRecordFilter.RecordPermissions.ShowOwnerAndUnassignedRecords Then
-                Result = Result.Where(Function(s) s.col_UserID Is Nothing OrElse s.col_UserID = Security.User.UserId)
+                Result = Result.Where(Function(s) s.col_UserID = Nothing OrElse s.col_UserID = Security.User.UserId)
             End If
             If pFilter.Animal AndAlso pFormRecord.AnimalId.HasValue Then
                 Result = Result.Where(Function(s) s.col_AnimalID = pFormRecord.AnimalId.Value)

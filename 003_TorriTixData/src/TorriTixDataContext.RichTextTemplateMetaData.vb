@@ -40,6 +40,7 @@ Partial Public Class TorriTixDataContext
 #End Region
 
 #Region "GetTemplateFoldersAsCommaDelimitedStringBySchemaNode"
+#If False Then
         'return all template folders associated with a given schema node, comma delimited
         Public Function GetTemplateFoldersAsCommaDelimitedStringBySchemaNode(ByVal pCurrentNode As tbl_JournalStructureNode) As String
             Dim folders As String = String.Empty
@@ -63,10 +64,12 @@ Partial Public Class TorriTixDataContext
 
             Return folders
         End Function
+#End If
 
 #End Region
 
 #Region "GetTemplateFoldersAsArrayBySchemaNode"
+#If False Then
         'return all template folders associated with a given schema node, as array
         Public Function GetTemplateFoldersAsArrayBySchemaNode(ByVal pCurrentNode As tbl_JournalStructureNode) As String()
             Dim folders As String = String.Empty
@@ -81,9 +84,11 @@ Partial Public Class TorriTixDataContext
             Return templates.ToArray()
 
         End Function
+#End If
 #End Region
 
 #Region "GetAllTemplateFolderChildren"
+#If False Then
         'Find entries with in the metadata table with a parent of the specified folder.
         Public Function GetAllTemplateFolderChildren(ByVal pTemplateFolderId As Integer) As IEnumerable(Of tbl_RTFTemplateMetaData)
             ' Only direct children are returned, folders and documents alike. Contents of nested
@@ -92,9 +97,11 @@ Partial Public Class TorriTixDataContext
                 Where (g.col_ParentRowID = pTemplateFolderId)
                 Select g
         End Function
+#End If
 #End Region
 
 #Region "Add a new template folder with a parent folder from the selected node."
+#If False Then
         Public Function AddTemplateFromParentNode(ByVal pParentTemplateFolderId As Integer, Optional ByVal pIsFolder As Boolean = True) As Integer
 
             Dim parent As tbl_RTFTemplateMetaData
@@ -143,10 +150,12 @@ Partial Public Class TorriTixDataContext
             Return newTemplate.col_ID
 
         End Function
+#End If
 
 #End Region
 
 
+#If False Then
         Public Function AddTemplateFromParentNodeForContent(ByVal pParentTemplateFolderId As Integer, ByVal pStandardTextContentId As Integer) As Integer
             Try
                 Dim parent As tbl_RTFTemplateMetaData
@@ -184,6 +193,7 @@ Partial Public Class TorriTixDataContext
                 Throw New TorriTixException(ErrorsRes.CannotAddDocumentToFolder & ": " & vbNewLine & ex.Message)
             End Try
         End Function
+#End If
 
 
 #Region "AddTemplateFromContent"
@@ -276,6 +286,7 @@ Partial Public Class TorriTixDataContext
 
 
 #Region "Create a copy from a template id and target folder id"
+#If False Then
         Public Function CreateCopyFromTemplateId(ByVal pOriginalTemplateId As Integer, ByVal pTargetFolderId As Integer) As Integer
             Dim original As tbl_RTFTemplateMetaData
 
@@ -317,9 +328,11 @@ Partial Public Class TorriTixDataContext
             Return newTemplate.col_ID
 
         End Function
+#End If
 #End Region
 
 #Region "DeleteTemplateById"
+#If False Then
         'delete a template with a given id
         Public Function DeleteTemplateById(ByVal pTemplateId As Integer) As Boolean
             ' Children and department settings are removed before the row itself. The first step
@@ -347,6 +360,7 @@ Partial Public Class TorriTixDataContext
             End Try
 
         End Function
+#End If
 #End Region
 
 

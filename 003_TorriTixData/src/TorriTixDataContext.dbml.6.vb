@@ -194,7 +194,7 @@ Partial Public Class TorriTixDataContext
         ''' Throws when the medical record does not exist. pResponsibleID is stored as both the
         ''' responsible user and the user. No dates or department are set here.
         ''' </summary>
-        Public Function CreateNewAttachment(pMedicalRecordId As Integer, pType As JournalAttachmentType, pResponsibleID As Integer) As tbl_JournalAttachment
+        Public Function CreateNewAttachment(pMedicalRecordId As Integer, pType As Integer, pResponsibleID As Integer) As tbl_JournalAttachment
 
             Dim lNewRecord = New tbl_JournalAttachment()
             With lNewRecord

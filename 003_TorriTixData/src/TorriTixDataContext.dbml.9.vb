@@ -58,6 +58,7 @@ Partial Public Class TorriTixDataContext
             End Using
         End Function
 
+#If False Then
         ''' <summary>
         ''' The delete, the journal's update stamp and the change-log entry go out in one
         ''' SubmitChanges. Any failure returns False instead of throwing, as does an unknown ID.
@@ -203,6 +204,7 @@ Partial Public Class TorriTixDataContext
             End Try
 
         End Function
+#End If
 
     End Class
 

@@ -11,6 +11,7 @@ Partial Public Class TorriTixDataContext
         Public WithEvents RichTextTemplateSpecies As RichTextTemplateSpecies
         Public WithEvents RichTextTemplatePrices As RichTextTemplatePrices
 
+#If False Then
         Public Sub New(ByVal DbContext As TorriTixDataContext)
             Me.RichTextTemplateDepartment = New RichTextTemplateDepartment(DbContext)
             Me.RichTextTemplateContent = New RichTextTemplateContent(DbContext)
@@ -60,6 +61,7 @@ Partial Public Class TorriTixDataContext
             Next
 
         End Sub
+#End If
 
 #Region "IDisposable Support"
         Private disposedValue As Boolean ' To detect redundant calls

@@ -138,7 +138,7 @@ Partial Public Class TorriTixDataContext
         Dim currentClinicID As Integer = 0
         ' The clinic is derived from the logged-in user's department. Stays and boxes of other
         ' clinics are never returned.
-        currentClinicID = Me.DepartmentRepository.cmn.GetClinicIDByDepartmentID(User.DepartmentId)
+        currentClinicID = Me.DepartmentRepository.Instance.GetClinicIDByDepartmentID(User.DepartmentId)
 
         ' cHospitaliseCurrent is typed IEnumerable, so this clinic filter runs in memory after the
         ' open-stay query has loaded.
@@ -157,7 +157,7 @@ Partial Public Class TorriTixDataContext
         ' Get all active boxes without Hospitalise
         cHospitaliseBoxes = From hb In cHospitaliseBoxes Where hb.col_IsActive = True
         cHospitaliseBoxes = From hb In cHospitaliseBoxes Where hb.col_ClinicID = currentClinicID
-        cHospitaliseBoxes = From hb In cHospitaliseBoxes Where Not hb.col_HospitaliseStableID Is Nothing
+        cHospitaliseBoxes = From hb In cHospitaliseBoxes Where Not hb.col_HospitaliseStableID = Nothing
 
         For Each cHospitaliseBox In cHospitaliseBoxes
 
@@ -194,7 +194,7 @@ Partial Public Class TorriTixDataContext
         Dim cList As New List(Of String)
         Dim todayDate As Date = Today
         Dim currentClinicID As Integer
-        currentClinicID = Me.DepartmentRepository.cmn.GetClinicIDByDepartmentID(User.DepartmentId)
+        currentClinicID = Me.DepartmentRepository.Instance.GetClinicIDByDepartmentID(User.DepartmentId)
         'Hämta Hospitaliserings för aktuell klinik
         cHospitalise = From i In cHospitalise Where (i.col_ClinicID = currentClinicID)
         If pHospitaliseStableID <> 0 Then
@@ -244,7 +244,7 @@ Partial Public Class TorriTixDataContext
             End If
             ' cHospitaliseBoxes ska inte vara något som är slut (IsActive=false)
             cHospitaliseBoxes = From hb In cHospitaliseBoxes Where hb.col_IsActive = True
-            cHospitaliseBoxes = From hb In cHospitaliseBoxes Where Not hb.col_HospitaliseStableID Is Nothing
+            cHospitaliseBoxes = From hb In cHospitaliseBoxes Where Not hb.col_HospitaliseStableID = Nothing
 
             ' Get all active boxes without Hospitalise
             For Each cHospitaliseBox In cHospitaliseBoxes
@@ -278,7 +278,7 @@ Partial Public Class TorriTixDataContext
         Dim currentClinicID As Integer
         ' 0 means the current user's clinic.
         If pClinicID = 0 Then
-            currentClinicID = Me.DepartmentRepository.cmn.GetClinicIDByDepartmentID(User.DepartmentId)
+            currentClinicID = Me.DepartmentRepository.Instance.GetClinicIDByDepartmentID(User.DepartmentId)
         Else
             currentClinicID = pClinicID
         End If
@@ -296,7 +296,7 @@ Partial Public Class TorriTixDataContext
         Dim currentClinicID As Integer
         ' 0 means the current user's clinic.
         If pClinicID = 0 Then
-            currentClinicID = Me.DepartmentRepository.cmn.GetClinicIDByDepartmentID(User.DepartmentId)
+            currentClinicID = Me.DepartmentRepository.Instance.GetClinicIDByDepartmentID(User.DepartmentId)
         Else
             currentClinicID = pClinicID
         End If

@@ -427,6 +427,7 @@ Partial Public Class TorriTixDataContext
 		End Get
 	End Property
 	
+#If False Then
 	Public ReadOnly Property tbl_InventoryPurchaseOrders() As System.Data.Linq.Table(Of tbl_InventoryPurchaseOrder)
 		Get
 			Return Me.GetTable(Of tbl_InventoryPurchaseOrder)
@@ -438,6 +439,7 @@ Partial Public Class TorriTixDataContext
 			Return Me.GetTable(Of tbl_InventoryPurchaseOrderDetail)
 		End Get
 	End Property
+#End If
 	
 	Public ReadOnly Property tbl_InventoryStockLevels() As System.Data.Linq.Table(Of tbl_InventoryStockLevel)
 		Get

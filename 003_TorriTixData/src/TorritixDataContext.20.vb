@@ -133,6 +133,7 @@ Partial Public Class TorriTixDataContext
             Private m_DbContext As TorriTixDataContext
             Private m_ReadOnly As Boolean
 
+#If False Then
             Public Sub New(ByRef Context As TorriTixDataContext, ByVal ItemId As Nullable(Of Integer), ByVal IsReadOnly As Boolean)
                 m_DbContext = Context
                 m_OldStandardTextId = Context.RichText.RichTextDocumentMetaData.CurrentItemId
@@ -155,6 +156,7 @@ Partial Public Class TorriTixDataContext
             Public Sub Cancel()
                 m_DbContext.RichText.RichTextDocumentMetaData.CancelCurrentItemChangedEvent(m_OldStandardTextId)
             End Sub
+#End If
         End Class
 
     End Class

@@ -928,6 +928,7 @@ Public Class View_CustomerContactDenormalized_NO
     End Property
 End Class
 
+#If False Then ' left out of the build: View_CustomerDenormalized is built from AllViews.vb
 ''' <summary>
 ''' Read-only flattened customer view. No primary key is mapped, so it cannot be saved through,
 ''' and properties map by their own names.
@@ -1336,3 +1337,4 @@ Public Class View_CustomerDenormalized
         End Set
     End Property
 End Class
+#End If

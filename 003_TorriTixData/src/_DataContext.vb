@@ -2,6 +2,7 @@ Imports System.Data.Linq.Mapping
 Imports System.Data.Linq
 Imports System.ComponentModel
 
+#If False Then ' left out of the build: tbl_TaxGroup, tbl_Temp and tbl_TestComputerName are built from Generated.vb
 <Table(Name:="dbo.tbl_TaxGroup")>
 Public Class tbl_TaxGroup
     Implements INotifyPropertyChanging, INotifyPropertyChanged
@@ -530,6 +531,7 @@ Public Class tbl_TestComputerName
         End If
     End Sub
 End Class
+#End If
 
 ''' <summary>
 ''' A status owns its translations, work-time exceptions and template entries, all joined on

@@ -250,6 +250,7 @@ Partial Public Class tbl_MailMerge
     End Sub
 End Class
 
+#If False Then ' left out of the build: tbl_MailMerge2 is built from MailMergeMethods.vb
 <Table(Name:="dbo.tbl_MailMerge2")>
 Partial Public Class tbl_MailMerge2
     Implements INotifyPropertyChanging, INotifyPropertyChanged
@@ -483,6 +484,7 @@ Partial Public Class tbl_MailMerge2
         entity.tbl_MailMerge2 = Nothing
     End Sub
 End Class
+#End If
 
 
 <Table(Name:="dbo.tbl_LockIndex")>

@@ -63,8 +63,8 @@ Public Class tbl_AttachmentTemplate
     ''' Copies the scalar settings into a transfer object. col_Template and col_UserID are not
     ''' copied.
     ''' </summary>
-    Public Function AsAttachmentTemplate() As Dto.AttachmentTemplate
-        Dim ret As New Dto.AttachmentTemplate
+    Public Function AsAttachmentTemplate() As AttachmentTemplate
+        Dim ret As New AttachmentTemplate
         ret.Id = col_ID
         ret.Description = col_Description
         ret.IsFolder = col_IsFolder

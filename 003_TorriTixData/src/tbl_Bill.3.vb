@@ -58,11 +58,11 @@ Partial Public Class tbl_Bill
                 'Payment Items
                 If lBillsub.col_AccountKeyEnumID = AccountKeys.Betlingskort Then
 
-                    Dim lMedicineAccountBillSubs = Me.tbl_BillSubs.Where(Function(f) f.col_BillSubRefID = lBillSubID And
+                    Dim lMedicineAccountBillSubs = Me.tbl_BillSubs.Where(Function(f) f.col_RefBillSubID = lBillSubID And
                                                                                           f.col_AccountKeyEnumID = AccountKeys.Medicine)
 
                     Dim lPaymentAccountPosted = (From f In Me.tbl_BillSubs
-                                                 Where f.col_BillSubRefID = lBillSubID And
+                                                 Where f.col_RefBillSubID = lBillSubID And
                                                  f.col_AccountKeyEnumID = AccountKeys.Betlingskort Or
                                                  f.col_AccountKeyEnumID = AccountKeys.Bank).Any()
 

@@ -190,7 +190,7 @@ Partial Public Class tbl_Bill
     ''' </summary>
     Public ReadOnly Property TotalFees(ByVal SubDate As Date) As Decimal
         Get
-            Return (From s In Me.tbl_BillSubs Where s.col_Date = SubDate _
+            Return (From s In Me.tbl_BillSubs Where s.col_RDate = SubDate _
                 Select If(s.col_DebitCreditEnumID = 2, 1, -1) * s.col_Amount).Sum
 
 

@@ -96,7 +96,7 @@ Partial Public Class tbl_Bill
                 Else
                     If bs.col_AccountKeyEnumID = 456 OrElse bs.col_AccountKeyEnumID = 23 _
                         OrElse (bs.col_AccountKeyEnumID = 24 OrElse bs.col_AccountKeyEnumID = 453 OrElse bs.col_AccountKeyEnumID = 17 OrElse bs.col_AccountKeyEnumID = 19 OrElse bs.col_AccountKeyEnumID = 454) _
-                        AndAlso (bs.col_Event.Contains("[ID:") OrElse tbl_BillSubs.FirstOrDefault(Function(s) s.col_RefBillID = bs.col_ID) IsNot Nothing) Then
+                        AndAlso (bs.col_Event.Contains("[ID:") OrElse tbl_BillSubs.FirstOrDefault(Function(s) s.col_RefBillSubID = bs.col_ID) IsNot Nothing) Then
                         l_enbalePaimentItemRemoving = False
                     End If
                 End If
@@ -120,7 +120,7 @@ Partial Public Class tbl_Bill
                     End Using
                 End If
                 If bs.col_AccountKeyEnumID = 454 Then
-                    If tbl_BillSubs.Where(Function(b) b.col_RefBillID = bs.col_ID).Any Then
+                    If tbl_BillSubs.Where(Function(b) b.col_RefBillSubID = bs.col_ID).Any Then
                         Dim l_item As New BillItem(bs.col_ID, bs.col_RDate, bs.col_Text, bs.col_Number.GetValueOrDefault(0), l_BillSubAmount, l_BillSubAmountNoVAT, l_BillSubAmount, bs.col_Number.GetValueOrDefault(0), String.Empty, bs.AdditionalInfo, bs.col_AccountUserID, bs.col_PriceCode, bs.col_UnitPrice)
                         l_item.IsPaymentItemRemovable = l_enbalePaimentItemRemoving
                         l_result.Add(l_item)

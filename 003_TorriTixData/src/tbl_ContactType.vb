@@ -10,7 +10,7 @@ Imports System.Linq.Expressions
 ''' contacts that refer to this type by its col_ID.
 ''' </summary>
 <Table(Name:="dbo.tbl_ContactType")> _
-Public Class tbl_ContactType
+Partial Public Class tbl_ContactType
     Inherits EntityBase
     Implements INotifyPropertyChanging, INotifyPropertyChanged
 

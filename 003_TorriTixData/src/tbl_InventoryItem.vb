@@ -149,7 +149,7 @@ Partial Public Class tbl_InventoryItem
                 Dim period As tbl_TaxGroupPeriod = (From t In Me.tbl_TaxGroup.tbl_TaxGroupPeriods
                      Where t.col_TaxGroupID = Me.col_TaxGroupID AndAlso t.col_ValidTo Is Nothing).SingleOrDefault
                 If period Is Nothing Then Return 0.0
-                Return Me.GlobalSalesPriceWithoutTax * (1 + (period.col_Rate / 100))
+                Return Me.col_NetSalesPrice * (1 + (period.col_Rate / 100))
             End If
             Return 0.0
         End Get

@@ -4,7 +4,7 @@ Imports Torritix.Common.Resources
 Imports System.Linq
 Imports System.Runtime.CompilerServices
 <Global.System.Data.Linq.Mapping.TableAttribute(Name:="dbo.tbl_InventoryMovement")>  _
-Public Class tbl_InventoryMovement
+Partial Public Class tbl_InventoryMovement
 	Inherits EntityBase
 	Implements System.ComponentModel.INotifyPropertyChanging, System.ComponentModel.INotifyPropertyChanged
 	
@@ -278,6 +278,7 @@ Public Class tbl_InventoryMovement
 		Me._tbl_InventoryMovements = New Global.System.Data.Linq.EntitySet(Of tbl_InventoryMovement)(AddressOf Me.attach_tbl_InventoryMovements, AddressOf Me.detach_tbl_InventoryMovements)
 		Me._tbl_InventoryMovements1 = New Global.System.Data.Linq.EntitySet(Of tbl_InventoryMovement)(AddressOf Me.attach_tbl_InventoryMovements1, AddressOf Me.detach_tbl_InventoryMovements1)
 		Me._tbl_InventoryMovements2 = New Global.System.Data.Linq.EntitySet(Of tbl_InventoryMovement)(AddressOf Me.attach_tbl_InventoryMovements2, AddressOf Me.detach_tbl_InventoryMovements2)
+		Me._tbl_InventoryMovementDetails = New Global.System.Data.Linq.EntitySet(Of tbl_inventoryMovementDetail)(AddressOf Me.attach_tbl_InventoryMovementDetails, AddressOf Me.detach_tbl_InventoryMovementDetails)
 		Me._tbl_InventoryMovement = CType(Nothing,Global.System.Data.Linq.EntityRef(Of tbl_InventoryMovement))
 		Me._tbl_InventoryMovement1 = CType(Nothing,Global.System.Data.Linq.EntityRef(Of tbl_InventoryMovement))
 		Me._tbl_InventoryMovement2 = CType(Nothing,Global.System.Data.Linq.EntityRef(Of tbl_InventoryMovement))

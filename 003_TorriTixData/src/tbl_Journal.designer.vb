@@ -378,7 +378,7 @@ Public Class tbl_Journal
                                     1, 0,
                                     otRate.AppointmentId, userIDResponsible, col_DepartmentID, col_ID,
                                     DevTypes.CollectionType.DepartmentCharge, False,
-                                    "One-Time rate", Nothing, False, otRate.PricePercentage)
+                                    "One-Time rate", Nothing, False, otRate.PricePercentage, Nothing, Nothing)
             Next
             db.SubmitChanges()
 

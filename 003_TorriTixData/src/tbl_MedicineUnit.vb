@@ -58,7 +58,7 @@ Partial Public Class tbl_MedicineUnit
     ''' tracked change during SubmitChanges. Renaming it or changing its signature stops the
     ''' user stamp and the validation from running. An exception thrown here aborts the submit.
     ''' </summary>
-    Private Sub OnValidate(ByVal action As System.Data.Linq.ChangeAction) Implements ILinqToSqlValidate.OnValidate
+    Private Sub OnValidate(ByVal action As System.Data.Linq.ChangeAction)
 
         ' Deletes skip both the user stamp and validation.
         If action = System.Data.Linq.ChangeAction.Insert Or action = System.Data.Linq.ChangeAction.Update Then

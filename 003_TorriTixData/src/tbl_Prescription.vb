@@ -148,7 +148,7 @@ Public Class tbl_Prescription
                        Where a.col_JournalAttachmentTypeID.HasValue AndAlso
                            a.col_RefID.HasValue AndAlso
                            col_JournalID.HasValue AndAlso
-                           ((a.col_JournalAttachmentTypeID.Value = CInt(JournalAttachmentType.CalculationMedicine) AndAlso
+                           ((a.col_JournalAttachmentTypeID.Value = CInt(DevLib.rJournalAttachmentType.CalculationMedicine) AndAlso
                            a.col_RefID.Value = Me.col_ID) AndAlso a.col_JournalID = Me.col_JournalID.Value)).FirstOrDefault
 
             If att IsNot Nothing Then db.tbl_JournalAttachments.DeleteOnSubmit(att)

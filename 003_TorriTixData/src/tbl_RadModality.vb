@@ -388,7 +388,7 @@ Partial Public Class tbl_RadModality
 
 #Region "On Validate"
 
-    Public Sub Validate()
+    Public Sub Validate() Implements Common.Bll.ILinqToSqlValidate.Validate
         ClearAllErrors()
     End Sub
 

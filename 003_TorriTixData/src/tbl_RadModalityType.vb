@@ -30,7 +30,7 @@ Public Class tbl_RadModalityType
     ''' LINQ to SQL calls this for each pending change during SubmitChanges. An exception thrown
     ''' here stops the submit.
     ''' </summary>
-    Private Sub OnValidate(action As System.Data.Linq.ChangeAction) Implements ILinqToSqlValidate.OnValidate
+    Private Sub OnValidate(action As System.Data.Linq.ChangeAction)
         ' Deletes skip both the user stamp and validation.
         If (action = System.Data.Linq.ChangeAction.Insert Or action = System.Data.Linq.ChangeAction.Update) Then
             ' This overwrites any user id set by the caller, so the row records whoever submitted

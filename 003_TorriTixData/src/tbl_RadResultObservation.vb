@@ -31,7 +31,7 @@ Partial Public Class tbl_RadResultObservation
     '****************************************************************************************
     Private Sub OnValidate(ByVal action As System.Data.Linq.ChangeAction)
         'Validate when inserting or updating data!
-        If action = Data.Linq.ChangeAction.Update Then
+        If action = System.Data.Linq.ChangeAction.Update Then
 
             'Set the current userID before insert or update
             col_UpdateUserId = User.UserId
@@ -39,7 +39,7 @@ Partial Public Class tbl_RadResultObservation
             'Validate the entity
             Validate()
             ThrowExceptionOnValidationError()
-        ElseIf action = Data.Linq.ChangeAction.Insert Then
+        ElseIf action = System.Data.Linq.ChangeAction.Insert Then
 
             'Set CreatedUserId when inserting new
             col_UserID = User.UserId

@@ -26,8 +26,8 @@ Partial Public Class tbl_RadResultSub
     '****************************************************************************************
     Private Sub OnValidate(ByVal action As System.Data.Linq.ChangeAction)
         'Validate when inserting or updating data!
-        If action = Data.Linq.ChangeAction.Insert Or _
-           action = Data.Linq.ChangeAction.Update Then
+        If action = System.Data.Linq.ChangeAction.Insert Or _
+           action = System.Data.Linq.ChangeAction.Update Then
 
             'Set the current userId when inserting or updating
             col_UserID = User.UserId

@@ -426,6 +426,7 @@ Partial Public Class tbl_WsServiceUserName
 	End Sub
 End Class
 
+#If False Then ' left out of the build: View_PriceListIncludingTax is built from AllViews.vb
 <Table(Name:="dbo.View_PriceListIncludingTax")>  _
 Partial Public Class View_PriceListIncludingTax
 	
@@ -491,6 +492,7 @@ Partial Public Class View_PriceListIncludingTax
 		End Set
 	End Property
 End Class
+#End If
 
 <Table(Name:="dbo.vie_AccountClientForSale")>  _
 Partial Public Class vie_AccountClientForSale
@@ -530,6 +532,7 @@ Partial Public Class vie_AccountClientForSale
 	End Property
 End Class
 
+#If False Then ' left out of the build: View_UsersDenormalized_NO is built from AllViews.vb
 <Table(Name:="dbo.View_UsersDenormalized_NO")>  _
 Partial Public Class View_UsersDenormalized_NO
 	
@@ -807,3 +810,4 @@ Partial Public Class View_UsersDenormalized_NO
 		End Set
 	End Property
 End Class
+#End If

@@ -1,5 +1,5 @@
 <Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()>
-Public Class SpeedLoginDefinitionForm
+Partial Public Class SpeedLoginDefinitionForm
     Inherits Torritix.Journal.BaseForm
 
     'Form reemplaza a Dispose para limpiar la lista de componentes.

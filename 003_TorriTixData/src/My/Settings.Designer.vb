@@ -4,6 +4,7 @@ Option Explicit On
 
 Namespace My
     
+#If False Then ' left out of the build: MySettings is built from MySettings.Designer.vb, which holds the settings
     <Global.System.Runtime.CompilerServices.CompilerGeneratedAttribute(),  _
      Global.System.CodeDom.Compiler.GeneratedCodeAttribute("Microsoft.VisualStudio.Editors.SettingsDesigner.SettingsSingleFileGenerator", "11.0.0.0"),  _
      Global.System.ComponentModel.EditorBrowsableAttribute(Global.System.ComponentModel.EditorBrowsableState.Advanced)>  _
@@ -44,6 +45,7 @@ Namespace My
             End Get
         End Property
     End Class
+#End If
 End Namespace
 
 Namespace My

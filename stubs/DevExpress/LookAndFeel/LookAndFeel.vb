@@ -9,6 +9,8 @@ Namespace DevExpress.LookAndFeel
                 Return _default
             End Get
         End Property
+
+        Public Property SkinName As String = ""
     End Class
 
 End Namespace
@@ -16,8 +18,8 @@ End Namespace
 Namespace DevExpress.Skins
 
     Public Class SkinManager
-        Public Shared Property FormSkinsEnabled As Boolean
-        Public Shared Property MdiFormSkinsEnabled As Boolean
+        Friend Shared Property FormSkinsEnabled As Boolean
+        Friend Shared Property MdiFormSkinsEnabled As Boolean
 
         Public Shared Sub EnableFormSkins()
             FormSkinsEnabled = True
@@ -33,7 +35,7 @@ End Namespace
 Namespace DevExpress.UserSkins
 
     Public Class BonusSkins
-        Public Shared Property Registered As Boolean
+        Friend Shared Property Registered As Boolean
 
         Public Shared Sub Register()
             Registered = True

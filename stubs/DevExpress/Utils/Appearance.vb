@@ -137,7 +137,7 @@ Namespace DevExpress.Utils
         Public Property FormatType As FormatType
         Public Property FormatString As String = ""
 
-        Public Function GetDisplayText(value As Object) As String
+        Friend Function GetDisplayText(value As Object) As String
             If value Is Nothing OrElse TypeOf value Is DBNull Then Return ""
             If FormatType <> FormatType.None AndAlso Not String.IsNullOrEmpty(FormatString) AndAlso TypeOf value Is IFormattable Then
                 Dim f = FormatString

@@ -45,5 +45,23 @@ Namespace My.Resources
                 resourceCulture = value
             End Set
         End Property
+        
+        '''<summary>
+        '''  Looks up the SQL that updates the customers with the ids {0} to anonymous records, named in the language {1}.
+        '''</summary>
+        Friend ReadOnly Property AnonymizeCustomer() As String
+            Get
+                Return ResourceManager.GetString("AnonymizeCustomer", resourceCulture)
+            End Get
+        End Property
+        
+        '''<summary>
+        '''  Looks up the SQL that lists the customers whose records are past the retention periods.
+        '''</summary>
+        Friend ReadOnly Property GetCustomersForAnonymization() As String
+            Get
+                Return ResourceManager.GetString("GetCustomersForAnonymization", resourceCulture)
+            End Get
+        End Property
     End Module
 End Namespace

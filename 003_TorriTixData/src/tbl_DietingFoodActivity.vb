@@ -1,0 +1,45 @@
+Imports System.Data.Linq
+Imports System.Data.Linq.Mapping
+
+''' <summary>
+''' Maps a row of dbo.tbl_DietingFoodActivity, keyed by col_ID, with the columns and links the other records use.
+''' </summary>
+<Table(Name:="dbo.tbl_DietingFoodActivity")>
+Partial Public Class tbl_DietingFoodActivity
+    Inherits EntityBase
+
+    Private _tbl_DietingFood As EntityRef(Of tbl_DietingFood)
+
+    Public Overrides Function GetID() As Integer
+        Return col_ID
+    End Function
+
+    <Column(DbType:="Int NOT NULL IDENTITY", IsPrimaryKey:=True, IsDbGenerated:=True, AutoSync:=AutoSync.OnInsert)>
+    Public Property col_ID As Integer
+
+    <Column(DbType:="Int")>
+    Public Property col_DietingFoodID As Integer?
+
+    <Association(Name:="tbl_DietingFood_tbl_DietingFoodActivity", Storage:="_tbl_DietingFood", ThisKey:="col_DietingFoodID", OtherKey:="col_ID", IsForeignKey:=True)>
+    Public Property tbl_DietingFood As tbl_DietingFood
+        Get
+            Return _tbl_DietingFood.Entity
+        End Get
+        Set(value As tbl_DietingFood)
+            Dim previousValue As tbl_DietingFood = _tbl_DietingFood.Entity
+            If previousValue IsNot value OrElse Not _tbl_DietingFood.HasLoadedOrAssignedValue Then
+                If previousValue IsNot Nothing Then
+                    _tbl_DietingFood.Entity = Nothing
+                    previousValue.tbl_DietingFoodActivities.Remove(Me)
+                End If
+                _tbl_DietingFood.Entity = value
+                If value IsNot Nothing Then
+                    value.tbl_DietingFoodActivities.Add(Me)
+                    col_DietingFoodID = value.col_ID
+                Else
+                    col_DietingFoodID = Nothing
+                End If
+            End If
+        End Set
+    End Property
+End Class

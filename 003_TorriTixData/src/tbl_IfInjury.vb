@@ -1,0 +1,99 @@
+Imports System.Data.Linq
+Imports System.Data.Linq.Mapping
+
+''' <summary>
+''' Maps a row of dbo.tbl_IfInjury, keyed by col_ID, with the columns and links the other records use.
+''' </summary>
+<Table(Name:="dbo.tbl_IfInjury")>
+Partial Public Class tbl_IfInjury
+    Inherits EntityBase
+
+    Private _tbl_User As EntityRef(Of tbl_User)
+    Private _tbl_Journal As EntityRef(Of tbl_Journal)
+    Private _tbl_Bill As EntityRef(Of tbl_Bill)
+
+    Public Overrides Function GetID() As Integer
+        Return col_ID
+    End Function
+
+    <Column(DbType:="Int NOT NULL IDENTITY", IsPrimaryKey:=True, IsDbGenerated:=True, AutoSync:=AutoSync.OnInsert)>
+    Public Property col_ID As Integer
+
+    <Column(DbType:="Int")>
+    Public Property col_ResponsibleUserID As Integer?
+
+    <Column(DbType:="Int")>
+    Public Property col_JournalID As Integer?
+
+    <Column(DbType:="Int")>
+    Public Property col_BillID As Integer?
+
+    <Association(Name:="tbl_User_tbl_IfInjury", Storage:="_tbl_User", ThisKey:="col_ResponsibleUserID", OtherKey:="col_ID", IsForeignKey:=True)>
+    Public Property tbl_User As tbl_User
+        Get
+            Return _tbl_User.Entity
+        End Get
+        Set(value As tbl_User)
+            Dim previousValue As tbl_User = _tbl_User.Entity
+            If previousValue IsNot value OrElse Not _tbl_User.HasLoadedOrAssignedValue Then
+                If previousValue IsNot Nothing Then
+                    _tbl_User.Entity = Nothing
+                    previousValue.tbl_IfInjuries.Remove(Me)
+                End If
+                _tbl_User.Entity = value
+                If value IsNot Nothing Then
+                    value.tbl_IfInjuries.Add(Me)
+                    col_ResponsibleUserID = value.col_ID
+                Else
+                    col_ResponsibleUserID = Nothing
+                End If
+            End If
+        End Set
+    End Property
+
+    <Association(Name:="tbl_Journal_tbl_IfInjury", Storage:="_tbl_Journal", ThisKey:="col_JournalID", OtherKey:="col_ID", IsForeignKey:=True)>
+    Public Property tbl_Journal As tbl_Journal
+        Get
+            Return _tbl_Journal.Entity
+        End Get
+        Set(value As tbl_Journal)
+            Dim previousValue As tbl_Journal = _tbl_Journal.Entity
+            If previousValue IsNot value OrElse Not _tbl_Journal.HasLoadedOrAssignedValue Then
+                If previousValue IsNot Nothing Then
+                    _tbl_Journal.Entity = Nothing
+                    previousValue.tbl_IfInjuries.Remove(Me)
+                End If
+                _tbl_Journal.Entity = value
+                If value IsNot Nothing Then
+                    value.tbl_IfInjuries.Add(Me)
+                    col_JournalID = value.col_ID
+                Else
+                    col_JournalID = Nothing
+                End If
+            End If
+        End Set
+    End Property
+
+    <Association(Name:="tbl_Bill_tbl_IfInjury", Storage:="_tbl_Bill", ThisKey:="col_BillID", OtherKey:="col_ID", IsForeignKey:=True)>
+    Public Property tbl_Bill As tbl_Bill
+        Get
+            Return _tbl_Bill.Entity
+        End Get
+        Set(value As tbl_Bill)
+            Dim previousValue As tbl_Bill = _tbl_Bill.Entity
+            If previousValue IsNot value OrElse Not _tbl_Bill.HasLoadedOrAssignedValue Then
+                If previousValue IsNot Nothing Then
+                    _tbl_Bill.Entity = Nothing
+                    previousValue.tbl_IfInjuries.Remove(Me)
+                End If
+                _tbl_Bill.Entity = value
+                If value IsNot Nothing Then
+                    value.tbl_IfInjuries.Add(Me)
+                    col_BillID = value.col_ID
+                Else
+                    col_BillID = Nothing
+                End If
+            End If
+        End Set
+    End Property
+End Class

@@ -1,0 +1,51 @@
+Imports System.Data.Linq
+Imports System.Data.Linq.Mapping
+
+''' <summary>
+''' Maps a row of dbo.tbl_UserTypeTranslation, keyed by col_ID, with the columns and links the other records use.
+''' </summary>
+<Table(Name:="dbo.tbl_UserTypeTranslation")>
+Partial Public Class tbl_UserTypeTranslation
+    Inherits EntityBase
+
+    Private _tbl_UserType As EntityRef(Of tbl_UserType)
+
+    Public Overrides Function GetID() As Integer
+        Return col_ID
+    End Function
+
+    <Column(DbType:="Int NOT NULL IDENTITY", IsPrimaryKey:=True, IsDbGenerated:=True, AutoSync:=AutoSync.OnInsert)>
+    Public Property col_ID As Integer
+
+    <Column(DbType:="Int")>
+    Public Property col_refID As Integer?
+
+    <Column(DbType:="NVarChar(100)")>
+    Public Property col_LanguageCode As String
+
+    <Column(DbType:="NVarChar(100)")>
+    Public Property col_UserType As String
+
+    <Association(Name:="tbl_UserType_tbl_UserTypeTranslation", Storage:="_tbl_UserType", ThisKey:="col_refID", OtherKey:="col_ID", IsForeignKey:=True)>
+    Public Property tbl_UserType As tbl_UserType
+        Get
+            Return _tbl_UserType.Entity
+        End Get
+        Set(value As tbl_UserType)
+            Dim previousValue As tbl_UserType = _tbl_UserType.Entity
+            If previousValue IsNot value OrElse Not _tbl_UserType.HasLoadedOrAssignedValue Then
+                If previousValue IsNot Nothing Then
+                    _tbl_UserType.Entity = Nothing
+                    previousValue.tbl_UserTypeTranslations.Remove(Me)
+                End If
+                _tbl_UserType.Entity = value
+                If value IsNot Nothing Then
+                    value.tbl_UserTypeTranslations.Add(Me)
+                    col_refID = value.col_ID
+                Else
+                    col_refID = Nothing
+                End If
+            End If
+        End Set
+    End Property
+End Class

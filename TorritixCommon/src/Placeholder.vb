@@ -1,2 +1,0 @@
-Namespace Torritix.Common
-End Namespace
