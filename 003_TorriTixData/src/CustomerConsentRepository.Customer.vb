@@ -7,25 +7,28 @@ Partial Public Class CustomerConsentRepository
   ''' </summary>
   Public Shared Function GetCustomerConsents(ByVal pCustomerId As Integer) As List(Of CustomerConsent)
     Using db As New TorriTixDataContext
-      Return (From c In db.tbl_Consents
-              Group Join cc In db.tbl_CustomerConsents.Where(Function(f) f.col_CustomerID = pCustomerId) On c.col_ID Equals cc.col_ConsentID Into Answers = Group
-              From cc In Answers.DefaultIfEmpty
-              Group Join u In db.tbl_Users On cc.col_UserID Equals u.col_ID Into Users = Group
-              From u In Users.DefaultIfEmpty
-              Order By c.col_Title
+      Dim rows = (From c In db.tbl_Consents
+                  Group Join cc In db.tbl_CustomerConsents.Where(Function(f) f.col_CustomerID = pCustomerId) On c.col_ID Equals cc.col_ConsentID Into Answers = Group
+                  From cc In Answers.DefaultIfEmpty
+                  Group Join u In db.tbl_Users On cc.col_UserID Equals u.col_ID Into Users = Group
+                  From u In Users.DefaultIfEmpty
+                  Order By c.col_Title
+                  Select Consent = c, Answer = cc, UserName = u.col_Name).ToList()
+
+      Return (From r In rows
               Select New CustomerConsent() With {
-                .Id = If(cc Is Nothing, CType(Nothing, Integer?), cc.col_ID),
+                .Id = If(r.Answer Is Nothing, CType(Nothing, Integer?), r.Answer.col_ID),
                 .CustomerId = pCustomerId,
-                .ConsentId = c.col_ID,
-                .Title = c.col_Title,
-                .Content = c.col_Content,
-                .AcceptancePrompt = c.col_AcceptancePrompt,
-                .Active = c.col_Active,
-                .Response = If(cc Is Nothing, CType(Nothing, Integer?), cc.col_ResponseType),
-                .DateSigned = If(cc Is Nothing, CType(Nothing, Date?), cc.col_CreatedDate),
-                .DateModified = If(cc Is Nothing, CType(Nothing, Date?), cc.col_ModifiedDate),
-                .Type = If(cc Is Nothing, Nothing, CType(cc.col_Type, Common.DevTypes.ConsentSource).ToString()),
-                .User = If(u Is Nothing, Nothing, u.col_Name)
+                .ConsentId = r.Consent.col_ID,
+                .Title = r.Consent.col_Title,
+                .Content = r.Consent.col_Content,
+                .AcceptancePrompt = r.Consent.col_AcceptancePrompt,
+                .Active = r.Consent.col_Active,
+                .Response = If(r.Answer Is Nothing, CType(Nothing, Integer?), r.Answer.col_ResponseType),
+                .DateSigned = If(r.Answer Is Nothing, CType(Nothing, Date?), r.Answer.col_CreatedDate),
+                .DateModified = If(r.Answer Is Nothing, CType(Nothing, Date?), r.Answer.col_ModifiedDate),
+                .Type = If(r.Answer Is Nothing, Nothing, CType(r.Answer.col_Type, Common.DevTypes.ConsentSource).ToString()),
+                .User = r.UserName
               }).ToList()
     End Using
   End Function

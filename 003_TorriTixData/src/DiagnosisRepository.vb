@@ -143,7 +143,7 @@ Public Class DiagnosisRepository
 
 	Public Function GetDiagnosisData(pCode As String) As List(Of DiagnosisLocation)
 
-		Dim TaxonomyList As List(Of DiagnosisLocation) = New List(Of CommonBll.DiagnosisLocation)
+		Dim TaxonomyList As List(Of DiagnosisLocation) = New List(Of DiagnosisLocation)
 		' Register types 7 to 10 inclusive, for this diagnosis only. The query is deferred, so
 		' each loop below queries the database again.
 		Dim LocationList = From d In Context.tbl_DiagnosisLocations Where d.col_RegisterTypeEnumID >= 7 And d.col_RegisterTypeEnumID <= 10 AndAlso d.col_DiagnosisCode = pCode
@@ -155,13 +155,13 @@ Public Class DiagnosisRepository
 		Dim i As Integer
 		For Each item In DiagnosisList
 			Dim CatAdded = From f In LocationList Where f.col_RegisterType = item
-			Dim cl As CommonBll.DiagnosisLocation = New CommonBll.DiagnosisLocation With {.Name = item, .Id = i, .Code = "", .Key = CStr("Cat" + CStr(i)), .Parent = "0", .IsCategory = True}
+			Dim cl As DiagnosisLocation = New DiagnosisLocation With {.Name = item, .Id = i, .Code = "", .Key = CStr("Cat" + CStr(i)), .Parent = "0", .IsCategory = True}
 			TaxonomyList.Add(cl)
 
 			For Each myitem In CatAdded
 				' Key joins location code, diagnosis code and register type: "A1", "DA01" and
 				' "Hud" give "A1-DA01-Hud".
-				Dim dl As CommonBll.DiagnosisLocation = New CommonBll.DiagnosisLocation With {.Name = myitem.col_Name, .Id = myitem.col_ID, .Code = myitem.col_Code, .Key = myitem.col_Code + "-" + myitem.col_DiagnosisCode + "-" + myitem.col_RegisterType, .Parent = CStr("Cat" + CStr(i)), .IsCategory = False, .Type = myitem.col_RegisterTypeEnumID}
+				Dim dl As DiagnosisLocation = New DiagnosisLocation With {.Name = myitem.col_Name, .Id = myitem.col_ID, .Code = myitem.col_Code, .Key = myitem.col_Code + "-" + myitem.col_DiagnosisCode + "-" + myitem.col_RegisterType, .Parent = CStr("Cat" + CStr(i)), .IsCategory = False, .Type = myitem.col_RegisterTypeEnumID}
 				TaxonomyList.Add(dl)
 			Next
 			i = i + 1
@@ -173,7 +173,7 @@ Public Class DiagnosisRepository
 
 	Public Function GetDiagnosisTaxonomyCodes(pCode As String) As List(Of DiagnosisLocation)
 
-		Dim DiagnosisList As List(Of DiagnosisLocation) = New List(Of CommonBll.DiagnosisLocation)
+		Dim DiagnosisList As List(Of DiagnosisLocation) = New List(Of DiagnosisLocation)
 		Dim LocationList = From d In Context.tbl_DiagnosisLocations Where d.col_RegisterTypeEnumID = 1
 		Dim TypeList = (From t In LocationList Select t.col_RegisterType).Distinct.ToList
 		Dim DiagnosisLocationTypeToSearchOn As Common.DevTypes.DiagnosisLocationRegistryType = Common.DevTypes.DiagnosisLocationRegistryType.unspecified
@@ -204,7 +204,7 @@ Public Class DiagnosisRepository
 
 			Dim CatAdded = From f In LocationList Where f.col_RegisterType = item
 			For Each myitem In CatAdded
-				Dim dl As CommonBll.DiagnosisLocation = New CommonBll.DiagnosisLocation
+				Dim dl As DiagnosisLocation = New DiagnosisLocation
 				dl.Name = myitem.col_Name
 				dl.Id = myitem.col_ID
 				dl.Code = myitem.col_Code
@@ -244,7 +244,7 @@ Public Class DiagnosisRepository
 
 	Public Function GetDiagnosisTerminiCodes() As List(Of DiagnosisLocation)
 
-		Dim DiagnosisTerminiList As List(Of DiagnosisLocation) = New List(Of CommonBll.DiagnosisLocation)
+		Dim DiagnosisTerminiList As List(Of DiagnosisLocation) = New List(Of DiagnosisLocation)
 		Dim LocationList = From d In Context.tbl_DiagnosisLocations Where d.col_RegisterTypeEnumID = 2
 		Dim TypeList = (From t In LocationList Select t.col_RegisterType).Distinct.ToList
 		' Each register type gets its own category id because BaseKey grows after each type:
@@ -255,7 +255,7 @@ Public Class DiagnosisRepository
 		For Each item In TypeList
 			Dim CatAdded = From f In LocationList Where f.col_RegisterType = item
 			For Each myitem In CatAdded
-				Dim dl As CommonBll.DiagnosisLocation = New CommonBll.DiagnosisLocation
+				Dim dl As DiagnosisLocation = New DiagnosisLocation
 				dl.Code = myitem.col_Code
 				' Only a row with a two-character code creates the category node. A type
 				' without such a row yields children whose parent is never listed.

@@ -204,7 +204,7 @@ Public Class tbl_TaxGroup
 End Class
 
 <Global.System.Data.Linq.Mapping.TableAttribute(Name:="dbo.tbl_TaxGroupPeriod")>  _
-Public Class tbl_TaxGroupPeriod
+Partial Public Class tbl_TaxGroupPeriod
     Implements Global.System.ComponentModel.INotifyPropertyChanging, Global.System.ComponentModel.INotifyPropertyChanged
     
     Private Shared emptyChangingEventArgs As Global.System.ComponentModel.PropertyChangingEventArgs = New Global.System.ComponentModel.PropertyChangingEventArgs(String.Empty)

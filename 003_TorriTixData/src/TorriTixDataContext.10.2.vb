@@ -108,7 +108,7 @@ Partial Public Class TorriTixDataContext
                 .tbl_JournalStructureSchema = pSchema
                 .col_HasReportHeader = pHasReportHeader
                 If Not pParentNode Is Nothing Then
-                    .tbl_JournalStructureNode2 = pParentNode
+                    .tbl_JournalStructureNode = pParentNode
                 End If
                 If pSectionType IsNot Nothing Then
                     .tbl_EnumValue = pSectionType
@@ -134,7 +134,7 @@ Partial Public Class TorriTixDataContext
                 .tbl_JournalStructureSchema = pParentNode.tbl_JournalStructureSchema
                 ' This uses the same show-sub-items default as the other overload.
                 .tbl_EnumValue1 = (From W In Context.tbl_EnumValues Where W.col_ID = 640 Select W).Single
-                .tbl_JournalStructureNode2 = pParentNode
+                .tbl_JournalStructureNode = pParentNode
             End With
             Context.tbl_JournalStructureNodes.InsertOnSubmit(pNode)
         End Sub

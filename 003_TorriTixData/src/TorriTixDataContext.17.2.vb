@@ -57,7 +57,7 @@ Partial Public Class TorriTixDataContext
     Function GetTemplatesWhoseCaptionContains(ByVal pCaptionFilter As String, Optional pAnimalId As Integer = Integer.MinValue, Optional pFolderList As List(Of Integer) = Nothing) As IEnumerable(Of tbl_RTFTemplateMetaData)
       Dim aTltResult As IEnumerable(Of tbl_RTFTemplateMetaData) = GetTemplates(True, Nothing, pAnimalId, False, pFolderList)
       Dim aTltMatches = From f In aTltResult
-                        Where InStr(f.col_name, pCaptionFilter) > 0
+                        Where InStr(f.col_Caption, pCaptionFilter) > 0
                         Select f
       ' Only the direct parents of the matches are added, not grandparents. The matches are
       ' collected into an array first so the parent query receives a plain list of ids.

@@ -119,7 +119,7 @@ Partial Public Class TorriTixDataContext
                     Case Common.Bll.MergeCodes.Signature.Name
                         ' Single throws if the document's veterinarian is not in the cached
                         ' users, and the error text is inserted.
-                        Return DataCache.GetUsers().Where(Function(u) u.col_ID = pDocument.col_VeterinarianId).Select(Function(u) u).Single.col_Name
+                        Return DataCache.GetUsers().Where(Function(u) u.col_ID = pDocument.col_UserID).Select(Function(u) u).Single.col_Name
 
                     Case Common.Bll.MergeCodes.CustomerName.Name
                         Return Context.tbl_Customers.Single(Function(c) c.col_ID = pDocument.col_CustomerID).col_Customer
@@ -290,7 +290,7 @@ Partial Public Class TorriTixDataContext
                             ' FirstOrDefault lets an unknown veterinarian give an empty string
                             ' instead of throwing.
                             Dim user As tbl_User = DataCache.GetUsers().
-                                Where(Function(u) u.col_ID = journal.col_VeterinarianID).
+                                Where(Function(u) u.col_ID = journal.col_ResponsibleUserID).
                                 FirstOrDefault()
                             If user IsNot Nothing Then
                                 Return user.col_Name

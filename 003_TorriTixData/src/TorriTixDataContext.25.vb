@@ -241,7 +241,7 @@ Partial Public Class TorriTixDataContext
                         If pJournal IsNot Nothing Then
                             ' Practitioners are looked up in the cached user list. An unknown
                             ' PractitionerID gives an empty string.
-                            Dim responsibleVet = DataCache.GetUsers.Where(Function(u) u.col_ID = pJournal.col_PractitionerID).FirstOrDefault
+                            Dim responsibleVet = DataCache.GetUsers.Where(Function(u) u.col_ID = pJournal.col_ResponsibleUserID).FirstOrDefault
                             If responsibleVet IsNot Nothing Then
                                 Return responsibleVet.col_Name
                             Else

@@ -147,7 +147,7 @@ Partial Public Class TorriTixDataContext
                                                                         .col_Memo = pBill.col_CustomerNote, _
                                                                         .tbl_InventoryMovementType = pMovementType, _
                                                                         .tbl_Bill = pBill, _
-                                                                        .col_UserID = Settings.Users.UserID}
+                                                                        .col_UserID = Security.User.UserId}
             Context.tbl_InventoryMovements.InsertOnSubmit(objInventoryMovement)
 
             For Each SaleItem As tbl_BillSub In pBill.tbl_BillSubs

@@ -40,7 +40,7 @@ Partial Public Class TorriTixDataContext
 
     Public Function IsBoxAvailable(pBoxID As Integer) As Boolean
         Dim lResult = GetHospitaliseBySearch(0, 0, 0, True)
-        lResult = lResult.Where(Function(h) h.col_BoxID = pBoxID)
+        lResult = lResult.Where(Function(h) h.col_HospitaliseBoxID = pBoxID)
         If lResult.count > 0 Then Return True
         Return False
     End Function
@@ -117,7 +117,7 @@ Partial Public Class TorriTixDataContext
         ' Any pBoxID of 0 or below leaves only the open-stay filter, so stays from every clinic
         ' are returned.
         If (pBoxID > 0) Then
-            hospitaliseList = hospitaliseList.Where(Function(h) h.col_BoxID = pBoxID)
+            hospitaliseList = hospitaliseList.Where(Function(h) h.col_HospitaliseBoxID = pBoxID)
         End If
 
         Return hospitaliseList.AsEnumerable

@@ -17,7 +17,7 @@ Partial Public Class TorriTixDataContext
 
         ' Zero means no filter, so interval type 0 cannot be selected on its own.
         If p_IntervalEnumID <> 0 Then
-            q = q.Where(Function(w) w.tbl_IntervalTime.col_HospitaliseIntervalType = p_IntervalEnumID)
+            q = q.Where(Function(w) w.col_IntervalEnumID = p_IntervalEnumID)
         End If
 
         Return q.OrderBy(Function(w) w.col_ID)

@@ -82,7 +82,7 @@ Partial Public Class TorriTixDataContext
                                               .col_UDate = Now,
                                               .tbl_JournalStatus = GetJournalStatus(DevTypes.JournalKeyStatus.kjsOpened),
                                               .col_JournalYear = Now.Year,
-                                              .col_JournalPrefix = Journal.Bll.NumberPrefix.Journal(User.DepartmentId),
+                                              .col_JournalPrefix = AppConfig.NumberPrefix.Journal(User.DepartmentId),
                                               .col_ResponsibleUserID = User.UserId,
                                               .col_UserID = User.UserId}
 

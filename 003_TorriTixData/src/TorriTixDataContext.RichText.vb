@@ -173,7 +173,7 @@ Partial Public Class TorriTixDataContext
                 Result = Result.Where(Function(s) s.col_FormID = pFormRecord.FormId.Value)
             End If
             If pFilter.DocumentTypes AndAlso pFormRecord.UseStandarLetterTypes IsNot Nothing AndAlso pFormRecord.UseStandarLetterTypes.Length > 0 Then
-                Result = Result.Where(Function(s) Enumerable.Contains(pFormRecord.UseStandarLetterTypes, s.col_LetterType))
+                Result = Result.Where(Function(s) Enumerable.Contains(pFormRecord.UseStandarLetterTypes, s.col_StandardLetterTypeEnum))
             End If
 
             If Not pFormRecord.HasValues Then
@@ -197,7 +197,7 @@ Partial Public Class TorriTixDataContext
             ' Each OrderByDescending becomes the new primary key and sorts stably. The final order
             ' is letter date descending, with ties kept in form id order.
             Result = Result.OrderByDescending(Function(s) s.col_FormID)
-            Result = Result.OrderByDescending(Function(s) s.col_LetterDate)
+            Result = Result.OrderByDescending(Function(s) s.col_RDate)
 
             Return Result.AsEnumerable
         End Function

@@ -285,7 +285,7 @@ Partial Public Class TorriTixDataContext
             .col_ShowSubItemsAs = 641
             .col_SortIndex = 0
             .col_UserId = Torritix.Security.User.UserId
-            .tbl_JournalStructureNode2 = GetExaminationNode(pContext)
+            .tbl_JournalStructureNode = GetExaminationNode(pContext)
             .tbl_JournalStructureSchema = GetDefaultSchema(pContext)
         End With
 
@@ -308,7 +308,7 @@ Partial Public Class TorriTixDataContext
             .col_ShowSubItemsAs = 641
             .col_SortIndex = 0
             .col_UserId = Torritix.Security.User.UserId
-            .tbl_JournalStructureNode2 = pDiagnoticsNode
+            .tbl_JournalStructureNode = pDiagnoticsNode
             .tbl_JournalStructureSchema = GetDefaultSchema(pContext)
         End With
         pContext.tbl_JournalStructureNodes.InsertOnSubmit(ModalityTypeNode)

@@ -142,7 +142,7 @@ Partial Public Class TorriTixDataContext
 
         ' cHospitaliseCurrent is typed IEnumerable, so this clinic filter runs in memory after the
         ' open-stay query has loaded.
-        cHospitaliseCurrent = From i In cHospitaliseCurrent Where i.col_ClinicID = currentClinicID
+        cHospitaliseCurrent = From i In cHospitaliseCurrent Where i.tbl_HospitaliseBox.tbl_HospitaliseStable.col_ClinicID = currentClinicID
         For Each item In cHospitaliseCurrent
 
             LInowHospitaliseSearch = New tbl_HospitaliseSearch
@@ -156,7 +156,7 @@ Partial Public Class TorriTixDataContext
 
         ' Get all active boxes without Hospitalise
         cHospitaliseBoxes = From hb In cHospitaliseBoxes Where hb.col_IsActive = True
-        cHospitaliseBoxes = From hb In cHospitaliseBoxes Where hb.col_ClinicID = currentClinicID
+        cHospitaliseBoxes = From hb In cHospitaliseBoxes Where hb.tbl_HospitaliseStable.col_ClinicID = currentClinicID
         cHospitaliseBoxes = From hb In cHospitaliseBoxes Where Not hb.col_HospitaliseStableID = Nothing
 
         For Each cHospitaliseBox In cHospitaliseBoxes
@@ -196,18 +196,18 @@ Partial Public Class TorriTixDataContext
         Dim currentClinicID As Integer
         currentClinicID = Me.DepartmentRepository.Instance.GetClinicIDByDepartmentID(User.DepartmentId)
         'Hämta Hospitaliserings för aktuell klinik
-        cHospitalise = From i In cHospitalise Where (i.col_ClinicID = currentClinicID)
+        cHospitalise = From i In cHospitalise Where (i.tbl_HospitaliseBox.tbl_HospitaliseStable.col_ClinicID = currentClinicID)
         If pHospitaliseStableID <> 0 Then
-            cHospitalise = From i In cHospitalise Where (i.col_HospitaliseStableID = pHospitaliseStableID)
+            cHospitalise = From i In cHospitalise Where (i.tbl_HospitaliseBox.col_HospitaliseStableID = pHospitaliseStableID)
         End If
         If pCustomerID <> 0 Then
-            cHospitalise = From i In cHospitalise Where (i.col_CustomerID = pCustomerID)
+            cHospitalise = From i In cHospitalise Where (i.tbl_Journal.tbl_Animal.col_CustomerID = pCustomerID)
             ' Searching by customer or animal turns off free-box listing, because the caller asked
             ' for specific patients rather than stable occupancy.
             pShowallBoxes = False
         End If
         If pAnimalID <> 0 Then
-            cHospitalise = From i In cHospitalise Where (i.col_AnimalID = pAnimalID)
+            cHospitalise = From i In cHospitalise Where (i.tbl_Journal.col_AnimalID = pAnimalID)
             pShowallBoxes = False
         End If
 
@@ -238,7 +238,7 @@ Partial Public Class TorriTixDataContext
         Next
 
         If pShowallBoxes Then
-            cHospitaliseBoxes = From i In cHospitaliseBoxes Where (i.col_ClinicID = currentClinicID)
+            cHospitaliseBoxes = From i In cHospitaliseBoxes Where (i.tbl_HospitaliseStable.col_ClinicID = currentClinicID)
             If pHospitaliseStableID <> 0 Then
                 cHospitaliseBoxes = From i In cHospitaliseBoxes Where (i.col_HospitaliseStableID = pHospitaliseStableID)
             End If

@@ -6,7 +6,7 @@ Imports Torritix.Common.Security
 Imports System.Linq.Dynamic
 
 <Global.System.Data.Linq.Mapping.TableAttribute(Name:="dbo.tbl_Account")>
-Public Class tbl_Account
+Partial Public Class tbl_Account
     Inherits EntityBase
 
     Implements System.ComponentModel.INotifyPropertyChanging, System.ComponentModel.INotifyPropertyChanged

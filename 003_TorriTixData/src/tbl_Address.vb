@@ -8,7 +8,7 @@ Imports System.Data.Linq.Mapping
 ''' tbl_ZipCode reference, and the setters keep the two in step.
 ''' </summary>
 <Table(Name:="")>
-Public Class tbl_Address
+Partial Public Class tbl_Address
     Inherits EntityBase
     Implements INotifyPropertyChanging, INotifyPropertyChanged
 

@@ -30,20 +30,7 @@ Partial Public Class tbl_AgriaClaim
             Return _tbl_User.Entity
         End Get
         Set(value As tbl_User)
-            Dim previousValue As tbl_User = _tbl_User.Entity
-            If previousValue IsNot value OrElse Not _tbl_User.HasLoadedOrAssignedValue Then
-                If previousValue IsNot Nothing Then
-                    _tbl_User.Entity = Nothing
-                    previousValue.tbl_AgriaClaims.Remove(Me)
-                End If
-                _tbl_User.Entity = value
-                If value IsNot Nothing Then
-                    value.tbl_AgriaClaims.Add(Me)
-                    col_ResponsibleUserID = value.col_ID
-                Else
-                    col_ResponsibleUserID = Nothing
-                End If
-            End If
+            EntityAssociation.AssignParent(Me, _tbl_User, value, Function(p) p.tbl_AgriaClaims, Sub(p) If p IsNot Nothing Then col_ResponsibleUserID = p.col_ID Else col_ResponsibleUserID = Nothing)
         End Set
     End Property
 
@@ -53,20 +40,7 @@ Partial Public Class tbl_AgriaClaim
             Return _tbl_Journal.Entity
         End Get
         Set(value As tbl_Journal)
-            Dim previousValue As tbl_Journal = _tbl_Journal.Entity
-            If previousValue IsNot value OrElse Not _tbl_Journal.HasLoadedOrAssignedValue Then
-                If previousValue IsNot Nothing Then
-                    _tbl_Journal.Entity = Nothing
-                    previousValue.tbl_AgriaClaims.Remove(Me)
-                End If
-                _tbl_Journal.Entity = value
-                If value IsNot Nothing Then
-                    value.tbl_AgriaClaims.Add(Me)
-                    col_JournalID = value.col_ID
-                Else
-                    col_JournalID = Nothing
-                End If
-            End If
+            EntityAssociation.AssignParent(Me, _tbl_Journal, value, Function(p) p.tbl_AgriaClaims, Sub(p) If p IsNot Nothing Then col_JournalID = p.col_ID Else col_JournalID = Nothing)
         End Set
     End Property
 End Class

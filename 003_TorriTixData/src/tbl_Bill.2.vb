@@ -215,12 +215,12 @@ Partial Public Class tbl_Bill
         Get
             ' cmc takes precedence over tbl_Bills. The result is an empty string when neither
             ' gives a related bill.
-            If cmc Is Nothing Then
+            If Me.tbl_Bill Is Nothing Then
                 If tbl_Bills.Count > 0 Then
                     Return StringsRes.RelatedBill & ": " & tbl_Bills.First.BillNumber
                 End If
             Else
-                With cmc
+                With Me.tbl_Bill
                     If .col_IsInsuranceBill.HasValue AndAlso .col_IsInsuranceBill = 1 Then
                         ' An insurance bill whose customer has no insurance company gets the
                         ' plain label.
@@ -257,14 +257,14 @@ Partial Public Class tbl_Bill
     Public ReadOnly Property BillReferenceID() As Integer
         Get
             ' Returns 0 when there is no related bill.
-            If cmc Is Nothing Then
+            If Me.tbl_Bill Is Nothing Then
                 If tbl_Bills.Count > 0 Then
                     Return tbl_Bills.First.col_ID
                 Else
                     Return 0
                 End If
             Else
-                With cmc
+                With Me.tbl_Bill
                     Return .col_ID
                 End With
             End If

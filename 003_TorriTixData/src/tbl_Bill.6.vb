@@ -9,6 +9,7 @@ Imports Torritix.BR
 Partial Public Class tbl_Bill
     Inherits EntityBase
     
+#If False Then ' left out of the build: older per-date bill totals (by a bill-line type column and enums no version has; nothing calls them); tbl_Bill.5.vb holds the totals
     Public ReadOnly Property TotalMedicine(ByVal SubDate As DateTime) As Decimal
         Get
             ' Credits count as positive and every other debit/credit value as negative. A bill
@@ -43,6 +44,7 @@ Partial Public Class tbl_Bill
             Return (From s In Me.tbl_BillSubs Where s.col_BillDetailTypeEnumID = BillDetailType.Tax Select If(s.col_DebitCreditEnumID = DebitCreditVal.Credit, s.col_Amount * 1, s.col_Amount * -1) * If(s.col_TaxRate Is Nothing, 1D, If(s.col_TaxRate = 0, 1D, (100 + s.col_TaxRate.Value) / 100))).Sum
         End Get
     End Property
+#End If
     
     Public Function GetPaymentMethod(ByVal pLanguageCode As String) As String
         Dim lReturnVal As String = String.Empty

@@ -3,12 +3,6 @@ Imports System.Data.Linq.Mapping
 
 Partial Public Class tbl_BillSub
 
-    ''' <summary>
-    ''' The kind of bill line (medicine, equipment, sale, other, tax) the bill totals sum by.
-    ''' </summary>
-    <Column(DbType:="Int")>
-    Public Property col_BillDetailTypeEnumID As Integer?
-
     Private _tbl_InventoryMovementDetails As EntitySet(Of tbl_inventoryMovementDetail)
     <Association(Name:="tbl_BillSub_tbl_InventoryMovementDetail", Storage:="_tbl_InventoryMovementDetails", ThisKey:="col_ID", OtherKey:="col_BillSubID")>
     Public Property tbl_InventoryMovementDetails As EntitySet(Of tbl_inventoryMovementDetail)

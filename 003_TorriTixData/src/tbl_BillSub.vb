@@ -14,7 +14,7 @@ Imports System.ComponentModel
 ''' exported lines, correct refund signs and announce bill updates.
 ''' </summary>
 <Global.System.Data.Linq.Mapping.TableAttribute(Name:="dbo.tbl_BillSub")> _
-Public Class tbl_BillSub
+Partial Public Class tbl_BillSub
     Inherits EntityBase
     Implements INotifyPropertyChanging, INotifyPropertyChanged
 

@@ -58,20 +58,7 @@ Partial Public Class tbl_CollectionJournalMedicine
             Return _tbl_MedicineAdmin.Entity
         End Get
         Set(value As tbl_MedicineAdmin)
-            Dim previousValue As tbl_MedicineAdmin = _tbl_MedicineAdmin.Entity
-            If previousValue IsNot value OrElse Not _tbl_MedicineAdmin.HasLoadedOrAssignedValue Then
-                If previousValue IsNot Nothing Then
-                    _tbl_MedicineAdmin.Entity = Nothing
-                    previousValue.tbl_CollectionJournalMedicines.Remove(Me)
-                End If
-                _tbl_MedicineAdmin.Entity = value
-                If value IsNot Nothing Then
-                    value.tbl_CollectionJournalMedicines.Add(Me)
-                    col_MedicineAdminID = value.col_ID
-                Else
-                    col_MedicineAdminID = Nothing
-                End If
-            End If
+            EntityAssociation.AssignParent(Me, _tbl_MedicineAdmin, value, Function(p) p.tbl_CollectionJournalMedicines, Sub(p) If p IsNot Nothing Then col_MedicineAdminID = p.col_ID Else col_MedicineAdminID = Nothing)
         End Set
     End Property
 
@@ -81,20 +68,7 @@ Partial Public Class tbl_CollectionJournalMedicine
             Return _tbl_MedicineUnit.Entity
         End Get
         Set(value As tbl_MedicineUnit)
-            Dim previousValue As tbl_MedicineUnit = _tbl_MedicineUnit.Entity
-            If previousValue IsNot value OrElse Not _tbl_MedicineUnit.HasLoadedOrAssignedValue Then
-                If previousValue IsNot Nothing Then
-                    _tbl_MedicineUnit.Entity = Nothing
-                    previousValue.tbl_CollectionJournalMedicines.Remove(Me)
-                End If
-                _tbl_MedicineUnit.Entity = value
-                If value IsNot Nothing Then
-                    value.tbl_CollectionJournalMedicines.Add(Me)
-                    col_DoseMedicineUnitID = value.col_ID
-                Else
-                    col_DoseMedicineUnitID = Nothing
-                End If
-            End If
+            EntityAssociation.AssignParent(Me, _tbl_MedicineUnit, value, Function(p) p.tbl_CollectionJournalMedicines, Sub(p) If p IsNot Nothing Then col_DoseMedicineUnitID = p.col_ID Else col_DoseMedicineUnitID = Nothing)
         End Set
     End Property
 
@@ -104,20 +78,7 @@ Partial Public Class tbl_CollectionJournalMedicine
             Return _tbl_EnumValue.Entity
         End Get
         Set(value As tbl_EnumValue)
-            Dim previousValue As tbl_EnumValue = _tbl_EnumValue.Entity
-            If previousValue IsNot value OrElse Not _tbl_EnumValue.HasLoadedOrAssignedValue Then
-                If previousValue IsNot Nothing Then
-                    _tbl_EnumValue.Entity = Nothing
-                    previousValue.tbl_CollectionJournalMedicines.Remove(Me)
-                End If
-                _tbl_EnumValue.Entity = value
-                If value IsNot Nothing Then
-                    value.tbl_CollectionJournalMedicines.Add(Me)
-                    col_AdministratedByEnumID = value.col_ID
-                Else
-                    col_AdministratedByEnumID = Nothing
-                End If
-            End If
+            EntityAssociation.AssignParent(Me, _tbl_EnumValue, value, Function(p) p.tbl_CollectionJournalMedicines, Sub(p) If p IsNot Nothing Then col_AdministratedByEnumID = p.col_ID Else col_AdministratedByEnumID = Nothing)
         End Set
     End Property
 
@@ -127,20 +88,7 @@ Partial Public Class tbl_CollectionJournalMedicine
             Return _tbl_EnumValue1.Entity
         End Get
         Set(value As tbl_EnumValue)
-            Dim previousValue As tbl_EnumValue = _tbl_EnumValue1.Entity
-            If previousValue IsNot value OrElse Not _tbl_EnumValue1.HasLoadedOrAssignedValue Then
-                If previousValue IsNot Nothing Then
-                    _tbl_EnumValue1.Entity = Nothing
-                    previousValue.tbl_CollectionJournalMedicines1.Remove(Me)
-                End If
-                _tbl_EnumValue1.Entity = value
-                If value IsNot Nothing Then
-                    value.tbl_CollectionJournalMedicines1.Add(Me)
-                    col_AdministrationReasonEnumID = value.col_ID
-                Else
-                    col_AdministrationReasonEnumID = Nothing
-                End If
-            End If
+            EntityAssociation.AssignParent(Me, _tbl_EnumValue1, value, Function(p) p.tbl_CollectionJournalMedicines1, Sub(p) If p IsNot Nothing Then col_AdministrationReasonEnumID = p.col_ID Else col_AdministrationReasonEnumID = Nothing)
         End Set
     End Property
 
@@ -150,20 +98,7 @@ Partial Public Class tbl_CollectionJournalMedicine
             Return _tbl_EnumValue2.Entity
         End Get
         Set(value As tbl_EnumValue)
-            Dim previousValue As tbl_EnumValue = _tbl_EnumValue2.Entity
-            If previousValue IsNot value OrElse Not _tbl_EnumValue2.HasLoadedOrAssignedValue Then
-                If previousValue IsNot Nothing Then
-                    _tbl_EnumValue2.Entity = Nothing
-                    previousValue.tbl_CollectionJournalMedicines2.Remove(Me)
-                End If
-                _tbl_EnumValue2.Entity = value
-                If value IsNot Nothing Then
-                    value.tbl_CollectionJournalMedicines2.Add(Me)
-                    col_MedicineWithdrawalPeriodCompetitionUnitEnumID = value.col_ID
-                Else
-                    col_MedicineWithdrawalPeriodCompetitionUnitEnumID = Nothing
-                End If
-            End If
+            EntityAssociation.AssignParent(Me, _tbl_EnumValue2, value, Function(p) p.tbl_CollectionJournalMedicines2, Sub(p) If p IsNot Nothing Then col_MedicineWithdrawalPeriodCompetitionUnitEnumID = p.col_ID Else col_MedicineWithdrawalPeriodCompetitionUnitEnumID = Nothing)
         End Set
     End Property
 
@@ -173,20 +108,7 @@ Partial Public Class tbl_CollectionJournalMedicine
             Return _tbl_EnumValue3.Entity
         End Get
         Set(value As tbl_EnumValue)
-            Dim previousValue As tbl_EnumValue = _tbl_EnumValue3.Entity
-            If previousValue IsNot value OrElse Not _tbl_EnumValue3.HasLoadedOrAssignedValue Then
-                If previousValue IsNot Nothing Then
-                    _tbl_EnumValue3.Entity = Nothing
-                    previousValue.tbl_CollectionJournalMedicines3.Remove(Me)
-                End If
-                _tbl_EnumValue3.Entity = value
-                If value IsNot Nothing Then
-                    value.tbl_CollectionJournalMedicines3.Add(Me)
-                    col_MedicineWithdrawalPeriodProductsUnitEnumID = value.col_ID
-                Else
-                    col_MedicineWithdrawalPeriodProductsUnitEnumID = Nothing
-                End If
-            End If
+            EntityAssociation.AssignParent(Me, _tbl_EnumValue3, value, Function(p) p.tbl_CollectionJournalMedicines3, Sub(p) If p IsNot Nothing Then col_MedicineWithdrawalPeriodProductsUnitEnumID = p.col_ID Else col_MedicineWithdrawalPeriodProductsUnitEnumID = Nothing)
         End Set
     End Property
 
@@ -196,20 +118,7 @@ Partial Public Class tbl_CollectionJournalMedicine
             Return _tbl_EnumValue4.Entity
         End Get
         Set(value As tbl_EnumValue)
-            Dim previousValue As tbl_EnumValue = _tbl_EnumValue4.Entity
-            If previousValue IsNot value OrElse Not _tbl_EnumValue4.HasLoadedOrAssignedValue Then
-                If previousValue IsNot Nothing Then
-                    _tbl_EnumValue4.Entity = Nothing
-                    previousValue.tbl_CollectionJournalMedicines4.Remove(Me)
-                End If
-                _tbl_EnumValue4.Entity = value
-                If value IsNot Nothing Then
-                    value.tbl_CollectionJournalMedicines4.Add(Me)
-                    col_MedicineWithdrawalPeriodSlaughteringUnitEnumID = value.col_ID
-                Else
-                    col_MedicineWithdrawalPeriodSlaughteringUnitEnumID = Nothing
-                End If
-            End If
+            EntityAssociation.AssignParent(Me, _tbl_EnumValue4, value, Function(p) p.tbl_CollectionJournalMedicines4, Sub(p) If p IsNot Nothing Then col_MedicineWithdrawalPeriodSlaughteringUnitEnumID = p.col_ID Else col_MedicineWithdrawalPeriodSlaughteringUnitEnumID = Nothing)
         End Set
     End Property
 
@@ -219,20 +128,7 @@ Partial Public Class tbl_CollectionJournalMedicine
             Return _tbl_CollectionJournal.Entity
         End Get
         Set(value As tbl_CollectionJournal)
-            Dim previousValue As tbl_CollectionJournal = _tbl_CollectionJournal.Entity
-            If previousValue IsNot value OrElse Not _tbl_CollectionJournal.HasLoadedOrAssignedValue Then
-                If previousValue IsNot Nothing Then
-                    _tbl_CollectionJournal.Entity = Nothing
-                    previousValue.tbl_CollectionJournalMedicines.Remove(Me)
-                End If
-                _tbl_CollectionJournal.Entity = value
-                If value IsNot Nothing Then
-                    value.tbl_CollectionJournalMedicines.Add(Me)
-                    col_CollectionJournalID = value.col_ID
-                Else
-                    col_CollectionJournalID = Nothing
-                End If
-            End If
+            EntityAssociation.AssignParent(Me, _tbl_CollectionJournal, value, Function(p) p.tbl_CollectionJournalMedicines, Sub(p) If p IsNot Nothing Then col_CollectionJournalID = p.col_ID Else col_CollectionJournalID = Nothing)
         End Set
     End Property
 
@@ -242,20 +138,7 @@ Partial Public Class tbl_CollectionJournalMedicine
             Return _tbl_Medicine.Entity
         End Get
         Set(value As tbl_Medicine)
-            Dim previousValue As tbl_Medicine = _tbl_Medicine.Entity
-            If previousValue IsNot value OrElse Not _tbl_Medicine.HasLoadedOrAssignedValue Then
-                If previousValue IsNot Nothing Then
-                    _tbl_Medicine.Entity = Nothing
-                    previousValue.tbl_CollectionJournalMedicines.Remove(Me)
-                End If
-                _tbl_Medicine.Entity = value
-                If value IsNot Nothing Then
-                    value.tbl_CollectionJournalMedicines.Add(Me)
-                    col_MedicineID = value.col_ID
-                Else
-                    col_MedicineID = Nothing
-                End If
-            End If
+            EntityAssociation.AssignParent(Me, _tbl_Medicine, value, Function(p) p.tbl_CollectionJournalMedicines, Sub(p) If p IsNot Nothing Then col_MedicineID = p.col_ID Else col_MedicineID = Nothing)
         End Set
     End Property
 End Class

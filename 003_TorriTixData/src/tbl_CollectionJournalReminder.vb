@@ -30,20 +30,7 @@ Partial Public Class tbl_CollectionJournalReminder
             Return _tbl_ReminderType.Entity
         End Get
         Set(value As tbl_ReminderType)
-            Dim previousValue As tbl_ReminderType = _tbl_ReminderType.Entity
-            If previousValue IsNot value OrElse Not _tbl_ReminderType.HasLoadedOrAssignedValue Then
-                If previousValue IsNot Nothing Then
-                    _tbl_ReminderType.Entity = Nothing
-                    previousValue.tbl_CollectionJournalReminders.Remove(Me)
-                End If
-                _tbl_ReminderType.Entity = value
-                If value IsNot Nothing Then
-                    value.tbl_CollectionJournalReminders.Add(Me)
-                    col_ReminderTypeID = value.col_ID
-                Else
-                    col_ReminderTypeID = Nothing
-                End If
-            End If
+            EntityAssociation.AssignParent(Me, _tbl_ReminderType, value, Function(p) p.tbl_CollectionJournalReminders, Sub(p) If p IsNot Nothing Then col_ReminderTypeID = p.col_ID Else col_ReminderTypeID = Nothing)
         End Set
     End Property
 
@@ -53,20 +40,7 @@ Partial Public Class tbl_CollectionJournalReminder
             Return _tbl_CollectionJournal.Entity
         End Get
         Set(value As tbl_CollectionJournal)
-            Dim previousValue As tbl_CollectionJournal = _tbl_CollectionJournal.Entity
-            If previousValue IsNot value OrElse Not _tbl_CollectionJournal.HasLoadedOrAssignedValue Then
-                If previousValue IsNot Nothing Then
-                    _tbl_CollectionJournal.Entity = Nothing
-                    previousValue.tbl_CollectionJournalReminders.Remove(Me)
-                End If
-                _tbl_CollectionJournal.Entity = value
-                If value IsNot Nothing Then
-                    value.tbl_CollectionJournalReminders.Add(Me)
-                    col_CollectionJournalID = value.col_ID
-                Else
-                    col_CollectionJournalID = Nothing
-                End If
-            End If
+            EntityAssociation.AssignParent(Me, _tbl_CollectionJournal, value, Function(p) p.tbl_CollectionJournalReminders, Sub(p) If p IsNot Nothing Then col_CollectionJournalID = p.col_ID Else col_CollectionJournalID = Nothing)
         End Set
     End Property
 End Class

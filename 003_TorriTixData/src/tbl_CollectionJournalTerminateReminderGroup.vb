@@ -26,20 +26,7 @@ Partial Public Class tbl_CollectionJournalTerminateReminderGroup
             Return _tbl_CollectionJournal.Entity
         End Get
         Set(value As tbl_CollectionJournal)
-            Dim previousValue As tbl_CollectionJournal = _tbl_CollectionJournal.Entity
-            If previousValue IsNot value OrElse Not _tbl_CollectionJournal.HasLoadedOrAssignedValue Then
-                If previousValue IsNot Nothing Then
-                    _tbl_CollectionJournal.Entity = Nothing
-                    previousValue.tbl_CollectionJournalTerminateReminderGroups.Remove(Me)
-                End If
-                _tbl_CollectionJournal.Entity = value
-                If value IsNot Nothing Then
-                    value.tbl_CollectionJournalTerminateReminderGroups.Add(Me)
-                    col_CollectionJournalID = value.col_ID
-                Else
-                    col_CollectionJournalID = Nothing
-                End If
-            End If
+            EntityAssociation.AssignParent(Me, _tbl_CollectionJournal, value, Function(p) p.tbl_CollectionJournalTerminateReminderGroups, Sub(p) If p IsNot Nothing Then col_CollectionJournalID = p.col_ID Else col_CollectionJournalID = Nothing)
         End Set
     End Property
 End Class

@@ -7,7 +7,7 @@ Imports System.Data.Linq.Mapping
 Imports System.Linq.Expressions
 
 <Global.System.Data.Linq.Mapping.TableAttribute(Name:="dbo.tbl_Customer")> _
-Public Class tbl_Customer
+Partial Public Class tbl_Customer
     Inherits EntityBase
     Implements INotifyPropertyChanging, INotifyPropertyChanged
 
@@ -770,7 +770,7 @@ Public Class tbl_Customer
             Dim monthPart As Nullable(Of Integer) = Nothing
             Dim yearPart As Nullable(Of Integer) = Nothing
             If col_BirthDate.HasValue Then
-                dayPart = Day(col_BirthDate.Value)
+                dayPart = col_BirthDate.Value.Day
             End If
             If col_BirthDate.HasValue Then
                 monthPart = Month(col_BirthDate.Value)

@@ -13,7 +13,7 @@ Imports Torritix.ZipCodes
 ''' integer flags that count as set when nonzero.
 ''' </summary>
 <TableAttribute(Name:="dbo.tbl_Department")>
-Public Class tbl_Department
+Partial Public Class tbl_Department
     Inherits EntityBase
     Implements INotifyPropertyChanging, INotifyPropertyChanged
 

@@ -26,20 +26,7 @@ Partial Public Class tbl_DietingFoodActivity
             Return _tbl_DietingFood.Entity
         End Get
         Set(value As tbl_DietingFood)
-            Dim previousValue As tbl_DietingFood = _tbl_DietingFood.Entity
-            If previousValue IsNot value OrElse Not _tbl_DietingFood.HasLoadedOrAssignedValue Then
-                If previousValue IsNot Nothing Then
-                    _tbl_DietingFood.Entity = Nothing
-                    previousValue.tbl_DietingFoodActivities.Remove(Me)
-                End If
-                _tbl_DietingFood.Entity = value
-                If value IsNot Nothing Then
-                    value.tbl_DietingFoodActivities.Add(Me)
-                    col_DietingFoodID = value.col_ID
-                Else
-                    col_DietingFoodID = Nothing
-                End If
-            End If
+            EntityAssociation.AssignParent(Me, _tbl_DietingFood, value, Function(p) p.tbl_DietingFoodActivities, Sub(p) If p IsNot Nothing Then col_DietingFoodID = p.col_ID Else col_DietingFoodID = Nothing)
         End Set
     End Property
 End Class

@@ -26,20 +26,7 @@ Partial Public Class tbl_DietingWeightReduction
             Return _tbl_AnimalSpecy.Entity
         End Get
         Set(value As tbl_AnimalSpecy)
-            Dim previousValue As tbl_AnimalSpecy = _tbl_AnimalSpecy.Entity
-            If previousValue IsNot value OrElse Not _tbl_AnimalSpecy.HasLoadedOrAssignedValue Then
-                If previousValue IsNot Nothing Then
-                    _tbl_AnimalSpecy.Entity = Nothing
-                    previousValue.tbl_DietingWeightReductions.Remove(Me)
-                End If
-                _tbl_AnimalSpecy.Entity = value
-                If value IsNot Nothing Then
-                    value.tbl_DietingWeightReductions.Add(Me)
-                    col_AnimalSpeciesID = value.col_ID
-                Else
-                    col_AnimalSpeciesID = Nothing
-                End If
-            End If
+            EntityAssociation.AssignParent(Me, _tbl_AnimalSpecy, value, Function(p) p.tbl_DietingWeightReductions, Sub(p) If p IsNot Nothing Then col_AnimalSpeciesID = p.col_ID Else col_AnimalSpeciesID = Nothing)
         End Set
     End Property
 End Class

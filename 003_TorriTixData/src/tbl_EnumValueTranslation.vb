@@ -17,8 +17,8 @@ Partial Public Class tbl_EnumValueTranslation
     <Column(DbType:="Int NOT NULL IDENTITY", IsPrimaryKey:=True, IsDbGenerated:=True, AutoSync:=AutoSync.OnInsert)>
     Public Property col_ID As Integer
 
-    <Column(DbType:="Int")>
-    Public Property col_RefEnumValueID As Integer?
+    <Column(DbType:="Int NOT NULL")>
+    Public Property col_RefEnumValueID As Integer
 
     <Column(DbType:="NVarChar(100)")>
     Public Property col_EnumText As String
@@ -32,20 +32,7 @@ Partial Public Class tbl_EnumValueTranslation
             Return _tbl_EnumValue.Entity
         End Get
         Set(value As tbl_EnumValue)
-            Dim previousValue As tbl_EnumValue = _tbl_EnumValue.Entity
-            If previousValue IsNot value OrElse Not _tbl_EnumValue.HasLoadedOrAssignedValue Then
-                If previousValue IsNot Nothing Then
-                    _tbl_EnumValue.Entity = Nothing
-                    previousValue.tbl_EnumValueTranslations.Remove(Me)
-                End If
-                _tbl_EnumValue.Entity = value
-                If value IsNot Nothing Then
-                    value.tbl_EnumValueTranslations.Add(Me)
-                    col_RefEnumValueID = value.col_ID
-                Else
-                    col_RefEnumValueID = Nothing
-                End If
-            End If
+            EntityAssociation.AssignParent(Me, _tbl_EnumValue, value, Function(p) p.tbl_EnumValueTranslations, Sub(p) If p IsNot Nothing Then col_RefEnumValueID = p.col_ID Else col_RefEnumValueID = Nothing)
         End Set
     End Property
 End Class

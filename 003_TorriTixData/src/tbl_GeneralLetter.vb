@@ -26,20 +26,7 @@ Partial Public Class tbl_GeneralLetter
             Return _tbl_Journal.Entity
         End Get
         Set(value As tbl_Journal)
-            Dim previousValue As tbl_Journal = _tbl_Journal.Entity
-            If previousValue IsNot value OrElse Not _tbl_Journal.HasLoadedOrAssignedValue Then
-                If previousValue IsNot Nothing Then
-                    _tbl_Journal.Entity = Nothing
-                    previousValue.tbl_GeneralLetters.Remove(Me)
-                End If
-                _tbl_Journal.Entity = value
-                If value IsNot Nothing Then
-                    value.tbl_GeneralLetters.Add(Me)
-                    col_JournalID = value.col_ID
-                Else
-                    col_JournalID = Nothing
-                End If
-            End If
+            EntityAssociation.AssignParent(Me, _tbl_Journal, value, Function(p) p.tbl_GeneralLetters, Sub(p) If p IsNot Nothing Then col_JournalID = p.col_ID Else col_JournalID = Nothing)
         End Set
     End Property
 End Class

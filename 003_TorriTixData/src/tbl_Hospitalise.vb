@@ -236,7 +236,7 @@ Public Class tbl_Hospitalise
             If Me.tbl_Journal.tbl_Animal.tbl_Customer.tbl_ContactCustomers IsNot Nothing Then
                 ' Takes the first phone contact in set order. Other contact types are skipped,
                 ' and no phone contact gives "".
-                Dim contact As tbl_ContactCustomer = Me.tbl_Journal.tbl_Animal.tbl_Customer.tbl_ContactCustomers.FirstOrDefault(Function(a) a.tbl_ContactType.col_ContactTypeEnumID = ContactType.Phone)
+                Dim contact As tbl_ContactCustomer = Me.tbl_Journal.tbl_Animal.tbl_Customer.tbl_ContactCustomers.FirstOrDefault(Function(a) a.tbl_ContactType.col_ContactTypeEnumID = DevTypes.ContactType.Phone)
                 If contact IsNot Nothing Then
                     Return contact.col_ContactValue
                 End If

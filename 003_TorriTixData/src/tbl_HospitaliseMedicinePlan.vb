@@ -55,20 +55,7 @@ Partial Public Class tbl_HospitaliseMedicinePlan
             Return _tbl_MedicineAdmin.Entity
         End Get
         Set(value As tbl_MedicineAdmin)
-            Dim previousValue As tbl_MedicineAdmin = _tbl_MedicineAdmin.Entity
-            If previousValue IsNot value OrElse Not _tbl_MedicineAdmin.HasLoadedOrAssignedValue Then
-                If previousValue IsNot Nothing Then
-                    _tbl_MedicineAdmin.Entity = Nothing
-                    previousValue.tbl_HospitaliseMedicinePlans.Remove(Me)
-                End If
-                _tbl_MedicineAdmin.Entity = value
-                If value IsNot Nothing Then
-                    value.tbl_HospitaliseMedicinePlans.Add(Me)
-                    col_MedicineAdminID = value.col_ID
-                Else
-                    col_MedicineAdminID = Nothing
-                End If
-            End If
+            EntityAssociation.AssignParent(Me, _tbl_MedicineAdmin, value, Function(p) p.tbl_HospitaliseMedicinePlans, Sub(p) If p IsNot Nothing Then col_MedicineAdminID = p.col_ID Else col_MedicineAdminID = Nothing)
         End Set
     End Property
 
@@ -78,20 +65,7 @@ Partial Public Class tbl_HospitaliseMedicinePlan
             Return _tbl_Hospitalise.Entity
         End Get
         Set(value As tbl_Hospitalise)
-            Dim previousValue As tbl_Hospitalise = _tbl_Hospitalise.Entity
-            If previousValue IsNot value OrElse Not _tbl_Hospitalise.HasLoadedOrAssignedValue Then
-                If previousValue IsNot Nothing Then
-                    _tbl_Hospitalise.Entity = Nothing
-                    previousValue.tbl_HospitaliseMedicinePlans.Remove(Me)
-                End If
-                _tbl_Hospitalise.Entity = value
-                If value IsNot Nothing Then
-                    value.tbl_HospitaliseMedicinePlans.Add(Me)
-                    col_HospitaliseID = value.col_ID
-                Else
-                    col_HospitaliseID = Nothing
-                End If
-            End If
+            EntityAssociation.AssignParent(Me, _tbl_Hospitalise, value, Function(p) p.tbl_HospitaliseMedicinePlans, Sub(p) If p IsNot Nothing Then col_HospitaliseID = p.col_ID Else col_HospitaliseID = Nothing)
         End Set
     End Property
 
@@ -101,20 +75,7 @@ Partial Public Class tbl_HospitaliseMedicinePlan
             Return _tbl_User.Entity
         End Get
         Set(value As tbl_User)
-            Dim previousValue As tbl_User = _tbl_User.Entity
-            If previousValue IsNot value OrElse Not _tbl_User.HasLoadedOrAssignedValue Then
-                If previousValue IsNot Nothing Then
-                    _tbl_User.Entity = Nothing
-                    previousValue.tbl_HospitaliseMedicinePlans.Remove(Me)
-                End If
-                _tbl_User.Entity = value
-                If value IsNot Nothing Then
-                    value.tbl_HospitaliseMedicinePlans.Add(Me)
-                    col_WrittenByUserID = value.col_ID
-                Else
-                    col_WrittenByUserID = Nothing
-                End If
-            End If
+            EntityAssociation.AssignParent(Me, _tbl_User, value, Function(p) p.tbl_HospitaliseMedicinePlans, Sub(p) If p IsNot Nothing Then col_WrittenByUserID = p.col_ID Else col_WrittenByUserID = Nothing)
         End Set
     End Property
 
@@ -124,20 +85,7 @@ Partial Public Class tbl_HospitaliseMedicinePlan
             Return _tbl_User1.Entity
         End Get
         Set(value As tbl_User)
-            Dim previousValue As tbl_User = _tbl_User1.Entity
-            If previousValue IsNot value OrElse Not _tbl_User1.HasLoadedOrAssignedValue Then
-                If previousValue IsNot Nothing Then
-                    _tbl_User1.Entity = Nothing
-                    previousValue.tbl_HospitaliseMedicinePlans1.Remove(Me)
-                End If
-                _tbl_User1.Entity = value
-                If value IsNot Nothing Then
-                    value.tbl_HospitaliseMedicinePlans1.Add(Me)
-                    col_ResponsibleUserID = value.col_ID
-                Else
-                    col_ResponsibleUserID = Nothing
-                End If
-            End If
+            EntityAssociation.AssignParent(Me, _tbl_User1, value, Function(p) p.tbl_HospitaliseMedicinePlans1, Sub(p) If p IsNot Nothing Then col_ResponsibleUserID = p.col_ID Else col_ResponsibleUserID = Nothing)
         End Set
     End Property
 
@@ -147,20 +95,7 @@ Partial Public Class tbl_HospitaliseMedicinePlan
             Return _tbl_MedicinePackage.Entity
         End Get
         Set(value As tbl_MedicinePackage)
-            Dim previousValue As tbl_MedicinePackage = _tbl_MedicinePackage.Entity
-            If previousValue IsNot value OrElse Not _tbl_MedicinePackage.HasLoadedOrAssignedValue Then
-                If previousValue IsNot Nothing Then
-                    _tbl_MedicinePackage.Entity = Nothing
-                    previousValue.tbl_HospitaliseMedicinePlans.Remove(Me)
-                End If
-                _tbl_MedicinePackage.Entity = value
-                If value IsNot Nothing Then
-                    value.tbl_HospitaliseMedicinePlans.Add(Me)
-                    col_MedicinePackageID = value.col_ID
-                Else
-                    col_MedicinePackageID = Nothing
-                End If
-            End If
+            EntityAssociation.AssignParent(Me, _tbl_MedicinePackage, value, Function(p) p.tbl_HospitaliseMedicinePlans, Sub(p) If p IsNot Nothing Then col_MedicinePackageID = p.col_ID Else col_MedicinePackageID = Nothing)
         End Set
     End Property
 
@@ -170,20 +105,7 @@ Partial Public Class tbl_HospitaliseMedicinePlan
             Return _tbl_MedicineUnit.Entity
         End Get
         Set(value As tbl_MedicineUnit)
-            Dim previousValue As tbl_MedicineUnit = _tbl_MedicineUnit.Entity
-            If previousValue IsNot value OrElse Not _tbl_MedicineUnit.HasLoadedOrAssignedValue Then
-                If previousValue IsNot Nothing Then
-                    _tbl_MedicineUnit.Entity = Nothing
-                    previousValue.tbl_HospitaliseMedicinePlans.Remove(Me)
-                End If
-                _tbl_MedicineUnit.Entity = value
-                If value IsNot Nothing Then
-                    value.tbl_HospitaliseMedicinePlans.Add(Me)
-                    col_MedicineUnitID = value.col_ID
-                Else
-                    col_MedicineUnitID = Nothing
-                End If
-            End If
+            EntityAssociation.AssignParent(Me, _tbl_MedicineUnit, value, Function(p) p.tbl_HospitaliseMedicinePlans, Sub(p) If p IsNot Nothing Then col_MedicineUnitID = p.col_ID Else col_MedicineUnitID = Nothing)
         End Set
     End Property
 
@@ -193,20 +115,7 @@ Partial Public Class tbl_HospitaliseMedicinePlan
             Return _tbl_Medicine.Entity
         End Get
         Set(value As tbl_Medicine)
-            Dim previousValue As tbl_Medicine = _tbl_Medicine.Entity
-            If previousValue IsNot value OrElse Not _tbl_Medicine.HasLoadedOrAssignedValue Then
-                If previousValue IsNot Nothing Then
-                    _tbl_Medicine.Entity = Nothing
-                    previousValue.tbl_HospitaliseMedicinePlans.Remove(Me)
-                End If
-                _tbl_Medicine.Entity = value
-                If value IsNot Nothing Then
-                    value.tbl_HospitaliseMedicinePlans.Add(Me)
-                    col_MedicineID = value.col_ID
-                Else
-                    col_MedicineID = Nothing
-                End If
-            End If
+            EntityAssociation.AssignParent(Me, _tbl_Medicine, value, Function(p) p.tbl_HospitaliseMedicinePlans, Sub(p) If p IsNot Nothing Then col_MedicineID = p.col_ID Else col_MedicineID = Nothing)
         End Set
     End Property
 

@@ -25,20 +25,7 @@ Partial Public Class tbl_InventoryPurchaseOrder
             Return _tbl_InventoryShippingType.Entity
         End Get
         Set(value As tbl_InventoryShippingType)
-            Dim previousValue As tbl_InventoryShippingType = _tbl_InventoryShippingType.Entity
-            If previousValue IsNot value OrElse Not _tbl_InventoryShippingType.HasLoadedOrAssignedValue Then
-                If previousValue IsNot Nothing Then
-                    _tbl_InventoryShippingType.Entity = Nothing
-                    previousValue.tbl_InventoryPurchaseOrders.Remove(Me)
-                End If
-                _tbl_InventoryShippingType.Entity = value
-                If value IsNot Nothing Then
-                    value.tbl_InventoryPurchaseOrders.Add(Me)
-                    col_ShipViaID = value.col_ID
-                Else
-                    col_ShipViaID = Nothing
-                End If
-            End If
+            EntityAssociation.AssignParent(Me, _tbl_InventoryShippingType, value, Function(p) p.tbl_InventoryPurchaseOrders, Sub(p) If p IsNot Nothing Then col_ShipViaID = p.col_ID Else col_ShipViaID = Nothing)
         End Set
     End Property
 
@@ -52,20 +39,7 @@ Partial Public Class tbl_InventoryPurchaseOrder
             Return _tbl_InventoryWarehouse.Entity
         End Get
         Set(value As tbl_InventoryWarehouse)
-            Dim previousValue As tbl_InventoryWarehouse = _tbl_InventoryWarehouse.Entity
-            If previousValue IsNot value OrElse Not _tbl_InventoryWarehouse.HasLoadedOrAssignedValue Then
-                If previousValue IsNot Nothing Then
-                    _tbl_InventoryWarehouse.Entity = Nothing
-                    previousValue.tbl_InventoryPurchaseOrders.Remove(Me)
-                End If
-                _tbl_InventoryWarehouse.Entity = value
-                If value IsNot Nothing Then
-                    value.tbl_InventoryPurchaseOrders.Add(Me)
-                    col_WarehouseID = value.col_ID
-                Else
-                    col_WarehouseID = Nothing
-                End If
-            End If
+            EntityAssociation.AssignParent(Me, _tbl_InventoryWarehouse, value, Function(p) p.tbl_InventoryPurchaseOrders, Sub(p) If p IsNot Nothing Then col_WarehouseID = p.col_ID Else col_WarehouseID = Nothing)
         End Set
     End Property
 End Class

@@ -10,7 +10,7 @@ Imports System.Data.Linq.Mapping
 ''' DataContext can record the row as modified.
 ''' </summary>
 <TableAttribute(Name:="dbo.tbl_InventoryPurchaseOrder")>
-Public Class tbl_InventoryPurchaseOrder
+Partial Public Class tbl_InventoryPurchaseOrder
     Inherits EntityBase
     Implements INotifyPropertyChanging, INotifyPropertyChanged
 
@@ -472,7 +472,7 @@ Public Class tbl_InventoryPurchaseOrder
         End Set
     End Property
 
-    <AssociationAttribute(Name:="tbl_InventoryPurchaseOrder_tbl_InventoryPurchaseOrderDetail", Storage:="_tbl_InventoryPurchaseOrderDetails", ThisKey:="col_ID", OtherKey:="col_OrderID")>
+    <AssociationAttribute(Name:="tbl_InventoryPurchaseOrder_tbl_InventoryPurchaseOrderDetail", Storage:="_tbl_InventoryPurchaseOrderDetails", ThisKey:="col_ID", OtherKey:="col_PurchaseOrderID")>
     Public Property tbl_InventoryPurchaseOrderDetails() As EntitySet(Of tbl_InventoryPurchaseOrderDetail)
         Get
             Return Me._tbl_InventoryPurchaseOrderDetails

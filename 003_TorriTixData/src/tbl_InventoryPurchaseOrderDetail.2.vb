@@ -7,7 +7,7 @@ Imports System.Data.Linq
 ''' can keep the old value before a change is saved.
 ''' </summary>
 <Table(Name:="dbo.tbl_InventoryPurchaseOrderDetails")> _
-Public Class tbl_InventoryPurchaseOrderDetail
+Partial Public Class tbl_InventoryPurchaseOrderDetail
     Inherits EntityBase
     Implements INotifyPropertyChanging, INotifyPropertyChanged
 

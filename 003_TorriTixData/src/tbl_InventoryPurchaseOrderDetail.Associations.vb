@@ -25,20 +25,7 @@ Partial Public Class tbl_InventoryPurchaseOrderDetail
             Return _tbl_InventoryUnit.Entity
         End Get
         Set(value As tbl_InventoryUnit)
-            Dim previousValue As tbl_InventoryUnit = _tbl_InventoryUnit.Entity
-            If previousValue IsNot value OrElse Not _tbl_InventoryUnit.HasLoadedOrAssignedValue Then
-                If previousValue IsNot Nothing Then
-                    _tbl_InventoryUnit.Entity = Nothing
-                    previousValue.tbl_InventoryPurchaseOrderDetails.Remove(Me)
-                End If
-                _tbl_InventoryUnit.Entity = value
-                If value IsNot Nothing Then
-                    value.tbl_InventoryPurchaseOrderDetails.Add(Me)
-                    col_InventoryUnitID = value.col_ID
-                Else
-                    col_InventoryUnitID = Nothing
-                End If
-            End If
+            EntityAssociation.AssignParent(Me, _tbl_InventoryUnit, value, Function(p) p.tbl_InventoryPurchaseOrderDetails, Sub(p) If p IsNot Nothing Then col_InventoryUnitID = p.col_ID Else col_InventoryUnitID = Nothing)
         End Set
     End Property
 End Class

@@ -12,7 +12,7 @@ Imports Torritix.Journal.Bll
 
 
 <Table(Name:="dbo.tbl_Journal")>
-Public Class tbl_Journal
+Partial Public Class tbl_Journal
     Inherits EntityBase
     Implements INotifyPropertyChanging, INotifyPropertyChanged
 

@@ -93,20 +93,7 @@ Partial Public Class tbl_JournalAttachment
             Return _tbl_JournalAttachmentType.Entity
         End Get
         Set(value As tbl_JournalAttachmentType)
-            Dim previousValue As tbl_JournalAttachmentType = _tbl_JournalAttachmentType.Entity
-            If previousValue IsNot value OrElse Not _tbl_JournalAttachmentType.HasLoadedOrAssignedValue Then
-                If previousValue IsNot Nothing Then
-                    _tbl_JournalAttachmentType.Entity = Nothing
-                    previousValue.tbl_JournalAttachments.Remove(Me)
-                End If
-                _tbl_JournalAttachmentType.Entity = value
-                If value IsNot Nothing Then
-                    value.tbl_JournalAttachments.Add(Me)
-                    col_JournalAttachmentTypeID = value.col_ID
-                Else
-                    col_JournalAttachmentTypeID = Nothing
-                End If
-            End If
+            EntityAssociation.AssignParent(Me, _tbl_JournalAttachmentType, value, Function(p) p.tbl_JournalAttachments, Sub(p) If p IsNot Nothing Then col_JournalAttachmentTypeID = p.col_ID Else col_JournalAttachmentTypeID = Nothing)
         End Set
     End Property
 
@@ -116,20 +103,7 @@ Partial Public Class tbl_JournalAttachment
             Return _tbl_User.Entity
         End Get
         Set(value As tbl_User)
-            Dim previousValue As tbl_User = _tbl_User.Entity
-            If previousValue IsNot value OrElse Not _tbl_User.HasLoadedOrAssignedValue Then
-                If previousValue IsNot Nothing Then
-                    _tbl_User.Entity = Nothing
-                    previousValue.tbl_JournalAttachments.Remove(Me)
-                End If
-                _tbl_User.Entity = value
-                If value IsNot Nothing Then
-                    value.tbl_JournalAttachments.Add(Me)
-                    col_ResponsibleUserID = value.col_ID
-                Else
-                    col_ResponsibleUserID = Nothing
-                End If
-            End If
+            EntityAssociation.AssignParent(Me, _tbl_User, value, Function(p) p.tbl_JournalAttachments, Sub(p) If p IsNot Nothing Then col_ResponsibleUserID = p.col_ID Else col_ResponsibleUserID = Nothing)
         End Set
     End Property
 
@@ -139,20 +113,7 @@ Partial Public Class tbl_JournalAttachment
             Return _tbl_Journal.Entity
         End Get
         Set(value As tbl_Journal)
-            Dim previousValue As tbl_Journal = _tbl_Journal.Entity
-            If previousValue IsNot value OrElse Not _tbl_Journal.HasLoadedOrAssignedValue Then
-                If previousValue IsNot Nothing Then
-                    _tbl_Journal.Entity = Nothing
-                    previousValue.tbl_JournalAttachments.Remove(Me)
-                End If
-                _tbl_Journal.Entity = value
-                If value IsNot Nothing Then
-                    value.tbl_JournalAttachments.Add(Me)
-                    col_JournalID = value.col_ID
-                Else
-                    col_JournalID = Nothing
-                End If
-            End If
+            EntityAssociation.AssignParent(Me, _tbl_Journal, value, Function(p) p.tbl_JournalAttachments, Sub(p) If p IsNot Nothing Then col_JournalID = p.col_ID Else col_JournalID = Nothing)
         End Set
     End Property
 
@@ -162,20 +123,7 @@ Partial Public Class tbl_JournalAttachment
             Return _tbl_JournalAttachment2.Entity
         End Get
         Set(value As tbl_JournalAttachment)
-            Dim previousValue As tbl_JournalAttachment = _tbl_JournalAttachment2.Entity
-            If previousValue IsNot value OrElse Not _tbl_JournalAttachment2.HasLoadedOrAssignedValue Then
-                If previousValue IsNot Nothing Then
-                    _tbl_JournalAttachment2.Entity = Nothing
-                    previousValue.tbl_JournalAttachments.Remove(Me)
-                End If
-                _tbl_JournalAttachment2.Entity = value
-                If value IsNot Nothing Then
-                    value.tbl_JournalAttachments.Add(Me)
-                    col_JournalAttachmentParentID = value.col_ID
-                Else
-                    col_JournalAttachmentParentID = Nothing
-                End If
-            End If
+            EntityAssociation.AssignParent(Me, _tbl_JournalAttachment2, value, Function(p) p.tbl_JournalAttachments, Sub(p) If p IsNot Nothing Then col_JournalAttachmentParentID = p.col_ID Else col_JournalAttachmentParentID = Nothing)
         End Set
     End Property
 
@@ -185,20 +133,7 @@ Partial Public Class tbl_JournalAttachment
             Return _tbl_WsTransfer.Entity
         End Get
         Set(value As tbl_WsTransfer)
-            Dim previousValue As tbl_WsTransfer = _tbl_WsTransfer.Entity
-            If previousValue IsNot value OrElse Not _tbl_WsTransfer.HasLoadedOrAssignedValue Then
-                If previousValue IsNot Nothing Then
-                    _tbl_WsTransfer.Entity = Nothing
-                    previousValue.tbl_JournalAttachments.Remove(Me)
-                End If
-                _tbl_WsTransfer.Entity = value
-                If value IsNot Nothing Then
-                    value.tbl_JournalAttachments.Add(Me)
-                    col_WsTransferID = value.col_ID
-                Else
-                    col_WsTransferID = Nothing
-                End If
-            End If
+            EntityAssociation.AssignParent(Me, _tbl_WsTransfer, value, Function(p) p.tbl_JournalAttachments, Sub(p) If p IsNot Nothing Then col_WsTransferID = p.col_ID Else col_WsTransferID = Nothing)
         End Set
     End Property
 

@@ -41,20 +41,7 @@ Partial Public Class tbl_LabOrder
             Return _tbl_User.Entity
         End Get
         Set(value As tbl_User)
-            Dim previousValue As tbl_User = _tbl_User.Entity
-            If previousValue IsNot value OrElse Not _tbl_User.HasLoadedOrAssignedValue Then
-                If previousValue IsNot Nothing Then
-                    _tbl_User.Entity = Nothing
-                    previousValue.tbl_LabOrders.Remove(Me)
-                End If
-                _tbl_User.Entity = value
-                If value IsNot Nothing Then
-                    value.tbl_LabOrders.Add(Me)
-                    col_OrderedByUserID = value.col_ID
-                Else
-                    col_OrderedByUserID = Nothing
-                End If
-            End If
+            EntityAssociation.AssignParent(Me, _tbl_User, value, Function(p) p.tbl_LabOrders, Sub(p) If p IsNot Nothing Then col_OrderedByUserID = p.col_ID Else col_OrderedByUserID = Nothing)
         End Set
     End Property
 
@@ -64,20 +51,7 @@ Partial Public Class tbl_LabOrder
             Return _tbl_Lab.Entity
         End Get
         Set(value As tbl_Lab)
-            Dim previousValue As tbl_Lab = _tbl_Lab.Entity
-            If previousValue IsNot value OrElse Not _tbl_Lab.HasLoadedOrAssignedValue Then
-                If previousValue IsNot Nothing Then
-                    _tbl_Lab.Entity = Nothing
-                    previousValue.tbl_LabOrders.Remove(Me)
-                End If
-                _tbl_Lab.Entity = value
-                If value IsNot Nothing Then
-                    value.tbl_LabOrders.Add(Me)
-                    col_LabID = value.col_ID
-                Else
-                    col_LabID = Nothing
-                End If
-            End If
+            EntityAssociation.AssignParent(Me, _tbl_Lab, value, Function(p) p.tbl_LabOrders, Sub(p) If p IsNot Nothing Then col_LabID = p.col_ID Else col_LabID = Nothing)
         End Set
     End Property
 
@@ -87,20 +61,7 @@ Partial Public Class tbl_LabOrder
             Return _tbl_EnumValue.Entity
         End Get
         Set(value As tbl_EnumValue)
-            Dim previousValue As tbl_EnumValue = _tbl_EnumValue.Entity
-            If previousValue IsNot value OrElse Not _tbl_EnumValue.HasLoadedOrAssignedValue Then
-                If previousValue IsNot Nothing Then
-                    _tbl_EnumValue.Entity = Nothing
-                    previousValue.tbl_LabOrders.Remove(Me)
-                End If
-                _tbl_EnumValue.Entity = value
-                If value IsNot Nothing Then
-                    value.tbl_LabOrders.Add(Me)
-                    col_StatusEnumID = value.col_ID
-                Else
-                    col_StatusEnumID = Nothing
-                End If
-            End If
+            EntityAssociation.AssignParent(Me, _tbl_EnumValue, value, Function(p) p.tbl_LabOrders, Sub(p) If p IsNot Nothing Then col_StatusEnumID = p.col_ID Else col_StatusEnumID = Nothing)
         End Set
     End Property
 

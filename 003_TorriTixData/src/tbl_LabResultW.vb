@@ -39,20 +39,7 @@ Partial Public Class tbl_LabResultW
             Return _tbl_User.Entity
         End Get
         Set(value As tbl_User)
-            Dim previousValue As tbl_User = _tbl_User.Entity
-            If previousValue IsNot value OrElse Not _tbl_User.HasLoadedOrAssignedValue Then
-                If previousValue IsNot Nothing Then
-                    _tbl_User.Entity = Nothing
-                    previousValue.tbl_LabResultWs.Remove(Me)
-                End If
-                _tbl_User.Entity = value
-                If value IsNot Nothing Then
-                    value.tbl_LabResultWs.Add(Me)
-                    col_ResponsibleUserID = value.col_ID
-                Else
-                    col_ResponsibleUserID = Nothing
-                End If
-            End If
+            EntityAssociation.AssignParent(Me, _tbl_User, value, Function(p) p.tbl_LabResultWs, Sub(p) If p IsNot Nothing Then col_ResponsibleUserID = p.col_ID Else col_ResponsibleUserID = Nothing)
         End Set
     End Property
 
@@ -62,20 +49,7 @@ Partial Public Class tbl_LabResultW
             Return _tbl_LabOrderW.Entity
         End Get
         Set(value As tbl_LabOrderW)
-            Dim previousValue As tbl_LabOrderW = _tbl_LabOrderW.Entity
-            If previousValue IsNot value OrElse Not _tbl_LabOrderW.HasLoadedOrAssignedValue Then
-                If previousValue IsNot Nothing Then
-                    _tbl_LabOrderW.Entity = Nothing
-                    previousValue.tbl_LabResultWs.Remove(Me)
-                End If
-                _tbl_LabOrderW.Entity = value
-                If value IsNot Nothing Then
-                    value.tbl_LabResultWs.Add(Me)
-                    col_LabOrderID = value.col_ID
-                Else
-                    col_LabOrderID = Nothing
-                End If
-            End If
+            EntityAssociation.AssignParent(Me, _tbl_LabOrderW, value, Function(p) p.tbl_LabResultWs, Sub(p) If p IsNot Nothing Then col_LabOrderID = p.col_ID Else col_LabOrderID = Nothing)
         End Set
     End Property
 
@@ -85,20 +59,7 @@ Partial Public Class tbl_LabResultW
             Return _tbl_EnumValue.Entity
         End Get
         Set(value As tbl_EnumValue)
-            Dim previousValue As tbl_EnumValue = _tbl_EnumValue.Entity
-            If previousValue IsNot value OrElse Not _tbl_EnumValue.HasLoadedOrAssignedValue Then
-                If previousValue IsNot Nothing Then
-                    _tbl_EnumValue.Entity = Nothing
-                    previousValue.tbl_LabResultWs.Remove(Me)
-                End If
-                _tbl_EnumValue.Entity = value
-                If value IsNot Nothing Then
-                    value.tbl_LabResultWs.Add(Me)
-                    col_CalculatedLabResultStatusEnumID = value.col_ID
-                Else
-                    col_CalculatedLabResultStatusEnumID = Nothing
-                End If
-            End If
+            EntityAssociation.AssignParent(Me, _tbl_EnumValue, value, Function(p) p.tbl_LabResultWs, Sub(p) If p IsNot Nothing Then col_CalculatedLabResultStatusEnumID = p.col_ID Else col_CalculatedLabResultStatusEnumID = Nothing)
         End Set
     End Property
 

@@ -38,20 +38,7 @@ Partial Public Class tbl_MailMergeCustomerSearch
             Return _tbl_Animal.Entity
         End Get
         Set(value As tbl_Animal)
-            Dim previousValue As tbl_Animal = _tbl_Animal.Entity
-            If previousValue IsNot value OrElse Not _tbl_Animal.HasLoadedOrAssignedValue Then
-                If previousValue IsNot Nothing Then
-                    _tbl_Animal.Entity = Nothing
-                    previousValue.tbl_MailMergeCustomerSearches.Remove(Me)
-                End If
-                _tbl_Animal.Entity = value
-                If value IsNot Nothing Then
-                    value.tbl_MailMergeCustomerSearches.Add(Me)
-                    col_AnimalID = value.col_ID
-                Else
-                    col_AnimalID = Nothing
-                End If
-            End If
+            EntityAssociation.AssignParent(Me, _tbl_Animal, value, Function(p) p.tbl_MailMergeCustomerSearches, Sub(p) If p IsNot Nothing Then col_AnimalID = p.col_ID Else col_AnimalID = Nothing)
         End Set
     End Property
 
@@ -61,20 +48,7 @@ Partial Public Class tbl_MailMergeCustomerSearch
             Return _tbl_Customer.Entity
         End Get
         Set(value As tbl_Customer)
-            Dim previousValue As tbl_Customer = _tbl_Customer.Entity
-            If previousValue IsNot value OrElse Not _tbl_Customer.HasLoadedOrAssignedValue Then
-                If previousValue IsNot Nothing Then
-                    _tbl_Customer.Entity = Nothing
-                    previousValue.tbl_MailMergeCustomerSearches.Remove(Me)
-                End If
-                _tbl_Customer.Entity = value
-                If value IsNot Nothing Then
-                    value.tbl_MailMergeCustomerSearches.Add(Me)
-                    col_CustomerID = value.col_ID
-                Else
-                    col_CustomerID = Nothing
-                End If
-            End If
+            EntityAssociation.AssignParent(Me, _tbl_Customer, value, Function(p) p.tbl_MailMergeCustomerSearches, Sub(p) If p IsNot Nothing Then col_CustomerID = p.col_ID Else col_CustomerID = Nothing)
         End Set
     End Property
 
@@ -84,20 +58,7 @@ Partial Public Class tbl_MailMergeCustomerSearch
             Return _tbl_RosterAppointment.Entity
         End Get
         Set(value As tbl_RosterAppointment)
-            Dim previousValue As tbl_RosterAppointment = _tbl_RosterAppointment.Entity
-            If previousValue IsNot value OrElse Not _tbl_RosterAppointment.HasLoadedOrAssignedValue Then
-                If previousValue IsNot Nothing Then
-                    _tbl_RosterAppointment.Entity = Nothing
-                    previousValue.tbl_MailMergeCustomerSearches.Remove(Me)
-                End If
-                _tbl_RosterAppointment.Entity = value
-                If value IsNot Nothing Then
-                    value.tbl_MailMergeCustomerSearches.Add(Me)
-                    col_RosterAppointmentID = value.col_ID
-                Else
-                    col_RosterAppointmentID = Nothing
-                End If
-            End If
+            EntityAssociation.AssignParent(Me, _tbl_RosterAppointment, value, Function(p) p.tbl_MailMergeCustomerSearches, Sub(p) If p IsNot Nothing Then col_RosterAppointmentID = p.col_ID Else col_RosterAppointmentID = Nothing)
         End Set
     End Property
 
@@ -107,20 +68,7 @@ Partial Public Class tbl_MailMergeCustomerSearch
             Return _tbl_Journal.Entity
         End Get
         Set(value As tbl_Journal)
-            Dim previousValue As tbl_Journal = _tbl_Journal.Entity
-            If previousValue IsNot value OrElse Not _tbl_Journal.HasLoadedOrAssignedValue Then
-                If previousValue IsNot Nothing Then
-                    _tbl_Journal.Entity = Nothing
-                    previousValue.tbl_MailMergeCustomerSearches.Remove(Me)
-                End If
-                _tbl_Journal.Entity = value
-                If value IsNot Nothing Then
-                    value.tbl_MailMergeCustomerSearches.Add(Me)
-                    col_JournalID = value.col_ID
-                Else
-                    col_JournalID = Nothing
-                End If
-            End If
+            EntityAssociation.AssignParent(Me, _tbl_Journal, value, Function(p) p.tbl_MailMergeCustomerSearches, Sub(p) If p IsNot Nothing Then col_JournalID = p.col_ID Else col_JournalID = Nothing)
         End Set
     End Property
 End Class

@@ -30,20 +30,7 @@ Partial Public Class tbl_Offer
             Return _tbl_Customer.Entity
         End Get
         Set(value As tbl_Customer)
-            Dim previousValue As tbl_Customer = _tbl_Customer.Entity
-            If previousValue IsNot value OrElse Not _tbl_Customer.HasLoadedOrAssignedValue Then
-                If previousValue IsNot Nothing Then
-                    _tbl_Customer.Entity = Nothing
-                    previousValue.tbl_Offers.Remove(Me)
-                End If
-                _tbl_Customer.Entity = value
-                If value IsNot Nothing Then
-                    value.tbl_Offers.Add(Me)
-                    col_CustomerID = value.col_ID
-                Else
-                    col_CustomerID = Nothing
-                End If
-            End If
+            EntityAssociation.AssignParent(Me, _tbl_Customer, value, Function(p) p.tbl_Offers, Sub(p) If p IsNot Nothing Then col_CustomerID = p.col_ID Else col_CustomerID = Nothing)
         End Set
     End Property
 
@@ -53,20 +40,7 @@ Partial Public Class tbl_Offer
             Return _tbl_User.Entity
         End Get
         Set(value As tbl_User)
-            Dim previousValue As tbl_User = _tbl_User.Entity
-            If previousValue IsNot value OrElse Not _tbl_User.HasLoadedOrAssignedValue Then
-                If previousValue IsNot Nothing Then
-                    _tbl_User.Entity = Nothing
-                    previousValue.tbl_Offers.Remove(Me)
-                End If
-                _tbl_User.Entity = value
-                If value IsNot Nothing Then
-                    value.tbl_Offers.Add(Me)
-                    col_ResponsibleUserID = value.col_ID
-                Else
-                    col_ResponsibleUserID = Nothing
-                End If
-            End If
+            EntityAssociation.AssignParent(Me, _tbl_User, value, Function(p) p.tbl_Offers, Sub(p) If p IsNot Nothing Then col_ResponsibleUserID = p.col_ID Else col_ResponsibleUserID = Nothing)
         End Set
     End Property
 End Class

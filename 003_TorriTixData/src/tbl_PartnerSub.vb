@@ -26,20 +26,7 @@ Partial Public Class tbl_PartnerSub
             Return _tbl_Partner.Entity
         End Get
         Set(value As tbl_Partner)
-            Dim previousValue As tbl_Partner = _tbl_Partner.Entity
-            If previousValue IsNot value OrElse Not _tbl_Partner.HasLoadedOrAssignedValue Then
-                If previousValue IsNot Nothing Then
-                    _tbl_Partner.Entity = Nothing
-                    previousValue.tbl_PartnerSubs.Remove(Me)
-                End If
-                _tbl_Partner.Entity = value
-                If value IsNot Nothing Then
-                    value.tbl_PartnerSubs.Add(Me)
-                    col_PartnerID = value.col_ID
-                Else
-                    col_PartnerID = Nothing
-                End If
-            End If
+            EntityAssociation.AssignParent(Me, _tbl_Partner, value, Function(p) p.tbl_PartnerSubs, Sub(p) If p IsNot Nothing Then col_PartnerID = p.col_ID Else col_PartnerID = Nothing)
         End Set
     End Property
 End Class

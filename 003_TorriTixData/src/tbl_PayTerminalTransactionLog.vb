@@ -26,20 +26,7 @@ Partial Public Class tbl_PayTerminalTransactionLog
             Return _tbl_BillSub.Entity
         End Get
         Set(value As tbl_BillSub)
-            Dim previousValue As tbl_BillSub = _tbl_BillSub.Entity
-            If previousValue IsNot value OrElse Not _tbl_BillSub.HasLoadedOrAssignedValue Then
-                If previousValue IsNot Nothing Then
-                    _tbl_BillSub.Entity = Nothing
-                    previousValue.tbl_PayTerminalTransactionLogs.Remove(Me)
-                End If
-                _tbl_BillSub.Entity = value
-                If value IsNot Nothing Then
-                    value.tbl_PayTerminalTransactionLogs.Add(Me)
-                    col_BillSubID = value.col_ID
-                Else
-                    col_BillSubID = Nothing
-                End If
-            End If
+            EntityAssociation.AssignParent(Me, _tbl_BillSub, value, Function(p) p.tbl_PayTerminalTransactionLogs, Sub(p) If p IsNot Nothing Then col_BillSubID = p.col_ID Else col_BillSubID = Nothing)
         End Set
     End Property
 End Class

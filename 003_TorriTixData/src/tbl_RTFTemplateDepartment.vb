@@ -18,11 +18,11 @@ Partial Public Class tbl_RTFTemplateDepartment
     <Column(DbType:="Int NOT NULL IDENTITY", IsPrimaryKey:=True, IsDbGenerated:=True, AutoSync:=AutoSync.OnInsert)>
     Public Property col_ID As Integer
 
-    <Column(DbType:="Int")>
-    Public Property col_DepartmentID As Integer?
+    <Column(DbType:="Int NOT NULL")>
+    Public Property col_DepartmentID As Integer
 
-    <Column(DbType:="Int")>
-    Public Property col_TemplateID As Integer?
+    <Column(DbType:="Int NOT NULL")>
+    Public Property col_TemplateID As Integer
 
     <Column(DbType:="Int")>
     Public Property col_DepartmentCatalogueID As Integer?
@@ -36,20 +36,7 @@ Partial Public Class tbl_RTFTemplateDepartment
             Return _tbl_Department.Entity
         End Get
         Set(value As tbl_Department)
-            Dim previousValue As tbl_Department = _tbl_Department.Entity
-            If previousValue IsNot value OrElse Not _tbl_Department.HasLoadedOrAssignedValue Then
-                If previousValue IsNot Nothing Then
-                    _tbl_Department.Entity = Nothing
-                    previousValue.tbl_RTFTemplateDepartments.Remove(Me)
-                End If
-                _tbl_Department.Entity = value
-                If value IsNot Nothing Then
-                    value.tbl_RTFTemplateDepartments.Add(Me)
-                    col_DepartmentID = value.col_ID
-                Else
-                    col_DepartmentID = Nothing
-                End If
-            End If
+            EntityAssociation.AssignParent(Me, _tbl_Department, value, Function(p) p.tbl_RTFTemplateDepartments, Sub(p) If p IsNot Nothing Then col_DepartmentID = p.col_ID Else col_DepartmentID = Nothing)
         End Set
     End Property
 
@@ -59,20 +46,7 @@ Partial Public Class tbl_RTFTemplateDepartment
             Return _tbl_RTFTemplateMetaData.Entity
         End Get
         Set(value As tbl_RTFTemplateMetaData)
-            Dim previousValue As tbl_RTFTemplateMetaData = _tbl_RTFTemplateMetaData.Entity
-            If previousValue IsNot value OrElse Not _tbl_RTFTemplateMetaData.HasLoadedOrAssignedValue Then
-                If previousValue IsNot Nothing Then
-                    _tbl_RTFTemplateMetaData.Entity = Nothing
-                    previousValue.tbl_RTFTemplateDepartments.Remove(Me)
-                End If
-                _tbl_RTFTemplateMetaData.Entity = value
-                If value IsNot Nothing Then
-                    value.tbl_RTFTemplateDepartments.Add(Me)
-                    col_TemplateID = value.col_ID
-                Else
-                    col_TemplateID = Nothing
-                End If
-            End If
+            EntityAssociation.AssignParent(Me, _tbl_RTFTemplateMetaData, value, Function(p) p.tbl_RTFTemplateDepartments, Sub(p) If p IsNot Nothing Then col_TemplateID = p.col_ID Else col_TemplateID = Nothing)
         End Set
     End Property
 End Class

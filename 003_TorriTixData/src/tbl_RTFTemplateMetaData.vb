@@ -11,6 +11,13 @@ Partial Public Class tbl_RTFTemplateMetaData
 
     Public Event PropertyChanged As System.ComponentModel.PropertyChangedEventHandler Implements System.ComponentModel.INotifyPropertyChanged.PropertyChanged
 
+    Private Sub SetColumn(Of T)(ByRef pField As T, ByVal pValue As T, ByVal pName As String)
+        If Not Object.Equals(pField, pValue) Then
+            pField = pValue
+            RaiseEvent PropertyChanged(Me, New System.ComponentModel.PropertyChangedEventArgs(pName))
+        End If
+    End Sub
+
     Private _tbl_RTFTemplateContent As EntityRef(Of tbl_RTFTemplateContent)
     Private _tbl_PriceJournals As EntitySet(Of tbl_PriceJournal)
     Private _tbl_JournalStructureNodeRTFTemplateFolders As EntitySet(Of tbl_JournalStructureNodeRTFTemplateFolder)
@@ -35,10 +42,7 @@ Partial Public Class tbl_RTFTemplateMetaData
             Return _col_ID
         End Get
         Set(value As Integer)
-            If Not Object.Equals(_col_ID, value) Then
-                _col_ID = value
-                RaiseEvent PropertyChanged(Me, New System.ComponentModel.PropertyChangedEventArgs("col_ID"))
-            End If
+            SetColumn(_col_ID, value, "col_ID")
         End Set
     End Property
 
@@ -49,10 +53,7 @@ Partial Public Class tbl_RTFTemplateMetaData
             Return _col_Caption
         End Get
         Set(value As String)
-            If Not Object.Equals(_col_Caption, value) Then
-                _col_Caption = value
-                RaiseEvent PropertyChanged(Me, New System.ComponentModel.PropertyChangedEventArgs("col_Caption"))
-            End If
+            SetColumn(_col_Caption, value, "col_Caption")
         End Set
     End Property
 
@@ -63,10 +64,7 @@ Partial Public Class tbl_RTFTemplateMetaData
             Return _col_ContentID
         End Get
         Set(value As Integer?)
-            If Not Object.Equals(_col_ContentID, value) Then
-                _col_ContentID = value
-                RaiseEvent PropertyChanged(Me, New System.ComponentModel.PropertyChangedEventArgs("col_ContentID"))
-            End If
+            SetColumn(_col_ContentID, value, "col_ContentID")
         End Set
     End Property
 
@@ -77,24 +75,18 @@ Partial Public Class tbl_RTFTemplateMetaData
             Return _col_IsFolder
         End Get
         Set(value As Boolean?)
-            If Not Object.Equals(_col_IsFolder, value) Then
-                _col_IsFolder = value
-                RaiseEvent PropertyChanged(Me, New System.ComponentModel.PropertyChangedEventArgs("col_IsFolder"))
-            End If
+            SetColumn(_col_IsFolder, value, "col_IsFolder")
         End Set
     End Property
 
-    Private _col_ParentRowID As Integer?
-    <Column(Storage:="_col_ParentRowID", DbType:="Int")>
-    Public Property col_ParentRowID As Integer?
+    Private _col_ParentRowID As Integer
+    <Column(Storage:="_col_ParentRowID", DbType:="Int NOT NULL")>
+    Public Property col_ParentRowID As Integer
         Get
             Return _col_ParentRowID
         End Get
-        Set(value As Integer?)
-            If Not Object.Equals(_col_ParentRowID, value) Then
-                _col_ParentRowID = value
-                RaiseEvent PropertyChanged(Me, New System.ComponentModel.PropertyChangedEventArgs("col_ParentRowID"))
-            End If
+        Set(value As Integer)
+            SetColumn(_col_ParentRowID, value, "col_ParentRowID")
         End Set
     End Property
 
@@ -105,10 +97,7 @@ Partial Public Class tbl_RTFTemplateMetaData
             Return _col_StandardLetterTypeEnumID
         End Get
         Set(value As Integer?)
-            If Not Object.Equals(_col_StandardLetterTypeEnumID, value) Then
-                _col_StandardLetterTypeEnumID = value
-                RaiseEvent PropertyChanged(Me, New System.ComponentModel.PropertyChangedEventArgs("col_StandardLetterTypeEnumID"))
-            End If
+            SetColumn(_col_StandardLetterTypeEnumID, value, "col_StandardLetterTypeEnumID")
         End Set
     End Property
 
@@ -119,10 +108,7 @@ Partial Public Class tbl_RTFTemplateMetaData
             Return _col_GroupIndex
         End Get
         Set(value As Integer?)
-            If Not Object.Equals(_col_GroupIndex, value) Then
-                _col_GroupIndex = value
-                RaiseEvent PropertyChanged(Me, New System.ComponentModel.PropertyChangedEventArgs("col_GroupIndex"))
-            End If
+            SetColumn(_col_GroupIndex, value, "col_GroupIndex")
         End Set
     End Property
 
@@ -133,10 +119,7 @@ Partial Public Class tbl_RTFTemplateMetaData
             Return _col_IsPermanent
         End Get
         Set(value As Boolean?)
-            If Not Object.Equals(_col_IsPermanent, value) Then
-                _col_IsPermanent = value
-                RaiseEvent PropertyChanged(Me, New System.ComponentModel.PropertyChangedEventArgs("col_IsPermanent"))
-            End If
+            SetColumn(_col_IsPermanent, value, "col_IsPermanent")
         End Set
     End Property
 
@@ -147,10 +130,7 @@ Partial Public Class tbl_RTFTemplateMetaData
             Return _col_SortIndex
         End Get
         Set(value As Integer?)
-            If Not Object.Equals(_col_SortIndex, value) Then
-                _col_SortIndex = value
-                RaiseEvent PropertyChanged(Me, New System.ComponentModel.PropertyChangedEventArgs("col_SortIndex"))
-            End If
+            SetColumn(_col_SortIndex, value, "col_SortIndex")
         End Set
     End Property
 
@@ -161,10 +141,7 @@ Partial Public Class tbl_RTFTemplateMetaData
             Return _col_UserID
         End Get
         Set(value As Integer?)
-            If Not Object.Equals(_col_UserID, value) Then
-                _col_UserID = value
-                RaiseEvent PropertyChanged(Me, New System.ComponentModel.PropertyChangedEventArgs("col_UserID"))
-            End If
+            SetColumn(_col_UserID, value, "col_UserID")
         End Set
     End Property
 
@@ -174,20 +151,7 @@ Partial Public Class tbl_RTFTemplateMetaData
             Return _tbl_RTFTemplateContent.Entity
         End Get
         Set(value As tbl_RTFTemplateContent)
-            Dim previousValue As tbl_RTFTemplateContent = _tbl_RTFTemplateContent.Entity
-            If previousValue IsNot value OrElse Not _tbl_RTFTemplateContent.HasLoadedOrAssignedValue Then
-                If previousValue IsNot Nothing Then
-                    _tbl_RTFTemplateContent.Entity = Nothing
-                    previousValue.tbl_RTFTemplateMetaDatas.Remove(Me)
-                End If
-                _tbl_RTFTemplateContent.Entity = value
-                If value IsNot Nothing Then
-                    value.tbl_RTFTemplateMetaDatas.Add(Me)
-                    col_ContentID = value.col_ID
-                Else
-                    col_ContentID = Nothing
-                End If
-            End If
+            EntityAssociation.AssignParent(Me, _tbl_RTFTemplateContent, value, Function(p) p.tbl_RTFTemplateMetaDatas, Sub(p) If p IsNot Nothing Then col_ContentID = p.col_ID Else col_ContentID = Nothing)
         End Set
     End Property
 

@@ -18,11 +18,11 @@ Partial Public Class tbl_RTFTemplateSpecy
     <Column(DbType:="Int NOT NULL IDENTITY", IsPrimaryKey:=True, IsDbGenerated:=True, AutoSync:=AutoSync.OnInsert)>
     Public Property col_ID As Integer
 
-    <Column(DbType:="Int")>
-    Public Property col_SpeciesID As Integer?
+    <Column(DbType:="Int NOT NULL")>
+    Public Property col_SpeciesID As Integer
 
-    <Column(DbType:="Int")>
-    Public Property col_TemplateID As Integer?
+    <Column(DbType:="Int NOT NULL")>
+    Public Property col_TemplateID As Integer
 
     <Column(DbType:="Int")>
     Public Property col_SpeciesCatalogueID As Integer?
@@ -36,20 +36,7 @@ Partial Public Class tbl_RTFTemplateSpecy
             Return _tbl_AnimalSpecy.Entity
         End Get
         Set(value As tbl_AnimalSpecy)
-            Dim previousValue As tbl_AnimalSpecy = _tbl_AnimalSpecy.Entity
-            If previousValue IsNot value OrElse Not _tbl_AnimalSpecy.HasLoadedOrAssignedValue Then
-                If previousValue IsNot Nothing Then
-                    _tbl_AnimalSpecy.Entity = Nothing
-                    previousValue.tbl_RTFTemplateSpecies.Remove(Me)
-                End If
-                _tbl_AnimalSpecy.Entity = value
-                If value IsNot Nothing Then
-                    value.tbl_RTFTemplateSpecies.Add(Me)
-                    col_SpeciesID = value.col_ID
-                Else
-                    col_SpeciesID = Nothing
-                End If
-            End If
+            EntityAssociation.AssignParent(Me, _tbl_AnimalSpecy, value, Function(p) p.tbl_RTFTemplateSpecies, Sub(p) If p IsNot Nothing Then col_SpeciesID = p.col_ID Else col_SpeciesID = Nothing)
         End Set
     End Property
 
@@ -59,20 +46,7 @@ Partial Public Class tbl_RTFTemplateSpecy
             Return _tbl_RTFTemplateMetaData.Entity
         End Get
         Set(value As tbl_RTFTemplateMetaData)
-            Dim previousValue As tbl_RTFTemplateMetaData = _tbl_RTFTemplateMetaData.Entity
-            If previousValue IsNot value OrElse Not _tbl_RTFTemplateMetaData.HasLoadedOrAssignedValue Then
-                If previousValue IsNot Nothing Then
-                    _tbl_RTFTemplateMetaData.Entity = Nothing
-                    previousValue.tbl_RTFTemplateSpecies.Remove(Me)
-                End If
-                _tbl_RTFTemplateMetaData.Entity = value
-                If value IsNot Nothing Then
-                    value.tbl_RTFTemplateSpecies.Add(Me)
-                    col_TemplateID = value.col_ID
-                Else
-                    col_TemplateID = Nothing
-                End If
-            End If
+            EntityAssociation.AssignParent(Me, _tbl_RTFTemplateMetaData, value, Function(p) p.tbl_RTFTemplateSpecies, Sub(p) If p IsNot Nothing Then col_TemplateID = p.col_ID Else col_TemplateID = Nothing)
         End Set
     End Property
 End Class

@@ -26,20 +26,7 @@ Partial Public Class tbl_RadiologyModAndSurveyFinding
             Return _tbl_RadiologyModPro.Entity
         End Get
         Set(value As tbl_RadiologyModPro)
-            Dim previousValue As tbl_RadiologyModPro = _tbl_RadiologyModPro.Entity
-            If previousValue IsNot value OrElse Not _tbl_RadiologyModPro.HasLoadedOrAssignedValue Then
-                If previousValue IsNot Nothing Then
-                    _tbl_RadiologyModPro.Entity = Nothing
-                    previousValue.tbl_RadiologyModAndSurveyFindings.Remove(Me)
-                End If
-                _tbl_RadiologyModPro.Entity = value
-                If value IsNot Nothing Then
-                    value.tbl_RadiologyModAndSurveyFindings.Add(Me)
-                    col_RadiologyModProID = value.col_ID
-                Else
-                    col_RadiologyModProID = Nothing
-                End If
-            End If
+            EntityAssociation.AssignParent(Me, _tbl_RadiologyModPro, value, Function(p) p.tbl_RadiologyModAndSurveyFindings, Sub(p) If p IsNot Nothing Then col_RadiologyModProID = p.col_ID Else col_RadiologyModProID = Nothing)
         End Set
     End Property
 End Class

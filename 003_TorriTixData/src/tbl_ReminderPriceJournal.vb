@@ -30,20 +30,7 @@ Partial Public Class tbl_ReminderPriceJournal
             Return _tbl_ReminderType.Entity
         End Get
         Set(value As tbl_ReminderType)
-            Dim previousValue As tbl_ReminderType = _tbl_ReminderType.Entity
-            If previousValue IsNot value OrElse Not _tbl_ReminderType.HasLoadedOrAssignedValue Then
-                If previousValue IsNot Nothing Then
-                    _tbl_ReminderType.Entity = Nothing
-                    previousValue.tbl_ReminderPriceJournals.Remove(Me)
-                End If
-                _tbl_ReminderType.Entity = value
-                If value IsNot Nothing Then
-                    value.tbl_ReminderPriceJournals.Add(Me)
-                    col_ReminderTypeID = value.col_ID
-                Else
-                    col_ReminderTypeID = Nothing
-                End If
-            End If
+            EntityAssociation.AssignParent(Me, _tbl_ReminderType, value, Function(p) p.tbl_ReminderPriceJournals, Sub(p) If p IsNot Nothing Then col_ReminderTypeID = p.col_ID Else col_ReminderTypeID = Nothing)
         End Set
     End Property
 
@@ -53,20 +40,7 @@ Partial Public Class tbl_ReminderPriceJournal
             Return _tbl_PriceJournal.Entity
         End Get
         Set(value As tbl_PriceJournal)
-            Dim previousValue As tbl_PriceJournal = _tbl_PriceJournal.Entity
-            If previousValue IsNot value OrElse Not _tbl_PriceJournal.HasLoadedOrAssignedValue Then
-                If previousValue IsNot Nothing Then
-                    _tbl_PriceJournal.Entity = Nothing
-                    previousValue.tbl_ReminderPriceJournals.Remove(Me)
-                End If
-                _tbl_PriceJournal.Entity = value
-                If value IsNot Nothing Then
-                    value.tbl_ReminderPriceJournals.Add(Me)
-                    col_PriceJournalID = value.col_ID
-                Else
-                    col_PriceJournalID = Nothing
-                End If
-            End If
+            EntityAssociation.AssignParent(Me, _tbl_PriceJournal, value, Function(p) p.tbl_ReminderPriceJournals, Sub(p) If p IsNot Nothing Then col_PriceJournalID = p.col_ID Else col_PriceJournalID = Nothing)
         End Set
     End Property
 End Class

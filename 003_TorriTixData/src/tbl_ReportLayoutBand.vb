@@ -31,20 +31,7 @@ Partial Public Class tbl_ReportLayoutBand
             Return _tbl_ReportLayoutControlType.Entity
         End Get
         Set(value As tbl_ReportLayoutControlType)
-            Dim previousValue As tbl_ReportLayoutControlType = _tbl_ReportLayoutControlType.Entity
-            If previousValue IsNot value OrElse Not _tbl_ReportLayoutControlType.HasLoadedOrAssignedValue Then
-                If previousValue IsNot Nothing Then
-                    _tbl_ReportLayoutControlType.Entity = Nothing
-                    previousValue.tbl_ReportLayoutBands.Remove(Me)
-                End If
-                _tbl_ReportLayoutControlType.Entity = value
-                If value IsNot Nothing Then
-                    value.tbl_ReportLayoutBands.Add(Me)
-                    col_ReportLayoutControlTypeID = value.col_ID
-                Else
-                    col_ReportLayoutControlTypeID = Nothing
-                End If
-            End If
+            EntityAssociation.AssignParent(Me, _tbl_ReportLayoutControlType, value, Function(p) p.tbl_ReportLayoutBands, Sub(p) If p IsNot Nothing Then col_ReportLayoutControlTypeID = p.col_ID Else col_ReportLayoutControlTypeID = Nothing)
         End Set
     End Property
 

@@ -30,20 +30,7 @@ Partial Public Class tbl_SampleNormalRange
             Return _tbl_SampleArea.Entity
         End Get
         Set(value As tbl_SampleArea)
-            Dim previousValue As tbl_SampleArea = _tbl_SampleArea.Entity
-            If previousValue IsNot value OrElse Not _tbl_SampleArea.HasLoadedOrAssignedValue Then
-                If previousValue IsNot Nothing Then
-                    _tbl_SampleArea.Entity = Nothing
-                    previousValue.tbl_SampleNormalRanges.Remove(Me)
-                End If
-                _tbl_SampleArea.Entity = value
-                If value IsNot Nothing Then
-                    value.tbl_SampleNormalRanges.Add(Me)
-                    col_SampleAreaID = value.col_ID
-                Else
-                    col_SampleAreaID = Nothing
-                End If
-            End If
+            EntityAssociation.AssignParent(Me, _tbl_SampleArea, value, Function(p) p.tbl_SampleNormalRanges, Sub(p) If p IsNot Nothing Then col_SampleAreaID = p.col_ID Else col_SampleAreaID = Nothing)
         End Set
     End Property
 
@@ -53,20 +40,7 @@ Partial Public Class tbl_SampleNormalRange
             Return _tbl_AnimalSpecy.Entity
         End Get
         Set(value As tbl_AnimalSpecy)
-            Dim previousValue As tbl_AnimalSpecy = _tbl_AnimalSpecy.Entity
-            If previousValue IsNot value OrElse Not _tbl_AnimalSpecy.HasLoadedOrAssignedValue Then
-                If previousValue IsNot Nothing Then
-                    _tbl_AnimalSpecy.Entity = Nothing
-                    previousValue.tbl_SampleNormalRanges.Remove(Me)
-                End If
-                _tbl_AnimalSpecy.Entity = value
-                If value IsNot Nothing Then
-                    value.tbl_SampleNormalRanges.Add(Me)
-                    col_SpeciesID = value.col_ID
-                Else
-                    col_SpeciesID = Nothing
-                End If
-            End If
+            EntityAssociation.AssignParent(Me, _tbl_AnimalSpecy, value, Function(p) p.tbl_SampleNormalRanges, Sub(p) If p IsNot Nothing Then col_SpeciesID = p.col_ID Else col_SpeciesID = Nothing)
         End Set
     End Property
 End Class

@@ -26,20 +26,7 @@ Partial Public Class tbl_SampleSub
             Return _tbl_Sample.Entity
         End Get
         Set(value As tbl_Sample)
-            Dim previousValue As tbl_Sample = _tbl_Sample.Entity
-            If previousValue IsNot value OrElse Not _tbl_Sample.HasLoadedOrAssignedValue Then
-                If previousValue IsNot Nothing Then
-                    _tbl_Sample.Entity = Nothing
-                    previousValue.tbl_SampleSubs.Remove(Me)
-                End If
-                _tbl_Sample.Entity = value
-                If value IsNot Nothing Then
-                    value.tbl_SampleSubs.Add(Me)
-                    col_SampleID = value.col_ID
-                Else
-                    col_SampleID = Nothing
-                End If
-            End If
+            EntityAssociation.AssignParent(Me, _tbl_Sample, value, Function(p) p.tbl_SampleSubs, Sub(p) If p IsNot Nothing Then col_SampleID = p.col_ID Else col_SampleID = Nothing)
         End Set
     End Property
 End Class

@@ -26,20 +26,7 @@ Partial Public Class tbl_SentralLabProject
             Return _tbl_AccountClient.Entity
         End Get
         Set(value As tbl_AccountClient)
-            Dim previousValue As tbl_AccountClient = _tbl_AccountClient.Entity
-            If previousValue IsNot value OrElse Not _tbl_AccountClient.HasLoadedOrAssignedValue Then
-                If previousValue IsNot Nothing Then
-                    _tbl_AccountClient.Entity = Nothing
-                    previousValue.tbl_SentralLabProjects.Remove(Me)
-                End If
-                _tbl_AccountClient.Entity = value
-                If value IsNot Nothing Then
-                    value.tbl_SentralLabProjects.Add(Me)
-                    col_AccountClientID = value.col_ID
-                Else
-                    col_AccountClientID = Nothing
-                End If
-            End If
+            EntityAssociation.AssignParent(Me, _tbl_AccountClient, value, Function(p) p.tbl_SentralLabProjects, Sub(p) If p IsNot Nothing Then col_AccountClientID = p.col_ID Else col_AccountClientID = Nothing)
         End Set
     End Property
 End Class

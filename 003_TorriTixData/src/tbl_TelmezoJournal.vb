@@ -26,20 +26,7 @@ Partial Public Class tbl_TelmezoJournal
             Return _tbl_Animal.Entity
         End Get
         Set(value As tbl_Animal)
-            Dim previousValue As tbl_Animal = _tbl_Animal.Entity
-            If previousValue IsNot value OrElse Not _tbl_Animal.HasLoadedOrAssignedValue Then
-                If previousValue IsNot Nothing Then
-                    _tbl_Animal.Entity = Nothing
-                    previousValue.tbl_TelmezoJournals.Remove(Me)
-                End If
-                _tbl_Animal.Entity = value
-                If value IsNot Nothing Then
-                    value.tbl_TelmezoJournals.Add(Me)
-                    col_AnimalID = value.col_ID
-                Else
-                    col_AnimalID = Nothing
-                End If
-            End If
+            EntityAssociation.AssignParent(Me, _tbl_Animal, value, Function(p) p.tbl_TelmezoJournals, Sub(p) If p IsNot Nothing Then col_AnimalID = p.col_ID Else col_AnimalID = Nothing)
         End Set
     End Property
 

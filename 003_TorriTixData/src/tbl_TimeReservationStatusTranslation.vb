@@ -26,20 +26,7 @@ Partial Public Class tbl_TimeReservationStatusTranslation
             Return _tbl_TimeReservationStatus.Entity
         End Get
         Set(value As tbl_TimeReservationStatus)
-            Dim previousValue As tbl_TimeReservationStatus = _tbl_TimeReservationStatus.Entity
-            If previousValue IsNot value OrElse Not _tbl_TimeReservationStatus.HasLoadedOrAssignedValue Then
-                If previousValue IsNot Nothing Then
-                    _tbl_TimeReservationStatus.Entity = Nothing
-                    previousValue.tbl_TimeReservationStatusTranslations.Remove(Me)
-                End If
-                _tbl_TimeReservationStatus.Entity = value
-                If value IsNot Nothing Then
-                    value.tbl_TimeReservationStatusTranslations.Add(Me)
-                    col_RefID = value.col_ID
-                Else
-                    col_RefID = Nothing
-                End If
-            End If
+            EntityAssociation.AssignParent(Me, _tbl_TimeReservationStatus, value, Function(p) p.tbl_TimeReservationStatusTranslations, Sub(p) If p IsNot Nothing Then col_RefID = p.col_ID Else col_RefID = Nothing)
         End Set
     End Property
 End Class

@@ -7,7 +7,7 @@ Imports Torritix.AppConfig
 ''' the way to read a displayable name.
 ''' </summary>
 <Global.System.Data.Linq.Mapping.TableAttribute(Name:="dbo.tbl_Unit")>
-Public Class tbl_Unit
+Partial Public Class tbl_Unit
     Inherits EntityBase
     Implements INotifyPropertyChanging, INotifyPropertyChanged
     Private _col_ID As Integer

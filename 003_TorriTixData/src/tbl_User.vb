@@ -13,7 +13,7 @@ Imports System.Data.Linq.Mapping
 ''' is announced, so every mapped setter must announce before it writes.
 ''' </summary>
 <TableAttribute(Name:="dbo.tbl_User")>
-Public Class tbl_User
+Partial Public Class tbl_User
     Inherits EntityBase
     Implements INotifyPropertyChanged, INotifyPropertyChanging
 

@@ -30,20 +30,7 @@ Partial Public Class tbl_UserApplicationState
             Return _tbl_User.Entity
         End Get
         Set(value As tbl_User)
-            Dim previousValue As tbl_User = _tbl_User.Entity
-            If previousValue IsNot value OrElse Not _tbl_User.HasLoadedOrAssignedValue Then
-                If previousValue IsNot Nothing Then
-                    _tbl_User.Entity = Nothing
-                    previousValue.tbl_UserApplicationStates.Remove(Me)
-                End If
-                _tbl_User.Entity = value
-                If value IsNot Nothing Then
-                    value.tbl_UserApplicationStates.Add(Me)
-                    col_StateUserID = value.col_ID
-                Else
-                    col_StateUserID = Nothing
-                End If
-            End If
+            EntityAssociation.AssignParent(Me, _tbl_User, value, Function(p) p.tbl_UserApplicationStates, Sub(p) If p IsNot Nothing Then col_StateUserID = p.col_ID Else col_StateUserID = Nothing)
         End Set
     End Property
 
@@ -53,20 +40,7 @@ Partial Public Class tbl_UserApplicationState
             Return _tbl_Department.Entity
         End Get
         Set(value As tbl_Department)
-            Dim previousValue As tbl_Department = _tbl_Department.Entity
-            If previousValue IsNot value OrElse Not _tbl_Department.HasLoadedOrAssignedValue Then
-                If previousValue IsNot Nothing Then
-                    _tbl_Department.Entity = Nothing
-                    previousValue.tbl_UserApplicationStates.Remove(Me)
-                End If
-                _tbl_Department.Entity = value
-                If value IsNot Nothing Then
-                    value.tbl_UserApplicationStates.Add(Me)
-                    col_StateUserDepartmentID = value.col_ID
-                Else
-                    col_StateUserDepartmentID = Nothing
-                End If
-            End If
+            EntityAssociation.AssignParent(Me, _tbl_Department, value, Function(p) p.tbl_UserApplicationStates, Sub(p) If p IsNot Nothing Then col_StateUserDepartmentID = p.col_ID Else col_StateUserDepartmentID = Nothing)
         End Set
     End Property
 End Class

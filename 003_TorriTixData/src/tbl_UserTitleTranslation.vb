@@ -32,20 +32,7 @@ Partial Public Class tbl_UserTitleTranslation
             Return _tbl_UserTitle.Entity
         End Get
         Set(value As tbl_UserTitle)
-            Dim previousValue As tbl_UserTitle = _tbl_UserTitle.Entity
-            If previousValue IsNot value OrElse Not _tbl_UserTitle.HasLoadedOrAssignedValue Then
-                If previousValue IsNot Nothing Then
-                    _tbl_UserTitle.Entity = Nothing
-                    previousValue.tbl_UserTitleTranslations.Remove(Me)
-                End If
-                _tbl_UserTitle.Entity = value
-                If value IsNot Nothing Then
-                    value.tbl_UserTitleTranslations.Add(Me)
-                    col_refID = value.col_ID
-                Else
-                    col_refID = Nothing
-                End If
-            End If
+            EntityAssociation.AssignParent(Me, _tbl_UserTitle, value, Function(p) p.tbl_UserTitleTranslations, Sub(p) If p IsNot Nothing Then col_refID = p.col_ID Else col_refID = Nothing)
         End Set
     End Property
 End Class

@@ -32,20 +32,7 @@ Partial Public Class tbl_UserTypeTranslation
             Return _tbl_UserType.Entity
         End Get
         Set(value As tbl_UserType)
-            Dim previousValue As tbl_UserType = _tbl_UserType.Entity
-            If previousValue IsNot value OrElse Not _tbl_UserType.HasLoadedOrAssignedValue Then
-                If previousValue IsNot Nothing Then
-                    _tbl_UserType.Entity = Nothing
-                    previousValue.tbl_UserTypeTranslations.Remove(Me)
-                End If
-                _tbl_UserType.Entity = value
-                If value IsNot Nothing Then
-                    value.tbl_UserTypeTranslations.Add(Me)
-                    col_refID = value.col_ID
-                Else
-                    col_refID = Nothing
-                End If
-            End If
+            EntityAssociation.AssignParent(Me, _tbl_UserType, value, Function(p) p.tbl_UserTypeTranslations, Sub(p) If p IsNot Nothing Then col_refID = p.col_ID Else col_refID = Nothing)
         End Set
     End Property
 End Class

@@ -29,22 +29,7 @@ Partial Public Class tbl_VarFormControlUserData
             Return _tbl_VarFormControl.Entity
         End Get
         Set(value As tbl_VarFormControl)
-            Dim previousValue As tbl_VarFormControl = _tbl_VarFormControl.Entity
-            If previousValue IsNot value OrElse Not _tbl_VarFormControl.HasLoadedOrAssignedValue Then
-                If previousValue IsNot Nothing Then
-                    _tbl_VarFormControl.Entity = Nothing
-                    previousValue.tbl_VarFormControlUserDatas.Remove(Me)
-                End If
-                _tbl_VarFormControl.Entity = value
-                If value IsNot Nothing Then
-                    value.tbl_VarFormControlUserDatas.Add(Me)
-                    col_VarFormID = value.col_VarFormID
-                    col_VarFormControlName = value.col_ControlName
-                Else
-                    col_VarFormID = Nothing
-                    col_VarFormControlName = Nothing
-                End If
-            End If
+            EntityAssociation.AssignParent(Me, _tbl_VarFormControl, value, Function(p) p.tbl_VarFormControlUserDatas, Sub(p) If p IsNot Nothing Then col_VarFormID = p.col_VarFormID : col_VarFormControlName = p.col_ControlName Else col_VarFormID = Nothing : col_VarFormControlName = Nothing)
         End Set
     End Property
 End Class

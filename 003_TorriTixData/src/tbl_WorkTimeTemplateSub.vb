@@ -26,20 +26,7 @@ Partial Public Class tbl_WorkTimeTemplateSub
             Return _tbl_TimeReservationStatus.Entity
         End Get
         Set(value As tbl_TimeReservationStatus)
-            Dim previousValue As tbl_TimeReservationStatus = _tbl_TimeReservationStatus.Entity
-            If previousValue IsNot value OrElse Not _tbl_TimeReservationStatus.HasLoadedOrAssignedValue Then
-                If previousValue IsNot Nothing Then
-                    _tbl_TimeReservationStatus.Entity = Nothing
-                    previousValue.tbl_WorkTimeTemplateSubs.Remove(Me)
-                End If
-                _tbl_TimeReservationStatus.Entity = value
-                If value IsNot Nothing Then
-                    value.tbl_WorkTimeTemplateSubs.Add(Me)
-                    col_TimeReservationStatusID = value.col_ID
-                Else
-                    col_TimeReservationStatusID = Nothing
-                End If
-            End If
+            EntityAssociation.AssignParent(Me, _tbl_TimeReservationStatus, value, Function(p) p.tbl_WorkTimeTemplateSubs, Sub(p) If p IsNot Nothing Then col_TimeReservationStatusID = p.col_ID Else col_TimeReservationStatusID = Nothing)
         End Set
     End Property
 End Class

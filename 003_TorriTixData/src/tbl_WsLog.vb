@@ -26,20 +26,7 @@ Partial Public Class tbl_WsLog
             Return _tbl_User.Entity
         End Get
         Set(value As tbl_User)
-            Dim previousValue As tbl_User = _tbl_User.Entity
-            If previousValue IsNot value OrElse Not _tbl_User.HasLoadedOrAssignedValue Then
-                If previousValue IsNot Nothing Then
-                    _tbl_User.Entity = Nothing
-                    previousValue.tbl_WsLogs.Remove(Me)
-                End If
-                _tbl_User.Entity = value
-                If value IsNot Nothing Then
-                    value.tbl_WsLogs.Add(Me)
-                    col_UserID = value.col_ID
-                Else
-                    col_UserID = Nothing
-                End If
-            End If
+            EntityAssociation.AssignParent(Me, _tbl_User, value, Function(p) p.tbl_WsLogs, Sub(p) If p IsNot Nothing Then col_UserID = p.col_ID Else col_UserID = Nothing)
         End Set
     End Property
 End Class

@@ -35,20 +35,7 @@ Partial Public Class tbl_WsTransfer
             Return _tbl_WsServiceUserName.Entity
         End Get
         Set(value As tbl_WsServiceUserName)
-            Dim previousValue As tbl_WsServiceUserName = _tbl_WsServiceUserName.Entity
-            If previousValue IsNot value OrElse Not _tbl_WsServiceUserName.HasLoadedOrAssignedValue Then
-                If previousValue IsNot Nothing Then
-                    _tbl_WsServiceUserName.Entity = Nothing
-                    previousValue.tbl_WsTransfers.Remove(Me)
-                End If
-                _tbl_WsServiceUserName.Entity = value
-                If value IsNot Nothing Then
-                    value.tbl_WsTransfers.Add(Me)
-                    col_WsServiceUserNameID = value.col_ID
-                Else
-                    col_WsServiceUserNameID = Nothing
-                End If
-            End If
+            EntityAssociation.AssignParent(Me, _tbl_WsServiceUserName, value, Function(p) p.tbl_WsTransfers, Sub(p) If p IsNot Nothing Then col_WsServiceUserNameID = p.col_ID Else col_WsServiceUserNameID = Nothing)
         End Set
     End Property
 

@@ -8,7 +8,7 @@ Imports Torritix.Security
 Imports Torritix.Utility
 
 <Global.System.Data.Linq.Mapping.TableAttribute(Name:="dbo.tbl_ZipCode")> _
-Public Class tbl_ZipCode
+Partial Public Class tbl_ZipCode
   Inherits EntityBase
   Implements INotifyPropertyChanging, INotifyPropertyChanged
 

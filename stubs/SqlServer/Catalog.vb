@@ -41,6 +41,16 @@ Public Class Catalog
                 End While
             End Using
         End Using
+        Dim keys As New Dictionary(Of String, String)(StringComparer.Ordinal)
+        Using cmd As New NpgsqlCommand("SELECT n.nspname || '.' || c.relname, string_agg(quote_ident(a.attname), ', ' ORDER BY array_position(i.indkey::int2[], a.attnum)) " &
+                                       "FROM pg_index i JOIN pg_class c ON c.oid = i.indrelid JOIN pg_namespace n ON n.oid = c.relnamespace " &
+                                       "JOIN pg_attribute a ON a.attrelid = c.oid AND a.attnum = ANY(i.indkey) WHERE i.indisprimary GROUP BY 1", conn)
+            Using r = cmd.ExecuteReader()
+                While r.Read()
+                    keys(r.GetString(0)) = r.GetString(1)
+                End While
+            End Using
+        End Using
         Dim tiny As New HashSet(Of String)
         Dim other As New HashSet(Of String)
         For Each c In map.Values
@@ -48,6 +58,7 @@ Public Class Catalog
         Next
         tiny.ExceptWith(other)
         SyncLock gate
+            primaryKeys = keys
             tinyNames = tiny
             columns = map
             loadedGeneration = g
@@ -55,6 +66,14 @@ Public Class Catalog
     End Sub
 
     Private tinyNames As New HashSet(Of String)
+    Private primaryKeys As New Dictionary(Of String, String)
+
+    ''' <summary>The quoted primary-key columns of "schema.table" (lower case), or Nothing.</summary>
+    Public Function PrimaryKey(table As String) As String
+        Dim k As String = Nothing
+        primaryKeys.TryGetValue(table, k)
+        Return k
+    End Function
 
     ''' <summary>A column of this name is declared tinyint (and no column of that name is anything else).</summary>
     Public Function IsTinyInt(name As String) As Boolean
@@ -98,5 +117,5 @@ Public Class Catalog
         End SyncLock
     End Sub
 
-    Public Const CompatVersion As Integer = 2
+    Public Const CompatVersion As Integer = 4
 End Class

@@ -143,6 +143,7 @@ Partial Public Class Session
             Dim x = ConstraintSql(tr, k)
             If x IsNot Nothing Then parts.Add(x)
         Next
+        If temp Then usedTemp = True
         Exec($"CREATE {If(temp, "TEMP ", "")}TABLE {name} ({vbLf}  {String.Join("," & vbLf & "  ", parts)}{vbLf})")
         For Each c In computed
             Dim expr = tr.Text(c.ComputedColumnExpression)
@@ -191,6 +192,11 @@ Partial Public Class Session
             Exec($"ALTER TABLE {name} ADD COLUMN {ColumnSql(tr, c, meta, rowversion)}")
         Next
         For Each k In s.Definition.TableConstraints
+            Dim d = TryCast(k, DefaultConstraintDefinition)
+            If d IsNot Nothing AndAlso d.Column IsNot Nothing Then
+                Exec($"ALTER TABLE {name} ALTER COLUMN {Translator.Ident(d.Column.Value)} SET DEFAULT {tr.Text(d.Expression)}")
+                Continue For
+            End If
             Dim x = ConstraintSql(tr, k)
             If x IsNot Nothing Then Exec($"ALTER TABLE {name} ADD {x}")
         Next

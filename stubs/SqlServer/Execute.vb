@@ -79,7 +79,7 @@ Partial Public Class Session
                 If tx IsNot Nothing Then Throw New SqlError(226, "USE statement not allowed within multi-statement transaction.")
                 Try
                     Dim old = database
-                    OpenDatabase(db)
+                    If PgDatabaseName(db) <> PgDatabaseName(old) Then OpenDatabase(db) Else database = db
                     EnvChange(1, db, old)
                 Catch ex As PostgresException When ex.SqlState = "3D000"
                     Throw New SqlError(911, $"Database '{db}' does not exist. Make sure that the name is entered correctly.")
@@ -118,6 +118,7 @@ Partial Public Class Session
         End Select
     End Sub
 
+    Private lastSql As String = ""
     Private ReadOnly savepoints As New HashSet(Of String)(StringComparer.OrdinalIgnoreCase)
 
     Private Function GetVariable(ctx As ExecContext, name As String) As Variable
@@ -173,6 +174,7 @@ Partial Public Class Session
     Private Shared ReadOnly trace As Boolean = Environment.GetEnvironmentVariable("TORRITIX_STANDIN_TRACE") = "1"
 
     Private Function Guarded(Of T)(cmd As NpgsqlCommand, work As Func(Of T)) As T
+        lastSql = cmd.CommandText
         If trace Then Console.WriteLine($"[{spid}] {cmd.CommandText}")
         Dim sp = tx IsNot Nothing
         If sp Then tx.Save("standin_stmt")
@@ -231,10 +233,13 @@ Partial Public Class Session
     Private Shared Function SafeValue(r As NpgsqlDataReader, i As Integer) As Object
         Try
             Return r.GetValue(i)
-        Catch ex As InvalidCastException
-            Return r.GetProviderSpecificValue(i)
-        Catch ex As OverflowException
-            Return r.GetFieldValue(Of Double)(i)
+        Catch ex As Exception When TypeOf ex Is InvalidCastException OrElse TypeOf ex Is OverflowException OrElse TypeOf ex Is NotSupportedException
+            Try
+                Return r.GetProviderSpecificValue(i)
+            Catch ex2 As Exception When TypeOf ex2 Is InvalidCastException OrElse TypeOf ex2 Is OverflowException OrElse TypeOf ex2 Is NotSupportedException
+                Console.Error.WriteLine($"column {r.GetName(i)}: {ex.Message}; sent as NULL")
+                Return DBNull.Value
+            End Try
         End Try
     End Function
 
@@ -246,6 +251,7 @@ Partial Public Class Session
         If s.Into IsNot Nothing Then Throw New SqlError(156, "SELECT ... INTO is not supported by this server.", 15)
         Using cmd = NewCommand()
             Dim tr = Prepare(s, ctx, cmd, Sub(t)
+                                              ClusteredOrder(s, t)
                                               For Each a In assigns
                                                   Dim x = a
                                                   t.AddRule(x.FirstTokenIndex, x.LastTokenIndex, Function() t.Text(x.Expression))
@@ -307,7 +313,7 @@ Partial Public Class Session
                 For Each row In buffered
                     out.Byte(&HD1)
                     For i = 0 To cols.Count - 1
-                        cols(i).Type.WriteValue(out, row(i))
+                        cols(i).Type.WriteCell(out, row(i))
                     Next
                     n += 1
                     MaybeFlush()
@@ -318,7 +324,7 @@ Partial Public Class Session
                 If attention Then Exit While
                 out.Byte(&HD1)
                 For i = 0 To cols.Count - 1
-                    cols(i).Type.WriteValue(out, SafeValue(r, i))
+                    cols(i).Type.WriteCell(out, SafeValue(r, i))
                 Next
                 n += 1
                 MaybeFlush()
@@ -367,6 +373,37 @@ Partial Public Class Session
         End Select
         Return SqlType.FromPg(oid, -1)
     End Function
+
+    ''' <summary>SQL Server reads one table without ORDER BY along its clustered primary key; PostgreSQL in whatever
+    ''' order the rows lie after updates. A plain one-table SELECT gets ORDER BY its primary key so results come as they would.</summary>
+    Private Sub ClusteredOrder(s As SelectStatement, t As Translator)
+        Dim spec = TryCast(s.QueryExpression, QuerySpecification)
+        If spec Is Nothing OrElse spec.OrderByClause IsNot Nothing OrElse spec.GroupByClause IsNot Nothing OrElse spec.HavingClause IsNot Nothing Then Return
+        If spec.UniqueRowFilter = UniqueRowFilter.Distinct OrElse spec.FromClause Is Nothing OrElse spec.FromClause.TableReferences.Count <> 1 Then Return
+        Dim tref = TryCast(spec.FromClause.TableReferences(0), NamedTableReference)
+        If tref Is Nothing OrElse spec.ForClause IsNot Nothing Then Return
+        Dim aggs As New AggregateFinder()
+        For Each e In spec.SelectElements
+            e.Accept(aggs)
+        Next
+        If aggs.Found Then Return
+        Dim n = tref.SchemaObject
+        Dim schema = If(n.SchemaIdentifier Is Nothing OrElse n.SchemaIdentifier.Value.Equals("dbo", StringComparison.OrdinalIgnoreCase), "public", n.SchemaIdentifier.Value.ToLowerInvariant())
+        Dim key = catalog.PrimaryKey(schema & "." & n.BaseIdentifier.Value.ToLowerInvariant())
+        If key Is Nothing Then Return
+        Dim prefix = If(tref.Alias IsNot Nothing, Translator.Ident(tref.Alias.Value), schema & "." & Translator.Ident(n.BaseIdentifier.Value)) & "."
+        t.AddAppend(spec.LastTokenIndex, 3, " ORDER BY " & String.Join(", ", key.Split(", ").Select(Function(k) prefix & k)))
+    End Sub
+
+    Private Class AggregateFinder
+        Inherits TSqlFragmentVisitor
+        Public Found As Boolean
+        Private Shared ReadOnly Names As New HashSet(Of String)(StringComparer.OrdinalIgnoreCase) From {
+            "count", "count_big", "sum", "avg", "min", "max", "string_agg", "stdev", "stdevp", "var", "varp", "checksum_agg", "grouping"}
+        Public Overrides Sub Visit(node As FunctionCall)
+            If node.OverClause Is Nothing AndAlso Names.Contains(node.FunctionName.Value) Then Found = True
+        End Sub
+    End Class
 
     ''' <summary>A smallint computed from tinyint columns only (MAX, COALESCE, CASE over them) is tinyint in SQL Server.</summary>
     Private Function ReferencesTinyInt(s As SelectStatement, i As Integer, count As Integer) As Boolean

@@ -219,6 +219,7 @@ Partial Public Class Session
 
     Private Sub Message(isError As Boolean, number As Integer, severity As Integer, text As String, Optional proc As String = "")
         If OnError IsNot Nothing AndAlso isError Then OnError($"Msg {number}, Level {severity}: {text}")
+        If OnError Is Nothing AndAlso isError Then Console.WriteLine($"{DateTime.Now:s} [{spid}] Msg {number}, Level {severity}: {text}{vbLf}    while running: {lastSql}")
         BeforeToken()
         Dim b As New TdsBuffer()
         b.I32(number) : b.Byte(1) : b.Byte(severity)
@@ -344,6 +345,8 @@ Partial Public Class Session
         Flush()
     End Sub
 
+    Private usedTemp As Boolean
+
     Private Sub ResetConnection()
         If tx IsNot Nothing Then
             Try
@@ -353,6 +356,13 @@ Partial Public Class Session
             tx = Nothing : tranCount = 0
         End If
         noCount = False
+        lastRowCount = 0
+        If usedTemp Then
+            Using cmd As New NpgsqlCommand("DISCARD TEMP", Pg)
+                cmd.ExecuteNonQuery()
+            End Using
+            usedTemp = False
+        End If
         If Not String.Equals(database, loginDatabase, StringComparison.OrdinalIgnoreCase) Then
             OpenDatabase(loginDatabase)
             EnvChange(1, loginDatabase, database)
@@ -385,6 +395,7 @@ Partial Public Class Session
     End Sub
 
     Private Sub RunBatchText(sql As String, ctx As ExecContext)
+        lastSql = sql
         Dim errors As IList(Of ParseError) = Nothing
         Dim script = Translator.Parse(sql, errors)
         If errors IsNot Nothing AndAlso errors.Count > 0 Then
@@ -568,7 +579,7 @@ Partial Public Class Session
                 value = t.ToPg(value)
             Catch
             End Try
-            t.WriteValue(b, value)
+            t.WriteCell(b, value)
         Next
         WriteDone(&HFE, If(statementFailed, DoneError, 0), 0, 0)
     End Sub
@@ -605,6 +616,12 @@ Partial Public Class Session
 
     ' ============================================================== errors
 
+    Private Shared Function Quoted(msg As String) As String
+        Dim m = System.Text.RegularExpressions.Regex.Match(msg, """([^""]+)""")
+        If Not m.Success Then m = System.Text.RegularExpressions.Regex.Match(msg, "(?:column|relation) (\S+) does not exist")
+        Return If(m.Success, m.Groups(1).Value.Split("."c).Last(), msg)
+    End Function
+
     Private Function MapError(ex As Exception) As SqlError
         Dim pe = TryCast(ex, PostgresException)
         If pe Is Nothing Then
@@ -621,8 +638,8 @@ Partial Public Class Session
             Case "22012" : Return New SqlError(8134, "Divide by zero error encountered.")
             Case "22003" : Return New SqlError(8115, "Arithmetic overflow error converting expression to data type. " & msg)
             Case "22P02", "22007", "22008" : Return New SqlError(245, "Conversion failed: " & msg)
-            Case "42P01" : Return New SqlError(208, "Invalid object name: " & msg)
-            Case "42703" : Return New SqlError(207, "Invalid column name: " & msg)
+            Case "42P01" : Return New SqlError(208, $"Invalid object name '{Quoted(msg)}'.")
+            Case "42703" : Return New SqlError(207, $"Invalid column name '{Quoted(msg)}'.")
             Case "42883" : Return New SqlError(4121, "Cannot find the function: " & msg)
             Case "42803" : Return New SqlError(8120, msg)
             Case "42601" : Return New SqlError(102, "Incorrect syntax: " & msg, 15)

@@ -282,7 +282,7 @@ Public Class SqlType
 
     Private Shared Function DecimalMantissa(d As Decimal, scale As Integer) As BigInteger
         Dim bits = Decimal.GetBits(d)
-        Dim m = (New BigInteger(CUInt(bits(2))) << 64) Or (New BigInteger(CUInt(bits(1))) << 32) Or New BigInteger(CUInt(bits(0)))
+        Dim m = (New BigInteger(CLng(bits(2)) And &HFFFFFFFFL) << 64) Or (New BigInteger(CLng(bits(1)) And &HFFFFFFFFL) << 32) Or New BigInteger(CLng(bits(0)) And &HFFFFFFFFL)
         Dim s = (bits(3) >> 16) And &HFF
         If s < scale Then
             m *= BigInteger.Pow(10, scale - s)
@@ -391,6 +391,19 @@ Public Class SqlType
                     w.U16(b.Length) : w.Bytes(b)
                 End If
         End Select
+    End Sub
+
+    ''' <summary>Writes a value; one that cannot be encoded becomes NULL rather than breaking the row.</summary>
+    Public Sub WriteCell(w As TdsBuffer, v As Object)
+        Dim cell As New TdsBuffer()
+        Try
+            WriteValue(cell, v)
+        Catch ex As Exception When TypeOf ex Is OverflowException OrElse TypeOf ex Is InvalidCastException OrElse TypeOf ex Is FormatException OrElse TypeOf ex Is ArgumentException
+            Console.Error.WriteLine($"value {v} does not fit {Me}: {ex.Message}")
+            cell = New TdsBuffer()
+            WriteValue(cell, DBNull.Value)
+        End Try
+        w.Bytes(cell.Data.ToArray())
     End Sub
 
     Private Shared Sub WriteDate(w As TdsBuffer, dt As DateTime)

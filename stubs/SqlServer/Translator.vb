@@ -101,7 +101,7 @@ Public Class Translator
         If Not rules.TryGetValue(first, lst) Then lst = New List(Of Rule) : rules(first) = lst
         lst.Add(New Rule With {.First = first, .Last = last, .Render = render})
     End Sub
-    Private Sub AddAppend(i As Integer, priority As Integer, s As String)
+    Public Sub AddAppend(i As Integer, priority As Integer, s As String)
         Dim a As SortedList(Of Integer, String) = Nothing
         If Not appends.TryGetValue(i, a) Then a = New SortedList(Of Integer, String) : appends(i) = a
         seq += 1
@@ -261,6 +261,26 @@ Public Class Translator
         End If
     End Sub
 
+    ''' <summary>SQL Server converts a 0/1 next to a bit (or any typed value) to that type; PostgreSQL needs an untyped literal for it.</summary>
+    Private Sub LooseLiterals(results As IEnumerable(Of ScalarExpression))
+        Dim list = results.Where(Function(x) x IsNot Nothing).ToList()
+        If list.All(Function(x) TypeOf x Is IntegerLiteral OrElse TypeOf x Is NullLiteral) Then Return
+        For Each x In list.OfType(Of IntegerLiteral)()
+            Dim v = x.Value
+            AddRule(x, Function() "'" & v & "'")
+        Next
+    End Sub
+
+    Public Overrides Sub Visit(node As CoalesceExpression)
+        LooseLiterals(node.Expressions)
+    End Sub
+    Public Overrides Sub Visit(node As SearchedCaseExpression)
+        LooseLiterals(node.WhenClauses.Select(Function(w) w.ThenExpression).Append(node.ElseExpression))
+    End Sub
+    Public Overrides Sub Visit(node As SimpleCaseExpression)
+        LooseLiterals(node.WhenClauses.Select(Function(w) w.ThenExpression).Append(node.ElseExpression))
+    End Sub
+
     Public Overrides Sub Visit(node As IIfCall)
         AddRule(node, Function() "(CASE WHEN " & Text(node.Predicate) & " THEN " & Text(node.ThenExpression) & " ELSE " & Text(node.ElseExpression) & " END)")
     End Sub
@@ -283,6 +303,7 @@ Public Class Translator
             Return
         End If
         If node.CallTarget IsNot Nothing AndAlso (name = "exist" OrElse name = "query" OrElse name = "nodes") Then Return
+        If name = "isnull" AndAlso node.CallTarget Is Nothing Then LooseLiterals(ps)
         Select Case name
             Case "count"
                 If node.OverClause Is Nothing Then AddRule(node, Function() "CAST(" & Emit(node.FirstTokenIndex, node.LastTokenIndex) & " AS integer)")
@@ -296,6 +317,18 @@ Public Class Translator
                                       Return $"{If(name = "datediff_big", "datediff", name)}('{p}', {rest})"
                                   End Function)
                 End If
+            Case "string_agg"
+                If ps.Count = 2 Then
+                    AddRule(node, Function()
+                                      Dim order = ""
+                                      If node.WithinGroupClause IsNot Nothing AndAlso node.WithinGroupClause.OrderByClause IsNot Nothing Then
+                                          order = " ORDER BY " & String.Join(", ", node.WithinGroupClause.OrderByClause.OrderByElements.Select(Function(o) Text(o)))
+                                      End If
+                                      Return $"string_agg(CAST({Text(ps(0))} AS text), {Text(ps(1))}{order})"
+                                  End Function)
+                End If
+            Case "log"
+                If ps.Count = 1 Then AddRule(node, Function() "ln(" & Text(ps(0)) & ")")
             Case "scope_identity", "ident_current"
                 AddRule(node, Function() "scope_identity()")
             Case "object_id"

@@ -13,7 +13,7 @@ CREATE TABLE IF NOT EXISTS public.standin_routines (
 CREATE TABLE IF NOT EXISTS public.standin_table_changes (table_oid oid PRIMARY KEY, last_user_update timestamp(3));
 
 -- bit columns are boolean: 0/1 compare with and assign to them
-UPDATE pg_cast SET castcontext = 'a' WHERE castsource = 'integer'::regtype AND casttarget = 'boolean'::regtype AND castcontext = 'e';
+UPDATE pg_cast SET castcontext = 'a' WHERE castsource = 'integer'::regtype AND casttarget = 'boolean'::regtype AND castcontext <> 'a';
 CREATE OR REPLACE FUNCTION public.standin_bool_eq(boolean, integer) RETURNS boolean LANGUAGE sql IMMUTABLE AS $$ SELECT $1 = ($2 <> 0) $$;
 CREATE OR REPLACE FUNCTION public.standin_bool_eq(integer, boolean) RETURNS boolean LANGUAGE sql IMMUTABLE AS $$ SELECT ($1 <> 0) = $2 $$;
 CREATE OR REPLACE FUNCTION public.standin_bool_ne(boolean, integer) RETURNS boolean LANGUAGE sql IMMUTABLE AS $$ SELECT $1 <> ($2 <> 0) $$;
@@ -155,4 +155,4 @@ CREATE OR REPLACE VIEW sys.dm_db_index_usage_stats AS
          t.last_user_update AS last_user_seek, t.last_user_update AS last_user_scan
   FROM public.standin_table_changes t;
 
-CREATE OR REPLACE FUNCTION public.standin_compat_version() RETURNS integer LANGUAGE sql IMMUTABLE AS $$ SELECT 2 $$;
+CREATE OR REPLACE FUNCTION public.standin_compat_version() RETURNS integer LANGUAGE sql IMMUTABLE AS $$ SELECT 4 $$;

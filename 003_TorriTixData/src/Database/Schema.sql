@@ -547,16 +547,16 @@ GO
 
 CREATE TABLE [dbo].[tbl_Bill] (
     [col_ID] INT IDENTITY(1,1) NOT NULL,
-    [col_AccountClientID] INT NOT NULL DEFAULT (0),
-    [col_CustomerID] INT NOT NULL DEFAULT (0),
+    [col_AccountClientID] INT NOT NULL,
+    [col_CustomerID] INT NOT NULL,
     [col_ReceiptWrittenFromDepartmentID] INT NULL,
     [col_UserID] INT NULL,
     [col_AccountingDate] DATETIME NULL,
     [col_BillNo] INT NULL,
-    [col_BillPrefix] NVARCHAR(10) NOT NULL DEFAULT N'',
-    [col_BillStatusEnumID] INT NOT NULL DEFAULT (0),
+    [col_BillPrefix] NVARCHAR(10) NOT NULL,
+    [col_BillStatusEnumID] INT NOT NULL,
     [col_BillYear] INT NULL,
-    [col_CreatedDate] DATETIME NOT NULL DEFAULT GETDATE(),
+    [col_CreatedDate] DATETIME NOT NULL,
     [col_CustomerNote] NVARCHAR(MAX) NULL,
     [col_InvoiceDiscardedReason] NVARCHAR(MAX) NULL,
     [col_InvoiceDueDate] DATETIME NULL,
@@ -567,14 +567,21 @@ CREATE TABLE [dbo].[tbl_Bill] (
     [col_InvoiceRunningNumber] INT NULL,
     [col_InvoiceToBankAccountNo] NVARCHAR(50) NULL,
     [col_InvoiceYear] INT NULL,
-    [col_IsPrinted] INT NOT NULL DEFAULT (0),
+    [col_IsPrinted] INT NOT NULL,
     [col_Note] NVARCHAR(MAX) NULL,
     [col_PayMethodEnumID] INT NULL,
-    [col_AmountUnpaid] MONEY NOT NULL DEFAULT (0),
+    [col_AmountUnpaid] MONEY NOT NULL,
     [col_IsInsuranceBill] INT NULL,
     [col_RefBillID] INT NULL,
     [col_AmountExclTax] MONEY NULL,
     [col_AmountInclTax] MONEY NULL,
+    [col_BillNumberDisplayed] VARCHAR(152) NULL,
+    [col_CustomerName] NVARCHAR(50) NULL,
+    [col_CustomerAddress] NVARCHAR(100) NULL,
+    [col_CustomerZipCode] NVARCHAR(50) NULL,
+    [col_CustomerNumber] NVARCHAR(50) NULL,
+    [col_CustomerCity] NVARCHAR(50) NULL,
+    [col_ReceiptWrittenFromCashRegisterID] INT NULL,
     CONSTRAINT [PK_tbl_Bill] PRIMARY KEY ([col_ID])
 )
 GO
@@ -1455,7 +1462,7 @@ GO
 
 CREATE TABLE [dbo].[tbl_EnumValueTranslation] (
     [col_ID] INT IDENTITY(1,1) NOT NULL,
-    [col_RefEnumValueID] INT NULL,
+    [col_RefEnumValueID] INT NOT NULL,
     [col_EnumText] NVARCHAR(100) NULL,
     [col_Languagecode] NVARCHAR(100) NULL,
     CONSTRAINT [PK_tbl_EnumValueTranslation] PRIMARY KEY ([col_ID])
@@ -2145,6 +2152,12 @@ CREATE TABLE [dbo].[tbl_InventoryMovement] (
     [col_BatchLeft] INT NULL,
     [col_ReturnOfMovementID] INT NULL,
     [col_InventoryPermissionID] INT NOT NULL,
+    [col_Date] DATETIME NOT NULL,
+    [col_Memo] NVARCHAR(500) NULL,
+    [col_PurchaseOrderID] INT NULL,
+    [col_SalesJournalID] INT NULL,
+    [col_RecipientUser] INT NULL,
+    [col_MovementTypeID] INT NOT NULL,
     CONSTRAINT [PK_tbl_InventoryMovement] PRIMARY KEY ([col_ID])
 )
 GO
@@ -2248,11 +2261,11 @@ CREATE TABLE [dbo].[tbl_InventoryPurchaseOrder] (
     [col_Currency] NVARCHAR(3) NULL,
     [col_OrderNoDisplayed] VARCHAR(152) NULL,
     [col_Status] INT NOT NULL DEFAULT (0),
+    [col_ShipViaID] INT NULL,
+    [col_WarehouseID] INT NULL,
     [col_Date] DATETIME NOT NULL DEFAULT GETDATE(),
     [col_PONumber] NVARCHAR(50) NOT NULL DEFAULT N'',
-    [col_WarehouseID] INT NOT NULL DEFAULT (0),
     [col_ShipToAddress] NVARCHAR(500) NOT NULL DEFAULT N'',
-    [col_ShipViaID] INT NOT NULL DEFAULT (0),
     [col_SupplierNameAndAddress] NVARCHAR(500) NOT NULL DEFAULT N'',
     [col_TermsID] INT NOT NULL DEFAULT (0),
     [col_TermsText] NVARCHAR(200) NOT NULL DEFAULT N'',
@@ -2299,6 +2312,7 @@ CREATE TABLE [dbo].[tbl_InventoryPurchaseOrderDetails] (
     [col_ReceivedQuantity] DECIMAL(7,1) NULL,
     [col_IsFulfilled] BIT NOT NULL,
     [col_UserID] INT NOT NULL,
+    [col_InventoryUnitID] INT NULL,
     CONSTRAINT [PK_tbl_InventoryPurchaseOrderDetails] PRIMARY KEY ([col_ID])
 )
 GO
@@ -2648,7 +2662,7 @@ CREATE TABLE [dbo].[tbl_JournalFreeText] (
     [col_IsPending] BIT NOT NULL,
     [col_Content] NVARCHAR(MAX) NULL,
     [col_FreeTextTypeID] INT NOT NULL,
-    [col_CreatedByID] INT NOT NULL DEFAULT (0),
+    [col_CreatedByID] INT NOT NULL,
     CONSTRAINT [PK_tbl_JournalFreeText] PRIMARY KEY ([col_ID])
 )
 GO
@@ -4651,8 +4665,8 @@ GO
 
 CREATE TABLE [dbo].[tbl_RTFTemplateDepartment] (
     [col_ID] INT IDENTITY(1,1) NOT NULL,
-    [col_DepartmentID] INT NULL,
-    [col_TemplateID] INT NULL,
+    [col_DepartmentID] INT NOT NULL,
+    [col_TemplateID] INT NOT NULL,
     [col_DepartmentCatalogueID] INT NULL,
     [col_UserID] INT NULL,
     CONSTRAINT [PK_tbl_RTFTemplateDepartment] PRIMARY KEY ([col_ID])
@@ -4664,7 +4678,7 @@ CREATE TABLE [dbo].[tbl_RTFTemplateMetaData] (
     [col_Caption] NVARCHAR(100) NULL,
     [col_ContentID] INT NULL,
     [col_IsFolder] BIT NULL,
-    [col_ParentRowID] INT NULL,
+    [col_ParentRowID] INT NOT NULL,
     [col_StandardLetterTypeEnumID] INT NULL,
     [col_GroupIndex] INT NULL,
     [col_IsPermanent] BIT NULL,
@@ -4676,8 +4690,8 @@ GO
 
 CREATE TABLE [dbo].[tbl_RTFTemplateSpecies] (
     [col_ID] INT IDENTITY(1,1) NOT NULL,
-    [col_SpeciesID] INT NULL,
-    [col_TemplateID] INT NULL,
+    [col_SpeciesID] INT NOT NULL,
+    [col_TemplateID] INT NOT NULL,
     [col_SpeciesCatalogueID] INT NULL,
     [col_UserID] INT NULL,
     CONSTRAINT [PK_tbl_RTFTemplateSpecies] PRIMARY KEY ([col_ID])
@@ -6211,6 +6225,14 @@ ALTER TABLE [dbo].[tbl_InventoryMovement] ADD CONSTRAINT [FK_tbl_InventoryMoveme
 GO
 ALTER TABLE [dbo].[tbl_InventoryMovement] ADD CONSTRAINT [FK_tbl_InventoryMovement_col_InventoryPermissionID] FOREIGN KEY ([col_InventoryPermissionID]) REFERENCES [dbo].[tbl_InventoryUnitLocalPermission] ([col_ID])
 GO
+ALTER TABLE [dbo].[tbl_InventoryMovement] ADD CONSTRAINT [FK_tbl_InventoryMovement_col_SalesJournalID] FOREIGN KEY ([col_SalesJournalID]) REFERENCES [dbo].[tbl_Bill] ([col_ID])
+GO
+ALTER TABLE [dbo].[tbl_InventoryMovement] ADD CONSTRAINT [FK_tbl_InventoryMovement_col_MovementTypeID] FOREIGN KEY ([col_MovementTypeID]) REFERENCES [dbo].[tbl_InventoryMovementType] ([col_ID])
+GO
+ALTER TABLE [dbo].[tbl_InventoryMovement] ADD CONSTRAINT [FK_tbl_InventoryMovement_col_PurchaseOrderID] FOREIGN KEY ([col_PurchaseOrderID]) REFERENCES [dbo].[tbl_InventoryPurchaseOrder] ([col_ID])
+GO
+ALTER TABLE [dbo].[tbl_InventoryMovement] ADD CONSTRAINT [FK_tbl_InventoryMovement_col_RecipientUser] FOREIGN KEY ([col_RecipientUser]) REFERENCES [dbo].[tbl_User] ([col_ID])
+GO
 ALTER TABLE [dbo].[tbl_InventoryMovementDetail] ADD CONSTRAINT [FK_tbl_InventoryMovementDetail_col_BillSubID] FOREIGN KEY ([col_BillSubID]) REFERENCES [dbo].[tbl_BillSub] ([col_ID])
 GO
 ALTER TABLE [dbo].[tbl_InventoryMovementDetail] ADD CONSTRAINT [FK_tbl_InventoryMovementDetail_col_ItemID] FOREIGN KEY ([col_ItemID]) REFERENCES [dbo].[tbl_InventoryItem] ([col_ID])
@@ -6227,7 +6249,7 @@ ALTER TABLE [dbo].[tbl_InventoryOrderDelivery] ADD CONSTRAINT [FK_tbl_InventoryO
 GO
 ALTER TABLE [dbo].[tbl_InventoryOrderDeliveryDetail] ADD CONSTRAINT [FK_tbl_InventoryOrderDeliveryDetail_col_DeliveryID] FOREIGN KEY ([col_DeliveryID]) REFERENCES [dbo].[tbl_InventoryOrderDelivery] ([col_ID])
 GO
-ALTER TABLE [dbo].[tbl_InventoryOrderDeliveryDetail] ADD CONSTRAINT [FK_tbl_InventoryOrderDeliveryDetail_245] FOREIGN KEY ([col_InventoryPurchaseOrderDetailID]) REFERENCES [dbo].[tbl_InventoryPurchaseOrderDetail] ([col_ID])
+ALTER TABLE [dbo].[tbl_InventoryOrderDeliveryDetail] ADD CONSTRAINT [FK_tbl_InventoryOrderDeliveryDetail_249] FOREIGN KEY ([col_InventoryPurchaseOrderDetailID]) REFERENCES [dbo].[tbl_InventoryPurchaseOrderDetail] ([col_ID])
 GO
 ALTER TABLE [dbo].[tbl_InventoryPurchaseOrder] ADD CONSTRAINT [FK_tbl_InventoryPurchaseOrder_col_AccountClientID] FOREIGN KEY ([col_AccountClientID]) REFERENCES [dbo].[tbl_AccountClient] ([col_ID])
 GO
@@ -6251,9 +6273,11 @@ ALTER TABLE [dbo].[tbl_InventoryPurchaseOrderDetails] ADD CONSTRAINT [FK_tbl_Inv
 GO
 ALTER TABLE [dbo].[tbl_InventoryPurchaseOrderDetails] ADD CONSTRAINT [FK_tbl_InventoryPurchaseOrderDetails_col_TaxGroupID] FOREIGN KEY ([col_TaxGroupID]) REFERENCES [dbo].[tbl_TaxGroup] ([col_ID])
 GO
-ALTER TABLE [dbo].[tbl_InventorySettingsByAccountingEntity] ADD CONSTRAINT [FK_tbl_InventorySettingsByAccountingEntity_257] FOREIGN KEY ([col_AccountingEntityID]) REFERENCES [dbo].[tbl_AccountClient] ([col_ID])
+ALTER TABLE [dbo].[tbl_InventoryPurchaseOrderDetails] ADD CONSTRAINT [FK_tbl_InventoryPurchaseOrderDetails_col_InventoryUnitID] FOREIGN KEY ([col_InventoryUnitID]) REFERENCES [dbo].[tbl_InventoryUnit] ([col_ID])
 GO
-ALTER TABLE [dbo].[tbl_InventorySettingsByAccountingEntity] ADD CONSTRAINT [FK_tbl_InventorySettingsByAccountingEntity_258] FOREIGN KEY ([col_InventoryMethodID]) REFERENCES [dbo].[tbl_InventorySettingsCalculationMethod] ([col_ID])
+ALTER TABLE [dbo].[tbl_InventorySettingsByAccountingEntity] ADD CONSTRAINT [FK_tbl_InventorySettingsByAccountingEntity_262] FOREIGN KEY ([col_AccountingEntityID]) REFERENCES [dbo].[tbl_AccountClient] ([col_ID])
+GO
+ALTER TABLE [dbo].[tbl_InventorySettingsByAccountingEntity] ADD CONSTRAINT [FK_tbl_InventorySettingsByAccountingEntity_263] FOREIGN KEY ([col_InventoryMethodID]) REFERENCES [dbo].[tbl_InventorySettingsCalculationMethod] ([col_ID])
 GO
 ALTER TABLE [dbo].[tbl_InventoryStockCount] ADD CONSTRAINT [FK_tbl_InventoryStockCount_col_AccountClientID] FOREIGN KEY ([col_AccountClientID]) REFERENCES [dbo].[tbl_AccountClient] ([col_ID])
 GO
@@ -6285,7 +6309,7 @@ ALTER TABLE [dbo].[tbl_InventoryUnit] ADD CONSTRAINT [FK_tbl_InventoryUnit_col_P
 GO
 ALTER TABLE [dbo].[tbl_InventoryUnitLocalPermission] ADD CONSTRAINT [FK_tbl_InventoryUnitLocalPermission_col_DepartmentID] FOREIGN KEY ([col_DepartmentID]) REFERENCES [dbo].[tbl_Department] ([col_ID])
 GO
-ALTER TABLE [dbo].[tbl_InventoryUnitLocalPermission] ADD CONSTRAINT [FK_tbl_InventoryUnitLocalPermission_274] FOREIGN KEY ([col_InventoryStorageOutID]) REFERENCES [dbo].[tbl_InventoryLocation] ([col_ID])
+ALTER TABLE [dbo].[tbl_InventoryUnitLocalPermission] ADD CONSTRAINT [FK_tbl_InventoryUnitLocalPermission_279] FOREIGN KEY ([col_InventoryStorageOutID]) REFERENCES [dbo].[tbl_InventoryLocation] ([col_ID])
 GO
 ALTER TABLE [dbo].[tbl_InventoryUnitLocalPermission] ADD CONSTRAINT [FK_tbl_InventoryUnitLocalPermission_col_InventoryStorageInID] FOREIGN KEY ([col_InventoryStorageInID]) REFERENCES [dbo].[tbl_InventoryLocation] ([col_ID])
 GO
@@ -6293,7 +6317,7 @@ ALTER TABLE [dbo].[tbl_InventoryUnitLocalPermission] ADD CONSTRAINT [FK_tbl_Inve
 GO
 ALTER TABLE [dbo].[tbl_InventoryUnitLocationDefaultLevel] ADD CONSTRAINT [FK_tbl_InventoryUnitLocationDefaultLevel_col_InventoryUnitID] FOREIGN KEY ([col_InventoryUnitID]) REFERENCES [dbo].[tbl_InventoryUnit] ([col_ID])
 GO
-ALTER TABLE [dbo].[tbl_InventoryUnitLocationDefaultLevel] ADD CONSTRAINT [FK_tbl_InventoryUnitLocationDefaultLevel_278] FOREIGN KEY ([col_InventoryLocationID]) REFERENCES [dbo].[tbl_InventoryLocation] ([col_ID])
+ALTER TABLE [dbo].[tbl_InventoryUnitLocationDefaultLevel] ADD CONSTRAINT [FK_tbl_InventoryUnitLocationDefaultLevel_283] FOREIGN KEY ([col_InventoryLocationID]) REFERENCES [dbo].[tbl_InventoryLocation] ([col_ID])
 GO
 ALTER TABLE [dbo].[tbl_InventoryWarehouse] ADD CONSTRAINT [FK_tbl_InventoryWarehouse_col_AccountingEntityID] FOREIGN KEY ([col_AccountingEntityID]) REFERENCES [dbo].[tbl_AccountClient] ([col_ID])
 GO
@@ -6341,7 +6365,7 @@ ALTER TABLE [dbo].[tbl_JournalAttachmentType] ADD CONSTRAINT [FK_tbl_JournalAtta
 GO
 ALTER TABLE [dbo].[tbl_JournalAttachmentType] ADD CONSTRAINT [FK_tbl_JournalAttachmentType_col_AttachmentTemplateID] FOREIGN KEY ([col_AttachmentTemplateID]) REFERENCES [dbo].[tbl_AttachmentTemplate] ([col_ID]) ON DELETE CASCADE
 GO
-ALTER TABLE [dbo].[tbl_JournalAttachmentTypeReportDefinitions] ADD CONSTRAINT [FK_tbl_JournalAttachmentTypeReportDefinitions_302] FOREIGN KEY ([col_JournalAttachmentTypeId]) REFERENCES [dbo].[tbl_JournalAttachmentType] ([col_ID]) ON DELETE CASCADE
+ALTER TABLE [dbo].[tbl_JournalAttachmentTypeReportDefinitions] ADD CONSTRAINT [FK_tbl_JournalAttachmentTypeReportDefinitions_307] FOREIGN KEY ([col_JournalAttachmentTypeId]) REFERENCES [dbo].[tbl_JournalAttachmentType] ([col_ID]) ON DELETE CASCADE
 GO
 ALTER TABLE [dbo].[tbl_JournalAttachmentTypeTranslation] ADD CONSTRAINT [FK_tbl_JournalAttachmentTypeTranslation_col_refID] FOREIGN KEY ([col_refID]) REFERENCES [dbo].[tbl_JournalAttachmentType] ([col_ID]) ON DELETE CASCADE
 GO
@@ -6407,9 +6431,9 @@ ALTER TABLE [dbo].[tbl_JournalStatusTranslation] ADD CONSTRAINT [FK_tbl_JournalS
 GO
 ALTER TABLE [dbo].[tbl_JournalStructureAttachmentType] ADD CONSTRAINT [FK_tbl_JournalStructureAttachmentType_col_Docking] FOREIGN KEY ([col_Docking]) REFERENCES [dbo].[tbl_EnumValue] ([col_ID])
 GO
-ALTER TABLE [dbo].[tbl_JournalStructureAttachmentType] ADD CONSTRAINT [FK_tbl_JournalStructureAttachmentType_335] FOREIGN KEY ([col_JournalAttachmentTypeId]) REFERENCES [dbo].[tbl_JournalAttachmentType] ([col_ID]) ON DELETE CASCADE
+ALTER TABLE [dbo].[tbl_JournalStructureAttachmentType] ADD CONSTRAINT [FK_tbl_JournalStructureAttachmentType_340] FOREIGN KEY ([col_JournalAttachmentTypeId]) REFERENCES [dbo].[tbl_JournalAttachmentType] ([col_ID]) ON DELETE CASCADE
 GO
-ALTER TABLE [dbo].[tbl_JournalStructureAttachmentType] ADD CONSTRAINT [FK_tbl_JournalStructureAttachmentType_336] FOREIGN KEY ([col_JournalStructureNodeId]) REFERENCES [dbo].[tbl_JournalStructureNode] ([col_Id]) ON DELETE CASCADE
+ALTER TABLE [dbo].[tbl_JournalStructureAttachmentType] ADD CONSTRAINT [FK_tbl_JournalStructureAttachmentType_341] FOREIGN KEY ([col_JournalStructureNodeId]) REFERENCES [dbo].[tbl_JournalStructureNode] ([col_Id]) ON DELETE CASCADE
 GO
 ALTER TABLE [dbo].[tbl_JournalStructureAttachmentType] ADD CONSTRAINT [FK_tbl_JournalStructureAttachmentType_col_UserId] FOREIGN KEY ([col_UserId]) REFERENCES [dbo].[tbl_User] ([col_ID])
 GO
@@ -6431,9 +6455,9 @@ ALTER TABLE [dbo].[tbl_JournalStructureNode] ADD CONSTRAINT [FK_tbl_JournalStruc
 GO
 ALTER TABLE [dbo].[tbl_JournalStructureNode] ADD CONSTRAINT [FK_tbl_JournalStructureNode_col_UserId] FOREIGN KEY ([col_UserId]) REFERENCES [dbo].[tbl_User] ([col_ID])
 GO
-ALTER TABLE [dbo].[tbl_JournalStructureNodeRTFTemplateFolders] ADD CONSTRAINT [FK_tbl_JournalStructureNodeRTFTemplateFolders_347] FOREIGN KEY ([col_StructureNodeID]) REFERENCES [dbo].[tbl_JournalStructureNode] ([col_Id]) ON DELETE CASCADE
+ALTER TABLE [dbo].[tbl_JournalStructureNodeRTFTemplateFolders] ADD CONSTRAINT [FK_tbl_JournalStructureNodeRTFTemplateFolders_352] FOREIGN KEY ([col_StructureNodeID]) REFERENCES [dbo].[tbl_JournalStructureNode] ([col_Id]) ON DELETE CASCADE
 GO
-ALTER TABLE [dbo].[tbl_JournalStructureNodeRTFTemplateFolders] ADD CONSTRAINT [FK_tbl_JournalStructureNodeRTFTemplateFolders_348] FOREIGN KEY ([col_RTFTemplateMetaDataFolderID]) REFERENCES [dbo].[tbl_RTFTemplateMetaData] ([col_ID]) ON DELETE CASCADE
+ALTER TABLE [dbo].[tbl_JournalStructureNodeRTFTemplateFolders] ADD CONSTRAINT [FK_tbl_JournalStructureNodeRTFTemplateFolders_353] FOREIGN KEY ([col_RTFTemplateMetaDataFolderID]) REFERENCES [dbo].[tbl_RTFTemplateMetaData] ([col_ID]) ON DELETE CASCADE
 GO
 ALTER TABLE [dbo].[tbl_JournalStructureSchema] ADD CONSTRAINT [FK_tbl_JournalStructureSchema_col_UserId] FOREIGN KEY ([col_UserId]) REFERENCES [dbo].[tbl_User] ([col_ID])
 GO
@@ -6595,7 +6619,7 @@ ALTER TABLE [dbo].[tbl_MedicineDosage] ADD CONSTRAINT [FK_tbl_MedicineDosage_col
 GO
 ALTER TABLE [dbo].[tbl_MedicineDosage] ADD CONSTRAINT [FK_tbl_MedicineDosage_col_MedicineID] FOREIGN KEY ([col_MedicineID]) REFERENCES [dbo].[tbl_Medicine] ([col_ID]) ON DELETE CASCADE
 GO
-ALTER TABLE [dbo].[tbl_MedicineMedicineSubstanceStrength] ADD CONSTRAINT [FK_tbl_MedicineMedicineSubstanceStrength_429] FOREIGN KEY ([col_MedicineSubstanceStrengthID]) REFERENCES [dbo].[tbl_MedicineSubstanceStrength] ([col_ID])
+ALTER TABLE [dbo].[tbl_MedicineMedicineSubstanceStrength] ADD CONSTRAINT [FK_tbl_MedicineMedicineSubstanceStrength_434] FOREIGN KEY ([col_MedicineSubstanceStrengthID]) REFERENCES [dbo].[tbl_MedicineSubstanceStrength] ([col_ID])
 GO
 ALTER TABLE [dbo].[tbl_MedicineMedicineSubstanceStrength] ADD CONSTRAINT [FK_tbl_MedicineMedicineSubstanceStrength_col_MedicineID] FOREIGN KEY ([col_MedicineID]) REFERENCES [dbo].[tbl_Medicine] ([col_ID]) ON DELETE CASCADE
 GO
@@ -6991,7 +7015,7 @@ ALTER TABLE [dbo].[tbl_VarReportRecievedData] ADD CONSTRAINT [FK_tbl_VarReportRe
 GO
 ALTER TABLE [dbo].[tbl_VeterinarianPostConsultation] ADD CONSTRAINT [FK_tbl_VeterinarianPostConsultation_col_DepartmentID] FOREIGN KEY ([col_DepartmentID]) REFERENCES [dbo].[tbl_Department] ([col_ID])
 GO
-ALTER TABLE [dbo].[tbl_VeterinarianPostConsultationText] ADD CONSTRAINT [FK_tbl_VeterinarianPostConsultationText_627] FOREIGN KEY ([col_VeterinarianPostConsultationID]) REFERENCES [dbo].[tbl_VeterinarianPostConsultation] ([col_ID])
+ALTER TABLE [dbo].[tbl_VeterinarianPostConsultationText] ADD CONSTRAINT [FK_tbl_VeterinarianPostConsultationText_632] FOREIGN KEY ([col_VeterinarianPostConsultationID]) REFERENCES [dbo].[tbl_VeterinarianPostConsultation] ([col_ID])
 GO
 ALTER TABLE [dbo].[tbl_Visit] ADD CONSTRAINT [FK_tbl_Visit_col_DepartmentID] FOREIGN KEY ([col_DepartmentID]) REFERENCES [dbo].[tbl_Department] ([col_ID])
 GO

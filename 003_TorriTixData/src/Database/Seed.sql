@@ -444,7 +444,7 @@ INSERT INTO [dbo].[tbl_Customer] ([col_ID], [col_Customer], [col_CustomerTypeID]
     (1, N'Andersson, Karin', 1, N'Andersson', N'Karin', N'Storgatan 10', 1, 1001, 1, 1, 1, '2024-01-02T09:00:00', '2024-01-02T09:00:00', 1, 1, 1, 0, 0, 0, 0, 0, 0, 0, 0),
     (2, N'Johansson, Per', 1, N'Johansson', N'Per', N'Avenyn 5', 2, 1002, 1, 1, 1, '2024-01-02T09:00:00', '2024-01-02T09:00:00', 1, 1, 1, 0, 0, 0, 0, 0, 0, 0, 0),
     (3, N'Larsen, Ingrid', 1, N'Larsen', N'Ingrid', N'Karl Johans gate 3', 3, 1003, 1, 1, 1, '2024-01-02T09:00:00', '2024-01-02T09:00:00', 1, 0, 1, 0, 0, 0, 0, 0, 0, 0, 0),
-    (4, N'Agria Djurförsäkring', 2, N'Agria Djurförsäkring', NULL, N'Box 70306', 1, 1004, 1, 1, 1, '2024-01-02T09:00:00', '2024-01-02T09:00:00', 1, 0, 1, 0, 0, 0, 0, 0, 0, 0, 0)
+    (4, N'Agria Djurförsäkring', 2, N'Agria Djurförsäkring', NULL, N'Box 70306', 1, 1004, 1, 1, 1, '2024-01-02T09:00:00', '2024-01-02T09:00:00', 1, 0, NULL, 0, 0, 0, 0, 0, 0, 0, 0)
 SET IDENTITY_INSERT [dbo].[tbl_Customer] OFF
 GO
 
@@ -535,8 +535,8 @@ GO
 
 -- its medicine (col_CollectionJournalTypeEnumID = CollectionType.Journal_Medicine)
 SET IDENTITY_INSERT [dbo].[tbl_JournalMedicine] ON
-INSERT INTO [dbo].[tbl_JournalMedicine] ([col_ID], [col_JournalID], [col_ResponsibleUserID], [col_UserID], [col_Date], [col_DepartmentID], [col_MedicineName], [col_MedicineBrandIdentity], [col_CollectionJournalTypeEnumID], [col_IsEdited], [col_IsPrescription], [col_IsLicensed], [col_CreatedByID], [col_RDate]) VALUES
-    (1, 1, 1, 1, '2024-03-01T10:00:00', 1, N'Canaural', NULL, 12, 0, 0, 0, 1, '2024-01-02T09:00:00')
+INSERT INTO [dbo].[tbl_JournalMedicine] ([col_ID], [col_JournalID], [col_ResponsibleUserID], [col_UserID], [col_Date], [col_DepartmentID], [col_MedicineName], [col_CollectionJournalTypeEnumID], [col_IsEdited], [col_IsPrescription], [col_IsLicensed], [col_CreatedByID], [col_RDate]) VALUES
+    (1, 1, 1, 1, '2024-03-01T10:00:00', 1, N'Canaural', 12, 0, 0, 0, 1, '2024-01-02T09:00:00')
 SET IDENTITY_INSERT [dbo].[tbl_JournalMedicine] OFF
 GO
 

@@ -165,6 +165,11 @@ Namespace Torritix.AppConfig
             WriteValue(BinariesValueName, pConnectionString)
         End Sub
 
+        ''' <summary>Uses the clinic connection string without saving it.</summary>
+        Public Shared Sub UseClinicConnectionString(pConnectionString As String)
+            m_ClinicConnectionString = pConnectionString
+        End Sub
+
         Public Shared Sub UseBinariesConnectionString(pConnectionString As String)
             m_BinariesConnectionString = pConnectionString
         End Sub
@@ -208,10 +213,33 @@ Namespace Torritix.AppConfig
 
     End Class
 
-    ''' <summary>The number prefixes of a department (tbl_Department.col_Prefix), read from the clinic database.</summary>
-    Public NotInheritable Class NumberPrefix
+    ''' <summary>A language the program's texts are in: its two-letter code, its own name and the country it is set up for.</summary>
+    Public Class UICulture
+        Public Sub New(pCulture As CultureInfo)
+            Culture = pCulture
+        End Sub
+        Public ReadOnly Property Culture As CultureInfo
+        Public ReadOnly Property LanguageCode As String
+            Get
+                Return Culture.TwoLetterISOLanguageName
+            End Get
+        End Property
+        Public ReadOnly Property Language As String
+            Get
+                Return Culture.Parent.NativeName
+            End Get
+        End Property
+        Public ReadOnly Property Country As String
+            Get
+                Return New RegionInfo(Culture.Name).NativeName
+            End Get
+        End Property
+    End Class
 
-        Private Sub New()
+    ''' <summary>The number prefixes of a department (tbl_Department.col_Prefix), read from the clinic database.</summary>
+    Public Class NumberPrefix
+
+        Protected Sub New()
         End Sub
 
         Public Shared Function Journal(pDepartmentId As Integer) As String
@@ -279,9 +307,9 @@ Namespace Torritix.AppConfig
             Return String.Empty
         End Function
 
-        ''' <summary>The user-interface cultures the program has texts for.</summary>
-        Public Shared Function InstalledUICultures() As List(Of CultureInfo)
-            Return New String() {"en", "sv", "da", "nb", "fi", "de"}.Select(Function(c) CultureInfo.GetCultureInfo(c)).ToList()
+        ''' <summary>The user-interface languages the program has texts for.</summary>
+        Public Shared Function InstalledUICultures() As List(Of UICulture)
+            Return New String() {"en-GB", "sv-SE", "da-DK", "nb-NO", "fi-FI", "de-DE"}.Select(Function(c) New UICulture(CultureInfo.GetCultureInfo(c))).ToList()
         End Function
 
     End Class
@@ -318,5 +346,20 @@ Namespace Torritix.AppConfig
         PHONE = 172
         FAX = 178
     End Enum
+
+End Namespace
+
+Namespace Torritix.AppConfig.My
+
+    ''' <summary>The configuration's settings under the name the program's forms use (Imports Torritix.AppConfig.My: Settings.TestMode, Settings.Enterprise...).</summary>
+    Public Module SettingsProperty
+
+        Public ReadOnly Property Settings As Torritix.AppConfig.Settings
+            Get
+                Return Nothing
+            End Get
+        End Property
+
+    End Module
 
 End Namespace

@@ -67,10 +67,13 @@ Namespace Torritix.AppConfig
             Return Environment.MachineName
         End Function
 
-        ''' <summary>True when the running program's version is the same as or newer than the given version (the latest installed in the database).</summary>
-        Public Shared Function CompareSystemVersionToAppVersion(pSystemVersion As String) As Boolean
+        ''' <summary>
+        ''' True when the given version (the latest one recorded for the enterprise) is not newer than the running program's version;
+        ''' Nothing when the given version is missing or not a version.
+        ''' </summary>
+        Public Shared Function CompareSystemVersionToAppVersion(pSystemVersion As String) As Boolean?
             Dim systemVersion As Version = Nothing
-            If String.IsNullOrWhiteSpace(pSystemVersion) OrElse Not Version.TryParse(pSystemVersion.Trim, systemVersion) Then Return True
+            If String.IsNullOrWhiteSpace(pSystemVersion) OrElse Not Version.TryParse(pSystemVersion.Trim, systemVersion) Then Return Nothing
             Dim entry = Reflection.Assembly.GetEntryAssembly()
             Dim appVersion As Version = If(entry IsNot Nothing, entry.GetName().Version, GetType(Settings).Assembly.GetName().Version)
             Return systemVersion <= appVersion

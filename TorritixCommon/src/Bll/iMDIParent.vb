@@ -10,6 +10,15 @@ Namespace Torritix.Common.Bll
 
         Delegate Sub VisitChangedEventHandler(sender As Object, e As EventArgs)
 
+        ''' <summary>The kinds of alert the main window shows.</summary>
+        Enum AlertTypeEnums
+            Informational = 0
+            ExternalLabMessage = 1
+            AgriaAction = 2
+            GatewayWebserviceResponseAlert = 3
+            OnlinePayments = 4
+        End Enum
+
         Property RibbonMain As DevExpress.XtraBars.Ribbon.RibbonControl
         Property IsShuttingDown As Boolean
         Property IsRefreshingMdiWindow As Boolean
@@ -17,6 +26,7 @@ Namespace Torritix.Common.Bll
         ReadOnly Property MainHandler As iMDIParentHandler
 
         Sub ShowFormName(FormName As String)
+        Sub HideWaitForm()
         Sub SetStatusMessage(pOwnerForm As Form, pMessage As String)
         Sub RemoveStatusMessage(pOwnerForm As Form)
         Sub IndicateWebServiceCheckRunning(Optional Completed As Boolean = False)
@@ -85,6 +95,10 @@ Namespace Torritix.Common.Bll
         Function GetInstance() As iMDIParentHandler
         Function Login(Optional PromptForMultipleAccountClientSelection As Boolean = False) As DialogResult
         Function ShutdownApplication() As Boolean
+        Sub LogOut(Optional SaveSettings As Boolean = True)
+        Function ShutdownOpenForms() As Boolean
+        Sub PreloadMdiChildInMain(pFormType As Type, Optional HideOnClose As Boolean = False)
+        Sub RemoveCustomLinksInQuickAccessMenu()
 
         Function GetOpenInstanceOfMdiChild(pForm As Type) As Form
         Function GetFormInstance(pForm As Type) As Form
@@ -102,6 +116,8 @@ Namespace Torritix.Common.Bll
         Sub SaveRec(pForm As Type)
         Sub RequeryJournal()
         Function GetReport(pPrintReportParameter As PrintReportParameter, pForDesign As Boolean, pIsSubReport As Boolean, ByRef pReportLayoutId As Integer) As DevExpress.XtraReports.UI.XtraReport
+        Function GetReport(pReport As TorriTixReport, pReportName As String, pForDesign As Boolean, pIsSubReport As Boolean, ByRef pReportLayoutId As Integer, pReportParameter As ReportParameter) As DevExpress.XtraReports.UI.XtraReport
+        Function GetReport(pReport As TorriTixReport, pReportName As String, pForDesign As Boolean, pIsSubReport As Boolean, pLanguageCode As String, ByRef pReportLayoutId As Integer, pReportParameter As ReportParameter) As DevExpress.XtraReports.UI.XtraReport
 
         Sub ResetAgriaCheckInterval()
         Function LookForLabResults() As LabAlertInfo
@@ -141,7 +157,7 @@ Namespace Torritix.Common.Bll
 
     Public Class ImportPaymentAlertInfo
         Inherits AlertInfo
-        Public Property ImportBatchID As Integer
+        Public Property ImportBatchID As Integer?
     End Class
 
     ''' <summary>The reports of the program.</summary>
@@ -171,12 +187,12 @@ End Namespace
 
 Namespace Torritix.Security.Authorization
 
-    ''' <summary>A user's right to a form.</summary>
+    ''' <summary>A user's right to a form (the ProtectionLevel enum values: 0 no access, 1 read only, 3 full access).</summary>
     Public Enum FormAccessEnum
         NoDefault = -1
         NoAccess = 0
         ViewOnly = 1
-        FullAccess = 2
+        FullAccess = 3
     End Enum
 
 End Namespace
@@ -200,5 +216,19 @@ Namespace Torritix.Common.Bll
         Public Property UserID As Integer
         Public Property DepartmentID As Integer
     End Class
+
+End Namespace
+
+Namespace Torritix.Common.Bll
+
+    ''' <summary>A form the main window can drive: show a record, read it again, save it, close it, pass values to it.</summary>
+    Public Interface IPVForm
+        Function GetID() As Long
+        Sub GotoRec(pId As Long)
+        Sub Requery()
+        Sub SaveRec()
+        Sub CloseForm()
+        Sub FormValue(ByRef pValues() As Object, Optional pSetValue As Boolean = True)
+    End Interface
 
 End Namespace

@@ -47,6 +47,7 @@ Namespace Torritix
         Public Enum rJournalAttachmentType
             ItemPhoto = 1
             ReminderText = 2
+            CalculationMedicine = 3
         End Enum
     End Class
 

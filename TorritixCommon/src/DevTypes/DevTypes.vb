@@ -131,10 +131,11 @@ Namespace Torritix.Common.DevTypes
         ContactCustomerEmail = 177
     End Enum
 
+    ''' <summary>The contact type rows (tbl_ContactType.col_ID) the contact rules look at: e-mail, the SMS-capable mobile phone, another phone.</summary>
     Public Enum ContactType
-        Phone = 0
         Email = 1
         SMS = 2
+        Phone = 3
     End Enum
 
     Public Enum AnimalStatusID
@@ -146,9 +147,9 @@ Namespace Torritix.Common.DevTypes
 
     ''' <summary>Bill states (tbl_Bill.col_BillStatusEnumID).</summary>
     Public Enum BillStatus
-        Opprettet = 1
-        Faktureringsklar = 2
-        SlettetPåOppdrag = 3
+        Opprettet = 0
+        Faktureringsklar = 1
+        SlettetPåOppdrag = 2
     End Enum
 
     Public Enum BillStatusEnum

@@ -74,8 +74,21 @@ Namespace Torritix.Interop
         Private Sub New()
         End Sub
 
-        ''' <summary>The application context (form registry and command handler); set by the program at start.</summary>
-        Public Shared Property ApplicationContext As IApplicationContext
+        Private Shared m_ApplicationContext As IApplicationContext
+
+        ''' <summary>The application context (form registry and command handler) the program set at start.</summary>
+        Public Shared ReadOnly Property ApplicationContext As IApplicationContext
+            Get
+                Return m_ApplicationContext
+            End Get
+        End Property
+
+        Public Shared Sub SetApplicationContext(pContext As IApplicationContext)
+            m_ApplicationContext = pContext
+        End Sub
+
+        ''' <summary>The medicine services of the program (set at start).</summary>
+        Public Shared Property MedicineService As Object
 
         ''' <summary>Shows the record in the form registered for the form type.</summary>
         Public Shared Sub NavigateToRecord(pFormType As EnumFormType, pID As Integer)

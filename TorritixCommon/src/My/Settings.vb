@@ -29,6 +29,14 @@ Namespace My
             End Get
         End Property
 
+        ''' <summary>Where error reports are sent.</summary>
+        <Global.System.Configuration.ApplicationScopedSetting(), Global.System.Configuration.DefaultSettingValue("http://127.0.0.1:14381/errorreports")>
+        Public ReadOnly Property ErrorReportServiceUrl As String
+            Get
+                Return CStr(Me("ErrorReportServiceUrl"))
+            End Get
+        End Property
+
     End Class
 
     Friend Module MySettingsProperty

@@ -5,7 +5,6 @@ Namespace Torritix.Security
 
     Public Enum Algorithm
         RSA = 0
-        AES = 1
     End Enum
 
     ''' <summary>

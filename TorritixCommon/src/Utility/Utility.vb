@@ -203,6 +203,15 @@ Namespace Torritix.Common
             Return member.Member.Name
         End Function
 
+        ''' <summary>The same, with the delegate type given (GetPropertyName(Of Func(Of T, TResult))(Function(x) x.Name)).</summary>
+        Public Shared Function GetPropertyName(Of TDelegate)(pExpression As System.Linq.Expressions.Expression(Of TDelegate)) As String
+            Dim body = pExpression.Body
+            If TypeOf body Is System.Linq.Expressions.UnaryExpression Then body = DirectCast(body, System.Linq.Expressions.UnaryExpression).Operand
+            Dim member = TryCast(body, System.Linq.Expressions.MemberExpression)
+            If member Is Nothing Then Throw New ArgumentException("The expression does not read a property.", NameOf(pExpression))
+            Return member.Member.Name
+        End Function
+
     End Class
 
     Public Module StdLib
@@ -216,8 +225,8 @@ Namespace Torritix.Common
         End Function
 
         ''' <summary>The value as text; Nothing and DBNull give "".</summary>
-        Public Function pvCStr(pValue As Object) As String
-            If pValue Is Nothing OrElse IsDBNull(pValue) Then Return String.Empty
+        Public Function pvCStr(pValue As Object, Optional pDefault As String = "") As String
+            If pValue Is Nothing OrElse IsDBNull(pValue) Then Return pDefault
             Return CStr(pValue)
         End Function
 

@@ -242,28 +242,6 @@ Namespace Torritix.Utility
         End Function
     End Class
 
-    ''' <summary>A message box that closes itself after a time (milliseconds).</summary>
-    Public NotInheritable Class AutoClosingMessageBox
-        Private Sub New()
-        End Sub
-        Public Shared Sub Show(pText As String, pCaption As String, pTimeout As Integer)
-            Using owner As New Form With {.ShowInTaskbar = False, .StartPosition = FormStartPosition.CenterScreen, .Size = New Drawing.Size(1, 1), .Opacity = 0}
-                Dim t As New Timer With {.Interval = Math.Max(pTimeout, 1)}
-                AddHandler t.Tick, Sub()
-                                       t.Stop()
-                                       For Each f As Form In owner.OwnedForms
-                                           f.Close()
-                                       Next
-                                       If Not owner.IsDisposed Then owner.Close()
-                                   End Sub
-                owner.Show()
-                t.Start()
-                MessageBox.Show(owner, pText, pCaption)
-                t.Dispose()
-            End Using
-        End Sub
-    End Class
-
     ''' <summary>Parts of a SQL Server connection string.</summary>
     Public NotInheritable Class CurrentConnectionStringHelper
         Private Sub New()
@@ -354,5 +332,31 @@ Namespace Torritix.Utility
         End Function
 
     End Module
+
+End Namespace
+
+Namespace Torritix.Common.Bll.ControlExt
+
+    ''' <summary>A message box that closes itself after a time (milliseconds).</summary>
+    Public NotInheritable Class AutoClosingMessageBox
+        Private Sub New()
+        End Sub
+        Public Shared Sub Show(pText As String, pCaption As String, pTimeout As Integer)
+            Using owner As New Form With {.ShowInTaskbar = False, .StartPosition = FormStartPosition.CenterScreen, .Size = New System.Drawing.Size(1, 1), .Opacity = 0}
+                Dim t As New Timer With {.Interval = Math.Max(pTimeout, 1)}
+                AddHandler t.Tick, Sub()
+                                       t.Stop()
+                                       For Each f As Form In owner.OwnedForms
+                                           f.Close()
+                                       Next
+                                       If Not owner.IsDisposed Then owner.Close()
+                                   End Sub
+                owner.Show()
+                t.Start()
+                MessageBox.Show(owner, pText, pCaption)
+                t.Dispose()
+            End Using
+        End Sub
+    End Class
 
 End Namespace

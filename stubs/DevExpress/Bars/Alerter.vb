@@ -8,7 +8,7 @@ Namespace DevExpress.XtraBars.Alerter
         End Sub
 
         Public Sub New(container As IContainer)
-            container.Add(Me)
+            If container IsNot Nothing Then container.Add(Me)
         End Sub
     End Class
 

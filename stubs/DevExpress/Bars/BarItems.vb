@@ -424,7 +424,7 @@ Namespace DevExpress.XtraBars
                 Try
                     For Each l In LinkList
                         For Each ed In l.Editors()
-                            ed.EditValue = value
+                            ed.SetEditValueSilently(value)
                         Next
                     Next
                 Finally
@@ -440,7 +440,7 @@ Namespace DevExpress.XtraBars
         Friend Function CreateEditor() As BaseEdit
             If mEdit Is Nothing Then Return Nothing
             Dim ed = mEdit.CreateEditor()
-            ed.EditValue = mEditValue
+            ed.SetEditValueSilently(mEditValue)
             ed.Width = 100
             If EditHeight > 0 Then ed.Height = EditHeight
             AddHandler ed.EditValueChanged, Sub(s, e) PostFrom(ed)
@@ -460,7 +460,7 @@ Namespace DevExpress.XtraBars
         Friend Overrides Function CreateToolStripItem(link As BarItemLink, inMenu As Boolean) As ToolStripItem
             Dim ed = CreateEditor()
             If ed Is Nothing Then Return New ToolStripLabel()
-            Return New ToolStripControlHost(ed)
+            Return New ToolStripControlHost(ed) With {.AutoSize = False, .Size = New Size(ed.Width, Math.Max(ed.Height, 22))}
         End Function
 
         Friend Overrides Sub UpdateToolStripItem(v As ToolStripItem, link As BarItemLink)

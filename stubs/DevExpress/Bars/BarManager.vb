@@ -37,7 +37,7 @@ Namespace DevExpress.XtraBars
 
         Public Sub New(container As IContainer)
             Me.New()
-            container.Add(Me)
+            If container IsNot Nothing Then container.Add(Me)
         End Sub
 
         Public ReadOnly Property Bars As Bars
@@ -272,7 +272,7 @@ Namespace DevExpress.XtraBars
 
         Public Sub New(container As IContainer)
             Me.New()
-            container.Add(Me)
+            If container IsNot Nothing Then container.Add(Me)
         End Sub
 
         Public Property Name As String = ""

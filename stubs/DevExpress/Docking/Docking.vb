@@ -130,7 +130,7 @@ Namespace DevExpress.XtraBars.Docking
 
         Public Sub New(container As IContainer)
             Me.New()
-            container.Add(Me)
+            If container IsNot Nothing Then container.Add(Me)
         End Sub
 
         Public ReadOnly Property AutoHideContainers As AutoHideContainerCollection
@@ -346,6 +346,13 @@ Namespace DevExpress.XtraBars.Docking
         Public ReadOnly Property Options As New DockPanelOptions()
         Public ReadOnly Property Appearance As New AppearanceObject()
         Friend Property Manager As DockManager
+
+        ''' <summary>The panel's client area the program fills.</summary>
+        Public ReadOnly Property ControlContainer As ControlContainer
+            Get
+                Return Controls.OfType(Of ControlContainer)().FirstOrDefault()
+            End Get
+        End Property
 
         Public Overrides Property Text As String
             Get

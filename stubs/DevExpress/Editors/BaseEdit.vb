@@ -149,6 +149,7 @@ Namespace DevExpress.XtraEditors
                                         End Sub
             AddHandler inner.PreviewKeyDown, Sub(s, e)
                                                  If InplaceOwner IsNot Nothing AndAlso (e.KeyCode = Keys.Tab OrElse e.KeyCode = Keys.Enter OrElse e.KeyCode = Keys.Escape) Then e.IsInputKey = True
+                                                 If e.KeyCode = Keys.Enter AndAlso EnterMoveNextControl Then e.IsInputKey = True
                                              End Sub
         End Sub
 
@@ -240,7 +241,7 @@ Namespace DevExpress.XtraEditors
                     host = host.Parent
                 End While
                 If host IsNot Nothing Then
-                    host.SelectNextControl(Me, True, True, True, True)
+                    host.SelectNextControl(If(InnerControl, CType(Me, Control)), True, True, True, True)
                     e.Handled = True
                     e.SuppressKeyPress = True
                 End If
@@ -263,6 +264,19 @@ Namespace DevExpress.XtraEditors
         Protected Sub ApplyAppearance(target As Control)
             _properties.Appearance.ApplyTo(target)
             If _properties.ReadOnly Then _properties.AppearanceReadOnly.ApplyTo(target)
+        End Sub
+
+        ' An editor left out of the tab order keeps its parts out of it too.
+        Protected Overrides Sub OnTabStopChanged(e As EventArgs)
+            MyBase.OnTabStopChanged(e)
+            SetPartsTabStop(Me, TabStop)
+        End Sub
+
+        Private Shared Sub SetPartsTabStop(parent As Control, value As Boolean)
+            For Each c As Control In parent.Controls
+                c.TabStop = value
+                SetPartsTabStop(c, value)
+            Next
         End Sub
 
         Protected Overrides Sub OnEnabledChanged(e As EventArgs)

@@ -16,6 +16,8 @@ Namespace DevExpress.XtraEditors.Repository
         Private _valueMember As String = ""
         Private _boundList As IBindingList
         Private ReadOnly _knownTexts As New Dictionary(Of Object, String)()
+        Private _rows As IList
+        Private _rowByValue As Dictionary(Of Object, Object)
 
         Public Property ShowFooter As Boolean = True
         Public Property ImmediatePopup As Boolean
@@ -28,6 +30,7 @@ Namespace DevExpress.XtraEditors.Repository
             Set(value As Object)
                 If _boundList IsNot Nothing Then RemoveHandler _boundList.ListChanged, AddressOf OnSourceListChanged
                 _dataSource = value
+                ResetRows()
                 _boundList = TryCast(value, IBindingList)
                 If _boundList IsNot Nothing Then AddHandler _boundList.ListChanged, AddressOf OnSourceListChanged
                 OnPropertiesChanged()
@@ -50,16 +53,25 @@ Namespace DevExpress.XtraEditors.Repository
             End Get
             Set(value As String)
                 _valueMember = If(value, "")
+                _rowByValue = Nothing
                 OnPropertiesChanged()
             End Set
         End Property
 
+        Private Sub ResetRows()
+            _rows = Nothing
+            _rowByValue = Nothing
+        End Sub
+
         Private Sub OnSourceListChanged(sender As Object, e As ListChangedEventArgs)
+            ResetRows()
             If e.ListChangedType = ListChangedType.Reset OrElse e.ListChangedType = ListChangedType.ItemChanged Then OnPropertiesChanged()
         End Sub
 
+        ' The rows are read once from the data source (a query runs once) until it changes.
         Friend Function GetRows() As IList
-            Return ListData.GetList(_dataSource, "")
+            If _rows Is Nothing Then _rows = ListData.GetList(_dataSource, "")
+            Return _rows
         End Function
 
         Friend Function GetRowValue(row As Object) As Object
@@ -76,6 +88,15 @@ Namespace DevExpress.XtraEditors.Repository
         ''' <summary>The row whose value is the given value; Nothing when no row has it.</summary>
         Friend Function FindRow(value As Object) As Object
             If value Is Nothing OrElse TypeOf value Is DBNull Then Return Nothing
+            If _rowByValue Is Nothing Then
+                _rowByValue = New Dictionary(Of Object, Object)()
+                For Each r In GetRows()
+                    Dim v = GetRowValue(r)
+                    If v IsNot Nothing AndAlso Not TypeOf v Is DBNull AndAlso Not _rowByValue.ContainsKey(v) Then _rowByValue(v) = r
+                Next
+            End If
+            Dim found As Object = Nothing
+            If _rowByValue.TryGetValue(value, found) Then Return found
             For Each row In GetRows()
                 Dim rv = GetRowValue(row)
                 If Object.ReferenceEquals(rv, value) OrElse ValuesEqual(rv, value) Then Return row
@@ -259,6 +280,15 @@ Namespace DevExpress.XtraEditors
                     Return True
                 End If
             Next
+            Dim lookup = TryCast(Properties, RepositoryItemLookUpEdit)
+            If lookup IsNot Nothing AndAlso lookup.SearchMode = SearchMode.AutoComplete Then
+                For Each row In Properties.GetRows()
+                    If Properties.GetRowText(row).StartsWith(text, StringComparison.CurrentCultureIgnoreCase) Then
+                        value = Properties.GetRowValue(row)
+                        Return True
+                    End If
+                Next
+            End If
             Return False
         End Function
 
@@ -292,11 +322,14 @@ Namespace DevExpress.XtraEditors
         ''' <summary>Typed text filters the drop-down; the value changes when a row is picked.</summary>
         Protected Overrides Sub OnTypedText(text As String)
             If Properties.TextEditStyle <> TextEditStyles.Standard Then Return
-            Dim changing As New ChangingEventArgs(text)
-            OnEditValueChanging(changing)
-            If changing.Cancel Then
-                UpdateDisplay()
-                Return
+            If TypeOf Properties Is RepositoryItemGridLookUpEdit Then
+                ' The grid lookup reports the typed text as the value about to change (its search starts from it).
+                Dim changing As New ChangingEventArgs(text)
+                OnEditValueChanging(changing)
+                If changing.Cancel Then
+                    UpdateDisplay()
+                    Return
+                End If
             End If
             _typedText = text
             If Not IsPopupOpen AndAlso text <> "" AndAlso ContainsFocus Then
@@ -324,7 +357,7 @@ Namespace DevExpress.XtraEditors
             Dim filterText = Function(row As Object) Properties.MatchesFilter(row, _typedText)
             _popupView.RowFilter = filterText
             _popupGrid.MainView = _popupView
-            _popupGrid.DataSource = Properties.DataSource
+            _popupGrid.DataSource = Properties.GetRows()
             Dim current = GetSelectedDataRow()
             If current IsNot Nothing AndAlso String.IsNullOrEmpty(_typedText) Then
                 Dim h = _popupView.GetRowHandleOf(current)
@@ -379,7 +412,7 @@ Namespace DevExpress.XtraEditors
 
         Protected Overrides Sub OnPropertiesChanged()
             MyBase.OnPropertiesChanged()
-            If _popupGrid IsNot Nothing AndAlso Not Object.Equals(_popupGrid.DataSource, Properties.DataSource) Then _popupGrid.DataSource = Properties.DataSource
+            If _popupGrid IsNot Nothing AndAlso Not Object.ReferenceEquals(_popupGrid.DataSource, Properties.GetRows()) Then _popupGrid.DataSource = Properties.GetRows()
         End Sub
     End Class
 

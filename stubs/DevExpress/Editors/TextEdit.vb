@@ -263,8 +263,7 @@ Namespace DevExpress.XtraEditors
     Public Class ButtonEdit
         Inherits TextEdit
 
-        Private ReadOnly _buttonPanel As New FlowLayoutPanel() With {.Dock = DockStyle.Right, .AutoSize = True, .AutoSizeMode = AutoSizeMode.GrowAndShrink,
-                                                                     .WrapContents = False, .Margin = Padding.Empty, .Padding = Padding.Empty}
+        Private ReadOnly _buttonPanel As New FlowLayoutPanel() With {.Dock = DockStyle.Right, .Width = 0, .WrapContents = False, .Margin = Padding.Empty, .Padding = Padding.Empty}
         Private _shownButtons As New List(Of EditorButton)()
 
         Public Sub New()
@@ -276,6 +275,7 @@ Namespace DevExpress.XtraEditors
             Controls.Add(_buttonPanel)
             _buttonPanel.SendToBack()
             Box.BringToFront()
+            UpdateDisplay()
         End Sub
 
         Public Shadows ReadOnly Property Properties As RepositoryItemButtonEdit
@@ -317,6 +317,8 @@ Namespace DevExpress.XtraEditors
                                     End Sub
                 _buttonPanel.Controls.Add(b)
             Next
+            _buttonPanel.Width = wanted.Count * 20
+            PerformLayout()
         End Sub
 
         ''' <summary>The button shown when none is declared (lookups show a drop-down button).</summary>
@@ -461,7 +463,7 @@ Namespace DevExpress.XtraEditors
         End Sub
 
         Protected Overrides Function KeepsFocus() As Boolean
-            Return _popup IsNot Nothing AndAlso _popup.ContainsFocus
+            Return _popup IsNot Nothing AndAlso (_popup.ContainsFocus OrElse Form.ActiveForm Is _popup)
         End Function
 
         Protected Overrides Sub OnEditorLeave()
@@ -580,8 +582,7 @@ Namespace DevExpress.XtraEditors
         End Sub
 
         Protected Overrides Function CreatePopupContent() As Control
-            Dim cal As New MonthCalendar() With {.MaxSelectionCount = 1}
-            If TypeOf EditValue Is DateTime Then cal.SetDate(DirectCast(EditValue, DateTime))
+            Dim cal As New DateCalendar(If(TypeOf EditValue Is DateTime, DirectCast(EditValue, DateTime), CType(Nothing, DateTime?)))
             AddHandler cal.DateSelected, Sub(s, e)
                                              SetEditValueCore(e.Start.Date, True)
                                              ClosePopup()
@@ -590,8 +591,7 @@ Namespace DevExpress.XtraEditors
         End Function
 
         Protected Overrides Function GetPopupSize(content As Control) As Size
-            Dim pref = content.PreferredSize
-            Return New Size(Math.Max(pref.Width, 180) + 4, Math.Max(pref.Height, 160) + 4)
+            Return New Size(content.Width + 4, content.Height + 4)
         End Function
     End Class
 

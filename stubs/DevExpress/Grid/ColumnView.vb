@@ -178,14 +178,6 @@ Namespace DevExpress.XtraGrid.Views.Base
 
 #Region "Data"
 
-        ''' <summary>The list the view shows: the grid's data source, or the child list of a detail view.</summary>
-        Friend ReadOnly Property DataList As IList
-            Get
-                If _list Is Nothing Then AttachList()
-                Return _list
-            End Get
-        End Property
-
         Friend Sub SetChildSource(source As Object)
             _childSource = source
             AttachList()
@@ -213,6 +205,7 @@ Namespace DevExpress.XtraGrid.Views.Base
                     Columns.Add(New GridColumn() With {.FieldName = f, .VisibleIndex = Columns.Count})
                 Next
             End If
+            OnColumnsChanged()
             RefreshData()
         End Sub
 
@@ -382,9 +375,6 @@ Namespace DevExpress.XtraGrid.Views.Base
             SetRowCellValue(rowHandle, Columns(fieldName), value)
         End Sub
 
-        Friend Function GetRowCellDisplayText(rowHandle As Integer, column As GridColumn) As String
-            Return GetDisplayText(GetDataSourceIndex(rowHandle), column, GetRowCellValue(rowHandle, column))
-        End Function
 
         Friend Function GetDisplayText(listIndex As Integer, column As GridColumn, value As Object) As String
             Dim text As String
@@ -731,7 +721,7 @@ Namespace DevExpress.XtraGrid.Views.Base
         End Function
 
         Friend Sub OnColumnsChanged()
-            If Grid Is Nothing Then Return
+            If Grid Is Nothing OrElse (GridControl IsNot Nothing AndAlso GridControl.IsInitializing) Then Return
             BuildGridColumns()
         End Sub
 
@@ -759,8 +749,9 @@ Namespace DevExpress.XtraGrid.Views.Base
                                              If g.Visible AndAlso g.IsHandleCreated Then g.BeginInvoke(New MethodInvoker(Sub() SetFocusedRow(_focusedRowHandle, True)))
                                          End Sub
             AddHandler g.ColumnWidthChanged, Sub(s, e)
+                                                 If _syncing Then Return
                                                  Dim c = TryCast(e.Column.Tag, GridColumn)
-                                                 If c IsNot Nothing Then c.Width = e.Column.Width
+                                                 If c IsNot Nothing Then c.WidthSilent = e.Column.Width
                                                  CloseEditor()
                                              End Sub
             ApplyGridOptions()
@@ -778,7 +769,7 @@ Namespace DevExpress.XtraGrid.Views.Base
                 Grid.Columns.Clear()
                 For Each c In VisibleColumns
                     Dim dc As DataGridViewColumn
-                    If TypeOf c.ColumnEdit Is RepositoryItemCheckEdit Then
+                    If TypeOf EditOf(c) Is RepositoryItemCheckEdit Then
                         dc = New DataGridViewCheckBoxColumn() With {.ThreeState = False}
                     Else
                         dc = New DataGridViewTextBoxColumn()
@@ -830,21 +821,28 @@ Namespace DevExpress.XtraGrid.Views.Base
             Dim handle = GridRowToHandle(e.RowIndex)
             Dim row = GetRow(handle)
             If row Is Nothing Then
-                e.Value = If(TypeOf c.ColumnEdit Is RepositoryItemCheckEdit, CObj(False), "")
+                e.Value = If(TypeOf EditOf(c) Is RepositoryItemCheckEdit, CObj(False), "")
                 Return
             End If
             Dim value = If(c.FieldName = "", Nothing, ListData.GetValue(row, c.FieldName))
-            If TypeOf c.ColumnEdit Is RepositoryItemCheckEdit Then
-                e.Value = DirectCast(c.ColumnEdit, RepositoryItemCheckEdit).IsChecked(value)
+            If TypeOf EditOf(c) Is RepositoryItemCheckEdit Then
+                e.Value = DirectCast(EditOf(c), RepositoryItemCheckEdit).IsChecked(value)
             Else
                 e.Value = GetDisplayText(GetDataSourceIndex(handle), c, value)
             End If
         End Sub
 
+        Private _linkFont As Font
+
         Private Sub Grid_CellFormatting(sender As Object, e As DataGridViewCellFormattingEventArgs)
             Dim c = ColumnOfGrid(e.ColumnIndex)
             If c Is Nothing OrElse e.RowIndex < 0 Then Return
             Dim handle = GridRowToHandle(e.RowIndex)
+            If TypeOf c.ColumnEdit Is RepositoryItemHyperLinkEdit Then
+                e.CellStyle.ForeColor = Color.Blue
+                If _linkFont Is Nothing OrElse Not _linkFont.FontFamily.Equals(Grid.Font.FontFamily) Then _linkFont = New Font(Grid.Font, FontStyle.Underline)
+                e.CellStyle.Font = _linkFont
+            End If
             Dim look As New AppearanceObject()
             OnRowCellStyle(handle, c, look)
             If look.Options.UseBackColor AndAlso Not look.BackColor.IsEmpty Then e.CellStyle.BackColor = look.BackColor
@@ -897,14 +895,14 @@ Namespace DevExpress.XtraGrid.Views.Base
             Dim col = ColumnOfGrid(e.ColumnIndex)
             OnRowClickCore(handle, New MouseEventArgs(e.Button, e.Clicks, e.X, e.Y, e.Delta))
             If e.Button <> MouseButtons.Left OrElse col Is Nothing Then Return
-            If TypeOf col.ColumnEdit Is RepositoryItemCheckEdit OrElse TypeOf col.ColumnEdit Is RepositoryItemHyperLinkEdit Then
+            If TypeOf EditOf(col) Is RepositoryItemCheckEdit OrElse TypeOf col.ColumnEdit Is RepositoryItemHyperLinkEdit Then
                 If CanEditCell(col) Then
                     ShowEditor()
                     If TypeOf _activeEditor Is CheckEdit Then DirectCast(_activeEditor, CheckEdit).Toggle()
                 End If
-                Dim ed = If(_activeEditor, col.ColumnEdit.CreateEditor())
+                Dim ed = If(_activeEditor, EditOf(col).CreateEditor())
                 If _activeEditor Is Nothing Then ed.SetEditValueSilently(GetRowCellValue(handle, col))
-                col.ColumnEdit.RaiseClick(ed)
+                EditOf(col).RaiseClick(ed)
                 If _activeEditor Is Nothing Then ed.Dispose()
             ElseIf CanEditCell(col) Then
                 ShowEditor()
@@ -978,7 +976,7 @@ Namespace DevExpress.XtraGrid.Views.Base
             Dim r = HandleToGridRow(handle)
             Dim ci = GridColumnIndex(col)
             If r < 0 OrElse ci < 0 Then Return
-            Dim item = If(col.ColumnEdit, DefaultRepositoryItem(col))
+            Dim item = EditOf(col)
             Dim ed = item.CreateEditor()
             ed.InplaceOwner = Me
             ed.SetEditValueSilently(GetRowCellValue(handle, col))
@@ -1002,8 +1000,37 @@ Namespace DevExpress.XtraGrid.Views.Base
             RaiseEvent ShownEditor(Me, EventArgs.Empty)
         End Sub
 
-        Private Shared Function DefaultRepositoryItem(col As GridColumn) As RepositoryItem
-            Return New RepositoryItemTextEdit()
+        Private ReadOnly _defaultEdits As New Dictionary(Of Type, RepositoryItem)()
+
+        ' The column's editor settings: its ColumnEdit, else the usual editor for the type of its field.
+        Friend Function EditOf(col As GridColumn) As RepositoryItem
+            If col.ColumnEdit IsNot Nothing Then Return col.ColumnEdit
+            Dim t = FieldType(col)
+            Dim item As RepositoryItem = Nothing
+            If Not _defaultEdits.TryGetValue(t, item) Then
+                If t Is GetType(Boolean) Then
+                    item = New RepositoryItemCheckEdit()
+                ElseIf t Is GetType(DateTime) Then
+                    item = New RepositoryItemDateEdit()
+                Else
+                    item = New RepositoryItemTextEdit()
+                End If
+                _defaultEdits(t) = item
+            End If
+            Return item
+        End Function
+
+        Private Function FieldType(col As GridColumn) As Type
+            If _list Is Nothing OrElse col.FieldName = "" OrElse col.FieldName.Contains(".") Then Return GetType(Object)
+            Dim props As PropertyDescriptorCollection = Nothing
+            If TypeOf _list Is ITypedList Then
+                props = DirectCast(_list, ITypedList).GetItemProperties(Nothing)
+            ElseIf _list.Count > 0 AndAlso _list(0) IsNot Nothing Then
+                props = TypeDescriptor.GetProperties(_list(0))
+            End If
+            Dim pd = If(props Is Nothing, Nothing, props.Find(col.FieldName, True))
+            If pd Is Nothing Then Return GetType(Object)
+            Return If(Nullable.GetUnderlyingType(pd.PropertyType), pd.PropertyType)
         End Function
 
         Private Sub Editor_Leave(sender As Object, e As EventArgs)
@@ -1023,19 +1050,16 @@ Namespace DevExpress.XtraGrid.Views.Base
                 Case Keys.Escape
                     e.Handled = True
                     CloseEditorCore(False)
-                    Grid.Focus()
                 Case Keys.Enter, Keys.Tab
                     e.Handled = True
                     e.SuppressKeyPress = True
                     CloseEditor()
-                    Grid.Focus()
                     MoveFocus(If(e.KeyCode = Keys.Tab AndAlso e.Shift, -1, 1), e.KeyCode = Keys.Tab OrElse OptionsNavigationEnterMoves)
                 Case Keys.Up, Keys.Down
                     If TypeOf sender Is PopupBaseEdit AndAlso DirectCast(sender, PopupBaseEdit).IsPopupOpen Then Return
                     If TypeOf sender Is MemoEdit Then Return
                     e.Handled = True
                     CloseEditor()
-                    Grid.Focus()
                     Dim target = _focusedRowHandle + If(e.KeyCode = Keys.Up, -1, 1)
                     If _focusedRowHandle = GridControl.NewItemRowHandle Then target = If(e.KeyCode = Keys.Up, RowCount - 1, _focusedRowHandle)
                     If target >= 0 AndAlso target < RowCount Then FocusedRowHandle = target
@@ -1049,7 +1073,11 @@ Namespace DevExpress.XtraGrid.Views.Base
         End Property
 
         ''' <summary>Moves the focused cell by one column (wrapping to the next or previous row).</summary>
+        ' True while the keyboard goes back to the grid from its own cell editor (the view's GotFocus is not raised then).
+        Friend ReturningFocus As Boolean
+
         Friend Sub MoveFocus(direction As Integer, byColumn As Boolean)
+            CloseEditor()
             Dim vis = VisibleColumns.Where(Function(c) c.OptionsColumn.AllowFocus).ToList()
             If vis.Count = 0 Then Return
             If Not byColumn Then
@@ -1100,7 +1128,14 @@ Namespace DevExpress.XtraGrid.Views.Base
             RemoveHandler ed.Leave, AddressOf Editor_Leave
             If Grid IsNot Nothing Then Grid.Controls.Remove(ed)
             ed.Dispose()
-            If hadFocus AndAlso Grid IsNot Nothing AndAlso Grid.CanFocus Then Grid.Focus()
+            If hadFocus AndAlso Grid IsNot Nothing AndAlso Grid.CanFocus Then
+                ReturningFocus = True
+                Try
+                    Grid.Focus()
+                Finally
+                    ReturningFocus = False
+                End Try
+            End If
         End Sub
 
         Friend Sub HandleGridKey(e As KeyEventArgs)
@@ -1108,14 +1143,14 @@ Namespace DevExpress.XtraGrid.Views.Base
             Dim col = FocusedColumn
             Select Case e.KeyCode
                 Case Keys.F2, Keys.Enter
-                    If _activeEditor Is Nothing AndAlso col IsNot Nothing AndAlso CanEditCell(col) AndAlso Not TypeOf col.ColumnEdit Is RepositoryItemCheckEdit Then
+                    If _activeEditor Is Nothing AndAlso col IsNot Nothing AndAlso CanEditCell(col) AndAlso Not TypeOf EditOf(col) Is RepositoryItemCheckEdit Then
                         ShowEditor()
                         e.Handled = True
                     ElseIf e.KeyCode = Keys.Enter Then
                         If Not UpdateCurrentRow() Then e.Handled = True
                     End If
                 Case Keys.Space
-                    If col IsNot Nothing AndAlso TypeOf col.ColumnEdit Is RepositoryItemCheckEdit AndAlso CanEditCell(col) Then
+                    If col IsNot Nothing AndAlso TypeOf EditOf(col) Is RepositoryItemCheckEdit AndAlso CanEditCell(col) Then
                         ShowEditor()
                         If TypeOf _activeEditor Is CheckEdit Then DirectCast(_activeEditor, CheckEdit).Toggle()
                         e.Handled = True
@@ -1134,7 +1169,7 @@ Namespace DevExpress.XtraGrid.Views.Base
         Friend Sub HandleGridKeyPress(e As KeyPressEventArgs)
             If _activeEditor IsNot Nothing OrElse Char.IsControl(e.KeyChar) Then Return
             Dim col = FocusedColumn
-            If col Is Nothing OrElse Not CanEditCell(col) OrElse TypeOf col.ColumnEdit Is RepositoryItemCheckEdit Then Return
+            If col Is Nothing OrElse Not CanEditCell(col) OrElse TypeOf EditOf(col) Is RepositoryItemCheckEdit Then Return
             ShowEditor()
             If TypeOf _activeEditor Is TextEdit AndAlso Not TypeOf _activeEditor Is DateEdit Then
                 Dim te = DirectCast(_activeEditor, TextEdit)
@@ -1148,13 +1183,7 @@ Namespace DevExpress.XtraGrid.Views.Base
 
 #End Region
 
-        Friend Sub RaiseBeforeLoadLayout(e As LayoutAllowEventArgs)
-            RaiseEvent BeforeLoadLayout(Me, e)
-        End Sub
 
-        Protected Friend Sub RaiseInvalidValueException(e As InvalidValueExceptionEventArgs)
-            RaiseEvent InvalidValueException(Me, e)
-        End Sub
     End Class
 
     ''' <summary>Mouse arguments of the view's DoubleClick event.</summary>

@@ -138,6 +138,13 @@ Namespace DevExpress.XtraGrid.Columns
             End Set
         End Property
 
+        ' The width the user dragged the column to (the grid is not rebuilt for it).
+        Friend WriteOnly Property WidthSilent As Integer
+            Set(value As Integer)
+                _width = value
+            End Set
+        End Property
+
         Friend WriteOnly Property SortOrderSilent As ColumnSortOrder
             Set(value As ColumnSortOrder)
                 _sortOrder = value

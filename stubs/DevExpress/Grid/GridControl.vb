@@ -137,6 +137,12 @@ Namespace DevExpress.XtraGrid
             End Get
         End Property
 
+        Friend ReadOnly Property IsInitializing As Boolean
+            Get
+                Return _initializing
+            End Get
+        End Property
+
         Public Sub BeginInit() Implements ISupportInitialize.BeginInit
             _initializing = True
         End Sub
@@ -199,7 +205,7 @@ Namespace DevExpress.XtraGrid
             AddHandler g.GotFocus, Sub(s, e)
                                        OnGotFocus(e)
                                        Dim v = ViewOf(g)
-                                       If v IsNot Nothing Then v.RaiseGotFocus()
+                                       If v IsNot Nothing AndAlso Not v.ReturningFocus Then v.RaiseGotFocus()
                                    End Sub
             AddHandler g.KeyDown, Sub(s, e)
                                       RaiseEvent ProcessGridKey(Me, e)

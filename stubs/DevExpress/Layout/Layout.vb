@@ -180,11 +180,11 @@ Namespace DevExpress.XtraLayout
         End Sub
 
         ''' <summary>Takes the space the item may grow into; items with a custom maximum size keep theirs.</summary>
-        Friend Function CanGrowWidth() As Boolean
+        Friend Overridable Function CanGrowWidth() As Boolean
             Return Not (SizeConstraintsType = SizeConstraintsType.Custom AndAlso MaxSize.Width > 0)
         End Function
 
-        Friend Function CanGrowHeight() As Boolean
+        Friend Overridable Function CanGrowHeight() As Boolean
             Return Not (SizeConstraintsType = SizeConstraintsType.Custom AndAlso MaxSize.Height > 0)
         End Function
 
@@ -253,6 +253,7 @@ Namespace DevExpress.XtraLayout
         Friend Overrides Sub Arrange(r As Rectangle)
             MyBase.Arrange(r)
             If mControl Is Nothing Then Return
+            If mControl.Parent Is Nothing AndAlso OwnerControl IsNot Nothing Then OwnerControl.Controls.Add(mControl)
             Dim inner = Me.Inner()
             If ShowsText Then
                 Dim font = If(mControl.Parent, mControl).Font
@@ -277,6 +278,13 @@ Namespace DevExpress.XtraLayout
         Friend Overrides Sub HideControls()
             If mControl IsNot Nothing Then mControl.Visible = False
         End Sub
+
+        ''' <summary>An item designed one editor line high (a text box, a button) keeps its height.</summary>
+        Friend Overrides Function CanGrowHeight() As Boolean
+            Dim controlHeight = Size.Height - Padding.Top - Padding.Bottom
+            If TextVisible AndAlso (TextLocation = Locations.Top OrElse TextLocation = Locations.Bottom) Then controlHeight -= Math.Max(TextSize.Height, 13) + 2
+            Return MyBase.CanGrowHeight() AndAlso controlHeight > 26
+        End Function
 
         Friend Overrides Sub Paint(g As Graphics, font As Font, foreColor As Color)
             If Not ShowsText Then Return
@@ -354,6 +362,10 @@ Namespace DevExpress.XtraLayout
     Public Class SimpleLabelItem
         Inherits BaseLayoutItem
 
+        Friend Overrides Function CanGrowHeight() As Boolean
+            Return False
+        End Function
+
         Friend Overrides Sub Paint(g As Graphics, font As Font, foreColor As Color)
             Dim r = ActualBounds
             Dim x = r.X + Padding.Left
@@ -370,6 +382,14 @@ Namespace DevExpress.XtraLayout
     Public Class SimpleSeparator
         Inherits BaseLayoutItem
 
+        Friend Overrides Function CanGrowHeight() As Boolean
+            Return Size.Height > Size.Width
+        End Function
+
+        Friend Overrides Function CanGrowWidth() As Boolean
+            Return Size.Width >= Size.Height
+        End Function
+
         Friend Overrides Sub Paint(g As Graphics, font As Font, foreColor As Color)
             Dim r = ActualBounds
             Using p As New Pen(SystemColors.ControlDark)
@@ -384,6 +404,14 @@ Namespace DevExpress.XtraLayout
 
     Public Class SplitterItem
         Inherits BaseLayoutItem
+
+        Friend Overrides Function CanGrowHeight() As Boolean
+            Return Size.Height > Size.Width
+        End Function
+
+        Friend Overrides Function CanGrowWidth() As Boolean
+            Return Size.Width >= Size.Height
+        End Function
 
         Friend Overrides Sub Paint(g As Graphics, font As Font, foreColor As Color)
             Using b As New SolidBrush(SystemColors.ControlLight)
@@ -447,6 +475,14 @@ Namespace DevExpress.XtraLayout
             RaiseEvent MouseUp(Me, e)
         End Sub
 
+        Friend Overrides Function CanGrowWidth() As Boolean
+            Return MyBase.CanGrowWidth() AndAlso ItemList.Any(Function(i) i.ShownAtRuntime AndAlso i.CanGrowWidth())
+        End Function
+
+        Friend Overrides Function CanGrowHeight() As Boolean
+            Return MyBase.CanGrowHeight() AndAlso ItemList.Any(Function(i) i.ShownAtRuntime AndAlso i.CanGrowHeight())
+        End Function
+
         Private ReadOnly Property ShowsCaption As Boolean
             Get
                 Return GroupBordersVisible AndAlso TextVisible
@@ -508,21 +544,22 @@ Namespace DevExpress.XtraLayout
                    End Function
         End Function
 
-        ''' <summary>Where the extra width (or height) goes: items from this position on move, items across it grow.</summary>
+        ''' <summary>Where the extra width (or height) goes: items from this position on move, growable items across it grow.
+        ''' Integer.MaxValue when nothing there can grow (the extra space stays empty after the items).</summary>
         Private Shared Function Cut(rects As List(Of KeyValuePair(Of BaseLayoutItem, Rectangle)), vertical As Boolean, extent As Integer) As Integer
             Dim c = extent
             For guard = 0 To rects.Count
-                Dim blocker = rects.FirstOrDefault(Function(p)
-                                                       Dim r = p.Value
-                                                       Dim lo = If(vertical, r.Top, r.Left)
-                                                       Dim hi = If(vertical, r.Bottom, r.Right)
-                                                       Dim grows = If(vertical, p.Key.CanGrowHeight(), p.Key.CanGrowWidth())
-                                                       Return lo < c AndAlso hi >= c AndAlso Not grows
-                                                   End Function)
-                If blocker.Key Is Nothing Then Exit For
-                c = If(vertical, blocker.Value.Top, blocker.Value.Left)
+                Dim at = c
+                Dim crossing = rects.Where(Function(p)
+                                               Dim lo = If(vertical, p.Value.Top, p.Value.Left)
+                                               Dim hi = If(vertical, p.Value.Bottom, p.Value.Right)
+                                               Return lo < at AndAlso hi >= at
+                                           End Function).ToList()
+                If crossing.Count = 0 Then Return Integer.MaxValue
+                If crossing.Any(Function(p) If(vertical, p.Key.CanGrowHeight(), p.Key.CanGrowWidth())) Then Return c
+                c = crossing.Min(Function(p) If(vertical, p.Value.Top, p.Value.Left))
             Next
-            Return c
+            Return Integer.MaxValue
         End Function
 
         Friend Overrides Sub Arrange(r As Rectangle)
@@ -554,12 +591,12 @@ Namespace DevExpress.XtraLayout
                 Dim b = p.Value
                 If b.Left >= cutX Then
                     b.X += dx
-                ElseIf b.Right >= cutX Then
+                ElseIf b.Right >= cutX AndAlso i.CanGrowWidth() Then
                     b.Width = Math.Max(0, b.Width + dx)
                 End If
                 If b.Top >= cutY Then
                     b.Y += dy
-                ElseIf b.Bottom >= cutY Then
+                ElseIf b.Bottom >= cutY AndAlso i.CanGrowHeight() Then
                     b.Height = Math.Max(0, b.Height + dy)
                 End If
                 b.Offset(content.Location)

@@ -1,5 +1,5 @@
-' Stands in for DevExpress.XtraReports.UI and DevExpress.XtraPrinting: a report's printing system is a Windows Forms PrintDocument,
-' previewed in a print preview form and printed from there.
+' Stands in for DevExpress.XtraReports.UI and DevExpress.XtraPrinting: a report is laid out on pages that a preview form shows
+' and that print through a Windows Forms PrintDocument.
 Imports System.Drawing.Printing
 Imports DevExpress.XtraPrinting
 Imports DevExpress.XtraPrinting.Preview
@@ -16,30 +16,26 @@ Namespace DevExpress.XtraPrinting
         Public ReadOnly Property PrintDocument As PrintDocument
     End Class
 
-    ''' <summary>Lays a report out on pages and prints them.</summary>
+    ''' <summary>Lays a report out on pages, draws them for the preview and prints them.</summary>
     Public Class PrintingSystemBase
         Inherits Component
 
         Private ReadOnly mHandlers As New List(Of Object)
+        Private ReadOnly mName As String
         Private mPageTitles As New List(Of String)
-        Private mNextPage As Integer
+        Private mMargins As New Margins(100, 100, 100, 100)
 
         Friend Sub New(report As Object)
-            Document = New PrintDocument()
-            Document.DocumentName = report.GetType().Name
-            AddHandler Document.BeginPrint, Sub(s, e) mNextPage = 0
-            AddHandler Document.PrintPage, AddressOf PrintPage
+            mName = report.GetType().Name
         End Sub
-
-        Friend ReadOnly Property Document As PrintDocument
 
         ''' <summary>The margins of the document's pages (hundredths of an inch).</summary>
         Public Property PageMargins As Margins
             Get
-                Return Document.DefaultPageSettings.Margins
+                Return mMargins
             End Get
             Set(value As Margins)
-                Document.DefaultPageSettings.Margins = value
+                mMargins = value
             End Set
         End Property
 
@@ -52,14 +48,39 @@ Namespace DevExpress.XtraPrinting
             mPageTitles = New List(Of String) From {title}
         End Sub
 
-        Private Sub PrintPage(sender As Object, e As PrintPageEventArgs)
-            Dim title = If(mNextPage < mPageTitles.Count, mPageTitles(mNextPage), Document.DocumentName)
+        Private Sub DrawPage(g As Graphics, marginBounds As Rectangle, index As Integer)
+            Dim title = If(index < mPageTitles.Count, mPageTitles(index), mName)
             Using f As New Font(FontFamily.GenericSansSerif, 14.0F, FontStyle.Bold)
-                e.Graphics.DrawString(title, f, Brushes.Black, e.MarginBounds.Location)
+                g.DrawString(title, f, Brushes.Black, marginBounds.Location)
             End Using
-            mNextPage += 1
-            e.HasMorePages = mNextPage < mPageTitles.Count
         End Sub
+
+        ''' <summary>The pages as images of a Letter sheet at 100 dots per inch.</summary>
+        Friend Function RenderPages() As List(Of Bitmap)
+            Dim pages As New List(Of Bitmap)
+            For i = 0 To Math.Max(1, mPageTitles.Count) - 1
+                Dim bmp As New Bitmap(850, 1100)
+                Using g = Graphics.FromImage(bmp)
+                    g.Clear(Color.White)
+                    DrawPage(g, New Rectangle(mMargins.Left, mMargins.Top, 850 - mMargins.Left - mMargins.Right, 1100 - mMargins.Top - mMargins.Bottom), i)
+                End Using
+                pages.Add(bmp)
+            Next
+            Return pages
+        End Function
+
+        ''' <summary>A print document of the pages, with the margins set.</summary>
+        Friend Function CreatePrintDocument() As PrintDocument
+            Dim doc As New PrintDocument() With {.DocumentName = mName}
+            doc.DefaultPageSettings.Margins = mMargins
+            Dim nextPage = 0
+            AddHandler doc.PrintPage, Sub(s, e)
+                                          DrawPage(e.Graphics, e.MarginBounds, nextPage)
+                                          nextPage += 1
+                                          e.HasMorePages = nextPage < mPageTitles.Count
+                                      End Sub
+            Return doc
+        End Function
     End Class
 
 End Namespace
@@ -70,36 +91,44 @@ Namespace DevExpress.XtraPrinting.Preview
     Public Class PrintPreviewFormEx
         Inherits DevExpress.XtraEditors.XtraForm
 
-        Private ReadOnly mPreview As New PrintPreviewControl()
+        Private ReadOnly mPages As New FlowLayoutPanel()
         Private ReadOnly mTools As New ToolStrip()
         Private ReadOnly mReport As DevExpress.XtraReports.UI.XtraReport
 
         Friend Sub New(report As DevExpress.XtraReports.UI.XtraReport)
             mReport = report
             Text = report.GetType().Name
-            mPreview.Dock = DockStyle.Fill
-            mPreview.Document = report.PrintingSystem.Document
+            mPages.Dock = DockStyle.Fill
+            mPages.AutoScroll = True
+            mPages.FlowDirection = FlowDirection.TopDown
+            mPages.WrapContents = False
+            mPages.BackColor = SystemColors.AppWorkspace
             mTools.GripStyle = ToolStripGripStyle.Hidden
             Dim printButton As New ToolStripButton("Print...")
             AddHandler printButton.Click, Sub(s, e) PrintPages()
-            Dim zoomIn As New ToolStripButton("+")
-            AddHandler zoomIn.Click, Sub(s, e) mPreview.Zoom *= 1.25
-            Dim zoomOut As New ToolStripButton("-")
-            AddHandler zoomOut.Click, Sub(s, e) mPreview.Zoom /= 1.25
-            mTools.Items.AddRange(New ToolStripItem() {printButton, zoomIn, zoomOut})
-            Controls.Add(mPreview)
+            mTools.Items.Add(printButton)
+            Controls.Add(mPages)
             Controls.Add(mTools)
-            Size = New Size(800, 600)
+            Size = New Size(900, 700)
+        End Sub
+
+        Protected Overrides Sub OnLoad(e As EventArgs)
+            MyBase.OnLoad(e)
+            For Each page In mReport.PrintingSystem.RenderPages()
+                mPages.Controls.Add(New PictureBox() With {.Image = page, .Size = page.Size, .Margin = New Padding(10)})
+            Next
         End Sub
 
         Private Sub PrintPages()
-            Using dlg As New PrintDialog()
-                dlg.Document = mReport.PrintingSystem.Document
-                dlg.UseEXDialog = True
-                If dlg.ShowDialog(Me) <> DialogResult.OK Then Return
-                mReport.PrintingSystem.Document.Print()
-                mReport.RaiseAfterPrint()
+            Using doc = mReport.PrintingSystem.CreatePrintDocument()
+                Using dlg As New PrintDialog()
+                    dlg.Document = doc
+                    dlg.UseEXDialog = True
+                    If dlg.ShowDialog(Me) <> DialogResult.OK Then Return
+                    doc.Print()
+                End Using
             End Using
+            mReport.RaiseAfterPrint()
         End Sub
     End Class
 

@@ -198,12 +198,16 @@ Namespace DevExpress.XtraBars.Ribbon
         End Sub
 
         Private Sub UpdateHeight()
-            Height = 0
+            Height = DesiredHeight()
         End Sub
+
+        Private Function DesiredHeight() As Integer
+            Return mHeader.PreferredSize.Height + If(mMinimized, 0, 92 + SystemInformation.HorizontalScrollBarHeight)
+        End Function
 
         ''' <summary>The ribbon sets its own height: the header, and the page area unless minimized.</summary>
         Protected Overrides Sub SetBoundsCore(x As Integer, y As Integer, width As Integer, height As Integer, specified As BoundsSpecified)
-            height = mHeader.PreferredSize.Height + If(mMinimized, 0, 92 + SystemInformation.HorizontalScrollBarHeight)
+            If mHeader IsNot Nothing Then height = DesiredHeight()
             MyBase.SetBoundsCore(x, y, width, height, specified)
         End Sub
 
@@ -628,7 +632,7 @@ Namespace DevExpress.XtraBars.Ribbon
 
         Public Sub New(container As IContainer)
             Me.New()
-            container.Add(Me)
+            If container IsNot Nothing Then container.Add(Me)
         End Sub
 
         Public Property Name As String = ""
@@ -687,16 +691,14 @@ Namespace DevExpress.XtraBars.Helpers
     Public Class SkinHelper
         Private Shared ReadOnly SkinNames As String() = {"DevExpress Style", "Office 2013", "Office 2010 Blue", "Office 2007 Blue", "Seven Classic", "VS2010", "Metropolis", "The Asphalt World"}
 
-        ''' <summary>Lists the skins in the drop-down; picking one marks it as the chosen skin.</summary>
+        ''' <summary>Lists the skins in the drop-down; picking one makes it the skin of the default look and feel.</summary>
         Public Shared Sub InitSkinGalleryDropDown(gallery As DevExpress.XtraBars.Ribbon.GalleryDropDown)
             gallery.Menu.Items.Clear()
+            Dim lookAndFeel = DevExpress.LookAndFeel.UserLookAndFeel.Default
             For Each n In SkinNames
-                Dim mi As New ToolStripMenuItem(n)
-                AddHandler mi.Click, Sub(s, e)
-                                         For Each other As ToolStripMenuItem In gallery.Menu.Items
-                                             other.Checked = other Is mi
-                                         Next
-                                     End Sub
+                Dim skin = n
+                Dim mi As New ToolStripMenuItem(n) With {.Checked = n = lookAndFeel.SkinName}
+                AddHandler mi.Click, Sub(s, e) lookAndFeel.SkinName = skin
                 gallery.Menu.Items.Add(mi)
             Next
         End Sub

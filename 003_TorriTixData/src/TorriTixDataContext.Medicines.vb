@@ -15,19 +15,6 @@ Partial Public Class TorriTixDataContext
         End Using
     End Function
 
-    Public Function GetConfirmedInseminationAnimalIdentity(ByVal pInseminationID As Integer) As Boolean
-        Dim dRow As tbl_Insemination = tbl_Inseminations.SingleOrDefault(Function(n) n.col_ID = pInseminationID)
-        If dRow Is Nothing Then Return False
-        Return dRow.col_ConfirmedAnimalIdentity
-    End Function
-
-    Public Sub SetConfirmedInseminationAnimalIdentity(ByVal pInseminationID As Integer, ByVal pValue As Boolean)
-        Dim dRow As tbl_Insemination = tbl_Inseminations.SingleOrDefault(Function(n) n.col_ID = pInseminationID)
-        If dRow Is Nothing Then Return
-        dRow.col_ConfirmedAnimalIdentity = pValue
-        SubmitChanges()
-    End Sub
-
     Public Function GetMedicineWithdrawalCompetitionForSpecieOrEmptySpecie(ByVal pSpeciesId As Integer, ByVal pMedicineId As Integer, ByVal pEmptySpeciesId As Integer) As tbl_MedicineWithdrawalPeriod
         Return GetMedicineWithdrawalForSpecieOrEmptySpecie(MedicineWithdrawalPeriodType.CompetitionDog, pSpeciesId, pMedicineId, pEmptySpeciesId)
     End Function
@@ -38,6 +25,35 @@ Partial Public Class TorriTixDataContext
 
     Public Function GetMedicineWithdrawalSlaughterForSpecieOrEmptySpecie(ByVal pSpeciesId As Integer, ByVal pMedicineId As Integer, ByVal pEmptySpeciesId As Integer) As tbl_MedicineWithdrawalPeriod
         Return GetMedicineWithdrawalForSpecieOrEmptySpecie(MedicineWithdrawalPeriodType.Meat, pSpeciesId, pMedicineId, pEmptySpeciesId)
+    End Function
+
+    ''' <summary>
+    ''' Every package of every medicine, one item per package.
+    ''' </summary>
+    Public Function GetMedicineAndPackages() As IQueryable(Of MedicineItem)
+        Return From mp In tbl_MedicinePackages
+               Join meds In tbl_Medicines On mp.col_MedicineID Equals meds.col_ID
+               Where meds.col_IsMedicine
+               Select New MedicineItem() With
+                    {.Id = meds.col_ID,
+                    .MedicinePackageId = mp.col_ID,
+                    .MedicineBrandIdentity = meds.col_MedicineBrandIdentity,
+                    .MedicineName = mp.col_MedicinePackage,
+                    .Substances = mp.col_PackageText,
+                    .Manufacturer = meds.col_Manufacturer,
+                    .ProductCode = mp.col_ProductNumber,
+                    .PackageSize = mp.col_PackageDisplayed,
+                    .IsMedicine = meds.col_IsMedicine,
+                    .MedicineUnitId = mp.col_MedicineUnitID.GetValueOrDefault(0),
+                    .IsLicensed = meds.col_IsLicensed,
+                    .MedicineAdminId = mp.col_MedicineAdminID}
+    End Function
+
+    ''' <summary>
+    ''' The medicines among the items GetConsumablesForPrescription offers.
+    ''' </summary>
+    Public Function GetMedicinesForPrescription() As IQueryable(Of MedicineItem)
+        Return GetConsumablesForPrescription().Where(Function(m) m.IsMedicine)
     End Function
 
     ''' <summary>

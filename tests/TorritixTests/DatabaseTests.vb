@@ -1,0 +1,126 @@
+Imports TorriTix.Data
+Imports Xunit
+
+''' <summary>
+''' The clinic database (003_TorriTixData/src/Database) reached through the data layer: the SQL Server stand-in
+''' must run with the seeded database (stubs/start-services.sh).
+''' </summary>
+Public Class DatabaseTests
+
+    <Fact>
+    Public Sub CustomerTableReadsSeededCustomer()
+        Using db As New TorriTixDataContext
+            Dim customer = db.tbl_Customers.Single(Function(c) c.col_ID = 1)
+            Assert.Equal("Andersson, Karin", customer.col_Customer)
+            Assert.Equal({"Fido", "Misse"}, customer.tbl_Animals.OrderBy(Function(a) a.col_ID).Select(Function(a) a.col_Name).ToArray())
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub ContactWrittenThroughContextIsReadBack()
+        Dim id As Integer
+        Using db As New TorriTixDataContext
+            Dim contact As New tbl_ContactCustomer With {.col_CustomerID = 2, .col_ContactTypeID = 3, .col_ContactValue = "+46311234567", .col_RDate = Date.Now}
+            db.tbl_ContactCustomers.InsertOnSubmit(contact)
+            db.SubmitChanges()
+            id = contact.col_ID
+        End Using
+        Try
+            Using db As New TorriTixDataContext
+                Assert.Equal("+46311234567", db.tbl_ContactCustomers.Single(Function(c) c.col_ID = id).col_ContactValue)
+            End Using
+        Finally
+            Using db As New TorriTixDataContext
+                db.tbl_ContactCustomers.DeleteOnSubmit(db.tbl_ContactCustomers.Single(Function(c) c.col_ID = id))
+                db.SubmitChanges()
+            End Using
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub ActiveAnimalAndOwnerByNameFindsAnimalByNameStart()
+        Using db As New TorriTixDataContext
+            Dim rows = db.usp_ActiveAnimalAndOwnerByName("Fi").ToList()
+            Assert.Single(rows)
+            Assert.Equal(1, rows(0).col_ID)
+            Assert.Equal("Fido - Andersson, Karin", rows(0).AnimalAndOwner)
+            Assert.Equal("Stockholm", rows(0).City)
+            Assert.Empty(db.usp_ActiveAnimalAndOwnerByName("Zz").ToList())
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub AnimalAppointmentsComeFromRoster()
+        Using db As New TorriTixDataContext
+            Dim fido = db.tbl_Animals.Single(Function(a) a.col_ID = 1)
+            Assert.Equal(New Date(2024, 3, 1, 10, 0, 0), fido.LatestAppointment.Value)
+            Assert.Equal("Vaccination", fido.LatestAppointmentWithSubject.AppointmentSubject)
+            Dim future = fido.FutureAppointments
+            Assert.Single(future)
+            Assert.Equal("Kontroll", future(0).col_Subject)
+            Assert.Empty(db.tbl_Animals.Single(Function(a) a.col_ID = 3).FutureAppointments)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub GoldCustomerIsTopRevenue()
+        Using db As New TorriTixDataContext
+            Assert.Equal(1, db.usp_GetIsGoldCustomer(1, 20, 60))
+            Assert.Equal(0, db.usp_GetIsGoldCustomer(2, 20, 60))
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub AnimalDiagnosesAndMedicationsAsText()
+        Using db As New TorriTixDataContext
+            Assert.Equal("Otitis externa", db.ufn_GetAnimalDiagnosesAsString(1))
+            Assert.Equal("Canaural", db.ufn_GetAnimalMedicationsAsString(1))
+            Assert.Null(db.ufn_GetAnimalDiagnosesAsString(3))
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub BillPaymentMethodIsTranslated()
+        Using db As New TorriTixDataContext
+            Assert.Equal("Kontant", db.tbl_Bills.Single(Function(b) b.col_ID = 1).GetPaymentMethod("sv"))
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub BillItemFindsJournalOfItsMedicine()
+        Dim item As New BillItem(1, New Date(2024, 3, 1), "Canaural", 1D, 350D, 280D, 0D, 1D, "", "", 1, 1, 12, 280D)
+        Assert.Equal(1, item.JournalOrVisitID)
+        Dim other As New BillItem(1, New Date(2024, 3, 1), "Canaural", 1D, 350D, 280D, 0D, 1D, "", "", 1, 1, 14, 280D)
+        Assert.Equal(0, other.JournalOrVisitID)
+    End Sub
+
+    <Fact>
+    Public Sub JournalFindsItsBills()
+        Using db As New TorriTixDataContext
+            Dim journal = db.tbl_Journals.Single(Function(j) j.col_ID = 1)
+            Assert.Equal({1}, journal.GetAssociatedBills(db).Select(Function(b) b.col_ID).ToArray())
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub RosterImportListsUsersWithDepartment()
+        Using db As New TorriTixDataContext
+            Dim users = New RosterFunctionRepository(db).GetUsersForImporting().ToList()
+            Dim anna = users.Single(Function(u) u.col_ID = 2)
+            Assert.Equal("Anna", anna.col_FirstName)
+            Assert.Equal("Andersson", anna.col_LastName)
+            Assert.Equal(1, anna.col_DepartmentID)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub MedicineSubstancesComeFromView()
+        Using db As New TorriTixDataContext
+            Dim substance = db.vie_MedicineSubstances.Single(Function(s) s.MedicineId = 1)
+            Assert.Equal("Prednisolon", substance.SubstanceName)
+            Assert.Equal("2.5", substance.SubstanceStrength)
+            Assert.Equal("mg", substance.SubstanceUnit)
+        End Using
+    End Sub
+
+End Class
