@@ -1,6 +1,7 @@
 #!/usr/bin/env bash
 # Stands in for the SQL Server the program expects: starts a local PostgreSQL 15 and the TDS stand-in
-# (stubs/SqlServer) in front of it, and creates + loads the clinic database through the stand-in when it is absent.
+# (stubs/SqlServer) in front of it, and creates + loads the clinic database through the stand-in when it is absent
+# or was loaded from other Schema.sql/Seed.sql than the ones in the tree.
 # Idempotent: what already runs is left running.
 set -euo pipefail
 
@@ -44,17 +45,38 @@ fi
 # --- the clinic database, loaded through the stand-in's translation -----------------------------
 SCHEMA="$ROOT/003_TorriTixData/src/Database/Schema.sql"
 SEED="$ROOT/003_TorriTixData/src/Database/Seed.sql"
+pgq() { PGPASSWORD=torritix "$PGBIN/psql" -h /tmp -p "$PGPORT" -U torritix -tAq "$@"; }
 loaded=0
-if [ -f "$SCHEMA" ] && ! PGPASSWORD=torritix "$PGBIN/psql" -h /tmp -p "$PGPORT" -U torritix -d postgres -tAc \
-     "SELECT 1 FROM pg_database WHERE datname = 'torritix_clinic'" | grep -q 1; then
+if [ -f "$SCHEMA" ]; then
+  sum="$(cat "$SCHEMA" "$SEED" 2>/dev/null | sha1sum | cut -c1-40)"
+  if pgq -d postgres -c "SELECT 1 FROM pg_database WHERE datname = 'torritix_clinic'" | grep -q 1; then
+    # loaded from other files than the ones now in the tree: load anew
+    if [ "$(pgq -d torritix_clinic -c "SELECT checksum FROM public.standin_load" 2>/dev/null || true)" != "$sum" ]; then
+      pgq -d postgres -c "DROP DATABASE torritix_clinic WITH (FORCE)"
+    fi
+  fi
+fi
+if [ -f "$SCHEMA" ] && ! pgq -d postgres -c "SELECT 1 FROM pg_database WHERE datname = 'torritix_clinic'" | grep -q 1; then
   loaded=1; ok=1
   dotnet "$BIN" --load "$SCHEMA" --database "TorriTix Clinic" >"$LOGDIR/load.log" 2>&1 || ok=0
   if [ -f "$SEED" ]; then
     dotnet "$BIN" --load "$SEED" --database "TorriTix Clinic" >>"$LOGDIR/load.log" 2>&1 || ok=0
   fi
+  pgq -d torritix_clinic -c "CREATE TABLE IF NOT EXISTS public.standin_load (checksum text); DELETE FROM public.standin_load; INSERT INTO public.standin_load VALUES ('$sum')"
   if [ "$ok" = 0 ]; then
     tail -n 40 "$LOGDIR/load.log"
-    echo "WARNING: the clinic database loaded with errors (see $LOGDIR/load.log); drop database torritix_clinic to reload"
+    echo "WARNING: the clinic database loaded with errors (see $LOGDIR/load.log)"
+  fi
+fi
+
+# the binaries database the program also opens: empty unless a Binaries.sql ships beside the schema
+BINARIES="$ROOT/003_TorriTixData/src/Database/Binaries.sql"
+if ! pgq -d postgres -c "SELECT 1 FROM pg_database WHERE datname = 'torritix_binaries'" | grep -q 1; then
+  loaded=1
+  if [ -f "$BINARIES" ]; then
+    dotnet "$BIN" --load "$BINARIES" --database "TorriTix Binaries" >>"$LOGDIR/load.log" 2>&1 || echo "WARNING: Binaries.sql loaded with errors (see $LOGDIR/load.log)"
+  else
+    dotnet "$BIN" --create --database "TorriTix Binaries" >>"$LOGDIR/load.log" 2>&1
   fi
 fi
 

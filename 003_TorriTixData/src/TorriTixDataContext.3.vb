@@ -39,7 +39,7 @@ Partial Public Class TorriTixDataContext
 
 
     Public Function IsBoxAvailable(pBoxID As Integer) As Boolean
-        Dim lResult = GetHospitaliseBySearch(0, 0, 0, True)
+        Dim lResult As IEnumerable(Of tbl_HospitaliseSearch) = GetHospitaliseBySearch(0, 0, 0, True)
         lResult = lResult.Where(Function(h) h.col_HospitaliseBoxID = pBoxID)
         If lResult.count > 0 Then Return True
         Return False

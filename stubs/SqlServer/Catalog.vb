@@ -102,20 +102,37 @@ Public Class Catalog
             End Using
             If CInt(version) < CompatVersion Then
                 Dim sql = File.ReadAllText(Path.Combine(AppContext.BaseDirectory, "compat.sql"))
-                Using t = conn.BeginTransaction()
-                    Using cmd As New NpgsqlCommand("SELECT pg_advisory_xact_lock(1433)", conn, t)
-                        cmd.ExecuteNonQuery()
+                Try
+                    Using t = conn.BeginTransaction()
+                        Using cmd As New NpgsqlCommand("SELECT pg_advisory_xact_lock(1433)", conn, t)
+                            cmd.ExecuteNonQuery()
+                        End Using
+                        Using cmd As New NpgsqlCommand(sql, conn, t)
+                            cmd.ExecuteNonQuery()
+                        End Using
+                        t.Commit()
                     End Using
-                    Using cmd As New NpgsqlCommand(sql, conn, t)
-                        cmd.ExecuteNonQuery()
-                    End Using
-                    t.Commit()
-                End Using
+                Catch ex As PostgresException When CInt(version) > 0
+                    Console.WriteLine($"{DateTime.Now:s} compat.sql failed in {db}, keeping version {version}: {ex.Message}")
+                End Try
                 conn.ReloadTypes()
             End If
             compatDone(db) = True
         End SyncLock
     End Sub
 
-    Public Const CompatVersion As Integer = 4
+    Private Shared ReadOnly pruned As New ConcurrentDictionary(Of String, DateTime)
+
+    ''' <summary>Keeps only the latest change row per table (at most every ten minutes per database).</summary>
+    Public Shared Sub PruneChanges(conn As NpgsqlConnection)
+        Dim last As DateTime
+        If pruned.TryGetValue(conn.Database, last) AndAlso (DateTime.UtcNow - last).TotalMinutes < 10 Then Return
+        pruned(conn.Database) = DateTime.UtcNow
+        Using cmd As New NpgsqlCommand("DELETE FROM public.standin_table_changes c WHERE c.last_user_update < " &
+                                       "(SELECT max(x.last_user_update) FROM public.standin_table_changes x WHERE x.table_oid = c.table_oid)", conn)
+            cmd.ExecuteNonQuery()
+        End Using
+    End Sub
+
+    Public Const CompatVersion As Integer = 5
 End Class

@@ -1,6 +1,7 @@
 ' Stands in for Microsoft SQL Server: entry point of the TDS -> PostgreSQL stand-in.
 ' `SqlServerStandIn` listens; `SqlServerStandIn --load file.sql --database "TorriTix Clinic"` runs a script
-' (batches split on GO lines) through the same translation, creating the database when it is absent.
+' (batches split on GO lines) through the same translation, creating the database when it is absent;
+' `SqlServerStandIn --create --database "TorriTix Binaries"` only creates the database.
 Imports System.Net
 Imports System.Net.Sockets
 Imports System.Text.RegularExpressions
@@ -36,6 +37,11 @@ End Class
 Module Program
     Function Main(args As String()) As Integer
         Dim settings = SqlServerStandIn.Settings.Load()
+        If args.Contains("--create") Then
+            Dim s As New Session(Nothing, settings)
+            s.CreateDatabase(If(ArgValue(args, "--database"), "TorriTix Clinic"), If(ArgValue(args, "--user"), "torritix"), If(ArgValue(args, "--password"), "torritix"))
+            Return 0
+        End If
         Dim load = ArgValue(args, "--load")
         If load IsNot Nothing Then
             Return LoadScript(settings, load, If(ArgValue(args, "--database"), "TorriTix Clinic"),

@@ -312,6 +312,7 @@ Partial Public Class Session
         Dim conn As New NpgsqlConnection(ConnString(db))
         conn.Open()
         Catalog.EnsureCompat(conn)
+        Catalog.PruneChanges(conn)
         Pg?.Dispose()
         Pg = conn
         database = db
@@ -442,10 +443,9 @@ Partial Public Class Session
     Private Sub BeginTx(Optional iso As Integer = 2)
         If tx IsNot Nothing Then tranCount += 1 : Return
         Dim level = Data.IsolationLevel.ReadCommitted
-        Select Case iso
-            Case 3, 5 : level = Data.IsolationLevel.RepeatableRead
-            Case 4 : level = Data.IsolationLevel.Serializable
-        End Select
+        ' Serializable (TransactionScope's default) runs as PostgreSQL REPEATABLE READ: SQL Server serializes through key-range
+        ' locks, PostgreSQL's SSI would fail unrelated writers to small (sequentially scanned) tables.
+        If iso >= 3 Then level = Data.IsolationLevel.RepeatableRead
         tx = Pg.BeginTransaction(level)
         tranCount = 1
         txDescriptor = Interlocked.Increment(descriptorSeq)

@@ -10,7 +10,10 @@ CREATE TABLE IF NOT EXISTS public.standin_columns (
 CREATE TABLE IF NOT EXISTS public.standin_routines (
     schema_name text NOT NULL, name text NOT NULL, kind text NOT NULL, definition text NOT NULL,
     PRIMARY KEY (schema_name, name));
-CREATE TABLE IF NOT EXISTS public.standin_table_changes (table_oid oid PRIMARY KEY, last_user_update timestamp(3));
+-- one row per changing statement (insert only, so concurrent writers never wait on each other); pruned by the stand-in
+CREATE TABLE IF NOT EXISTS public.standin_table_changes (table_oid oid NOT NULL, last_user_update timestamp(3));
+ALTER TABLE public.standin_table_changes DROP CONSTRAINT IF EXISTS standin_table_changes_pkey;
+CREATE INDEX IF NOT EXISTS standin_table_changes_oid ON public.standin_table_changes (table_oid, last_user_update);
 
 -- bit columns are boolean: 0/1 compare with and assign to them
 UPDATE pg_cast SET castcontext = 'a' WHERE castsource = 'integer'::regtype AND casttarget = 'boolean'::regtype AND castcontext <> 'a';
@@ -118,8 +121,7 @@ BEGIN
 END $$;
 CREATE OR REPLACE FUNCTION public.standin_note_change() RETURNS trigger LANGUAGE plpgsql AS $$
 BEGIN
-  INSERT INTO public.standin_table_changes VALUES (TG_RELID, public.getdate())
-  ON CONFLICT (table_oid) DO UPDATE SET last_user_update = excluded.last_user_update;
+  INSERT INTO public.standin_table_changes VALUES (TG_RELID, public.getdate());
   RETURN NULL;
 END $$;
 
@@ -150,9 +152,10 @@ CREATE OR REPLACE VIEW sys.columns AS
   FROM pg_attribute a JOIN pg_class c ON c.oid = a.attrelid JOIN pg_namespace n ON n.oid = c.relnamespace
   LEFT JOIN public.standin_columns m ON m.schema_name = n.nspname AND m.table_name = c.relname AND m.column_name = a.attname
   WHERE a.attnum > 0 AND NOT a.attisdropped AND c.relkind IN ('r', 'v');
-CREATE OR REPLACE VIEW sys.dm_db_index_usage_stats AS
-  SELECT public.db_id() AS database_id, t.table_oid::integer AS object_id, 1 AS index_id, t.last_user_update,
-         t.last_user_update AS last_user_seek, t.last_user_update AS last_user_scan
-  FROM public.standin_table_changes t;
+DROP VIEW IF EXISTS sys.dm_db_index_usage_stats;
+CREATE VIEW sys.dm_db_index_usage_stats AS
+  SELECT public.db_id() AS database_id, t.table_oid::integer AS object_id, 1 AS index_id, max(t.last_user_update)::timestamp(3) AS last_user_update,
+         max(t.last_user_update)::timestamp(3) AS last_user_seek, max(t.last_user_update)::timestamp(3) AS last_user_scan
+  FROM public.standin_table_changes t GROUP BY t.table_oid;
 
-CREATE OR REPLACE FUNCTION public.standin_compat_version() RETURNS integer LANGUAGE sql IMMUTABLE AS $$ SELECT 4 $$;
+CREATE OR REPLACE FUNCTION public.standin_compat_version() RETURNS integer LANGUAGE sql IMMUTABLE AS $$ SELECT 5 $$;

@@ -41,7 +41,7 @@ Namespace DevExpress.XtraBars
         Friend ReadOnly Property Collection As BarItemLinkCollection
         ''' <summary>Set when the item's views must be made anew (an edit item got another editor).</summary>
         Friend Stale As Boolean
-        Public Property BeginGroup As Boolean
+        Friend Property BeginGroup As Boolean
 
         ''' <summary>Counts the clicks made on this link; the click handlers reset it.</summary>
         Public Property ClickCount As Integer

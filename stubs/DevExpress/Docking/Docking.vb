@@ -28,7 +28,6 @@ Namespace DevExpress.XtraBars.Docking
     Public Delegate Sub DockPanelEventHandler(sender As Object, e As DockPanelEventArgs)
     Public Delegate Sub DockPanelCancelEventHandler(sender As Object, e As DockPanelCancelEventArgs)
     Public Delegate Sub EndDockingEventHandler(sender As Object, e As EndDockingEventArgs)
-    Public Delegate Sub LayoutAllowEventHandler(sender As Object, e As LayoutAllowEventArgs)
 
     Public Class DockPanelEventArgs
         Inherits EventArgs
@@ -147,7 +146,7 @@ Namespace DevExpress.XtraBars.Docking
         Public Property ValidateFloatFormChildrenOnDeactivate As Boolean = True
 
         Public Event Load As EventHandler
-        Public Event BeforeLoadLayout As LayoutAllowEventHandler
+        Public Event BeforeLoadLayout As EventHandler(Of LayoutAllowEventArgs)
         Public Event EndDocking As EndDockingEventHandler
         Public Event Expanding As DockPanelCancelEventHandler
         Public Event Expanded As DockPanelEventHandler

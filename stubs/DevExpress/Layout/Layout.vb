@@ -681,7 +681,7 @@ Namespace DevExpress.XtraLayout
 
         Public Sub New()
             HiddenItems = New HiddenItemCollection(Me)
-            SetStyle(ControlStyles.ResizeRedraw Or ControlStyles.OptimizedDoubleBuffer Or ControlStyles.AllPaintingInWmPaint Or ControlStyles.UserPaint, True)
+            SetStyle(ControlStyles.ResizeRedraw Or ControlStyles.UserPaint, True)
         End Sub
 
         Public ReadOnly Property HiddenItems As HiddenItemCollection
@@ -717,12 +717,16 @@ Namespace DevExpress.XtraLayout
 
         Friend Sub ItemChanged()
             If mInit OrElse mArranging Then Return
-            PerformLayout()
-            Invalidate()
+            ArrangeItems()
         End Sub
 
         Protected Overrides Sub OnLayout(e As LayoutEventArgs)
             MyBase.OnLayout(e)
+            ArrangeItems()
+        End Sub
+
+        ''' <summary>Puts every shown item at its place (also while the control's own layout is suspended).</summary>
+        Private Sub ArrangeItems()
             If mInit OrElse mRoot Is Nothing OrElse mArranging Then Return
             mArranging = True
             Try

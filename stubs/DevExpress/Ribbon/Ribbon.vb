@@ -411,6 +411,7 @@ Namespace DevExpress.XtraBars.Ribbon
         Private mText As String = ""
         Private mVisible As Boolean = True
         Private mView As RibbonGroupView
+        Private mPage As RibbonPage
 
         Public Sub New()
             ItemLinks = New RibbonPageGroupItemLinkCollection(Me)
@@ -419,6 +420,13 @@ Namespace DevExpress.XtraBars.Ribbon
         Public Property Name As String = ""
         Public ReadOnly Property ItemLinks As RibbonPageGroupItemLinkCollection
         Public Property Page As RibbonPage
+            Get
+                Return mPage
+            End Get
+            Friend Set(value As RibbonPage)
+                mPage = value
+            End Set
+        End Property
         Public Property AllowTextClipping As Boolean = True
         Public Property ShowCaptionButton As Boolean = True
         Public Property AllowMinimize As Boolean = True
@@ -489,7 +497,7 @@ Namespace DevExpress.XtraBars.Ribbon
 
         Friend Sub New(group As RibbonPageGroup)
             mGroup = group
-            SetStyle(ControlStyles.ResizeRedraw Or ControlStyles.OptimizedDoubleBuffer Or ControlStyles.AllPaintingInWmPaint Or ControlStyles.UserPaint, True)
+            SetStyle(ControlStyles.ResizeRedraw Or ControlStyles.UserPaint, True)
             Margin = New Padding(0)
             Height = 90
             AddHandler group.ItemLinks.Changed, AddressOf Rebuild

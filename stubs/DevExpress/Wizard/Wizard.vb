@@ -131,7 +131,7 @@ Namespace DevExpress.XtraWizard
         Public Event FinishClick As CancelEventHandler
         Public Event CancelClick As CancelEventHandler
 
-        Public Property SelectedPage As BaseWizardPage
+        Friend Property SelectedPage As BaseWizardPage
             Get
                 Return mSelected
             End Get
@@ -142,7 +142,7 @@ Namespace DevExpress.XtraWizard
                 Next
                 If value IsNot Nothing Then value.BringToFront()
                 UpdateButtons()
-                PerformLayout()
+                PlacePages()
             End Set
         End Property
 
@@ -190,6 +190,10 @@ Namespace DevExpress.XtraWizard
 
         Protected Overrides Sub OnLayout(e As LayoutEventArgs)
             MyBase.OnLayout(e)
+            PlacePages()
+        End Sub
+
+        Private Sub PlacePages()
             Dim area As New Rectangle(0, mHeader.Bottom, ClientSize.Width, Math.Max(0, mButtons.Top - mHeader.Bottom))
             For Each c As Control In Controls
                 If TypeOf c Is BaseWizardPage Then c.Bounds = area

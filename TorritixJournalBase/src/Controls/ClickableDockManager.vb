@@ -1,0 +1,19 @@
+Imports System.ComponentModel
+
+Namespace Torritix.Controls
+
+    ''' <summary>The main window's docking manager.</summary>
+    Public Class ClickableDockManager
+        Inherits DevExpress.XtraBars.Docking.DockManager
+
+        Public Sub New()
+            MyBase.New()
+        End Sub
+
+        Public Sub New(pContainer As IContainer)
+            MyBase.New(pContainer)
+        End Sub
+
+    End Class
+
+End Namespace

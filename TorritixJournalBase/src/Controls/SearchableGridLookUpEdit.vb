@@ -1,0 +1,37 @@
+Namespace Torritix.Controls.MultiColumnGridLookupEditBase
+
+    ''' <summary>
+    ''' A grid lookup the user searches by typing: each keystroke reports the typed text (AutoSearchText) through
+    ''' EditValueChanging, so the screen can load matching rows once enough has been typed.
+    ''' </summary>
+    Public Class SearchableGridLookUpEdit
+        Inherits DevExpress.XtraEditors.GridLookUpEdit
+
+        Private m_AutoSearchText As String = String.Empty
+
+        ''' <summary>The text typed since the last pick of a row or leave of the editor; empty when nothing is typed.</summary>
+        <System.ComponentModel.Browsable(False), System.ComponentModel.DesignerSerializationVisibility(System.ComponentModel.DesignerSerializationVisibility.Hidden)>
+        Public ReadOnly Property AutoSearchText As String
+            Get
+                Return m_AutoSearchText
+            End Get
+        End Property
+
+        Protected Overrides Sub OnTypedText(text As String)
+            m_AutoSearchText = If(text, String.Empty)
+            MyBase.OnTypedText(text)
+        End Sub
+
+        Protected Overrides Sub OnEditValueChanged()
+            m_AutoSearchText = String.Empty
+            MyBase.OnEditValueChanged()
+        End Sub
+
+        Protected Overrides Sub OnEditorLeave()
+            m_AutoSearchText = String.Empty
+            MyBase.OnEditorLeave()
+        End Sub
+
+    End Class
+
+End Namespace
