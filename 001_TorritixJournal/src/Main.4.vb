@@ -476,7 +476,7 @@ Partial Public Class Main
         End If
 
         Dim namesOfReferencedAssemblies = pAssembly.GetReferencedAssemblies()
-        For Each name In namesOfReferencedAssemblies
+        For Each name As AssemblyName In namesOfReferencedAssemblies
             Dim referencedAssembly As Assembly = Nothing
             ' Assembly.Load throws if a referenced assembly cannot be found. That ends the preload
             ' task, and the exception is not observed here.
@@ -554,7 +554,7 @@ Partial Public Class Main
 #End If
     End Sub
 
-    Public Sub LicenseCheckAndProgramModus(Optional ByVal pCheckNow As Boolean = False)
+    Public Sub LicenseCheckAndProgramModus(Optional ByVal pCheckNow As Boolean = False) Implements IMainForm.LicenseCheckAndProgramModus
         ' An Invalid result is checked again with a forced check. If it is still Invalid, the
         ' splash is closed and the process exits with code 0.
         Dim modus As ProgramModus = LicenseRepository.CheckLicenseValidityLoadRestrictionsUpdatesAndGetModus(pCheckNow)

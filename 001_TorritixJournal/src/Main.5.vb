@@ -29,7 +29,7 @@ Partial Public Class Main
     Implements iMDIParent, iMenuProvider, IMessageFilter
 
 #Region "Public Methods"
-    Public Sub HideWaitForm()
+    Public Sub HideWaitForm() Implements iMDIParent.HideWaitForm, IMainForm.HideWaitForm
         ' Calls from any thread not named "MainGUI" do nothing, so the cursor, marquee and wait
         ' screen stay as they are.
         If Thread.CurrentThread.Name = "MainGUI" Then

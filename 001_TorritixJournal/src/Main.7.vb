@@ -427,7 +427,7 @@ Partial Public Class Main
         ' hiddenPageGroups is empty only in EnterpriseServer mode, or for an alliance
         ' administrator in test mode.
         If Not User.IsAllianceAdministrator OrElse Not Settings.TestMode Then
-            Select Case License.ProgramModus
+            Select Case AppConfig.Licensing.License.ProgramModus
                 Case ProgramModus.EnterpriseServer
                     hiddenPageGroups = New String() {}
                 Case ProgramModus.EnterpriseCashierProxy, ProgramModus.EnterpriseReadOnly, ProgramModus.EnterpriseSchedulerOnly
@@ -467,7 +467,7 @@ Partial Public Class Main
             Else
 
                 Dim hiddenPages() As String
-                Select Case License.ProgramModus
+                Select Case AppConfig.Licensing.License.ProgramModus
                     Case ProgramModus.EnterpriseServer
                         hiddenPages = New String() {}
                     Case ProgramModus.EnterpriseCashierProxy, ProgramModus.EnterpriseReadOnly

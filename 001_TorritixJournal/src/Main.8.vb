@@ -255,9 +255,9 @@ Partial Public Class Main
     ''' </summary>
     Private Sub BackgroundWorkerMain_DoWork(ByVal sender As Object, ByVal e As System.ComponentModel.DoWorkEventArgs)
         Try
-            Threading.SetThreadCulture(User.UserLanguageCode)
+            SetThreadCulture(User.UserLanguageCode)
             Dim worker As BackgroundWorker = CType(sender, BackgroundWorker)
-            Threading.SetThreadCulture(User.UserLanguageCode)
+            SetThreadCulture(User.UserLanguageCode)
 
             ' Check if the BackgroundWorker is already working => cancel
             If worker.CancellationPending Then

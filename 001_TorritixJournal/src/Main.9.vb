@@ -1,5 +1,5 @@
 Imports Torritix.Common.Resources
-Imports Torritix.Common.Bll.iMDIParent
+Imports AlertTypeEnums = Torritix.Common.Bll.iMDIParent.AlertTypeEnums
 Imports Torritix.Common.Bll.ControlExt
 Imports System.Reflection
 Imports Microsoft.Win32
@@ -182,7 +182,7 @@ Partial Public Class Main
     ''' Only selects the page that holds the group. If several visible pages hold a group with
     ''' this name, the last one found stays selected. No match leaves the selection unchanged.
     ''' </summary>
-    Public Sub FlashRibbonGroup(ByVal pGroupName As String)
+    Public Sub FlashRibbonGroup(ByVal pGroupName As String) Implements IMainForm.FlashRibbonGroup
         'NOTE use this sub to flash a specific group
         Dim pages As ArrayList = Me.Ribbon.TotalPageCategory.GetVisiblePages()
         For Each page As DevExpress.XtraBars.Ribbon.RibbonPage In pages
@@ -240,7 +240,7 @@ Partial Public Class Main
             Dim seats As String = Settings.Enterprise.CurrentCustomerSeats
             Me.AutoUpdaterComponent.CustomerSeatsList = seats
 
-            Dim dc As New TorriTixBinaryClassesDataContext
+            Dim dc As New Data.TorriTixBinaryClassesDataContext
             Me.AutoUpdaterComponent.SetBinariesConnection(dc.Connection.ConnectionString)
             Me.AutoUpdaterComponent.ApplicationDownloadTimeOutInMinutes = Settings.Enterprise.ApplicationDownloadTimeOutInMinutes
 
@@ -611,7 +611,7 @@ Partial Public Class Main
         IsShuttingDown = False
     End Sub
 
-    Public Property SpeedLoginActivated As Boolean
+    Public Property SpeedLoginActivated As Boolean Implements IMainForm.SpeedLoginActivated
 
     ''' <summary>
     ''' F12 works as a toggle. The first press logs the current user out and either restarts or

@@ -64,7 +64,7 @@ Public Class MainHandler
 
 #Region "Handlers"
 
-    Public Event ShowWebServiceActivity(Sender As System.Object, e As System.EventArgs) Implements iMDIParentHandler.ShowWebServiceActivity
+    Public Event ShowWebServiceActivity(pText As String) Implements iMDIParentHandler.ShowWebServiceActivity
     Public Event HideWebServiceActivity(Sender As System.Object, e As System.EventArgs) Implements iMDIParentHandler.HideWebServiceActivity
 
 #End Region
@@ -956,7 +956,7 @@ Public Class MainHandler
 
 #Region "Logout"
 
-    Public Sub LogOut(Optional SaveSettings As Boolean = True)
+    Public Sub LogOut(Optional SaveSettings As Boolean = True) Implements iMDIParentHandler.LogOut
         Try
             My.Forms.Main.DockPanelBills.Visibility = DevExpress.XtraBars.Docking.DockVisibility.Hidden
             My.Forms.Main.DockPanelPatientRecords.Visibility = DevExpress.XtraBars.Docking.DockVisibility.Hidden
@@ -1023,7 +1023,7 @@ Public Class MainHandler
 
     End Sub
 
-    Public Sub RemoveCustomLinksInQuickAccessMenu()
+    Public Sub RemoveCustomLinksInQuickAccessMenu() Implements iMDIParentHandler.RemoveCustomLinksInQuickAccessMenu
 
         Try
             Dim itemsToRemoveFromToolbar As New List(Of Integer)
@@ -1400,7 +1400,7 @@ Public Class MainHandler
         End Using
     End Sub
 
-    Public Function ShutdownOpenForms() As Boolean
+    Public Function ShutdownOpenForms() As Boolean Implements iMDIParentHandler.ShutdownOpenForms
 
         Dim resultofSave As Boolean = False
 
@@ -1433,7 +1433,7 @@ Public Class MainHandler
 
 #Region "Preload form"
 
-    Public Sub PreloadMdiChildInMain(ByVal pFormType As Type, Optional HideOnClose As Boolean = False)
+    Public Sub PreloadMdiChildInMain(ByVal pFormType As Type, Optional HideOnClose As Boolean = False) Implements iMDIParentHandler.PreloadMdiChildInMain
 
         Dim oNf As Form = Nothing
 

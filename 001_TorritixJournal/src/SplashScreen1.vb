@@ -93,7 +93,13 @@ Public Class SplashScreen1
     Private Sub SplashScreen1_Paint(ByVal sender As Object, ByVal e As System.Windows.Forms.PaintEventArgs) Handles Me.Paint
         ' Rebuilt on every paint so the region follows the current size; the last two arguments
         ' set the width and height of the corner ellipse.
-        Dim region1 As IntPtr = CreateRoundRectRgn(0, 0, Me.Width, Me.Height, 9, 9) 'make rounded region
+        Dim region1 As IntPtr
+        Try
+            region1 = CreateRoundRectRgn(0, 0, Me.Width, Me.Height, 9, 9) 'make rounded region
+        Catch ex As EntryPointNotFoundException
+            ' No GDI regions (Mono maps gdi32 to libgdiplus): the window stays rectangular.
+            Return
+        End Try
         Me.Region = System.Drawing.Region.FromHrgn(region1)
         ' Region.FromHrgn makes its own copy, so the GDI handle is freed here; skipping this would
         ' leak one handle per paint.

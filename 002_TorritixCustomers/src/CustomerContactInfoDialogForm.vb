@@ -63,6 +63,7 @@ Public Class CustomerContactInfoDialogForm
                     ' If there is no contact by default in table craete it
                     Dim NewDefaultContactTypeForCustomer As New tbl_ContactCustomer
                     NewDefaultContactTypeForCustomer.col_CustomerID = m_CustomerID
+                    NewDefaultContactTypeForCustomer.tbl_Customer = m_Customer
                     NewDefaultContactTypeForCustomer.col_IsUsingSMS = 0
                     NewDefaultContactTypeForCustomer.col_IsSMSSendingError = 0
                     NewDefaultContactTypeForCustomer.tbl_ContactType = CurrentDefaultContactType

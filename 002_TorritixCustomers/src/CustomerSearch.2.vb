@@ -16,7 +16,7 @@ Partial Public Class CustomerSearch
         repository.StopSearch = True
         ' pValue is captured per call, so each thread searches the text it was started with. A new
         ' Thread is foreground by default and keeps the process alive until Search returns.
-        m_SearchThread = New System.Threading.Thread(Sub() repository.Search(pValue))
+        m_SearchThread = New System.Threading.Thread(Sub() ShowResult(pValue, repository, repository.Search(pValue)))
         ' Replaces the previous reference. Earlier threads are neither joined nor aborted here and
         ' run until their own Search call returns.
         m_SearchThread.Start()

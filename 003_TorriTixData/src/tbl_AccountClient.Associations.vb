@@ -3,7 +3,7 @@ Imports System.Data.Linq.Mapping
 
 Partial Public Class tbl_AccountClient
 
-    Private _tbl_InventoryItemCategories As EntitySet(Of tbl_InventoryItemCategory)
+    Private _tbl_InventoryItemCategories As EntitySet(Of tbl_InventoryItemCategory) = New EntitySet(Of tbl_InventoryItemCategory)(Sub(e) e.tbl_AccountClient = Me, Sub(e) e.tbl_AccountClient = Nothing)
     <Association(Name:="tbl_AccountClient_tbl_InventoryItemCategory", Storage:="_tbl_InventoryItemCategories", ThisKey:="col_ID", OtherKey:="col_AccountingEntityID")>
     Public Property tbl_InventoryItemCategories As EntitySet(Of tbl_InventoryItemCategory)
         Get
@@ -15,7 +15,7 @@ Partial Public Class tbl_AccountClient
         End Set
     End Property
 
-    Private _tbl_InventorySettingsByAccountingEntities As EntitySet(Of tbl_InventorySettingsByAccountingEntity)
+    Private _tbl_InventorySettingsByAccountingEntities As EntitySet(Of tbl_InventorySettingsByAccountingEntity) = New EntitySet(Of tbl_InventorySettingsByAccountingEntity)(Sub(e) e.tbl_AccountClient = Me, Sub(e) e.tbl_AccountClient = Nothing)
     <Association(Name:="tbl_AccountClient_tbl_InventorySettingsByAccountingEntity", Storage:="_tbl_InventorySettingsByAccountingEntities", ThisKey:="col_ID", OtherKey:="col_AccountingEntityID")>
     Public Property tbl_InventorySettingsByAccountingEntities As EntitySet(Of tbl_InventorySettingsByAccountingEntity)
         Get
@@ -27,7 +27,7 @@ Partial Public Class tbl_AccountClient
         End Set
     End Property
 
-    Private _tbl_InventoryItems As EntitySet(Of tbl_InventoryItem)
+    Private _tbl_InventoryItems As EntitySet(Of tbl_InventoryItem) = New EntitySet(Of tbl_InventoryItem)(Sub(e) e.tbl_AccountClient = Me, Sub(e) e.tbl_AccountClient = Nothing)
     <Association(Name:="tbl_AccountClient_tbl_InventoryItem", Storage:="_tbl_InventoryItems", ThisKey:="col_ID", OtherKey:="col_AccountingEntityID")>
     Public Property tbl_InventoryItems As EntitySet(Of tbl_InventoryItem)
         Get
@@ -39,7 +39,7 @@ Partial Public Class tbl_AccountClient
         End Set
     End Property
 
-    Private _tbl_InventoryWarehouses As EntitySet(Of tbl_InventoryWarehouse)
+    Private _tbl_InventoryWarehouses As EntitySet(Of tbl_InventoryWarehouse) = New EntitySet(Of tbl_InventoryWarehouse)(Sub(e) e.tbl_AccountClient = Me, Sub(e) e.tbl_AccountClient = Nothing)
     <Association(Name:="tbl_AccountClient_tbl_InventoryWarehouse", Storage:="_tbl_InventoryWarehouses", ThisKey:="col_ID", OtherKey:="col_AccountingEntityID")>
     Public Property tbl_InventoryWarehouses As EntitySet(Of tbl_InventoryWarehouse)
         Get

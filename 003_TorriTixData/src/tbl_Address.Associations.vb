@@ -3,7 +3,7 @@ Imports System.Data.Linq.Mapping
 
 Partial Public Class tbl_Address
 
-    Private _tbl_ContactAddresses As EntitySet(Of tbl_ContactAddress)
+    Private _tbl_ContactAddresses As EntitySet(Of tbl_ContactAddress) = New EntitySet(Of tbl_ContactAddress)(Sub(e) e.tbl_Address = Me, Sub(e) e.tbl_Address = Nothing)
     <Association(Name:="tbl_Address_tbl_ContactAddress", Storage:="_tbl_ContactAddresses", ThisKey:="col_ID", OtherKey:="col_AddressID")>
     Public Property tbl_ContactAddresses As EntitySet(Of tbl_ContactAddress)
         Get
@@ -15,7 +15,7 @@ Partial Public Class tbl_Address
         End Set
     End Property
 
-    Private _tbl_ContactAddresses1 As EntitySet(Of tbl_ContactAddress)
+    Private _tbl_ContactAddresses1 As EntitySet(Of tbl_ContactAddress) = New EntitySet(Of tbl_ContactAddress)(Sub(e) e.tbl_Address1 = Me, Sub(e) e.tbl_Address1 = Nothing)
     <Association(Name:="tbl_Address_tbl_ContactAddress1", Storage:="_tbl_ContactAddresses1", ThisKey:="col_ID", OtherKey:="col_AddressID")>
     Public Property tbl_ContactAddresses1 As EntitySet(Of tbl_ContactAddress)
         Get

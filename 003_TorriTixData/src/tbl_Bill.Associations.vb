@@ -3,7 +3,7 @@ Imports System.Data.Linq.Mapping
 
 Partial Public Class tbl_Bill
 
-    Private _tbl_InventoryMovements As EntitySet(Of tbl_InventoryMovement)
+    Private _tbl_InventoryMovements As EntitySet(Of tbl_InventoryMovement) = New EntitySet(Of tbl_InventoryMovement)(Sub(e) e.tbl_Bill = Me, Sub(e) e.tbl_Bill = Nothing)
     <Association(Name:="tbl_Bill_tbl_InventoryMovement", Storage:="_tbl_InventoryMovements", ThisKey:="col_ID", OtherKey:="col_SalesJournalID")>
     Public Property tbl_InventoryMovements As EntitySet(Of tbl_InventoryMovement)
         Get

@@ -3,7 +3,7 @@ Imports System.Data.Linq.Mapping
 
 Partial Public Class tbl_Customer
 
-    Private _tbl_MailMergeCustomers As EntitySet(Of tbl_MailMergeCustomer)
+    Private _tbl_MailMergeCustomers As EntitySet(Of tbl_MailMergeCustomer) = New EntitySet(Of tbl_MailMergeCustomer)(Sub(e) e.tbl_Customer = Me, Sub(e) e.tbl_Customer = Nothing)
     <Association(Name:="tbl_Customer_tbl_MailMergeCustomer", Storage:="_tbl_MailMergeCustomers", ThisKey:="col_ID", OtherKey:="col_CustomerID")>
     Public Property tbl_MailMergeCustomers As EntitySet(Of tbl_MailMergeCustomer)
         Get

@@ -3,7 +3,7 @@ Imports System.Data.Linq.Mapping
 
 Partial Public Class tbl_Department
 
-    Private _tbl_VeterinarianPostConsultations As EntitySet(Of tbl_VeterinarianPostConsultation)
+    Private _tbl_VeterinarianPostConsultations As EntitySet(Of tbl_VeterinarianPostConsultation) = New EntitySet(Of tbl_VeterinarianPostConsultation)(Sub(e) e.tbl_Department = Me, Sub(e) e.tbl_Department = Nothing)
     <Association(Name:="tbl_Department_tbl_VeterinarianPostConsultation", Storage:="_tbl_VeterinarianPostConsultations", ThisKey:="col_ID", OtherKey:="col_DepartmentID")>
     Public Property tbl_VeterinarianPostConsultations As EntitySet(Of tbl_VeterinarianPostConsultation)
         Get

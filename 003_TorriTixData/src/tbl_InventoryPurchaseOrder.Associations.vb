@@ -3,7 +3,7 @@ Imports System.Data.Linq.Mapping
 
 Partial Public Class tbl_InventoryPurchaseOrder
 
-    Private _tbl_InventoryMovements As EntitySet(Of tbl_InventoryMovement)
+    Private _tbl_InventoryMovements As EntitySet(Of tbl_InventoryMovement) = New EntitySet(Of tbl_InventoryMovement)(Sub(e) e.tbl_InventoryPurchaseOrder = Me, Sub(e) e.tbl_InventoryPurchaseOrder = Nothing)
     <Association(Name:="tbl_InventoryPurchaseOrder_tbl_InventoryMovement", Storage:="_tbl_InventoryMovements", ThisKey:="col_ID", OtherKey:="col_PurchaseOrderID")>
     Public Property tbl_InventoryMovements As EntitySet(Of tbl_InventoryMovement)
         Get

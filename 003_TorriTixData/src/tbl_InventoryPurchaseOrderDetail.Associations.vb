@@ -3,7 +3,7 @@ Imports System.Data.Linq.Mapping
 
 Partial Public Class tbl_InventoryPurchaseOrderDetail
 
-    Private _tbl_InventoryOrderDeliveryDetails As EntitySet(Of tbl_InventoryOrderDeliveryDetail)
+    Private _tbl_InventoryOrderDeliveryDetails As EntitySet(Of tbl_InventoryOrderDeliveryDetail) = New EntitySet(Of tbl_InventoryOrderDeliveryDetail)(Sub(e) e.tbl_InventoryPurchaseOrderDetail = Me, Sub(e) e.tbl_InventoryPurchaseOrderDetail = Nothing)
     <Association(Name:="tbl_InventoryPurchaseOrderDetail_tbl_InventoryOrderDeliveryDetail", Storage:="_tbl_InventoryOrderDeliveryDetails", ThisKey:="col_ID", OtherKey:="col_InventoryPurchaseOrderDetailID")>
     Public Property tbl_InventoryOrderDeliveryDetails As EntitySet(Of tbl_InventoryOrderDeliveryDetail)
         Get

@@ -3,7 +3,7 @@ Imports System.Data.Linq.Mapping
 
 Partial Public Class tbl_User
 
-    Private _tbl_InventoryMovements As EntitySet(Of tbl_InventoryMovement)
+    Private _tbl_InventoryMovements As EntitySet(Of tbl_InventoryMovement) = New EntitySet(Of tbl_InventoryMovement)(Sub(e) e.tbl_User = Me, Sub(e) e.tbl_User = Nothing)
     <Association(Name:="tbl_User_tbl_InventoryMovement", Storage:="_tbl_InventoryMovements", ThisKey:="col_ID", OtherKey:="col_RecipientUser")>
     Public Property tbl_InventoryMovements As EntitySet(Of tbl_InventoryMovement)
         Get
@@ -15,7 +15,7 @@ Partial Public Class tbl_User
         End Set
     End Property
 
-    Private _tbl_ContactAddresses As EntitySet(Of tbl_ContactAddress)
+    Private _tbl_ContactAddresses As EntitySet(Of tbl_ContactAddress) = New EntitySet(Of tbl_ContactAddress)(Sub(e) e.tbl_User = Me, Sub(e) e.tbl_User = Nothing)
     <Association(Name:="tbl_User_tbl_ContactAddress", Storage:="_tbl_ContactAddresses", ThisKey:="col_ID", OtherKey:="col_UserID")>
     Public Property tbl_ContactAddresses As EntitySet(Of tbl_ContactAddress)
         Get
@@ -27,7 +27,7 @@ Partial Public Class tbl_User
         End Set
     End Property
 
-    Private _tbl_InventoryWarehouses As EntitySet(Of tbl_InventoryWarehouse)
+    Private _tbl_InventoryWarehouses As EntitySet(Of tbl_InventoryWarehouse) = New EntitySet(Of tbl_InventoryWarehouse)(Sub(e) e.tbl_User = Me, Sub(e) e.tbl_User = Nothing)
     <Association(Name:="tbl_User_tbl_InventoryWarehouse", Storage:="_tbl_InventoryWarehouses", ThisKey:="col_ID", OtherKey:="col_ResponsibleUserID")>
     Public Property tbl_InventoryWarehouses As EntitySet(Of tbl_InventoryWarehouse)
         Get

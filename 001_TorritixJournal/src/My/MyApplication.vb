@@ -173,7 +173,7 @@ Namespace My
                     ' The application type is set on both the shared layers before skins,
                     ' localizers or settings are used.
                     CommonSystem.SetApplication(ApplicationType.Journal)
-                    Settings.SetApplication(ApplicationTypeEnum.Journal)
+                    AppConfig.Settings.SetApplication(ApplicationTypeEnum.Journal)
 
                     My.Application.EnableVisualStyles = True
                     ' Bonus skins must be registered before form skinning is enabled, so that a
@@ -794,7 +794,7 @@ Namespace My
                                 ImageToByteArray(pScreenshot), _
                                 lSystemInfo, _
                                 GetCurrentUserFullNameAndOrganization(), _
-                                Settings.Enterprise.LicenseKey, _
+                                AppConfig.Settings.Enterprise.LicenseKey, _
                                 Torritix.AutoUpdater.AutoUpdater.GetLastPatch())
             Finally
                 System.Threading.Thread.CurrentThread.CurrentUICulture = currentCultureInfo
@@ -893,8 +893,8 @@ Namespace My
         Private Function GetCurrentUserFullNameAndOrganization() As String
             Dim output As String = String.Empty
             Try
-                If User.UserFullName <> String.Empty Then
-                    output = User.UserFullName + " with " + User.DepartmentName + " at " + User.CompanyName
+                If Security.User.UserFullName <> String.Empty Then
+                    output = Security.User.UserFullName + " with " + Security.User.DepartmentName + " at " + Security.User.CompanyName
                 Else
                     Dim lWindowsIdentity = System.Security.Principal.WindowsIdentity.GetCurrent()
                     output = lWindowsIdentity.Name + " not yet logged in on " + My.Application.Info.ProductName
@@ -1010,12 +1010,12 @@ Namespace My
 
                 .AppendLine()
                 .AppendLine("Computer: " + My.Computer.Name)
-                .AppendLine("Active skin: " + User.Layouts.LoadPreferredSkin)
+                .AppendLine("Active skin: " + Security.User.Layouts.LoadPreferredSkin)
                 .AppendLine("Process64x: " + Environment.Is64BitProcess.ToString)
                 .AppendLine("Running for: " + GetApplicationRunningDuration())
 
                 .AppendLine()
-                .AppendLine("Country: " + Settings.Enterprise.CountryCode)
+                .AppendLine("Country: " + AppConfig.Settings.Enterprise.CountryCode)
 
             End With
 

@@ -89,7 +89,7 @@ Namespace Torritix.Common.Bll
     Public Interface iMDIParentHandler
 
         Property SuppressBackgroundThreadUpdates As Boolean
-        Event ShowWebServiceActivity(Sender As Object, e As EventArgs)
+        Event ShowWebServiceActivity(pText As String)
         Event HideWebServiceActivity(Sender As Object, e As EventArgs)
 
         Function GetInstance() As iMDIParentHandler
@@ -193,6 +193,8 @@ Namespace Torritix.Security.Authorization
         NoAccess = 0
         ViewOnly = 1
         FullAccess = 3
+        HasReadWriteOnlyAccess = 1
+        HasFullAccess = 3
     End Enum
 
 End Namespace

@@ -6,8 +6,8 @@ Namespace Torritix.Interop
         DetailView = 1
         Customer = 2
         Animal = 3
-        CustomerForm = 4
-        AnimalForm = 5
+        CustomerForm = Customer
+        AnimalForm = Animal
     End Enum
 
     Public Enum EnumFormOpenAction

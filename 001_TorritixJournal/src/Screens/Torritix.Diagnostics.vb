@@ -1,0 +1,9 @@
+' Screens that only the main window's ribbon (or its handler) names; each opens as its own MDI child.
+
+Namespace Global.Torritix.Diagnostics
+
+    Public Class DiagnosisForm
+        Inherits Global.Torritix.Journal.ScreenForm
+    End Class
+
+End Namespace

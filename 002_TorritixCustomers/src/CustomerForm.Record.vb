@@ -1,0 +1,81 @@
+Imports Torritix.Common.Bll
+Imports Torritix.Data
+
+Partial Public Class CustomerForm
+    Implements IPVForm
+
+    ''' <summary>The record GotoRec asked for before the form was loaded; shown once Load has run.</summary>
+    Private m_PendingRecordId As Long
+
+    Protected Overrides Sub OnLoad(e As EventArgs)
+        MyBase.OnLoad(e)
+        If m_PendingRecordId > 0 Then GotoRec(m_PendingRecordId)
+        m_PendingRecordId = 0
+    End Sub
+
+    ''' <summary>Shows the customer with the id, read into a fresh context (changes not saved are dropped).</summary>
+    Public Sub GotoRec(pId As Long) Implements IPVForm.GotoRec
+        If m_DataContext Is Nothing Then
+            m_PendingRecordId = pId
+            Exit Sub
+        End If
+        m_DataContext = New TorriTixDataContext()
+        PopulateCustomerReferenceControls()
+        Dim customer = m_DataContext.tbl_Customers.FirstOrDefault(Function(c) c.col_ID = pId)
+        If customer Is Nothing Then
+            BarButtonItemNew.PerformClick()
+            Exit Sub
+        End If
+        customer.AmountDue()
+        customer.AmountOverdue()
+        customer.AddDefaultContactFields(m_DataContext)
+        bsCustomer.DataSource = customer
+        SetGoldCustomer()
+    End Sub
+
+    ''' <summary>
+    ''' Under Mono the animal, contact and contact-log lists stay on the customer list itself when another customer is bound:
+    ''' point them at the new customer's sets again.
+    ''' </summary>
+    Private Sub bsCustomer_DataSourceChanged(sender As Object, e As EventArgs) Handles bsCustomer.DataSourceChanged
+        If bsCustomer.Count > 0 AndAlso bsCustomer.Position < 0 Then bsCustomer.Position = 0
+        bsAnimals.DataMember = "tbl_Animals"
+        bsContactCustomer.DataMember = "tbl_ContactCustomers"
+        bsContactLog.DataMember = "tbl_CustomerContactLogs"
+    End Sub
+
+    Public Function GetID() As Long Implements IPVForm.GetID
+        Dim customer = TryCast(bsCustomer.Current, tbl_Customer)
+        Return If(customer Is Nothing, 0, customer.col_ID)
+    End Function
+
+    Public Sub Requery() Implements IPVForm.Requery
+        If GetID() > 0 Then GotoRec(GetID())
+    End Sub
+
+    Public Sub SaveRec() Implements IPVForm.SaveRec
+        BarButtonItemSave.PerformClick()
+    End Sub
+
+    Public Sub CloseForm() Implements IPVForm.CloseForm
+        Close()
+    End Sub
+
+    Public Sub FormValue(ByRef pValues() As Object, Optional pSetValue As Boolean = True) Implements IPVForm.FormValue
+    End Sub
+
+    ''' <summary>
+    ''' Merges the customer shown into pCustomer (the one holding the same contact value) and shows pCustomer; a customer
+    ''' not saved yet is simply dropped.
+    ''' </summary>
+    Private Sub MergeThisRecordIntoRecord(pCustomer As tbl_Customer)
+        Dim vThisId = GetID()
+        If vThisId > 0 AndAlso vThisId <> pCustomer.col_ID Then
+            Using vMerge As New FormCustomerMerge
+                vMerge.MergeInto(CInt(vThisId), pCustomer.col_ID)
+            End Using
+        End If
+        GotoRec(pCustomer.col_ID)
+    End Sub
+
+End Class

@@ -1,0 +1,20 @@
+Imports Torritix.Data
+
+Partial Public Class CustomerSidePanelUC
+
+    ''' <summary>
+    ''' A customer picked in the quick lookup is shown in the panel; the search-the-web row (col_ID -1) starts the web search
+    ''' for the typed text instead.
+    ''' </summary>
+    Private Sub SearchableGridLookUpEditCustomerSearch_EditValueChanged(sender As Object, e As EventArgs)
+        Dim vPicked = TryCast(SearchableGridLookUpEditCustomerSearch.GetSelectedDataRow(), TorriTixDataContext.Customer.SearchCustomer)
+        If vPicked Is Nothing Then Exit Sub
+        If vPicked.col_ID = -1 Then
+            SearchTheWeb()
+            Exit Sub
+        End If
+        m_SelectedSearchCustomer = vPicked
+        LoadCustomer(vPicked.col_ID)
+    End Sub
+
+End Class

@@ -1,0 +1,39 @@
+' Stands in for CefSharp's Cef / CefSettings: the browser engine is initialised once per process
+' with its settings; no Chromium process is started (Mono cannot host it).
+Namespace CefSharp
+
+    Public Class CefSettings
+        Public ReadOnly Property CefCommandLineArgs As New Dictionary(Of String, String)
+        Public Property AcceptLanguageList As String
+    End Class
+
+    Public NotInheritable Class Cef
+        Private Sub New()
+        End Sub
+
+        Public Shared ReadOnly Property IsInitialized As Boolean
+            Get
+                Return Settings IsNot Nothing
+            End Get
+        End Property
+
+        ''' <summary>The settings of the initialised engine (Nothing before Initialize or after Shutdown).</summary>
+        Public Shared Property Settings As CefSettings
+
+        Public Shared Function Initialize(pSettings As CefSettings, pPerformDependencyCheck As Boolean, pBrowserProcessHandler As Object) As Boolean
+            If IsInitialized Then Throw New InvalidOperationException("Cef can only be initialized once per process.")
+            Settings = pSettings
+            Return True
+        End Function
+
+        Public Shared Sub Shutdown()
+            Settings = Nothing
+        End Sub
+    End Class
+
+End Namespace
+
+Namespace CefSharp.WinForms
+    Friend Module WinFormsNamespace
+    End Module
+End Namespace

@@ -1,0 +1,296 @@
+Imports System.Reflection
+Imports System.Windows.Forms
+Imports TorriTix.Data
+Imports Torritix.Customers
+Imports Torritix.Security.Authentication
+Imports Xunit
+
+''' <summary>
+''' The customer and animal screens (002) against the seeded clinic database, signed in as admin. Each test writes its
+''' own customers (names starting "Zq") and removes them again.
+''' </summary>
+Public Class CustomersTests
+    Implements IDisposable
+
+    Private ReadOnly m_Ids As New List(Of Integer)
+
+    Public Sub New()
+        Login.CompleteFormAuthenticationAndSetDepartment(Nothing, 1, Nothing)
+    End Sub
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        Using db As New TorriTixDataContext
+            For Each id In m_Ids
+                db.ExecuteCommand("DELETE FROM tbl_AnimalOwnerChange WHERE col_NewOwnerID = {0} OR col_PreviousOwnerID = {0}", id)
+                db.ExecuteCommand("DELETE FROM tbl_Animal WHERE col_CustomerID = {0}", id)
+                db.ExecuteCommand("DELETE FROM tbl_ContactCustomer WHERE col_CustomerID = {0}", id)
+                db.ExecuteCommand("DELETE FROM tbl_Customer WHERE col_ID = {0}", id)
+            Next
+        End Using
+        Login.LogOutUser()
+    End Sub
+
+    Private Function NewCustomer(pFirst As String, pLast As String, ParamArray pAnimals As String()) As Integer
+        Using db As New TorriTixDataContext
+            Dim c As New tbl_Customer With {.col_Customer = pLast & ", " & pFirst, .col_FirstName = pFirst, .col_LastName = pLast, .col_Address = "Zqgatan 1", .col_RDate = Date.Now}
+            For Each name In pAnimals
+                c.tbl_Animals.Add(New tbl_Animal With {.col_Name = name})
+            Next
+            c.tbl_ContactCustomers.Add(New tbl_ContactCustomer With {.col_ContactTypeID = 2, .col_ContactValue = "+4670" & pFirst.Length & Now.Ticks Mod 100000})
+            db.tbl_Customers.InsertOnSubmit(c)
+            db.SubmitChanges()
+            m_Ids.Add(c.col_ID)
+            Return c.col_ID
+        End Using
+    End Function
+
+    Private Shared Function Member(pObject As Object, pName As String) As Object
+        Dim t = pObject.GetType()
+        While t IsNot Nothing
+            Dim f = t.GetField(pName, BindingFlags.NonPublic Or BindingFlags.Public Or BindingFlags.Instance Or BindingFlags.DeclaredOnly)
+            If f IsNot Nothing Then Return f.GetValue(pObject)
+            Dim p = t.GetProperty(pName, BindingFlags.NonPublic Or BindingFlags.Public Or BindingFlags.Instance Or BindingFlags.DeclaredOnly)
+            If p IsNot Nothing Then Return p.GetValue(pObject, Nothing)
+            t = t.BaseType
+        End While
+        Return Nothing
+    End Function
+
+    Private Shared Sub SetMember(pObject As Object, pName As String, pValue As Object)
+        pObject.GetType().GetField(pName, BindingFlags.NonPublic Or BindingFlags.Instance).SetValue(pObject, pValue)
+    End Sub
+
+    Private Shared Sub Invoke(pObject As Object, pName As String, ParamArray pArgs As Object())
+        pObject.GetType().GetMethod(pName, BindingFlags.NonPublic Or BindingFlags.Public Or BindingFlags.Instance).Invoke(pObject, pArgs)
+    End Sub
+
+    Private Shared Sub PumpUntil(pDone As Func(Of Boolean))
+        Dim until = Date.Now.AddSeconds(20)
+        While Not pDone() AndAlso Date.Now < until
+            Application.DoEvents()
+            Threading.Thread.Sleep(20)
+        End While
+    End Sub
+
+    <Fact>
+    Public Sub SearchFindsAnimalAndPickerWritesCustomerBack()
+        Dim id = NewCustomer("Zqsearch", "Zqowner", "Zqfidox")
+        Dim target As New DevExpress.XtraEditors.LookUpEdit With {.Tag = "Customer"}
+        Using f As New CustomerSearch
+            f.StartSearch("zqfidox", target)
+            f.Show()
+            Dim view = CType(Member(f, "SearchResultView"), DevExpress.XtraGrid.Views.Grid.GridView)
+            PumpUntil(Function() view.RowCount > 0)
+            Assert.Equal(1, view.RowCount)
+            Assert.Equal("Zqfidox", view.GetRow(0).AnimalName)
+            Assert.Equal(id, view.GetRow(0).Customer.ID)
+            Invoke(f, "SearchResultView_DoubleClick", f, EventArgs.Empty)
+            Assert.Equal(id, target.EditValue)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub CustomerFormOpensAtRecordAndSavesNewCustomer()
+        Dim id = NewCustomer("Zqform", "Zqkund", "Zqcat")
+        Using f As New CustomerForm
+            f.GotoRec(id)
+            f.Show()
+            Application.DoEvents()
+            Assert.Equal(CLng(id), f.GetID())
+            Dim bs = CType(Member(f, "bsCustomer"), BindingSource)
+            Assert.Equal("Zqform", CType(bs.Current, tbl_Customer).col_FirstName)
+
+            CType(Member(f, "BarButtonItemNew"), DevExpress.XtraBars.BarButtonItem).PerformClick()
+            Dim created = CType(bs.Current, tbl_Customer)
+            created.col_FirstName = "Zqnew"
+            created.col_LastName = "Zqperson"
+            CType(Member(f, "BarButtonItemSave"), DevExpress.XtraBars.BarButtonItem).PerformClick()
+            Assert.True(created.col_ID > 0)
+            m_Ids.Add(created.col_ID)
+        End Using
+        Using db As New TorriTixDataContext
+            Assert.Equal("Zqperson", db.tbl_Customers.Single(Function(c) c.col_ID = m_Ids.Last).col_LastName)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub AddressIsSavedWithContactsAndDeleted()
+        Dim repository As New AddressRepository
+        Dim address As New AddressView With {.Name = "Zqklinik", .VisitAddress = "Zqvägen 2", .Comment = "remiss"}
+        address.Contacts.Add(New ContactView With {.ContactTypeID = 3, .Value = "031-123456", .DefaultValue = True})
+        repository.Save(address)
+        m_Ids.Add(address.ID)
+        Assert.Contains(repository.FindAll(), Function(a) a.ID = address.ID AndAlso a.Name = "Zqklinik")
+        Dim contacts = New AddressContactRepository(address).FindAll()
+        Assert.Equal("031-123456", Assert.Single(contacts).Value)
+        Assert.True(contacts(0).DefaultValue)
+        Assert.Empty(New AddressContactLogRepository(address).FindAll())
+        repository.Delete(address)
+        Using db As New TorriTixDataContext
+            Assert.False(db.tbl_Customers.Any(Function(c) c.col_ID = address.ID))
+            Assert.False(db.tbl_ContactCustomers.Any(Function(c) c.col_CustomerID = address.ID))
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub SidePanelShowsCustomerPickedInQuickLookup()
+        Dim id = NewCustomer("Zqpanel", "Zqside", "Zqdog")
+        Using host As New Form, panel As New CustomerSidePanelUC
+            host.Controls.Add(panel)
+            panel.Reload(False)
+            Dim lookup = CType(Member(panel, "SearchableGridLookUpEditCustomerSearch"), DevExpress.XtraEditors.GridLookUpEdit)
+            Dim row As New TorriTixDataContext.Customer.SearchCustomer With {.col_ID = id, .col_Name = "Zqside, Zqpanel"}
+            lookup.Properties.DataSource = New List(Of TorriTixDataContext.Customer.SearchCustomer) From {row}
+            lookup.EditValue = row
+            Using db As New TorriTixDataContext
+                Assert.Equal(db.tbl_Customers.Single(Function(c) c.col_ID = id).col_Customer, CType(Member(panel, "LinkLabelCustomerName"), Control).Text)
+            End Using
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub MergeMovesEveryRowOfTheRemovedCustomer()
+        Dim keep = NewCustomer("Zqkeep", "Zqmerge", "Zqa")
+        Dim remove = NewCustomer("Zqgone", "Zqmerge", "Zqb", "Zqc")
+        Using f As New FormCustomerMerge
+            Invoke(f, "MergeInto", remove, keep)
+        End Using
+        Using db As New TorriTixDataContext
+            Assert.False(db.tbl_Customers.Any(Function(c) c.col_ID = remove))
+            Assert.Equal(3, db.tbl_Animals.Count(Function(a) a.col_CustomerID = keep))
+            Assert.Equal(2, db.tbl_ContactCustomers.Count(Function(c) c.col_CustomerID = keep))
+            Assert.Equal(1, db.tbl_Customers.Single(Function(c) c.col_ID = keep).col_UserID)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub AnimalMoveWritesTheOwnerChange()
+        Dim oldOwner = NewCustomer("Zqold", "Zqmove", "Zqmoved")
+        Dim newOwner = NewCustomer("Zqnew", "Zqmove")
+        Using f As New FormAnimalChangeOwner
+            Dim ctx = CType(Member(f, "m_Context"), TorriTixDataContext)
+            SetMember(f, "m_Animal", ctx.tbl_Animals.Single(Function(a) a.col_CustomerID = oldOwner))
+            SetMember(f, "m_NewOwnerId", newOwner)
+            Invoke(f, "LoadSelectedAnimals")
+            Invoke(f, "Combine")
+        End Using
+        Using db As New TorriTixDataContext
+            Dim animal = db.tbl_Animals.Single(Function(a) a.col_Name = "Zqmoved")
+            Assert.Equal(newOwner, animal.col_CustomerID)
+            Dim change = db.tbl_AnimalOwnerChanges.Single(Function(c) c.col_AnimalID = animal.col_ID)
+            Assert.Equal(oldOwner, change.col_PreviousOwnerID)
+            Assert.Equal(newOwner, change.col_NewOwnerID)
+            Assert.Equal(79, change.col_ChangeTypeEnumID)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub AnimalMergeKeepsOneAnimal()
+        Dim owner = NewCustomer("Zqtwo", "Zqanimals", "Zqkeepme", "Zqdropme")
+        Using f As New FormAnimalMerge(owner)
+            Dim ctx = CType(Member(f, "m_Context"), TorriTixDataContext)
+            Dim keep = ctx.tbl_Animals.Single(Function(a) a.col_Name = "Zqkeepme")
+            SetMember(f, "m_Animal1", keep)
+            SetMember(f, "m_Animal2", ctx.tbl_Animals.Single(Function(a) a.col_Name = "Zqdropme"))
+            Invoke(f, "LoadSelectedAnimals")
+            CType(Member(f, "RadioGroupCombineTo"), DevExpress.XtraEditors.RadioGroup).EditValue = keep
+            Invoke(f, "Combine")
+        End Using
+        Using db As New TorriTixDataContext
+            Assert.Equal("Zqkeepme", db.tbl_Animals.Single(Function(a) a.col_CustomerID = owner).col_Name)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub AnonymisationClearsPersonalDataAndKeepsTheRest()
+        Dim id = NewCustomer("Zqanon", "Zqperson", "Zqpet")
+        Using db As New TorriTixDataContext
+            db.ExecuteCommand("UPDATE tbl_Customer SET col_CustomerNumber = 9876, col_PersonalNumber = '19800101-1234' WHERE col_ID = {0}", id)
+        End Using
+        Using f As New CustomerAnonymization
+            CType(Member(f, "m_AnonymizationRepository"), AnonymizationRepository).Anonymize(New List(Of Integer) From {id})
+        End Using
+        Using db As New TorriTixDataContext
+            Dim c = db.tbl_Customers.Single(Function(x) x.col_ID = id)
+            Assert.True(c.col_Anonymized)
+            Assert.Null(c.col_FirstName)
+            Assert.Null(c.col_Address)
+            Assert.Null(c.col_PersonalNumber)
+            Assert.NotEqual("Zqperson, Zqanon", c.col_Customer)
+            Assert.Empty(c.tbl_ContactCustomers)
+            Assert.Equal(9876, c.col_CustomerNumber)
+            Assert.Equal("Zqpet", Assert.Single(c.tbl_Animals).col_Name)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub ConsentSearchFindsSeededAnswer()
+        Using f As New CustomerConsentSearchForm
+            f.Show()
+            Invoke(f, "Search")
+            Dim grid = CType(Member(f, "GridControlConsents"), DevExpress.XtraGrid.GridControl)
+            Assert.NotEmpty(CType(grid.DataSource, IEnumerable).Cast(Of Object))
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub ContactInfoDialogAddsMissingDefaultContacts()
+        Dim id = NewCustomer("Zqinfo", "Zqdialog")
+        Using f As New CustomerContactInfoDialogForm With {.m_CustomerID = id}
+            f.Show()
+            Dim view = CType(Member(f, "GridViewContactInfo"), DevExpress.XtraGrid.Views.Grid.GridView)
+            Assert.True(view.RowCount > 0)
+            For i = 0 To view.RowCount - 1
+                Dim row = CType(view.GetRow(i), tbl_ContactCustomer)
+                If String.IsNullOrEmpty(row.col_ContactValue) Then row.col_ContactValue = "zq" & i & "@example.se"
+            Next
+            CType(Member(f, "SimpleButtonOK"), DevExpress.XtraEditors.SimpleButton).PerformClick()
+        End Using
+        Using db As New TorriTixDataContext
+            Assert.True(db.tbl_ContactCustomers.Count(Function(c) c.col_CustomerID = id) > 1)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub CustomerServiceReadsCustomerWithAnimalsAndFindsDuplicates()
+        Dim id = NewCustomer("Zqservice", "Zqlookup", "Zqone", "Zqtwo")
+        Using service As New Torritix.Customers.CustomerService
+            Dim c = service.GetById(id)
+            Assert.Equal("Zqservice", c.FirstName)
+            Assert.Equal(2, c.Animals.Count)
+            Assert.Equal(c.Contacts.Single.ContactValue, c.CustomerMobileOrPhone)
+            Assert.True(service.DoesCustomerExists("Zqservice", "Zqlookup", "Zqgatan 1", Nothing))
+            Assert.False(service.DoesCustomerExists("Zqservice", "Zqother", "Zqgatan 1", Nothing))
+            Assert.True(service.CheckContactValueForDuplicates(c.CustomerMobileOrPhone, Torritix.Common.DevTypes.ContactTypeCode.PhoneMobile))
+            Assert.Null(service.GetById(-1))
+        End Using
+    End Sub
+
+    Private Class Registry
+        Implements Torritix.Interop.IFormRegstry, Torritix.Interop.IApplicationContext
+        Public ReadOnly Forms As New Dictionary(Of Torritix.Interop.EnumFormType, Type)
+        Public Sub Register(pFormType As Torritix.Interop.EnumFormType, pType As Type) Implements Torritix.Interop.IFormRegstry.Register
+            Forms(pFormType) = pType
+        End Sub
+        Public Function GetForm(pFormType As Torritix.Interop.EnumFormType) As Torritix.Interop.FormRegisterInfo Implements Torritix.Interop.IFormRegstry.GetForm
+            Return New Torritix.Interop.FormRegisterInfo With {.FormType = Forms(pFormType)}
+        End Function
+        Public ReadOnly Property FormRegistry As Torritix.Interop.IFormRegstry Implements Torritix.Interop.IApplicationContext.FormRegistry
+            Get
+                Return Me
+            End Get
+        End Property
+        Public ReadOnly Property CommandHandler As Torritix.Interop.ICommandHandler Implements Torritix.Interop.IApplicationContext.CommandHandler
+    End Class
+
+    <Fact>
+    Public Sub ModuleRegistersItsFormsAndFormKeysMeet()
+        Dim app As New Registry
+        Call New CustomerModule().Register(app)
+        Assert.Equal(GetType(CustomerSearch), app.Forms(Torritix.Interop.EnumFormType.ListView))
+        Assert.Equal(GetType(AddressForm), app.Forms(Torritix.Interop.EnumFormType.DetailView))
+        Assert.Equal(Torritix.Interop.EnumFormType.Customer, Torritix.Interop.EnumFormType.CustomerForm)
+        Assert.Equal(Torritix.Interop.EnumFormType.Animal, Torritix.Interop.EnumFormType.AnimalForm)
+    End Sub
+
+End Class
