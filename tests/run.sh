@@ -13,7 +13,7 @@ out=$(mktemp)
 display=()
 if [ -z "${DISPLAY:-}" ]; then display=(xvfb-run -a -s "-screen 0 1600x1000x24"); fi
 set +e
-"${display[@]}" mono "$runner" tests/TorritixTests/bin/Debug/net48/TorritixTests.dll -noappdomain -parallel none "$@" 2>&1 | tee "$out"
+timeout "${TORRITIX_TEST_TIMEOUT:-1800}" "${display[@]}" mono "$runner" tests/TorritixTests/bin/Debug/net48/TorritixTests.dll -noappdomain -parallel none "$@" 2>&1 | tee "$out"
 code=${PIPESTATUS[0]}
 set -e
 line=$(grep -E 'Total: [0-9]+' "$out" | tail -1 || true)

@@ -87,8 +87,8 @@ Public Class ChangeConnectionForm
         Controls.Add(mClinic)
         Controls.Add(New Label With {.Text = "Clinic database", .Dock = DockStyle.Top, .Height = 18})
         CancelButton = cancel
-        mClinic.Text = My.Settings.TorriTix_ClinicConnectionString
-        mBinaries.Text = My.Settings.TorriTix_BinariesConnectionString
+        mClinic.Text = Torritix.AppConfig.Database.GetClinicConnectionString()
+        mBinaries.Text = Torritix.AppConfig.Database.LoadBinariesConnectionString()
     End Sub
 
     Private Sub Edit(pBox As TextBox)

@@ -678,7 +678,7 @@ Partial Public Class Main
                                 DevExpress.XtraEditors.XtraMessageBox.Show(StringsRes.FeatureComingSoon, My.Application.Info.ProductName, MessageBoxButtons.OK, System.Windows.Forms.MessageBoxIcon.Information)
                             End If
                             Me.Ribbon.SelectedPage = Me.RibbonPageSettings
-                        Case "Torritix.Data.tbl_UserAccountClient"
+                        Case "TorriTix.Data.tbl_UserAccountClient"
                             ' This case is reached through the ToString match on the tag's type
                             ' name, and the Tag object itself is passed on.
                             QuickLogin(DirectCast(e.Item.Tag, Torritix.Data.tbl_UserAccountClient))

@@ -137,13 +137,10 @@ Partial Public Class Main
 
 #Region "Session"
 
-    ''' <summary>Ribbon, side panels and status bar follow the sign-in state.</summary>
+    ''' <summary>The login item, the side panels, the title and the items the user may use follow the sign-in state.</summary>
     Public Sub ChangeLoginStatusInMain(pLoggedIn As Boolean)
         If mLogInCaption Is Nothing Then mLogInCaption = BarButtonItemLoginLogOut.Caption
         BarButtonItemLoginLogOut.Caption = If(pLoggedIn, Torritix.Common.Resources.StringsRes.Logout, mLogInCaption)
-        For Each page As RibbonPage In RibbonControl.Pages
-            page.Visible = pLoggedIn OrElse page Is RibbonControl.Pages(0)
-        Next
         For Each panel As DevExpress.XtraBars.Docking.DockPanel In DockManager1.Panels
             panel.Enabled = pLoggedIn
         Next

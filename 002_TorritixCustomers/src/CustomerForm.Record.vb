@@ -9,6 +9,7 @@ Partial Public Class CustomerForm
 
     Protected Overrides Sub OnLoad(e As EventArgs)
         MyBase.OnLoad(e)
+        AddTasks()
         If m_PendingRecordId > 0 Then GotoRec(m_PendingRecordId)
         m_PendingRecordId = 0
     End Sub
@@ -62,6 +63,37 @@ Partial Public Class CustomerForm
     End Sub
 
     Public Sub FormValue(ByRef pValues() As Object, Optional pSetValue As Boolean = True) Implements IPVForm.FormValue
+    End Sub
+
+    ''' <summary>The Search button: the customer and animal search as a picker for the find box; the picked customer is shown.</summary>
+    Private Sub BarButtonItemSearch_ItemClick(sender As Object, e As DevExpress.XtraBars.ItemClickEventArgs) Handles BarButtonItemSearch.ItemClick
+        Using vSearch As New CustomerSearch
+            vSearch.StartSearch(SearchableGridLookUpEditCustomerSearch.AutoSearchText, SearchableGridLookUpEditCustomerSearch)
+            CType(vSearch, Form).ShowDialog(Me)
+        End Using
+        If TypeOf SearchableGridLookUpEditCustomerSearch.EditValue Is Integer Then GotoRec(CInt(SearchableGridLookUpEditCustomerSearch.EditValue))
+    End Sub
+
+    ''' <summary>
+    ''' The Tasks menu: merge two customers, move an animal to another owner, merge two animals of the customer shown;
+    ''' each wizard opens as a dialog and the customer is read again afterwards.
+    ''' </summary>
+    Private Sub AddTasks()
+        For Each vWizard In {GetType(FormCustomerMerge), GetType(FormAnimalChangeOwner), GetType(FormAnimalMerge)}
+            Dim vItem As New DevExpress.XtraBars.BarButtonItem With {.Caption = New System.ComponentModel.ComponentResourceManager(vWizard).GetString("$this.Text"), .Tag = vWizard}
+            BarManager1.Items.Add(vItem)
+            BarLinkContainerItemTasks.AddItem(vItem)
+            AddHandler vItem.ItemClick, AddressOf TaskItem_ItemClick
+        Next
+    End Sub
+
+    Private Sub TaskItem_ItemClick(sender As Object, e As DevExpress.XtraBars.ItemClickEventArgs)
+        Dim vWizard = CType(e.Item.Tag, Type)
+        Dim vId = GetID()
+        Using vForm = If(vWizard Is GetType(FormAnimalMerge), New FormAnimalMerge(CInt(vId)), CType(Activator.CreateInstance(vWizard), Form))
+            vForm.ShowDialog(Me)
+        End Using
+        GotoRec(vId)
     End Sub
 
     ''' <summary>

@@ -16,4 +16,8 @@ Partial Public Class CustomerSearch
                     End Sub)
     End Sub
 
+    Private Sub btnClose_ItemClick(sender As Object, e As DevExpress.XtraBars.ItemClickEventArgs) Handles btnClose.ItemClick
+        Close()
+    End Sub
+
 End Class

@@ -7,7 +7,9 @@ Partial Public Class CustomerSidePanelUC
     ''' for the typed text instead.
     ''' </summary>
     Private Sub SearchableGridLookUpEditCustomerSearch_EditValueChanged(sender As Object, e As EventArgs)
-        Dim vPicked = TryCast(SearchableGridLookUpEditCustomerSearch.GetSelectedDataRow(), TorriTixDataContext.Customer.SearchCustomer)
+        Dim vValue = SearchableGridLookUpEditCustomerSearch.EditValue
+        Dim vPicked = TryCast(vValue, TorriTixDataContext.Customer.SearchCustomer)
+        If vPicked Is Nothing AndAlso TypeOf vValue Is Integer AndAlso m_Source IsNot Nothing Then vPicked = m_Source.FirstOrDefault(Function(c) c.col_ID = CInt(vValue))
         If vPicked Is Nothing Then Exit Sub
         If vPicked.col_ID = -1 Then
             SearchTheWeb()

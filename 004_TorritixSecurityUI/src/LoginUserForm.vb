@@ -160,8 +160,8 @@ Public Class LoginUserForm
                     If m_UserLoginID <> Integer.MinValue Then
                         Login.CompleteFormAuthenticationAndSetDepartment(Me.MdiParent, m_UserLoginID, m_UserAccountClientID)
 
-                        DialogResult = System.Windows.Forms.DialogResult.OK
                         m_Close = True
+                        DialogResult = System.Windows.Forms.DialogResult.OK
 
                     Else
                         ' The session is not completed on this click, and m_Close stays False.
@@ -175,8 +175,8 @@ Public Class LoginUserForm
                     'lo e se e autenticazione a passi e devi ciclare sulle accountclient 
                     If LookUpEditAccountClient.EditValue IsNot Nothing Then
                         Login.CompleteFormAuthenticationAndSetDepartment(Me.MdiParent, m_UserLoginID, CType(LookUpEditAccountClient.EditValue, Login.AccountClientDepartments))
-                        DialogResult = System.Windows.Forms.DialogResult.OK
                         m_Close = True
+                        DialogResult = System.Windows.Forms.DialogResult.OK
 
                     Else
                         LabelControlFeedback.Text = My.Resources.AskAccountClient
@@ -402,8 +402,8 @@ Public Class LoginUserForm
                 m_HasLoggedIn = True
                 Login.CompleteFormAuthenticationAndSetDepartment(Me.MdiParent, m_UserLoginID, m_UserAccountClientID)
 
-                DialogResult = System.Windows.Forms.DialogResult.OK
                 m_Close = True
+                DialogResult = System.Windows.Forms.DialogResult.OK
                 Me.Close()
             End If
         End If

@@ -509,6 +509,7 @@ Public Class UserRoleAccessControlForm
         ' AddNew makes the new entity the Current row, which Save later picks up. The permission
         ' grid is cleared below because the new role has no rights yet.
         UserRoleName = CType(bsUserRoleNames.AddNew, tbl_UserRoleName)
+        bsUserRoleNames.Position = bsUserRoleNames.IndexOf(UserRoleName)
         lciNewName.Visibility = DevExpress.XtraLayout.Utils.LayoutVisibility.Always
         lciRoleNameLookup.Visibility = DevExpress.XtraLayout.Utils.LayoutVisibility.Never
         TextEditNewName.Focus()

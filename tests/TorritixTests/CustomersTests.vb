@@ -2,7 +2,6 @@ Imports System.Reflection
 Imports System.Windows.Forms
 Imports TorriTix.Data
 Imports Torritix.Customers
-Imports Torritix.Security.Authentication
 Imports Xunit
 
 ''' <summary>
@@ -15,7 +14,8 @@ Public Class CustomersTests
     Private ReadOnly m_Ids As New List(Of Integer)
 
     Public Sub New()
-        Login.CompleteFormAuthenticationAndSetDepartment(Nothing, 1, Nothing)
+        Torritix.Security.User.SignIn(1, "admin", "Administrator", 1, "Torritix Djurklinik AB", 1, "Smådjur", 1, "Torritix Djurklinik")
+        If Torritix.Security.User.Layouts Is Nothing Then Torritix.Security.User.Layouts = New Torritix.Security.UserLayouts
     End Sub
 
     Public Sub Dispose() Implements IDisposable.Dispose
@@ -27,7 +27,7 @@ Public Class CustomersTests
                 db.ExecuteCommand("DELETE FROM tbl_Customer WHERE col_ID = {0}", id)
             Next
         End Using
-        Login.LogOutUser()
+        Torritix.Security.User.SignOut()
     End Sub
 
     Private Function NewCustomer(pFirst As String, pLast As String, ParamArray pAnimals As String()) As Integer

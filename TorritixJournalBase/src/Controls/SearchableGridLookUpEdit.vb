@@ -17,9 +17,22 @@ Namespace Torritix.Controls.MultiColumnGridLookupEditBase
             End Get
         End Property
 
+        Private m_Typing As Boolean
+
         Protected Overrides Sub OnTypedText(text As String)
             m_AutoSearchText = If(text, String.Empty)
-            MyBase.OnTypedText(text)
+            m_Typing = True
+            Try
+                MyBase.OnTypedText(text)
+            Finally
+                m_Typing = False
+            End Try
+        End Sub
+
+        ''' <summary>A value that does not come from typing (a picked row) ends the typed search before the change is reported.</summary>
+        Protected Overrides Sub OnEditValueChanging(e As DevExpress.XtraEditors.Controls.ChangingEventArgs)
+            If Not m_Typing Then m_AutoSearchText = String.Empty
+            MyBase.OnEditValueChanging(e)
         End Sub
 
         Protected Overrides Sub OnEditValueChanged()

@@ -1,0 +1,104 @@
+Imports System.Reflection
+Imports Microsoft.Win32
+Imports Torritix.Common.DevTypes
+Imports Torritix.DBUpgradeSMO
+Imports Torritix.Journal
+Imports Xunit
+
+''' <summary>
+''' The program's start (001) up to its licence check, against the SQL Server stand-in, and the
+''' licence check itself. The connection settings point at the stand-in as stubs/set-connection.sh
+''' writes them.
+''' </summary>
+Public Class JournalTests
+
+    Private Const cClinic As String = "Data Source=127.0.0.1,14330;Initial Catalog=TorriTix Clinic;User ID=torritix;Password=torritix;Encrypt=false"
+    Private Const cBinaries As String = "Data Source=127.0.0.1,14330;Initial Catalog=TorriTix Binaries;User ID=torritix;Password=torritix;Encrypt=false"
+    Private Shared ReadOnly All As BindingFlags = BindingFlags.Public Or BindingFlags.NonPublic Or BindingFlags.Instance Or BindingFlags.Static
+
+    Private Shared Sub PointConnectionAtStandIn()
+        Using key = Registry.CurrentUser.CreateSubKey("Software\TorriTix\Clinic")
+            key.SetValue("ClinicConnectionString", cClinic)
+            key.SetValue("BinariesConnectionString", cBinaries)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub ConnectionGoesThroughTheStandIn()
+        PointConnectionAtStandIn()
+        ConfigureConnections.SetFullConnection()
+        Assert.True(ConfigureConnections.CheckCurrentConnections())
+        Assert.Contains("127.0.0.1,14330", Torritix.AppConfig.Database.ExistingConnectionString)
+        Assert.Contains("TorriTix Binaries", Torritix.AppConfig.Database.LoadBinariesConnectionString())
+    End Sub
+
+    <Fact>
+    Public Sub DatabaseUpgradesFindNothingToDo()
+        PointConnectionAtStandIn()
+        ConfigureConnections.SetFullConnection()
+        For Each db In {Database.CommonJournal, Database.VetTypes, Database.TorriTixTypes}
+            Dim steps As New List(Of String)
+            Dim task As New UpgradeCommonJournalDatabaseTask(Threading.SynchronizationContext.Current, db, ApplicationType.Clinic)
+            AddHandler task.TaskDescriptionChanged, Sub(s, e) steps.Add(e.TaskDescription)
+            task.Start()
+            Assert.Equal({"Checking database " & db.ToString() & "...", "Database " & db.ToString() & " is up to date"}, steps)
+        Next
+    End Sub
+
+    <Fact>
+    Public Sub FirstShowRunsItsStepsUpToTheLicenceCheck()
+        PointConnectionAtStandIn()
+        Dim program = GetType(ConfigureConnections).Assembly
+        Dim forms = program.GetType("Torritix.Journal.My.MyProject").GetProperty("Forms", All).GetValue(Nothing)
+        Dim main = CType(forms.GetType().GetProperty("Main", All).GetValue(forms), Windows.Forms.Form)
+        Dim run = Sub(name As String) main.GetType().GetMethod(name, All, Nothing, Type.EmptyTypes, Nothing).Invoke(main, Nothing)
+        Try
+            run("DoDatabaseUpgrades")
+            Torritix.AppConfig.Settings.Enterprise.DeserializeSettings(True)
+            run("Startup")
+            run("DisplayVersionData")
+            run("SetCountryCode")
+
+            Assert.NotNull(Torritix.Business.Rules.RuleSets.RuleSetProvider)
+            Dim connection = CType(main.GetType().GetProperty("BarStaticItemConnection", All).GetValue(main), DevExpress.XtraBars.BarStaticItem)
+            Assert.Contains("127.0.0.1,14330 / TorriTix Clinic", connection.Caption)
+            ' tbl_ApplicationSettings of the seed: CountryCode SE.
+            Dim settings = program.GetType("Torritix.Journal.My.MySettings").GetProperty("Default", All).GetValue(Nothing)
+            Assert.Equal("SE", CStr(settings.GetType().GetProperty("Country").GetValue(settings)))
+        Finally
+            DevExpress.XtraSplashScreen.SplashScreenManager.CloseForm(False)
+            main.Dispose()
+            DetachMainHandlerFromLogin()
+        End Try
+    End Sub
+
+    ' The program keeps its one MainHandler subscribed to the sign-in events for its whole run;
+    ' the disposed test window's handler must not hear the sign-ins of later tests.
+    Private Shared Sub DetachMainHandlerFromLogin()
+        For Each name In {"UserSuccessfullyAuthenticatedEvent", "UserLoggedOutEvent", "ShowTheNewUserHisAccountFormEvent"}
+            Dim field = GetType(Torritix.Security.Authentication.Login).GetField(name, All)
+            Dim handlers = CType(field.GetValue(Nothing), [Delegate])
+            If handlers Is Nothing Then Continue For
+            For Each handler In handlers.GetInvocationList()
+                If TypeOf handler.Target Is MainHandler Then handlers = [Delegate].Remove(handlers, handler)
+            Next
+            field.SetValue(Nothing, handlers)
+        Next
+    End Sub
+
+    <Fact>
+    Public Sub LicenceCheckRefusesWithoutLicence()
+        Dim key = Torritix.AppConfig.Settings.Enterprise.LicenseKey
+        Try
+            Torritix.AppConfig.Settings.Enterprise.LicenseKey = ""
+            Assert.Equal(ProgramModus.Invalid, Torritix.ProductSegmentation.LicenseRepository.CheckLicenseValidityLoadRestrictionsUpdatesAndGetModus(True))
+            ' A key the licence server has not confirmed is no licence either.
+            Torritix.AppConfig.Settings.Enterprise.LicenseKey = "TEST-0000-0000"
+            Assert.Equal(ProgramModus.Invalid, Torritix.ProductSegmentation.LicenseRepository.CheckLicenseValidityLoadRestrictionsUpdatesAndGetModus(False))
+            Assert.Equal(ProgramModus.Invalid, Torritix.ProductSegmentation.LicenseRepository.CheckLicenseValidityLoadRestrictionsUpdatesAndGetModus(True))
+        Finally
+            Torritix.AppConfig.Settings.Enterprise.LicenseKey = key
+        End Try
+    End Sub
+
+End Class
