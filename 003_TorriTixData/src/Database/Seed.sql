@@ -441,9 +441,9 @@ GO
 -- customers
 SET IDENTITY_INSERT [dbo].[tbl_Customer] ON
 INSERT INTO [dbo].[tbl_Customer] ([col_ID], [col_Customer], [col_CustomerTypeID], [col_LastName], [col_FirstName], [col_Address], [col_ZipCodeID], [col_CustomerNumber], [col_CustomerType], [col_StdUserID], [col_UserID], [col_RDate], [col_UDate], [col_IsUsingSMSAsCommunication], [col_IsUsingEmailAsCommunication], [col_MainSpeciesID], [col_IsAllowedCredit], [col_IsGoldCustomer], [col_IsImportantMessage], [col_IsInActive], [col_IsUsingLetterAsCommunication], [col_IsCreditCheckAllowed], [col_IsReferred], [col_Anonymized]) VALUES
-    (1, N'Andersson, Karin', 1, N'Andersson', N'Karin', N'Storgatan 10', 1, 1001, 1, 1, 1, '2024-01-02T09:00:00', '2024-01-02T09:00:00', 1, 1, 1, 0, 0, 0, 0, 0, 0, 0, 0),
-    (2, N'Johansson, Per', 1, N'Johansson', N'Per', N'Avenyn 5', 2, 1002, 1, 1, 1, '2024-01-02T09:00:00', '2024-01-02T09:00:00', 1, 1, 1, 0, 0, 0, 0, 0, 0, 0, 0),
-    (3, N'Larsen, Ingrid', 1, N'Larsen', N'Ingrid', N'Karl Johans gate 3', 3, 1003, 1, 1, 1, '2024-01-02T09:00:00', '2024-01-02T09:00:00', 1, 0, 1, 0, 0, 0, 0, 0, 0, 0, 0),
+    (1, N'Andersson, Karin', 1, N'Andersson', N'Karin', N'Storgatan 10', 1, 1001, 0, 1, 1, '2024-01-02T09:00:00', '2024-01-02T09:00:00', 1, 1, 1, 0, 0, 0, 0, 0, 0, 0, 0),
+    (2, N'Johansson, Per', 1, N'Johansson', N'Per', N'Avenyn 5', 2, 1002, 0, 1, 1, '2024-01-02T09:00:00', '2024-01-02T09:00:00', 1, 1, 1, 0, 0, 0, 0, 0, 0, 0, 0),
+    (3, N'Larsen, Ingrid', 1, N'Larsen', N'Ingrid', N'Karl Johans gate 3', 3, 1003, 0, 1, 1, '2024-01-02T09:00:00', '2024-01-02T09:00:00', 1, 0, 1, 0, 0, 0, 0, 0, 0, 0, 0),
     (4, N'Agria Djurförsäkring', 2, N'Agria Djurförsäkring', NULL, N'Box 70306', 1, 1004, 1, 1, 1, '2024-01-02T09:00:00', '2024-01-02T09:00:00', 1, 0, NULL, 0, 0, 0, 0, 0, 0, 0, 0)
 SET IDENTITY_INSERT [dbo].[tbl_Customer] OFF
 GO
