@@ -74,7 +74,7 @@ Public Class JournalTests
 
     ' The program keeps its one MainHandler subscribed to the sign-in events for its whole run;
     ' the disposed test window's handler must not hear the sign-ins of later tests.
-    Private Shared Sub DetachMainHandlerFromLogin()
+    Friend Shared Sub DetachMainHandlerFromLogin()
         For Each name In {"UserSuccessfullyAuthenticatedEvent", "UserLoggedOutEvent", "ShowTheNewUserHisAccountFormEvent"}
             Dim field = GetType(Torritix.Security.Authentication.Login).GetField(name, All)
             Dim handlers = CType(field.GetValue(Nothing), [Delegate])

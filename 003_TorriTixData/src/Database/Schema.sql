@@ -7263,3 +7263,13 @@ BEGIN
      ORDER BY u.[col_Name]
 END
 GO
+
+-- Sum of a bill's lines, with each line's tax added when @InclusiveTaxes = 1; NULL for a bill without lines.
+CREATE FUNCTION [dbo].[ufn_BillTotal](@BillID INT, @InclusiveTaxes BIT) RETURNS MONEY
+AS
+BEGIN
+    RETURN (SELECT SUM(CASE WHEN @InclusiveTaxes = 1 THEN s.[col_Amount] * (100 + COALESCE(s.[col_TaxRate], 0)) / 100 ELSE s.[col_Amount] END)
+              FROM [dbo].[tbl_BillSub] s
+             WHERE s.[col_BillID] = @BillID)
+END
+GO

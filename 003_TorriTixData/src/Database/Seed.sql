@@ -568,3 +568,10 @@ INSERT INTO [dbo].[tbl_CustomerConsent] ([col_ID], [col_CustomerID], [col_Consen
 SET IDENTITY_INSERT [dbo].[tbl_CustomerConsent] OFF
 GO
 
+
+-- the default medicines account (DevTypes.AccountKey.Medicines) a new medicine package's price journal is booked on
+SET IDENTITY_INSERT [dbo].[tbl_Account] ON
+INSERT INTO [dbo].[tbl_Account] ([col_ID], [col_IsDefaultAccount], [col_Name], [col_Number], [col_AccountKeyEnumID]) VALUES
+    (1, 1, N'Läkemedel', N'3010', 2)
+SET IDENTITY_INSERT [dbo].[tbl_Account] OFF
+GO

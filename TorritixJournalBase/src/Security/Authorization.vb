@@ -15,7 +15,7 @@ Namespace Torritix.Security.Authorization
         ''' <summary>
         ''' The user's right to the ribbon group pGroupName, or, when it is empty, to the groups of the main window's ribbon
         ''' holding an item whose Tag is the form's name (the best of them). pDefault when nobody is signed in, no group
-        ''' is found or the role has no right for it.
+        ''' is found or the role has no right for it (a system administrator's role: full access).
         ''' </summary>
         Public Function GetUsersFormAccessRights(pForm As Form, pGroupName As String, pDefault As FormAccessEnum) As FormAccessEnum
             If Not String.IsNullOrEmpty(pGroupName) Then Return RightOf({pGroupName}, pDefault)
@@ -54,7 +54,7 @@ Namespace Torritix.Security.Authorization
             If User.UserId = 0 Then Return pDefault
             Dim rights = RightsOfUser()
             Dim found = pGroupNames.Where(Function(g) rights.ContainsKey(g)).Select(Function(g) rights(g)).ToList()
-            If found.Count = 0 Then Return pDefault
+            If found.Count = 0 Then Return If(User.IsSystemAdministrator, FormAccessEnum.FullAccess, pDefault)
             Return found.Max()
         End Function
 

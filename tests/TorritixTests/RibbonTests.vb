@@ -1,0 +1,99 @@
+Imports System.Reflection
+Imports System.Windows.Forms
+Imports Torritix.Security
+Imports Xunit
+
+''' <summary>
+''' The main window's ribbon dispatch (001), its access check and CommandHandler's navigation, on a main window whose
+''' first show runs without its splash steps (the form's own SetVisibleCore) and without Main_Shown (it would open the login dialog).
+''' </summary>
+Public Class RibbonTests
+
+    Private Shared ReadOnly All As BindingFlags = BindingFlags.Public Or BindingFlags.NonPublic Or BindingFlags.Instance Or BindingFlags.Static
+    Private Shared ReadOnly Program As Assembly = GetType(Torritix.Journal.ConfigureConnections).Assembly
+
+    Private Shared Sub SignIn(pUserId As Integer, pName As String, pAdministrator As Boolean)
+        User.SignIn(pUserId, pName, pName, 1, "Torritix Djurklinik AB", 1, "Smådjur", 1, "Torritix Djurklinik")
+        User.IsSystemAdministrator = pAdministrator
+        If User.Layouts Is Nothing Then User.Layouts = New UserLayouts
+        Authorization.FormAccessRights.Reset()
+    End Sub
+
+    Private Shared Sub WithMain(pAction As Action(Of Form))
+        Dim forms = Program.GetType("Torritix.Journal.My.MyProject").GetProperty("Forms", All).GetValue(Nothing)
+        Dim main = CType(forms.GetType().GetProperty("Main", All).GetValue(forms), Form)
+        Try
+            main.GetType().GetEvent("Shown").RemoveEventHandler(main, [Delegate].CreateDelegate(GetType(EventHandler), main, "Main_Shown"))
+            Dim show As New Emit.DynamicMethod("FormSetVisibleCore", Nothing, {GetType(Form), GetType(Boolean)}, GetType(Form), True)
+            Dim il = show.GetILGenerator()
+            il.Emit(Emit.OpCodes.Ldarg_0)
+            il.Emit(Emit.OpCodes.Ldarg_1)
+            il.Emit(Emit.OpCodes.Call, GetType(Form).GetMethod("SetVisibleCore", All))
+            il.Emit(Emit.OpCodes.Ret)
+            show.Invoke(Nothing, New Object() {main, True})
+            Application.DoEvents()
+            Assert.Same(main, Application.OpenForms("Main"))
+            pAction(main)
+        Finally
+            For Each child In main.MdiChildren
+                child.Dispose()
+            Next
+            main.Dispose()
+            JournalTests.DetachMainHandlerFromLogin()
+            Authorization.FormAccessRights.Reset()
+            User.SignOut()
+        End Try
+    End Sub
+
+    Private Shared Sub ClickInGroup(pMain As Form, pTag As String)
+        Dim ribbon = CType(pMain.GetType().GetProperty("RibbonControl", All).GetValue(pMain), DevExpress.XtraBars.Ribbon.RibbonControl)
+        Dim item = ribbon.Items.Cast(Of DevExpress.XtraBars.BarItem).First(Function(i) TypeOf i.Tag Is String AndAlso CStr(i.Tag) = pTag)
+        Dim link = item.Links.First(Function(l) TypeOf l.LinkedObject Is DevExpress.XtraBars.Ribbon.RibbonPageGroupItemLinkCollection)
+        link.GetType().GetMethod("RaiseClick", All).Invoke(link, Nothing)
+        Application.DoEvents()
+    End Sub
+
+    <Fact>
+    Public Sub RibbonItemOpensItsScreenOnceAndActivatesItAgain()
+        SignIn(1, "admin", True)
+        WithMain(Sub(main)
+                     ClickInGroup(main, "LabOverviewForm")
+                     Dim opened = main.MdiChildren.Where(Function(f) TypeOf f Is Torritix.PatientRecord.LabOverviewForm).ToList()
+                     Assert.Equal(1, opened.Count)
+                     ClickInGroup(main, "LabOverviewForm")
+                     Assert.Equal(opened, main.MdiChildren.Where(Function(f) TypeOf f Is Torritix.PatientRecord.LabOverviewForm).ToList())
+                 End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub AccessCheckRefusesAScreenNoGroupOfTheRoleNames()
+        SignIn(2, "user", False)
+        WithMain(Sub(main)
+                     Dim handler = CType(main, Torritix.Common.Bll.iMDIParent).MainHandler
+                     Using animal As New Torritix.Journal.AnimalForm, customer As New Torritix.Customers.CustomerForm
+                         ' Reception has no group with AnimalForm (the enterprise default, no access) and reads only the users' group.
+                         Assert.Equal(Authorization.FormAccessEnum.NoAccess, handler.GetFormAccessRights(animal, ""))
+                         Assert.Equal(Authorization.FormAccessEnum.ViewOnly, handler.GetFormAccessRights(customer, "RibbonPageGroupUsers"))
+                         Assert.Equal(Authorization.FormAccessEnum.FullAccess, handler.GetFormAccessRights(customer, ""))
+                         SignIn(1, "admin", True)
+                         Assert.Equal(Authorization.FormAccessEnum.FullAccess, handler.GetFormAccessRights(animal, ""))
+                     End Using
+                 End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub CommandHandlerNavigatesToACustomer()
+        SignIn(1, "admin", True)
+        WithMain(Sub(main)
+                     Dim registry = Activator.CreateInstance(Program.GetType("Torritix.Journal.FormRegistry"), True)
+                     Dim commands = CType(Activator.CreateInstance(Program.GetType("Torritix.Journal.CommandHandler"), All, Nothing, {registry}, Nothing), Torritix.Interop.ICommandHandler)
+                     commands.Execute(New Torritix.Interop.NavigateRecordCommand(Torritix.Interop.EnumFormType.Customer, 2))
+                     Application.DoEvents()
+                     Dim customer = main.MdiChildren.OfType(Of Torritix.Customers.CustomerForm).Single()
+                     Assert.Equal(2L, CLng(CType(customer, Torritix.Common.Bll.IPVForm).GetID()))
+                     commands.Execute(New Torritix.Interop.OpenFormCommand(Torritix.Interop.EnumFormType.Customer))
+                     Assert.Same(customer, main.MdiChildren.OfType(Of Torritix.Customers.CustomerForm).Single())
+                 End Sub)
+    End Sub
+
+End Class
