@@ -9,6 +9,11 @@ Imports Xunit
 ''' </summary>
 Public Class LoginTests
 
+    ' A main window an earlier test made stays subscribed to the sign-in events; these tests sign in without one.
+    Public Sub New()
+        JournalTests.DetachMainHandlerFromLogin()
+    End Sub
+
     <Fact>
     Public Sub RightPasswordGivesUserAndDepartment()
         Dim result = Login.AuthenticateUserByUserNameAndPassword("admin", "admin")

@@ -11,6 +11,11 @@ Imports Xunit
 ''' </summary>
 Public Class SecurityUITests
 
+    ' A main window an earlier test made stays subscribed to the sign-in events; these tests sign in without one.
+    Public Sub New()
+        JournalTests.DetachMainHandlerFromLogin()
+    End Sub
+
     Private Shared Function Ctl(pForm As Form, pName As String) As Object
         Return pForm.GetType().GetProperty(pName, BindingFlags.Instance Or BindingFlags.NonPublic Or BindingFlags.Public).GetValue(pForm)
     End Function
