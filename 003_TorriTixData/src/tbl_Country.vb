@@ -39,7 +39,7 @@ Partial Public Class tbl_Country
         _tbl_AnimalSpeciesTranslations = New EntitySet(Of tbl_AnimalSpeciesTranslation)(Sub(e) e.tbl_Country = Me, Sub(e) e.tbl_Country = Nothing)
     End Sub
 
-    <Column(DbType:="NVarChar(50) NOT NULL", IsPrimaryKey:=True, CanBeNull:=False)>
+    <Column(DbType:="NVarChar(5) NOT NULL", IsPrimaryKey:=True, CanBeNull:=False)>
     Public Property col_Culturename As String
 
     <Column(DbType:="NVarChar(100)")>

@@ -833,6 +833,12 @@ CREATE TABLE [dbo].[tbl_ChangeLog] (
     [col_TableName] NVARCHAR(100) NULL,
     [col_ColumnName] NVARCHAR(100) NULL,
     [col_RowID] INT NULL,
+    [col_UserID] INT NULL,
+    [col_Date] DATETIME NULL,
+    [col_OldValue] NVARCHAR(MAX) NULL,
+    [col_NewValue] NVARCHAR(MAX) NULL,
+    [col_OldBinaryValue] IMAGE NULL,
+    [col_NewBinaryValue] IMAGE NULL,
     CONSTRAINT [PK_tbl_ChangeLog] PRIMARY KEY ([col_ID])
 )
 GO
@@ -1146,7 +1152,7 @@ CREATE TABLE [dbo].[tbl_ContactUser] (
 GO
 
 CREATE TABLE [dbo].[tbl_Country] (
-    [col_Culturename] NVARCHAR(50) NOT NULL,
+    [col_Culturename] NVARCHAR(5) NOT NULL,
     [col_Country] NVARCHAR(100) NULL,
     [col_CountryCode] NVARCHAR(100) NULL,
     CONSTRAINT [PK_tbl_Country] PRIMARY KEY ([col_Culturename])
@@ -7154,7 +7160,7 @@ BEGIN
       FROM [dbo].[tbl_Animal] a
      INNER JOIN [dbo].[tbl_Customer] c ON c.[col_ID] = a.[col_CustomerID]
       LEFT JOIN [dbo].[tbl_ZipCode] z ON z.[col_ID] = c.[col_ZipCodeID]
-     WHERE a.[col_Name] LIKE @pName + '%'
+     WHERE (a.[col_Name] LIKE @pName + '%' OR c.[col_Customer] LIKE @pName + '%' OR c.[col_LastName] LIKE @pName + '%' OR c.[col_FirstName] LIKE @pName + '%')
        AND a.[col_AnimalInactiveID] IS NULL
        AND a.[col_InactiveDate] IS NULL
        AND a.[col_IsRemovedFromList] = 0
@@ -7272,4 +7278,215 @@ BEGIN
               FROM [dbo].[tbl_BillSub] s
              WHERE s.[col_BillID] = @BillID)
 END
+GO
+
+-- Stock layers of an item in a warehouse (FIFO: the layer last touched earliest first). A layer is the priced lines
+-- (col_ItemTotalStock set) of one cost, batch and shelf; only layers with stock left. Date: when the layer first came in.
+CREATE PROCEDURE [dbo].[usp_InventoryGetFIFOAggregatedCostUnitMovements] @ItemID INT, @WarehouseID INT
+AS
+BEGIN
+    SET NOCOUNT ON
+    SELECT MIN(m.[col_Date]) AS [Date], d.[col_MovementUnitCost] AS [Cost], CAST(SUM(d.[col_MovementQuantity]) AS DECIMAL(38,2)) AS [Stock],
+           d.[col_BatchID] AS [Batch], d.[col_LocationID] AS [Location]
+      FROM [dbo].[tbl_InventoryMovementDetail] d
+     INNER JOIN [dbo].[tbl_InventoryMovement] m ON m.[col_ID] = d.[col_MovementID]
+     WHERE d.[col_ItemID] = @ItemID AND d.[col_WarehouseID] = @WarehouseID AND d.[col_ItemTotalStock] IS NOT NULL
+     GROUP BY d.[col_MovementUnitCost], d.[col_BatchID], d.[col_LocationID]
+    HAVING SUM(d.[col_MovementQuantity]) > 0
+     ORDER BY MAX(d.[col_ID])
+END
+GO
+
+-- The same layers, the one last touched latest first (LIFO).
+CREATE PROCEDURE [dbo].[usp_InventoryGetLIFOAggregatedCostUnitMovements] @ItemID INT, @WarehouseID INT
+AS
+BEGIN
+    SET NOCOUNT ON
+    SELECT MIN(m.[col_Date]) AS [Date], d.[col_MovementUnitCost] AS [Cost], CAST(SUM(d.[col_MovementQuantity]) AS DECIMAL(38,2)) AS [Stock],
+           d.[col_BatchID] AS [Batch], d.[col_LocationID] AS [Location]
+      FROM [dbo].[tbl_InventoryMovementDetail] d
+     INNER JOIN [dbo].[tbl_InventoryMovement] m ON m.[col_ID] = d.[col_MovementID]
+     WHERE d.[col_ItemID] = @ItemID AND d.[col_WarehouseID] = @WarehouseID AND d.[col_ItemTotalStock] IS NOT NULL
+     GROUP BY d.[col_MovementUnitCost], d.[col_BatchID], d.[col_LocationID]
+    HAVING SUM(d.[col_MovementQuantity]) > 0
+     ORDER BY MAX(d.[col_ID]) DESC
+END
+GO
+
+-- Stock of an item in a warehouse per batch and shelf at its average cost (value of the lines / quantity).
+CREATE PROCEDURE [dbo].[usp_InventoryGetAverageAggregatedCostUnitMovements] @ItemID INT, @WarehouseID INT
+AS
+BEGIN
+    SET NOCOUNT ON
+    SELECT MIN(m.[col_Date]) AS [Date],
+           CAST(SUM(d.[col_MovementQuantity] * d.[col_MovementUnitCost]) / SUM(d.[col_MovementQuantity]) AS DECIMAL(29,12)) AS [Cost],
+           CAST(SUM(d.[col_MovementQuantity]) AS DECIMAL(38,2)) AS [Stock],
+           d.[col_BatchID] AS [Batch], d.[col_LocationID] AS [Location]
+      FROM [dbo].[tbl_InventoryMovementDetail] d
+     INNER JOIN [dbo].[tbl_InventoryMovement] m ON m.[col_ID] = d.[col_MovementID]
+     WHERE d.[col_ItemID] = @ItemID AND d.[col_WarehouseID] = @WarehouseID AND d.[col_ItemTotalStock] IS NOT NULL
+     GROUP BY d.[col_BatchID], d.[col_LocationID]
+    HAVING SUM(d.[col_MovementQuantity]) > 0
+     ORDER BY MAX(d.[col_ID])
+END
+GO
+
+-- The cost and stock of the layer a FIFO withdrawal takes next (nothing when the warehouse holds none).
+CREATE PROCEDURE [dbo].[usp_InventoryGetFIFOCurrentUnitCostAndCount] @ItemID INT, @WarehouseID INT
+AS
+BEGIN
+    SET NOCOUNT ON
+    SELECT TOP (1) MIN(m.[col_Date]) AS [Date], d.[col_MovementUnitCost] AS [Cost], CAST(SUM(d.[col_MovementQuantity]) AS DECIMAL(38,2)) AS [Stock]
+      FROM [dbo].[tbl_InventoryMovementDetail] d
+     INNER JOIN [dbo].[tbl_InventoryMovement] m ON m.[col_ID] = d.[col_MovementID]
+     WHERE d.[col_ItemID] = @ItemID AND d.[col_WarehouseID] = @WarehouseID AND d.[col_ItemTotalStock] IS NOT NULL
+     GROUP BY d.[col_MovementUnitCost], d.[col_BatchID], d.[col_LocationID]
+    HAVING SUM(d.[col_MovementQuantity]) > 0
+     ORDER BY MAX(d.[col_ID])
+END
+GO
+
+-- The cost and stock of the layer a LIFO withdrawal takes next.
+CREATE PROCEDURE [dbo].[usp_InventoryGetLIFOCurrentUnitCostAndCount] @ItemID INT, @WarehouseID INT
+AS
+BEGIN
+    SET NOCOUNT ON
+    SELECT TOP (1) MIN(m.[col_Date]) AS [Date], d.[col_MovementUnitCost] AS [Cost], CAST(SUM(d.[col_MovementQuantity]) AS DECIMAL(38,2)) AS [Stock]
+      FROM [dbo].[tbl_InventoryMovementDetail] d
+     INNER JOIN [dbo].[tbl_InventoryMovement] m ON m.[col_ID] = d.[col_MovementID]
+     WHERE d.[col_ItemID] = @ItemID AND d.[col_WarehouseID] = @WarehouseID AND d.[col_ItemTotalStock] IS NOT NULL
+     GROUP BY d.[col_MovementUnitCost], d.[col_BatchID], d.[col_LocationID]
+    HAVING SUM(d.[col_MovementQuantity]) > 0
+     ORDER BY MAX(d.[col_ID]) DESC
+END
+GO
+
+-- The item's stock (all warehouses) at the end of each of the last @Count days it moved, latest day first, with its levels.
+CREATE PROCEDURE [dbo].[usp_InventoryGetStockLevelsPerDay] @ItemID INT, @Count INT
+AS
+BEGIN
+    SET NOCOUNT ON
+    SELECT TOP (@Count) x.[MoveDate],
+           CAST((SELECT COALESCE(SUM(d2.[col_MovementQuantity]), 0)
+                   FROM [dbo].[tbl_InventoryMovementDetail] d2
+                  INNER JOIN [dbo].[tbl_InventoryMovement] m2 ON m2.[col_ID] = d2.[col_MovementID]
+                  WHERE d2.[col_ItemID] = @ItemID AND d2.[col_ItemTotalStock] IS NOT NULL
+                    AND m2.[col_Date] < DATEADD(day, 1, x.[MoveDate])) AS DECIMAL(7,2)) AS [Stock],
+           i.[col_MaxLevel] AS [MaxLevel], i.[col_MinLevel] AS [MinLevel], i.[col_ReorderLevel] AS [ReorderLevel]
+      FROM (SELECT DISTINCT CAST(CONVERT(DATE, m.[col_Date]) AS DATETIME) AS [MoveDate]
+              FROM [dbo].[tbl_InventoryMovementDetail] d
+             INNER JOIN [dbo].[tbl_InventoryMovement] m ON m.[col_ID] = d.[col_MovementID]
+             WHERE d.[col_ItemID] = @ItemID AND d.[col_ItemTotalStock] IS NOT NULL) x
+     CROSS JOIN [dbo].[tbl_InventoryItem] i
+     WHERE i.[col_ID] = @ItemID
+     ORDER BY x.[MoveDate] DESC
+END
+GO
+
+-- Each item's stock and its value (all warehouses) at @Date.
+CREATE FUNCTION [dbo].[ufn_GetStockBalanceOnDate](@Date DATETIME) RETURNS TABLE
+AS
+RETURN (SELECT i.[col_ID] AS [ItemId], i.[col_Name] AS [Item],
+               CAST(SUM(d.[col_MovementQuantity]) AS DECIMAL(7,2)) AS [ItemTotalQuantity],
+               CAST(SUM(d.[col_MovementQuantity] * d.[col_MovementUnitCost]) AS DECIMAL(7,2)) AS [ItemTotalCost]
+          FROM [dbo].[tbl_InventoryItem] i
+         INNER JOIN [dbo].[tbl_InventoryMovementDetail] d ON d.[col_ItemID] = i.[col_ID]
+         INNER JOIN [dbo].[tbl_InventoryMovement] m ON m.[col_ID] = d.[col_MovementID]
+         WHERE m.[col_Date] <= @Date AND d.[col_ItemTotalStock] IS NOT NULL
+         GROUP BY i.[col_ID], i.[col_Name])
+GO
+
+-- Each item's quantity and value moved from @DateFrom to @DateTo, per movement type (tbl_InventoryMovementType).
+CREATE FUNCTION [dbo].[ufn_GetStockMovementsInPeriod](@DateFrom DATETIME, @DateTo DATETIME) RETURNS TABLE
+AS
+RETURN (SELECT i.[col_ID] AS [ItemId], i.[col_Name] AS [Item],
+               CAST(SUM(d.[col_MovementQuantity]) AS DECIMAL(7,2)) AS [ItemMovementQuantity],
+               CAST(SUM(d.[col_MovementQuantity] * d.[col_MovementUnitCost]) AS DECIMAL(7,2)) AS [ItemMovementCost],
+               m.[col_MovementTypeID] AS [MovementType]
+          FROM [dbo].[tbl_InventoryItem] i
+         INNER JOIN [dbo].[tbl_InventoryMovementDetail] d ON d.[col_ItemID] = i.[col_ID]
+         INNER JOIN [dbo].[tbl_InventoryMovement] m ON m.[col_ID] = d.[col_MovementID]
+         WHERE m.[col_Date] >= @DateFrom AND m.[col_Date] <= @DateTo AND d.[col_ItemTotalStock] IS NOT NULL
+         GROUP BY i.[col_ID], i.[col_Name], m.[col_MovementTypeID])
+GO
+
+-- Each item's stock at @dateFrom, what each kind of movement (tbl_InventoryMovementType 1-7: procurement, movement,
+-- losses, sale, return, withdrawals, obsolescence) added or took from @dateFrom to @dateTo, and the stock at @dateTo.
+CREATE FUNCTION [dbo].[ufn_GetStockBalanceOnPeriod](@dateFrom DATETIME, @dateTo DATETIME) RETURNS TABLE
+AS
+RETURN (SELECT i.[col_ID] AS [ItemId], i.[col_Name] AS [Item],
+               CAST(SUM(CASE WHEN m.[col_Date] < @dateFrom THEN d.[col_MovementQuantity] ELSE 0 END) AS DECIMAL(7,2)) AS [OpeningBalance],
+               CAST(SUM(CASE WHEN m.[col_Date] >= @dateFrom AND m.[col_MovementTypeID] = 1 THEN d.[col_MovementQuantity] ELSE 0 END) AS DECIMAL(7,2)) AS [Procurement],
+               CAST(SUM(CASE WHEN m.[col_Date] >= @dateFrom AND m.[col_MovementTypeID] = 2 THEN d.[col_MovementQuantity] ELSE 0 END) AS DECIMAL(7,2)) AS [Movement],
+               CAST(SUM(CASE WHEN m.[col_Date] >= @dateFrom AND m.[col_MovementTypeID] = 3 THEN d.[col_MovementQuantity] ELSE 0 END) AS DECIMAL(7,2)) AS [Losses],
+               CAST(SUM(CASE WHEN m.[col_Date] >= @dateFrom AND m.[col_MovementTypeID] = 4 THEN d.[col_MovementQuantity] ELSE 0 END) AS DECIMAL(7,2)) AS [Sale],
+               CAST(SUM(CASE WHEN m.[col_Date] >= @dateFrom AND m.[col_MovementTypeID] = 5 THEN d.[col_MovementQuantity] ELSE 0 END) AS DECIMAL(7,2)) AS [Return],
+               CAST(SUM(CASE WHEN m.[col_Date] >= @dateFrom AND m.[col_MovementTypeID] = 6 THEN d.[col_MovementQuantity] ELSE 0 END) AS DECIMAL(7,2)) AS [Withdrawals],
+               CAST(SUM(CASE WHEN m.[col_Date] >= @dateFrom AND m.[col_MovementTypeID] = 7 THEN d.[col_MovementQuantity] ELSE 0 END) AS DECIMAL(7,2)) AS [Obsolescence],
+               CAST(SUM(d.[col_MovementQuantity]) AS DECIMAL(7,2)) AS [EndingBalance]
+          FROM [dbo].[tbl_InventoryItem] i
+         INNER JOIN [dbo].[tbl_InventoryMovementDetail] d ON d.[col_ItemID] = i.[col_ID]
+         INNER JOIN [dbo].[tbl_InventoryMovement] m ON m.[col_ID] = d.[col_MovementID]
+         WHERE m.[col_Date] <= @dateTo AND d.[col_ItemTotalStock] IS NOT NULL
+         GROUP BY i.[col_ID], i.[col_Name])
+GO
+
+-- The next bill number of a year and prefix (one above the highest given, in tbl_BillNumbering or on a bill), recorded
+-- for the bill in tbl_BillNumbering; a bill that already holds a number of that year and prefix keeps it.
+CREATE PROCEDURE [dbo].[usp_BillNumberGetNextOrdinal] @BillID INT, @BillYear INT, @BillPrefix NVARCHAR(10), @NextOrdinal INT OUTPUT
+AS
+BEGIN
+    SET NOCOUNT ON
+    SET @NextOrdinal = NULL
+    SELECT @NextOrdinal = n.[col_BillNo]
+      FROM [dbo].[tbl_BillNumbering] n
+     WHERE n.[col_BillID] = @BillID AND n.[col_BillYear] = @BillYear AND n.[col_BillPrefix] = @BillPrefix
+    IF @NextOrdinal IS NOT NULL RETURN 0
+    SELECT @NextOrdinal = COALESCE(MAX(x.[col_BillNo]), 0) + 1
+      FROM (SELECT n.[col_BillNo] FROM [dbo].[tbl_BillNumbering] n
+             WHERE n.[col_BillYear] = @BillYear AND n.[col_BillPrefix] = @BillPrefix
+            UNION ALL
+            SELECT b.[col_BillNo] FROM [dbo].[tbl_Bill] b
+             WHERE b.[col_BillYear] = @BillYear AND b.[col_BillPrefix] = @BillPrefix) x
+    INSERT INTO [dbo].[tbl_BillNumbering] ([col_BillNo], [col_BillYear], [col_BillPrefix], [col_BillID], [col_CreatedDate])
+    VALUES (@NextOrdinal, @BillYear, @BillPrefix, @BillID, GETDATE())
+    RETURN 0
+END
+GO
+
+-- The language of each translation row and of a user is one of tbl_Country's cultures.
+ALTER TABLE [dbo].[tbl_AnimalColorTranslation] ADD CONSTRAINT [FK_tbl_AnimalColorTranslation_col_LanguageCode] FOREIGN KEY ([col_LanguageCode]) REFERENCES [dbo].[tbl_Country] ([col_Culturename])
+GO
+ALTER TABLE [dbo].[tbl_AnimalInactiveTranslation] ADD CONSTRAINT [FK_tbl_AnimalInactiveTranslation_col_LanguageCode] FOREIGN KEY ([col_LanguageCode]) REFERENCES [dbo].[tbl_Country] ([col_Culturename])
+GO
+ALTER TABLE [dbo].[tbl_AnimalSexTranslation] ADD CONSTRAINT [FK_tbl_AnimalSexTranslation_col_LanguageCode] FOREIGN KEY ([col_LanguageCode]) REFERENCES [dbo].[tbl_Country] ([col_Culturename])
+GO
+ALTER TABLE [dbo].[tbl_JournalStatusTranslation] ADD CONSTRAINT [FK_tbl_JournalStatusTranslation_col_LanguageCode] FOREIGN KEY ([col_LanguageCode]) REFERENCES [dbo].[tbl_Country] ([col_Culturename])
+GO
+ALTER TABLE [dbo].[tbl_MetricSystemUnitTranslation] ADD CONSTRAINT [FK_tbl_MetricSystemUnitTranslation_col_LanguageCode] FOREIGN KEY ([col_LanguageCode]) REFERENCES [dbo].[tbl_Country] ([col_Culturename])
+GO
+ALTER TABLE [dbo].[tbl_ContactTypeTranslation] ADD CONSTRAINT [FK_tbl_ContactTypeTranslation_col_LanguageCode] FOREIGN KEY ([col_LanguageCode]) REFERENCES [dbo].[tbl_Country] ([col_Culturename])
+GO
+ALTER TABLE [dbo].[tbl_User] ADD CONSTRAINT [FK_tbl_User_col_LanguageCode] FOREIGN KEY ([col_LanguageCode]) REFERENCES [dbo].[tbl_Country] ([col_Culturename])
+GO
+ALTER TABLE [dbo].[tbl_MetricSystemDerivedUnitTranslation] ADD CONSTRAINT [FK_tbl_MetricSystemDerivedUnitTranslation_col_LanguageCode] FOREIGN KEY ([col_LanguageCode]) REFERENCES [dbo].[tbl_Country] ([col_Culturename])
+GO
+ALTER TABLE [dbo].[tbl_AnimalBreedTranslation] ADD CONSTRAINT [FK_tbl_AnimalBreedTranslation_col_LanguageCode] FOREIGN KEY ([col_LanguageCode]) REFERENCES [dbo].[tbl_Country] ([col_Culturename])
+GO
+ALTER TABLE [dbo].[tbl_CustomerTypeTranslation] ADD CONSTRAINT [FK_tbl_CustomerTypeTranslation_col_LanguageCode] FOREIGN KEY ([col_LanguageCode]) REFERENCES [dbo].[tbl_Country] ([col_Culturename])
+GO
+ALTER TABLE [dbo].[tbl_UnitTranslation] ADD CONSTRAINT [FK_tbl_UnitTranslation_col_LanguageCode] FOREIGN KEY ([col_LanguageCode]) REFERENCES [dbo].[tbl_Country] ([col_Culturename])
+GO
+ALTER TABLE [dbo].[tbl_AnimalStatusTranslation] ADD CONSTRAINT [FK_tbl_AnimalStatusTranslation_col_LanguageCode] FOREIGN KEY ([col_LanguageCode]) REFERENCES [dbo].[tbl_Country] ([col_Culturename])
+GO
+ALTER TABLE [dbo].[tbl_GroupJournalHelpTranslation] ADD CONSTRAINT [FK_tbl_GroupJournalHelpTranslation_col_LanguageCode] FOREIGN KEY ([col_LanguageCode]) REFERENCES [dbo].[tbl_Country] ([col_Culturename])
+GO
+ALTER TABLE [dbo].[tbl_AnimalSpeciesTranslation] ADD CONSTRAINT [FK_tbl_AnimalSpeciesTranslation_col_LanguageCode] FOREIGN KEY ([col_LanguageCode]) REFERENCES [dbo].[tbl_Country] ([col_Culturename])
+GO
+
+-- The change log as the record screens read it (one row per changed column).
+CREATE VIEW [dbo].[vie_ChangeLog] AS
+SELECT c.[col_ID], c.[col_UserID], c.[col_ColumnName], c.[col_Date], c.[col_OldValue], c.[col_NewValue],
+       c.[col_OldBinaryValue], c.[col_NewBinaryValue], c.[col_RowID], c.[col_TableName]
+  FROM [dbo].[tbl_ChangeLog] c
 GO

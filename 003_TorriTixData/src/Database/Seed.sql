@@ -17,7 +17,7 @@ GO
 INSERT INTO [dbo].[tbl_EnumValue] ([col_ID], [col_EnumType], [col_RDate]) VALUES
     (3, N'ProtectionLevel', '2024-01-02T09:00:00'),
     (1, N'ProtectionLevel', '2024-01-02T09:00:00'),
-    (0, N'ProtectionLevel', '2024-01-02T09:00:00'),
+    (-2, N'ProtectionLevel', '2024-01-02T09:00:00'),
     (50, N'BillPaymentMethod', '2024-01-02T09:00:00'),
     (51, N'BillPaymentMethod', '2024-01-02T09:00:00'),
     (60, N'ContactTypeForLog', '2024-01-02T09:00:00'),
@@ -33,9 +33,9 @@ INSERT INTO [dbo].[tbl_EnumValueTranslation] ([col_ID], [col_RefEnumValueID], [c
     (4, 1, N'sv', N'Endast läsning'),
     (5, 1, N'no', N'Kun lesetilgang'),
     (6, 1, N'en', N'Read only'),
-    (7, 0, N'sv', N'Ingen åtkomst'),
-    (8, 0, N'no', N'Ingen tilgang'),
-    (9, 0, N'en', N'No access'),
+    (7, -2, N'sv', N'Ingen åtkomst'),
+    (8, -2, N'no', N'Ingen tilgang'),
+    (9, -2, N'en', N'No access'),
     (10, 50, N'sv', N'Kontant'),
     (11, 50, N'no', N'Kontant'),
     (12, 50, N'en', N'Cash'),
@@ -574,4 +574,116 @@ SET IDENTITY_INSERT [dbo].[tbl_Account] ON
 INSERT INTO [dbo].[tbl_Account] ([col_ID], [col_IsDefaultAccount], [col_Name], [col_Number], [col_AccountKeyEnumID]) VALUES
     (1, 1, N'Läkemedel', N'3010', 2)
 SET IDENTITY_INSERT [dbo].[tbl_Account] OFF
+GO
+
+-- kinds of stock movement (1 is the only one that brings stock in; 4 and 5 are what TorriTixDataContext.Inventory books a sale and a return on)
+SET IDENTITY_INSERT [dbo].[tbl_InventoryMovementType] ON
+INSERT INTO [dbo].[tbl_InventoryMovementType] ([col_ID], [col_Type], [col_UserID]) VALUES
+    (1, N'Inköp', 1),
+    (2, N'Förflyttning', 1),
+    (3, N'Svinn', 1),
+    (4, N'Försäljning', 1),
+    (5, N'Retur', 1),
+    (6, N'Uttag', 1),
+    (7, N'Inkurans', 1)
+SET IDENTITY_INSERT [dbo].[tbl_InventoryMovementType] OFF
+GO
+
+-- how an item's sales price is set (2: a fixed net price, see tbl_InventoryItem.GlobalSalesPriceWithoutTax)
+SET IDENTITY_INSERT [dbo].[tbl_InventoryItemPriceSettingMethod] ON
+INSERT INTO [dbo].[tbl_InventoryItemPriceSettingMethod] ([col_ID], [col_PriceSettingMethod], [col_UserID]) VALUES
+    (1, N'Påslag', 1),
+    (2, N'Fast pris', 1)
+SET IDENTITY_INSERT [dbo].[tbl_InventoryItemPriceSettingMethod] OFF
+GO
+
+-- one stock item in one warehouse
+SET IDENTITY_INSERT [dbo].[tbl_InventoryItemCategory] ON
+INSERT INTO [dbo].[tbl_InventoryItemCategory] ([col_ID], [col_AccountingEntityID], [col_Name], [col_UserID]) VALUES
+    (1, 1, N'Förbrukning', 1)
+SET IDENTITY_INSERT [dbo].[tbl_InventoryItemCategory] OFF
+GO
+SET IDENTITY_INSERT [dbo].[tbl_InventoryItemGroup] ON
+INSERT INTO [dbo].[tbl_InventoryItemGroup] ([col_ID], [col_CategoryID], [col_Name], [col_UserID]) VALUES
+    (1, 1, N'Öronvård', 1)
+SET IDENTITY_INSERT [dbo].[tbl_InventoryItemGroup] OFF
+GO
+SET IDENTITY_INSERT [dbo].[tbl_InventoryItem] ON
+INSERT INTO [dbo].[tbl_InventoryItem] ([col_ID], [col_Name], [col_PartNo], [col_ItemGroupID], [col_IsPerishable], [col_IsPurchased], [col_IsAssembled], [col_IsSold], [col_MaxLevel], [col_MinLevel], [col_ReorderLevel], [col_Discontinued], [col_PriceSettingMethod], [col_UserID], [col_AccountingEntityID]) VALUES
+    (1, N'Öronrengöring 100 ml', N'OR-100', 1, 0, 1, 0, 1, 40, 5, 10, 0, 1, 1, 1)
+SET IDENTITY_INSERT [dbo].[tbl_InventoryItem] OFF
+GO
+SET IDENTITY_INSERT [dbo].[tbl_InventoryWarehouse] ON
+INSERT INTO [dbo].[tbl_InventoryWarehouse] ([col_ID], [col_Name], [col_Address], [col_UserID], [col_AccountingEntityID], [col_IsDefaultSaleStore], [col_IsDefaultReturnStore], [col_PostalCode]) VALUES
+    (1, N'Lager', N'Storgatan 1', 1, 1, 1, 1, 1)
+SET IDENTITY_INSERT [dbo].[tbl_InventoryWarehouse] OFF
+GO
+
+-- the same item as a stock unit in a storage location the clinic may use, and the department's permission to move it
+INSERT INTO [dbo].[tbl_MetricSystemUnit] ([col_ID], [col_MeasurementTypeID], [col_UserID]) VALUES
+    (1, 1, 1)
+GO
+SET IDENTITY_INSERT [dbo].[tbl_InventoryUnit] ON
+INSERT INTO [dbo].[tbl_InventoryUnit] ([col_ID], [col_Active], [col_BarCode], [col_Name], [col_UserID], [col_MetricSystemUnitID], [col_IsProcurablePacked], [col_IsPerishable], [col_TrackLevels], [col_AccountClientID]) VALUES
+    (1, 1, N'7300000000017', N'Öronrengöring 100 ml', 1, 1, 0, 0, 1, 1)
+SET IDENTITY_INSERT [dbo].[tbl_InventoryUnit] OFF
+GO
+SET IDENTITY_INSERT [dbo].[tbl_InventoryLocation] ON
+INSERT INTO [dbo].[tbl_InventoryLocation] ([col_ID], [col_Name], [col_Active], [col_IsStorage], [col_AccountClientID]) VALUES
+    (1, N'Lager', 1, 1, 1)
+UPDATE [dbo].[tbl_InventoryLocation] SET [col_TopLevelLocationID] = 1 WHERE [col_ID] = 1
+SET IDENTITY_INSERT [dbo].[tbl_InventoryLocation] OFF
+GO
+SET IDENTITY_INSERT [dbo].[tbl_InventoryUnitLocalPermission] ON
+INSERT INTO [dbo].[tbl_InventoryUnitLocalPermission] ([col_ID], [col_InventoryUnitID], [col_DepartmentID], [col_UserID], [col_Active], [col_InventoryStorageOutID], [col_InventoryStorageInID]) VALUES
+    (1, 1, 1, 1, 1, 1, 1)
+SET IDENTITY_INSERT [dbo].[tbl_InventoryUnitLocalPermission] OFF
+GO
+INSERT INTO [dbo].[tbl_InventoryClinicPermission] ([col_ID], [col_ClinicID], [col_LocationID], [col_Active]) VALUES
+    (1, 1, 1, 1)
+GO
+
+-- VAT: one tax group at 25 % since 2020, and the accounts booked on it (the medicines account above, fees, and the VAT account
+-- itself, DevTypes.AccountKey.Fees = 14 / AddedTax = 27)
+SET IDENTITY_INSERT [dbo].[tbl_TaxGroup] ON
+INSERT INTO [dbo].[tbl_TaxGroup] ([col_ID], [col_UserID], [col_Name]) VALUES
+    (1, 1, N'Moms 25 %')
+SET IDENTITY_INSERT [dbo].[tbl_TaxGroup] OFF
+GO
+SET IDENTITY_INSERT [dbo].[tbl_TaxGroupPeriod] ON
+INSERT INTO [dbo].[tbl_TaxGroupPeriod] ([col_ID], [col_TaxGroupID], [col_UserID], [col_Rate], [col_ValidFrom]) VALUES
+    (1, 1, 1, 25, '2020-01-01T00:00:00')
+SET IDENTITY_INSERT [dbo].[tbl_TaxGroupPeriod] OFF
+GO
+UPDATE [dbo].[tbl_Account] SET [col_TaxGroupID] = 1 WHERE [col_ID] = 1
+GO
+SET IDENTITY_INSERT [dbo].[tbl_Account] ON
+INSERT INTO [dbo].[tbl_Account] ([col_ID], [col_TaxGroupID], [col_IsDefaultAccount], [col_Name], [col_Number], [col_AccountKeyEnumID]) VALUES
+    (2, 1, 1, N'Arvoden', N'3020', 14),
+    (3, 1, 1, N'Utgående moms', N'2610', 27)
+SET IDENTITY_INSERT [dbo].[tbl_Account] OFF
+GO
+
+-- the price of Canaural: 8 per ml for the medicine and 40 in fee (accounts 1 and 2), and its 15 ml package priced by volume
+-- (DevTypes.PriceUnit.Volume = 511) from that price
+SET IDENTITY_INSERT [dbo].[tbl_PriceJournal] ON
+INSERT INTO [dbo].[tbl_PriceJournal] ([col_ID], [col_AccountIDFee], [col_AccountIDMedicine], [col_DepartmentID], [col_UserID], [col_PriceText], [col_BillText], [col_PriceCode], [col_PriceMedicine], [col_PriceFee], [col_RDate]) VALUES
+    (1, 2, 1, 1, 1, N'Canaural', N'Canaural örondroppar', N'L100', 8, 40, '2024-01-02T09:00:00')
+SET IDENTITY_INSERT [dbo].[tbl_PriceJournal] OFF
+GO
+SET IDENTITY_INSERT [dbo].[tbl_MedicinePackage] ON
+INSERT INTO [dbo].[tbl_MedicinePackage] ([col_ID], [col_UserID], [col_MedicineID], [col_PackageSize], [col_PriceUnitEnumID], [col_ProductNumber], [col_MedicineUnitID], [col_PriceJournalID], [col_IsImported], [col_IsDivisible], [col_PackageBrandIdentity], [col_MedicinePackage]) VALUES
+    (1, 1, 1, 15, 511, N'012345', 2, 1, 0, 1, N'20040101100015', N'15 ml')
+SET IDENTITY_INSERT [dbo].[tbl_MedicinePackage] OFF
+GO
+
+-- kinds of withdrawal period (col_ID = DevTypes.MedicineWithdrawalPeriodType)
+SET IDENTITY_INSERT [dbo].[tbl_MedicineWithdrawalPeriodType] ON
+INSERT INTO [dbo].[tbl_MedicineWithdrawalPeriodType] ([col_ID], [col_UserID], [col_WithdrawalPeriodTypeDescription]) VALUES
+    (0, 1, N'Slakt'),
+    (1, 1, N'Mjölk'),
+    (2, 1, N'Ägg och andra produkter'),
+    (3, 1, N'Tävling'),
+    (4, 1, N'Övrigt')
+SET IDENTITY_INSERT [dbo].[tbl_MedicineWithdrawalPeriodType] OFF
 GO

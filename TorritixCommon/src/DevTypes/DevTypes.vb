@@ -241,8 +241,8 @@ Namespace Torritix.Common.DevTypes
     Public Enum PackagePriceRelation
         None = 0
         Unit = 1
-        PriceJournal = 2
-        CollectionJournal = 3
+        PriceJournal = 1
+        CollectionJournal = 2
     End Enum
 
     Public Enum DebitCredit
