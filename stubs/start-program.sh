@@ -16,6 +16,8 @@ bash "$HERE/set-connection.sh"
 
 cd "$ROOT/001_TorritixJournal/src/bin/Debug/net48"
 export MONO_IOMAP=all
+# Mono writes the program's event log entries (EventLog) as files under this folder.
+export MONO_EVENTLOG_TYPE="${MONO_EVENTLOG_TYPE:-local:/tmp/torritix-eventlog}"
 if [ -n "${DISPLAY:-}" ]; then
   exec mono TorritixJournal.exe "$@"
 else

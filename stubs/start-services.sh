@@ -93,4 +93,14 @@ if [ "$running" = 0 ]; then
   answers || { echo "SQL Server stand-in did not start; see $LOGDIR/standin.log"; exit 1; }
 fi
 
-echo "PostgreSQL 127.0.0.1:$PGPORT (data $PGDATA); SQL Server stand-in 127.0.0.1:$TDSPORT; logs in $LOGDIR"
+# --- the error-report stand-in (stubs/ErrorReport): stores the reports the program sends -----------
+ERPORT="$(sed -n 's/^Port=//p' "$HERE/ErrorReport/ErrorReportStandIn.settings" 2>/dev/null || true)"; ERPORT="${ERPORT:-14381}"
+ERBIN="$HERE/ErrorReport/bin/Debug/net10.0/ErrorReportStandIn.dll"
+if ! (exec 3<>"/dev/tcp/127.0.0.1/$ERPORT") 2>/dev/null; then
+  [ -f "$ERBIN" ] || dotnet build "$HERE/ErrorReport/ErrorReportStandIn.vbproj" -nologo -v q >"$LOGDIR/errorreport-build.log" 2>&1 || { cat "$LOGDIR/errorreport-build.log"; exit 1; }
+  nohup dotnet "$ERBIN" >>"$LOGDIR/errorreport.log" 2>&1 &
+  echo $! > "$LOGDIR/errorreport.pid"
+  for _ in $(seq 1 20); do (exec 3<>"/dev/tcp/127.0.0.1/$ERPORT") 2>/dev/null && break; sleep 0.5; done
+fi
+
+echo "PostgreSQL 127.0.0.1:$PGPORT (data $PGDATA); SQL Server stand-in 127.0.0.1:$TDSPORT; error reports 127.0.0.1:$ERPORT; logs in $LOGDIR"

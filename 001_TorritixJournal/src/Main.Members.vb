@@ -98,7 +98,9 @@ Partial Public Class Main
     Private Sub UnhideAllMenuItems()
         Try
             RibbonControl.SuspendLayout()
+            Dim statusItems = RibbonStatusBar.ItemLinks.Cast(Of BarItemLink)().Select(Function(l) l.Item).ToList()
             For Each bi As BarItem In RibbonControl.Items
+                If statusItems.Contains(bi) Then Continue For
                 bi.Visibility = BarItemVisibility.Always
                 bi.Enabled = True
             Next
@@ -146,10 +148,18 @@ Partial Public Class Main
         Next
         Text = My.Application.Info.ProductName & If(pLoggedIn, " - " & User.UserName & " (" & User.DepartmentName & ")", "")
         If pLoggedIn Then
+            For Each panel As DevExpress.XtraBars.Docking.DockPanel In DockManager1.Panels
+                If panel.Visibility = DevExpress.XtraBars.Docking.DockVisibility.Hidden Then panel.Visibility = DevExpress.XtraBars.Docking.DockVisibility.AutoHide
+            Next
             EnableBarItemsAccessibleToUser()
+            LoadUserSettings()
+            ReadLogoutInactiveTime()
             TimerAutoLogout.Start()
+            If WebServiceTimer Is Nothing OrElse Not WebServiceTimer.Enabled Then RunServiceMonitor()
         Else
             TimerAutoLogout.Stop()
+            StopServiceMonitor()
+            m_MainHandler_HideWebServiceActivity()
         End If
     End Sub
 
@@ -191,24 +201,9 @@ Partial Public Class Main
         End If
         m_AlertType = pType
         m_AlertCounts += 1
-        Dim alert As New Form With {.FormBorderStyle = FormBorderStyle.FixedToolWindow, .ShowInTaskbar = False, .TopMost = True,
-                                    .StartPosition = FormStartPosition.Manual, .Size = New Size(320, 110), .Text = pType.ToString(), .Tag = pTag}
-        Dim label As New Label With {.Dock = DockStyle.Fill, .Text = pMessage, .Cursor = If(pFormType Is Nothing, Cursors.Default, Cursors.Hand)}
-        alert.Controls.Add(label)
-        Dim area = Screen.PrimaryScreen.WorkingArea
-        alert.Location = If(RememberedAlertPosition.IsEmpty, New Point(area.Right - alert.Width - 8, area.Bottom - alert.Height * m_AlertCounts - 8), RememberedAlertPosition)
-        If pFormType IsNot Nothing Then
-            AddHandler label.Click, Sub()
-                                        alert.Close()
-                                        If pRecordId <> 0 Then MainHandler.GotoRec(pFormType, pRecordId) Else MainHandler.OpenSingleInstance(pFormType)
-                                    End Sub
-        End If
-        AddHandler alert.FormClosed, Sub()
-                                         m_AlertCounts -= 1
-                                         If mAlertForm Is alert Then mAlertForm = Nothing
-                                     End Sub
-        mAlertForm = alert
-        alert.Show(Me)
+        AlertControl1.Show(Me, pType.ToString(), pMessage, String.Empty, Nothing, Tuple.Create(pFormType, pRecordId, pTag))
+        mAlertForm = AlertControl1.AlertFormList.Last()
+        If Not RememberedAlertPosition.IsEmpty Then mAlertForm.Location = RememberedAlertPosition
     End Sub
 
 #End Region
@@ -232,7 +227,7 @@ Partial Public Class Main
     End Function
 
     Private Sub LanguageSelect_Click(sender As Object, e As ItemClickEventArgs)
-        Dim code = CStr(e.Item.Tag)
+        Dim code = CType(e.Item.Tag, Torritix.AppConfig.UICulture).LanguageCode
         If User.UserId <> 0 Then User.UserLanguageCode = code
         ChangeLanguage(code)
         BarLinkContainerItemLanguages.Caption = Globalization.CultureInfo.CurrentUICulture.Parent.NativeName

@@ -780,7 +780,7 @@ Public Class MainHandler
 
     End Function
 
-    Private Sub MainSizeChanged(sender As Object, e As EventArgs)
+    Friend Sub MainSizeChanged(sender As Object, e As EventArgs)
         Utility.FormExtensions.ResumeDrawing(My.Forms.Main.RibbonControl)
 
         For Each bItem As DevExpress.XtraBars.BarItem In My.Forms.Main.RibbonControl.Manager.Items

@@ -44,7 +44,7 @@ Public Class BillList
     Protected Overrides Function Query(pDc As TorriTixDataContext) As IEnumerable(Of Object)
         Dim department = Torritix.Security.User.DepartmentId
         Return pDc.tbl_Bills.Where(Function(b) b.col_BillStatusEnumID = 0).OrderByDescending(Function(b) b.col_ID).Take(100).
-            Select(Function(b) CObj(New With {.Id = b.col_ID, .Customer = b.col_CustomerID}))
+            Select(Function(b) CObj(New With {.Id = b.col_ID, .Customer = b.tbl_Customer.col_Customer}))
     End Function
     Protected Overrides Sub OpenRecord(pId As Integer)
         My.Forms.Main.OpenBill(pId)

@@ -8,7 +8,7 @@ Imports System.Reflection.Emit
 ''' and the shown flag). Then it signs in through the real login form, clicks ribbon items by Tag,
 ''' opens forms by class name and saves a screenshot.
 ''' Usage: TorritixRunner.exe [--user U --password P] [--tag Tag]... [--form ClassName]...
-'''        [--shot file.png] [--wait seconds] [--stay]
+'''        [--panel DockPanelName]... [--alert text] [--crash text] [--idle] [--shot file.png] [--wait seconds] [--stay]
 ''' </summary>
 Public Module Runner
 
@@ -24,7 +24,7 @@ Public Module Runner
 
     <STAThread>
     Public Function Main(pArgs As String()) As Integer
-        Dim tags As New List(Of String), forms As New List(Of String)
+        Dim tags As New List(Of String), forms As New List(Of String), panels As New List(Of String), alert As String = Nothing, crash As String = Nothing, idle As Boolean
         Dim wait As Integer = 3
         For i = 0 To pArgs.Length - 1
             Select Case pArgs(i)
@@ -35,6 +35,10 @@ Public Module Runner
                 Case "--shot" : i += 1 : m_Shot = pArgs(i)
                 Case "--wait" : i += 1 : wait = CInt(pArgs(i))
                 Case "--stay" : m_Stay = True
+                Case "--panel" : i += 1 : panels.Add(pArgs(i))
+                Case "--alert" : i += 1 : alert = pArgs(i)
+                Case "--crash" : i += 1 : crash = pArgs(i)
+                Case "--idle" : idle = True
             End Select
         Next
 
@@ -60,6 +64,45 @@ Public Module Runner
             Dim n = name
             m_Steps.Enqueue(Function() OpenForm(n))
         Next
+        For Each name In panels
+            Dim n = name
+            m_Steps.Enqueue(Function()
+                                ' As a click on the panel's tab in the auto-hide strip.
+                                Console.WriteLine("expand " & n)
+                                Dim panel = m_Main.GetType().GetProperty(n, All).GetValue(m_Main)
+                                panel.GetType().GetMethod("Expand", All).Invoke(panel, Nothing)
+                                Return True
+                            End Function)
+        Next
+        If alert IsNot Nothing Then
+            m_Steps.Enqueue(Function()
+                                Console.WriteLine("alert " & alert)
+                                m_Main.GetType().GetMethod("ShowAlert", All).Invoke(m_Main, New Object() {alert, Torritix.Common.Bll.iMDIParent.AlertTypeEnums.ExternalLabMessage, Nothing, 0, ""})
+                                Return True
+                            End Function)
+        End If
+        If crash IsNot Nothing Then
+            ' An exception no code catches, on the window's message loop.
+            m_Steps.Enqueue(Function()
+                                Console.WriteLine("crash " & crash)
+                                Dim t As New Timer With {.Interval = 10}
+                                AddHandler t.Tick, Sub()
+                                                       t.Stop()
+                                                       Throw New ApplicationException(crash)
+                                                   End Sub
+                                t.Start()
+                                Return True
+                            End Function)
+        End If
+        If idle Then
+            ' As if the signed-in user's idle time (one minute here) had passed: the next tick of the sign-out timer.
+            m_Steps.Enqueue(Function()
+                                Console.WriteLine("idle")
+                                m_Main.GetType().GetField("m_LogoutInactiveTime", All).SetValue(m_Main, 1)
+                                m_Main.GetType().GetField("m_LastUserActivity", All).SetValue(m_Main, Date.Now.AddMinutes(-2))
+                                Return True
+                            End Function)
+        End If
         Dim due As Date = Date.MinValue
         m_Steps.Enqueue(Function()
                             If due = Date.MinValue Then due = Date.Now.AddSeconds(wait)

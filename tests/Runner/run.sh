@@ -9,6 +9,8 @@ bash "$ROOT/stubs/start-services.sh"
 dotnet build "$HERE/Runner.vbproj" -nologo -v q
 bash "$ROOT/stubs/set-connection.sh"
 export MONO_IOMAP=all
+# Mono writes the program's event log entries (EventLog) as files under this folder.
+export MONO_EVENTLOG_TYPE="${MONO_EVENTLOG_TYPE:-local:/tmp/torritix-eventlog}"
 cd "$HERE/bin/Debug/net48"
 if [ -n "${DISPLAY:-}" ]; then
   exec mono TorritixRunner.exe "$@"

@@ -119,4 +119,193 @@ Public Class SecurityUITests
         End Try
     End Sub
 
+    <Fact>
+    Public Sub ConsentIsAddedAndDeactivatedInDesignerMode()
+        Login.CompleteFormAuthenticationAndSetDepartment(Nothing, 1, Nothing)
+        Try
+            Using f As New ConsentDetailsForm
+                f.Show()
+                Dim view = CType(Ctl(f, "GridViewConsents"), DevExpress.XtraGrid.Views.Grid.GridView)
+                Ctl(f, "BarButtonItemAdd").PerformClick()
+                view.SetRowCellValue(view.FocusedRowHandle, "Title", "Test consent")
+                view.SetRowCellValue(view.FocusedRowHandle, "AcceptancePrompt", "I agree.")
+                view.SetRowCellValue(view.FocusedRowHandle, "Content", "Photos of the animal.")
+                view.SetRowCellValue(view.FocusedRowHandle, "Active", True)
+                Assert.True(view.UpdateCurrentRow())
+                Using db As New TorriTixDataContext
+                    Assert.True(db.tbl_Consents.Single(Function(c) c.col_Title = "Test consent").col_Active)
+                End Using
+                view.SetRowCellValue(view.FocusedRowHandle, "Active", False)
+                Assert.True(view.UpdateCurrentRow())
+            End Using
+            Using db As New TorriTixDataContext
+                Assert.False(db.tbl_Consents.Single(Function(c) c.col_Title = "Test consent").col_Active)
+            End Using
+        Finally
+            DeleteTestConsents()
+            Login.LogOutUser()
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub CustomerResponseIsRecordedAndPrinted()
+        Login.CompleteFormAuthenticationAndSetDepartment(Nothing, 1, Nothing)
+        Dim consentId = ConsentService.Instance.InsertConsent(New Consent With {.Title = "Test consent", .AcceptancePrompt = "I agree.", .Content = "Photos.", .Active = True})
+        Dim before = Application.OpenForms.Count
+        Try
+            Using f As New ConsentDetailsForm(2)
+                f.Show()
+                Dim view = CType(Ctl(f, "GridViewConsents"), DevExpress.XtraGrid.Views.Grid.GridView)
+                view.FocusedRowHandle = Enumerable.Range(0, view.RowCount).First(Function(h) CType(view.GetRow(h), CustomerConsent).ConsentId = consentId)
+                view.FocusedColumn = CType(Ctl(f, "GridColumnResponseType"), DevExpress.XtraGrid.Columns.GridColumn)
+                view.ShowEditor()
+                view.ActiveEditor.EditValue = CInt(Torritix.Common.DevTypes.ConsentResponse.Yes)
+                Ctl(f, "BarButtonItemPrintConsents").PerformClick()
+                Assert.Equal(before + 2, Application.OpenForms.Count)
+            End Using
+            Using db As New TorriTixDataContext
+                Dim answer = db.tbl_CustomerConsents.Single(Function(cc) cc.col_ConsentID = consentId)
+                Assert.Equal(2, answer.col_CustomerID)
+                Assert.Equal(CInt(Torritix.Common.DevTypes.ConsentResponse.Yes), answer.col_ResponseType)
+            End Using
+        Finally
+            For Each preview In Application.OpenForms.Cast(Of Form).Skip(before).ToList()
+                preview.Close()
+            Next
+            DeleteTestConsents()
+            Login.LogOutUser()
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub SpeedLoginPinIsSavedThroughTheFormAndAForeignOneRefused()
+        Login.CompleteFormAuthenticationAndSetDepartment(Nothing, 2, Nothing)
+        Dim seen As New List(Of String)
+        Dim answering = AnswerBoxes(DialogResult.OK, seen)
+        Try
+            Using f As New SpeedLoginDefinitionForm
+                f.Show()
+                Dim view = CType(Ctl(f, "GridViewUserAccountClient"), DevExpress.XtraGrid.Views.Grid.GridView)
+                view.SetRowCellValue(0, "DecryptedSpeedLogin", "12399")
+                Ctl(f, "BarButtonItemSave").PerformClick()
+                Assert.Contains(seen, Function(t) t.Contains(String.Format(Torritix.Common.Resources.StringsRes.SpeedloginsMustStartWithUserID, 2)))
+                view.SetRowCellValue(0, "DecryptedSpeedLogin", "29988")
+                Ctl(f, "BarButtonItemSave").PerformClick()
+            End Using
+            Using db As New TorriTixDataContext
+                Assert.Equal("29988", db.tbl_UserAccountClients.First(Function(u) u.col_RefUserID = 2).DecryptedSpeedLogin)
+            End Using
+        Finally
+            answering.Stop()
+            Using db As New TorriTixDataContext
+                db.tbl_UserAccountClients.First(Function(u) u.col_RefUserID = 2).DecryptedSpeedLogin = "22345"
+                db.SubmitChanges()
+            End Using
+            Login.LogOutUser()
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub SharedLayoutIsSavedWithItsTitle()
+        Login.CompleteFormAuthenticationAndSetDepartment(Nothing, 1, Nothing)
+        Dim id As Integer? = Nothing
+        Try
+            Using host As New Form, grid As New DevExpress.XtraGrid.GridControl With {.Name = "GridTest"}
+                host.Controls.Add(grid)
+                Using f As New SaveCustomControlLayoutForm(grid, host)
+                    f.Show()
+                    Ctl(f, "SimpleButtonSave").PerformClick()
+                    Assert.Null(f.SavedLayoutID)
+                    Ctl(f, "TextEditTitle").EditValue = "Test layout"
+                    Ctl(f, "MemoEditDescription").EditValue = "Wide columns"
+                    Ctl(f, "CheckEditShared").Checked = True
+                    Ctl(f, "SimpleButtonSave").PerformClick()
+                    id = f.SavedLayoutID
+                End Using
+            End Using
+            Using db As New TorriTixDataContext
+                Dim row = db.GetTable(Of tbl_UserSetting)().Single(Function(s) s.col_ID = id.Value)
+                Assert.Equal(0, row.col_UserID)
+                Assert.EndsWith(":GridTest", row.col_Key)
+                Assert.Contains("Test layout", row.col_Value.ToString())
+            End Using
+        Finally
+            If id.HasValue Then
+                Using db As New TorriTixDataContext
+                    db.GetTable(Of tbl_UserSetting)().DeleteAllOnSubmit(db.GetTable(Of tbl_UserSetting)().Where(Function(s) s.col_ID = id.Value))
+                    db.SubmitChanges()
+                End Using
+            End If
+            Login.LogOutUser()
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub LogOutWarningCountsDownAndAnswersOkOrCancel()
+        Using f As New LogOutUserWarningForm
+            f.Show()
+            Dim label = CType(Ctl(f, "LabelControlLogOutMessage"), Control)
+            Dim due = Date.Now.AddSeconds(5)
+            While Not label.Text.Contains("29") AndAlso Date.Now < due
+                Application.DoEvents()
+                Threading.Thread.Sleep(20)
+            End While
+            Assert.Contains("29", label.Text)
+            Ctl(f, "SimpleButtonCancel").PerformClick()
+            Assert.Equal(DialogResult.Cancel, f.DialogResult)
+        End Using
+        Using f As New LogOutUserWarningForm
+            f.Show()
+            Ctl(f, "SimpleButtonLogOutNow").PerformClick()
+            Assert.Equal(DialogResult.OK, f.DialogResult)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub RoleIsGivenNoAccessAndSaved()
+        Login.CompleteFormAuthenticationAndSetDepartment(Nothing, 1, Nothing)
+        Dim seen As New List(Of String)
+        Dim answering = AnswerBoxes(DialogResult.OK, seen)
+        Try
+            Using f As New UserRoleAccessControlForm
+                f.Show()
+                Ctl(f, "BarButtonItemNew").PerformClick()
+                Ctl(f, "TextEditNewName").EditValue = "Test no access"
+                Ctl(f, "BarButtonItemSave").PerformClick()
+                Dim view = CType(Ctl(f, "GridViewRolePermissions"), DevExpress.XtraGrid.Views.Grid.GridView)
+                view.AddNewRow()
+                view.SetRowCellValue(view.FocusedRowHandle, "col_MenuGroupName", "RibbonPageGroupBackup")
+                view.SetRowCellValue(view.FocusedRowHandle, "col_AccessPermissionID", CInt(Authorization.FormAccessEnum.NoAccess))
+                Assert.True(view.UpdateCurrentRow())
+                Ctl(f, "BarButtonItemSave").PerformClick()
+            End Using
+            Using db As New TorriTixDataContext
+                Dim right = db.tbl_UserRolesFormAccessRights.Single(Function(r) r.tbl_UserRoleName.col_UserRoleName = "Test no access")
+                Assert.Equal("RibbonPageGroupBackup", right.col_MenuGroupName)
+                Assert.Equal(Authorization.FormAccessEnum.NoAccess, CType(right.col_AccessPermissionID, Authorization.FormAccessEnum))
+                Assert.Contains(db.tbl_EnumValues, Function(e) e.col_EnumType = "ProtectionLevel" AndAlso e.col_ID = right.col_AccessPermissionID)
+            End Using
+            Assert.Empty(seen)
+        Finally
+            answering.Stop()
+            Using db As New TorriTixDataContext
+                Dim made = db.tbl_UserRoleNames.Where(Function(r) r.col_UserRoleName = "Test no access").ToList()
+                db.tbl_UserRolesFormAccessRights.DeleteAllOnSubmit(made.SelectMany(Function(r) r.tbl_UserRolesFormAccessRights))
+                db.tbl_UserRoleNames.DeleteAllOnSubmit(made)
+                db.SubmitChanges()
+            End Using
+            Login.LogOutUser()
+        End Try
+    End Sub
+
+    Private Shared Sub DeleteTestConsents()
+        Using db As New TorriTixDataContext
+            Dim made = db.tbl_Consents.Where(Function(c) c.col_Title.StartsWith("Test consent")).ToList()
+            Dim ids = made.Select(Function(c) c.col_ID).ToList()
+            db.tbl_CustomerConsents.DeleteAllOnSubmit(db.tbl_CustomerConsents.Where(Function(cc) ids.Contains(cc.col_ConsentID)))
+            db.tbl_Consents.DeleteAllOnSubmit(made)
+            db.SubmitChanges()
+        End Using
+    End Sub
+
 End Class

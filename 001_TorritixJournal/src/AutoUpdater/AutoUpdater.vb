@@ -88,17 +88,15 @@ Namespace Global.Torritix.AutoUpdater
 
         ''' <summary>Without a licence key there is nothing to check against.</summary>
         Public Sub CheckForUpdate()
-            If String.IsNullOrEmpty(LicenseKey) Then
-                RaiseEvent NoNewVersionAvailable()
-                Return
-            End If
+            If String.IsNullOrEmpty(LicenseKey) Then Return
             LastUpdateCheck = Date.Now
             RaiseEvent LastUpdateChanged()
-            RaiseEvent NoNewVersionAvailable()
         End Sub
 
+        ''' <summary>Only a check the user asked for says that there is nothing new.</summary>
         Public Sub CheckForUpdateManually()
             CheckForUpdate()
+            RaiseEvent NoNewVersionAvailable()
         End Sub
 
         Public Sub StartUpdateChecking()

@@ -950,7 +950,7 @@ Namespace My
                 Dim tmpForm As Form = My.Application.OpenForms("Main")
 
                 If tmpForm IsNot Nothing Then
-                    Dim lRect As Rectangle = tmpForm.Bounds
+                    Dim lRect As Rectangle = Rectangle.Intersect(tmpForm.Bounds, Screen.FromControl(tmpForm).Bounds)
                     Dim lImage As New Bitmap(lRect.Width, lRect.Height)
                     Using lGraphics As Graphics = Graphics.FromImage(lImage)
                         lGraphics.CopyFromScreen(New Point(lRect.Left, lRect.Top), Point.Empty, lRect.Size)

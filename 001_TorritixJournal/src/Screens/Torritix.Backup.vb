@@ -4,6 +4,10 @@ Namespace Global.Torritix.Backup
 
     Public Class BackupForm
         Inherits Global.Torritix.Journal.ScreenForm
+
+        Public Sub New(pDatabases As List(Of BackupParameter))
+            FormValue(pDatabases.Select(Function(d) CObj(d.DatabaseName & " (" & d.ServerName & ")")).ToArray())
+        End Sub
     End Class
 
 End Namespace

@@ -687,3 +687,10 @@ INSERT INTO [dbo].[tbl_MedicineWithdrawalPeriodType] ([col_ID], [col_UserID], [c
     (4, 1, N'Övrigt')
 SET IDENTITY_INSERT [dbo].[tbl_MedicineWithdrawalPeriodType] OFF
 GO
+
+-- contact log: Karin Andersson's SMS (col_ContactTypeID a tbl_ContactType row, as CustomerForm's log reads it) and a call to
+-- the address Agria (col_ContactTypeID an enum value ContactTypeForLog, as the address log reads it)
+INSERT INTO [dbo].[tbl_CustomerContactLog] ([col_CustomerID], [col_AnimalID], [col_UserID], [col_RDate], [col_ContactTypeID], [col_ContactValue], [col_Subject], [col_Text], [col_ResponsibleUserID]) VALUES
+    (1, 1, 1, '2024-03-01T10:00:00', 2, N'+46701234567', N'Påminnelse', N'Dags för vaccination av Fido.', 1),
+    (4, NULL, 1, '2024-03-02T14:30:00', 60, N'+4687370000', N'Skadeanmälan', N'Frågade om en skadeanmälan.', 1)
+GO

@@ -20,7 +20,7 @@ Namespace Torritix.AppConfig
 
         Public Enum FormAccessEnum
             NoDefault = -1
-            NoAccess = 0
+            NoAccess = -2
             [ReadOnly] = 1
             ViewOnly = 2
             FullAccess = 3

@@ -187,10 +187,10 @@ End Namespace
 
 Namespace Torritix.Security.Authorization
 
-    ''' <summary>A user's right to a form (the ProtectionLevel enum values: 0 no access, 1 read only, 3 full access).</summary>
+    ''' <summary>A user's right to a form (the ProtectionLevel enum values: -2 no access, 1 read only, 3 full access; 0 is no right chosen).</summary>
     Public Enum FormAccessEnum
         NoDefault = -1
-        NoAccess = 0
+        NoAccess = -2
         ViewOnly = 1
         FullAccess = 3
         HasReadWriteOnlyAccess = 1

@@ -8,7 +8,7 @@ Namespace Torritix.Browser
         ''' <summary>pParameters(0) is the address to show.</summary>
         Public Sub New(pOwner As Object, pParameters As Object())
             Dim vUrl As String = If(pParameters IsNot Nothing AndAlso pParameters.Length > 0, CStr(pParameters(0)), String.Empty)
-            Dim vLink As New LinkLabel With {.Text = vUrl, .Dock = DockStyle.Fill, .TextAlign = ContentAlignment.MiddleCenter}
+            Dim vLink As New LinkLabel With {.Text = vUrl, .AutoSize = True, .Location = New Point(12, 24)}
             AddHandler vLink.LinkClicked, Sub() Process.Start(vUrl)
             Controls.Add(vLink)
             Text = vUrl

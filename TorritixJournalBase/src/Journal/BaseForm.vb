@@ -215,6 +215,32 @@ Namespace Torritix.Journal
             End If
         End Sub
 
+        ''' <summary>
+        ''' Validates the focused control and the controls holding it (Validating, Validated), as ContainerControl.Validate
+        ''' does under .NET, so an editor posts its value before a save; Mono's ContainerControl.Validate validates nothing.
+        ''' </summary>
+        Public Overloads Function Validate() As Boolean
+            If Type.GetType("Mono.Runtime") Is Nothing Then Return MyBase.Validate()
+            Dim focused As Control = ActiveControl
+            While TypeOf focused Is ContainerControl AndAlso DirectCast(focused, ContainerControl).ActiveControl IsNot Nothing
+                focused = DirectCast(focused, ContainerControl).ActiveControl
+            End While
+            Dim flags = Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic
+            Dim onValidating = GetType(Control).GetMethod("OnValidating", flags, Nothing, {GetType(CancelEventArgs)}, Nothing)
+            Dim onValidated = GetType(Control).GetMethod("OnValidated", flags, Nothing, {GetType(EventArgs)}, Nothing)
+            Dim c = focused
+            While c IsNot Nothing AndAlso c IsNot Me
+                If c.CausesValidation Then
+                    Dim e As New CancelEventArgs()
+                    onValidating.Invoke(c, {e})
+                    If e.Cancel Then Return False
+                    onValidated.Invoke(c, {EventArgs.Empty})
+                End If
+                c = c.Parent
+            End While
+            Return True
+        End Function
+
         ''' <summary>Closes the screen for good, also when it hides on close.</summary>
         Public Sub ExitForm()
             If IsDisposed Then Return

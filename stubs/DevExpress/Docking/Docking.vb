@@ -228,6 +228,8 @@ Namespace DevExpress.XtraBars.Docking
 
         Friend Function RaiseExpanding(p As DockPanel) As Boolean
             Dim e As New DockPanelCancelEventArgs(p)
+            p.RaiseExpanding(e)
+            If e.Cancel Then Return False
             RaiseEvent Expanding(Me, e)
             Return Not e.Cancel
         End Function
@@ -397,6 +399,13 @@ Namespace DevExpress.XtraBars.Docking
         Protected Overrides Sub OnControlAdded(e As ControlEventArgs)
             MyBase.OnControlAdded(e)
             If TypeOf e.Control Is ControlContainer Then e.Control.BringToFront()
+        End Sub
+
+        ''' <summary>Raised before the auto-hidden panel slides out (before the manager's Expanding); Cancel keeps it in.</summary>
+        Public Event Expanding As DockPanelCancelEventHandler
+
+        Friend Sub RaiseExpanding(e As DockPanelCancelEventArgs)
+            RaiseEvent Expanding(Me, e)
         End Sub
 
         ''' <summary>Hides an expanded auto-hide panel at once.</summary>

@@ -381,7 +381,11 @@ Namespace DevExpress.XtraEditors
                                                 e.Handled = True
                                             End Sub
             AddHandler _popupView.RowClick, Sub(s, e)
-                                                If e.Button = MouseButtons.Left AndAlso e.RowHandle >= 0 Then PickRow(_popupView.GetRow(e.RowHandle))
+                                                If e.Button = MouseButtons.Left AndAlso e.RowHandle >= 0 Then
+                                                    ' Picked once the click is done: the pick may empty the list the clicked grid still walks.
+                                                    Dim row = CType(s, DevExpress.XtraGrid.Views.Base.ColumnView).GetRow(e.RowHandle)
+                                                    BeginInvoke(New MethodInvoker(Sub() PickRow(row)))
+                                                End If
                                             End Sub
             Return _popupGrid
         End Function

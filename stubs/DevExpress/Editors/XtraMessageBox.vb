@@ -64,6 +64,8 @@ Namespace DevExpress.XtraEditors
             For i = made.Count - 1 To 0 Step -1
                 bar.Controls.Add(made(i))
             Next
+            ' Mono's TableLayoutPanel does not widen its columns for a spanning row: a short message still shows every button.
+            layout.MinimumSize = New Size(made.Sum(Function(b) Math.Max(b.MinimumSize.Width, b.PreferredSize.Width) + b.Margin.Horizontal), 0)
             layout.Controls.Add(bar, 0, 1)
             layout.SetColumnSpan(bar, 2)
             Controls.Add(layout)

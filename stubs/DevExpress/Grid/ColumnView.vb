@@ -184,6 +184,8 @@ Namespace DevExpress.XtraGrid.Views.Base
         End Sub
 
         Friend Sub AttachList()
+            Dim prevHandle = _focusedRowHandle
+            Dim prevRow = If(_list IsNot Nothing, GetRow(prevHandle), Nothing)
             If _bindingList IsNot Nothing Then RemoveHandler _bindingList.ListChanged, AddressOf OnListChanged
             _bindingList = Nothing
             Dim src As Object = _childSource
@@ -207,6 +209,15 @@ Namespace DevExpress.XtraGrid.Views.Base
             End If
             OnColumnsChanged()
             RefreshData()
+            If _focusedRowHandle = prevHandle AndAlso prevHandle >= 0 AndAlso Not Object.ReferenceEquals(prevRow, GetRow(prevHandle)) Then RaiseFocusedRowChangedForNewData()
+        End Sub
+
+        ' New data under the same focused handle: the focused row is another object, so its followers are told.
+        Private Sub RaiseFocusedRowChangedForNewData()
+            SyncCurrency()
+            RaiseEvent FocusedRowChanged(Me, New FocusedRowChangedEventArgs(_focusedRowHandle))
+            RaiseEvent FocusedRowObjectChanged(Me, New FocusedRowObjectChangedEventArgs(_focusedRowHandle, GetRow(_focusedRowHandle)))
+            OnFocusedRowChangedCore()
         End Sub
 
         Private _positionSource As BindingSource
@@ -428,6 +439,8 @@ Namespace DevExpress.XtraGrid.Views.Base
             If _list Is Nothing Then AttachList()
             CloseEditorCore(True)
             If _pendingNew IsNot Nothing Then Return
+            ' The new-item row takes the focus first (FocusedRowChanged sees no row there yet), then its row is made and InitNewRow raised.
+            SetFocusedRow(GridControl.NewItemRowHandle, False)
             Dim row As Object = Nothing
             _inRefresh = True
             Try
@@ -874,6 +887,11 @@ Namespace DevExpress.XtraGrid.Views.Base
             End If
             If handle <> _focusedRowHandle Then
                 CloseEditor()
+                ' Leaving a changed row commits it (ValidateRow, RowUpdated) before the other row takes the focus.
+                If _dirtyHandle <> GridControl.InvalidRowHandle AndAlso _dirtyHandle = _focusedRowHandle AndAlso Not UpdateCurrentRow() Then
+                    SetFocusedRow(_focusedRowHandle, True)
+                    Return
+                End If
                 If handle = GridControl.NewItemRowHandle AndAlso _pendingNew Is Nothing Then
                     SetFocusedRow(handle, False)
                 Else
@@ -993,6 +1011,8 @@ Namespace DevExpress.XtraGrid.Views.Base
             AddHandler ed.EditValueChanged, Sub(s, e) _editorModified = True
             AddHandler ed.KeyDown, AddressOf Editor_KeyDown
             AddHandler ed.Leave, AddressOf Editor_Leave
+            ' The form's Validate (before a save) posts the value being edited.
+            AddHandler ed.Validating, Sub(s, e) If _activeEditor Is s Then PostEditor()
             Grid.Controls.Add(ed)
             ed.BringToFront()
             ed.Focus()

@@ -95,6 +95,7 @@ Namespace DevExpress.XtraGrid.Views.Grid
         Public Event MasterRowEmpty As EventHandler(Of MasterRowEmptyEventArgs)
         Public Event MasterRowGetChildList As EventHandler(Of MasterRowGetChildListEventArgs)
         Public Event MasterRowGetRelationName As EventHandler(Of MasterRowGetRelationNameEventArgs)
+        Public Event MasterRowGetRelationCount As EventHandler(Of MasterRowGetRelationCountEventArgs)
 
         Friend Overrides ReadOnly Property OptionsSelectionMulti As Boolean
             Get
@@ -154,6 +155,9 @@ Namespace DevExpress.XtraGrid.Views.Grid
 
         ''' <summary>The child rows of a master row for a detail level: asked through MasterRowGetChildList, else read from the row's property.</summary>
         Friend Function GetChildSource(rowHandle As Integer, ByRef relationName As String) As Object
+            Dim countArgs As New MasterRowGetRelationCountEventArgs(rowHandle) With {.RelationCount = 1}
+            RaiseEvent MasterRowGetRelationCount(Me, countArgs)
+            If countArgs.RelationCount < 1 Then Return Nothing
             Dim nameArgs As New MasterRowGetRelationNameEventArgs(rowHandle)
             RaiseEvent MasterRowGetRelationName(Me, nameArgs)
             If nameArgs.RelationName <> "" Then relationName = nameArgs.RelationName

@@ -1,0 +1,408 @@
+Imports System.Reflection
+Imports System.Windows.Forms
+Imports Torritix.Data
+Imports Torritix.Journal
+Imports Torritix.Security
+Imports Torritix.Security.Authentication
+Imports Xunit
+
+''' <summary>
+''' The main window's session and surroundings (001 Main, MainHandler, My.MyApplication): sign-in and
+''' sign-out, automatic sign-out, side panels, alerts, status messages, error reports and closing, on a
+''' main window shown without its splash steps and without Main_Shown (as RibbonTests show it).
+''' Dialogs the code opens modally are answered by a WinForms timer.
+''' </summary>
+Public Class MainWindowTests
+
+    Private Shared ReadOnly All As BindingFlags = BindingFlags.Public Or BindingFlags.NonPublic Or BindingFlags.Instance Or BindingFlags.Static
+    Private Shared ReadOnly Program As Assembly = GetType(ConfigureConnections).Assembly
+
+    Public Sub New()
+        JournalTests.DetachMainHandlerFromLogin()
+        User.SignOut()
+    End Sub
+
+    Private Shared Function Member(pObject As Object, pName As String) As Object
+        Dim p = pObject.GetType().GetProperty(pName, All)
+        If p IsNot Nothing Then Return p.GetValue(pObject)
+        Return pObject.GetType().GetField(pName, All).GetValue(pObject)
+    End Function
+
+    Private Shared Function Dock(pMain As Main, pName As String) As DevExpress.XtraBars.Docking.DockPanel
+        Return CType(Member(pMain, pName), DevExpress.XtraBars.Docking.DockPanel)
+    End Function
+
+    Private Shared Function Descendants(pControl As Control) As List(Of Control)
+        Dim result As New List(Of Control)
+        For Each c As Control In pControl.Controls
+            result.Add(c)
+            result.AddRange(Descendants(c))
+        Next
+        Return result
+    End Function
+
+    Private Shared Function Run(pObject As Object, pName As String, ParamArray pArgs As Object()) As Object
+        Return pObject.GetType().GetMethods(All).First(Function(m) m.Name = pName AndAlso m.GetParameters().Length = pArgs.Length).Invoke(pObject, pArgs)
+    End Function
+
+    Private Shared Sub WithMain(pAction As Action(Of Main))
+        Dim forms = Program.GetType("Torritix.Journal.My.MyProject").GetProperty("Forms", All).GetValue(Nothing)
+        Dim main = CType(forms.GetType().GetProperty("Main", All).GetValue(forms), Main)
+        Try
+            main.GetType().GetEvent("Shown").RemoveEventHandler(main, [Delegate].CreateDelegate(GetType(EventHandler), main, "Main_Shown"))
+            Dim show As New Emit.DynamicMethod("FormSetVisibleCore", Nothing, {GetType(Form), GetType(Boolean)}, GetType(Form), True)
+            Dim il = show.GetILGenerator()
+            il.Emit(Emit.OpCodes.Ldarg_0)
+            il.Emit(Emit.OpCodes.Ldarg_1)
+            il.Emit(Emit.OpCodes.Call, GetType(Form).GetMethod("SetVisibleCore", All))
+            il.Emit(Emit.OpCodes.Ret)
+            show.Invoke(Nothing, New Object() {main, True})
+            Application.DoEvents()
+            pAction(main)
+        Finally
+            If User.UserId <> 0 Then Login.LogOutUser()
+            For Each child In main.MdiChildren
+                child.Dispose()
+            Next
+            main.Dispose()
+            JournalTests.DetachMainHandlerFromLogin()
+            For Each name In {"UserSuccessfullyAuthenticatedEvent", "UserLoggedOutEvent"}
+                Dim field = GetType(Login).GetField(name, All)
+                Dim handlers = CType(field.GetValue(Nothing), [Delegate])
+                If handlers Is Nothing Then Continue For
+                For Each h In handlers.GetInvocationList()
+                    If TypeOf h.Target Is Torritix.Customers.CustomerSidePanelUC Then handlers = [Delegate].Remove(handlers, h)
+                Next
+                field.SetValue(Nothing, handlers)
+            Next
+            Authorization.FormAccessRights.Reset()
+            User.SignOut()
+        End Try
+    End Sub
+
+    ''' <summary>Every 100 ms: signs in as admin in the login dialog (or cancels it, pSignIn False), answers the sign-out warning with pWarningButton, sends error reports, confirms message boxes; keeps what it saw.</summary>
+    Private Shared Function AnswerDialogs(pWarningButton As String, pSeen As List(Of String), Optional pSignIn As Boolean = True) As Timer
+        Dim t As New Timer With {.Interval = 100}
+        AddHandler t.Tick, Sub()
+                               For Each f As Form In Application.OpenForms.Cast(Of Form).ToList()
+                                   If Not f.Visible Then Continue For
+                                   Select Case f.GetType().Name
+                                       Case "LoginUserForm"
+                                           pSeen.Add(f.GetType().Name)
+                                           If Not pSignIn Then
+                                               Member(f, "SimpleButtonCancel").PerformClick()
+                                               Continue For
+                                           End If
+                                           Member(f, "TextEditUserName").EditValue = "admin"
+                                           Member(f, "TextEditPassword").EditValue = "admin"
+                                           Member(f, "SimpleButtonOk").PerformClick()
+                                       Case "LogOutUserWarningForm"
+                                           pSeen.Add(f.GetType().Name)
+                                           Member(f, pWarningButton).PerformClick()
+                                       Case "ErrorReporting"
+                                           pSeen.Add(f.GetType().Name)
+                                           Member(f, "MemoEditWhatJustHappened").Text = "I pressed save"
+                                           Member(f, "CheckEditSendReport").Checked = True
+                                           Member(f, "SimpleButtonOk").PerformClick()
+                                       Case "XtraMessageBoxForm"
+                                           pSeen.Add(String.Join(" ", Descendants(f).Select(Function(c) c.Text)))
+                                           Descendants(f).OfType(Of Button).First(Function(b) b.DialogResult = DialogResult.OK OrElse b.DialogResult = DialogResult.No).PerformClick()
+                                   End Select
+                               Next
+                           End Sub
+        t.Start()
+        Return t
+    End Function
+
+    Private Shared Sub SetLogoutInactiveTime(pUserId As Integer, pMinutes As Integer?)
+        Using db As New TorriTixDataContext
+            db.tbl_Users.Single(Function(u) u.col_ID = pUserId).col_LogoutInactiveTime = pMinutes
+            db.SubmitChanges()
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub LoadGivesThePanelsTheirListsAndStatusMessagesShow()
+        WithMain(Sub(main)
+                     Assert.IsType(Of BillList)(Dock(main, "DockPanelBills").ControlContainer.Controls(0))
+                     Assert.IsType(Of PatientsRecordsList)(Dock(main, "DockPanelPatientRecords").ControlContainer.Controls(0))
+                     Assert.IsType(Of TorriTixTaskUC)(Dock(main, "DockPanelTasks").ControlContainer.Controls(0))
+                     Assert.IsType(Of Torritix.Customers.CustomerSidePanelUC)(Dock(main, "DockPanelCustomerSearch").ControlContainer.Controls(0))
+                     Dim languages = CType(Member(main, "BarLinkContainerItemLanguages"), DevExpress.XtraBars.BarLinkContainerItem)
+                     Assert.NotEmpty(CType(Member(languages, "ItemLinks"), IEnumerable).Cast(Of Object)())
+                     Dim group = CType(Member(main, "ApplicationStatusBarButtonGroup"), DevExpress.XtraBars.BarItem)
+                     Using owner As New Form
+                         main.SetStatusMessage(owner, "Saving the bill")
+                         Assert.Equal(DevExpress.XtraBars.BarItemVisibility.Always, group.Visibility)
+                         main.RemoveStatusMessage(owner)
+                         Assert.Equal(DevExpress.XtraBars.BarItemVisibility.Never, group.Visibility)
+                     End Using
+                 End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub PickedLanguageBecomesTheUsersLanguage()
+        Dim culture = Threading.Thread.CurrentThread.CurrentUICulture
+        Try
+            WithMain(Sub(main)
+                         Login.CompleteFormAuthenticationAndSetDepartment(Nothing, 1, Nothing)
+                         Dim languages = CType(Member(main, "BarLinkContainerItemLanguages"), DevExpress.XtraBars.BarLinkContainerItem)
+                         Dim danish = CType(Member(languages, "ItemLinks"), IEnumerable).Cast(Of DevExpress.XtraBars.BarItemLink)().
+                             Select(Function(l) l.Item).Single(Function(i) CType(i.Tag, Torritix.AppConfig.UICulture).LanguageCode = "da")
+                         danish.PerformClick()
+                         Assert.Equal("da-DK", Threading.Thread.CurrentThread.CurrentUICulture.Name)
+                         Assert.Equal("da", User.UserLanguageCode)
+                         Assert.Equal(Threading.Thread.CurrentThread.CurrentUICulture.Parent.NativeName, languages.Caption)
+                     End Sub)
+        Finally
+            Threading.Thread.CurrentThread.CurrentUICulture = culture
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub OpeningAScreenSignsInFirstAndSigningOutClearsTheSession()
+        WithMain(Sub(main)
+                     Dim seen As New List(Of String)
+                     Dim answering = AnswerDialogs("SimpleButtonCancel", seen)
+                     Try
+                         main.MainHandler.OpenSingleInstance(GetType(Torritix.PatientRecord.LabOverviewForm))
+                     Finally
+                         answering.Dispose()
+                     End Try
+                     Assert.Contains("LoginUserForm", seen)
+                     Assert.Equal(1, User.UserId)
+                     Assert.Single(main.MdiChildren.OfType(Of Torritix.PatientRecord.LabOverviewForm))
+                     Assert.Contains("admin", main.Text)
+                     Assert.True(Dock(main, "DockPanelBills").Enabled)
+                     Assert.True(CType(Member(main, "TimerAutoLogout"), Timer).Enabled)
+
+                     main.MainHandler.LogOut(True)
+                     Assert.Equal(0, User.UserId)
+                     Assert.Empty(main.MdiChildren.Where(Function(f) Not f.IsDisposed))
+                     Assert.False(Dock(main, "DockPanelBills").Enabled)
+                     Assert.False(CType(Member(main, "TimerAutoLogout"), Timer).Enabled)
+                 End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub IdleTimeShowsTheWarningAndItsLogOutSignsOut()
+        SetLogoutInactiveTime(1, 1)
+        Try
+            WithMain(Sub(main)
+                         Login.CompleteFormAuthenticationAndSetDepartment(Nothing, 1, Nothing)
+                         Dim seen As New List(Of String)
+                         ' Active within the minute: nothing happens.
+                         Run(main, "TimerAutoLogout_Tick", main, EventArgs.Empty)
+                         Assert.Empty(seen)
+                         main.GetType().GetField("m_LastUserActivity", All).SetValue(main, Date.Now.AddMinutes(-2))
+                         Dim answering = AnswerDialogs("SimpleButtonLogOutNow", seen, False)
+                         Try
+                             Run(main, "TimerAutoLogout_Tick", main, EventArgs.Empty)
+                         Finally
+                             answering.Dispose()
+                         End Try
+                         Assert.Equal("LogOutUserWarningForm", seen.First())
+                         ' Signed out (a login dialog that follows in an active window was cancelled).
+                         Assert.Equal(0, User.UserId)
+                         Assert.False(CType(Member(main, "TimerAutoLogout"), Timer).Enabled)
+                     End Sub)
+        Finally
+            SetLogoutInactiveTime(1, Nothing)
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub CancelledWarningKeepsTheSession()
+        SetLogoutInactiveTime(1, 1)
+        Try
+            WithMain(Sub(main)
+                         Login.CompleteFormAuthenticationAndSetDepartment(Nothing, 1, Nothing)
+                         main.GetType().GetField("m_LastUserActivity", All).SetValue(main, Date.Now.AddMinutes(-2))
+                         Dim seen As New List(Of String)
+                         Dim answering = AnswerDialogs("SimpleButtonCancel", seen)
+                         Try
+                             Run(main, "TimerAutoLogout_Tick", main, EventArgs.Empty)
+                         Finally
+                             answering.Dispose()
+                         End Try
+                         Assert.Equal({"LogOutUserWarningForm"}, seen)
+                         Assert.Equal(1, User.UserId)
+                         Assert.True(CType(Member(main, "TimerAutoLogout"), Timer).Enabled)
+                     End Sub)
+        Finally
+            SetLogoutInactiveTime(1, Nothing)
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub F12SignsOutAndOffersTheLoginAgain()
+        Dim speedLogin = Torritix.AppConfig.Settings.Enterprise.IsUsingSpeedLogin
+        Try
+            Torritix.AppConfig.Settings.Enterprise.IsUsingSpeedLogin = True
+            WithMain(Sub(main)
+                         Login.CompleteFormAuthenticationAndSetDepartment(Nothing, 2, Nothing)
+                         Dim seen As New List(Of String)
+                         Dim answering = AnswerDialogs("SimpleButtonCancel", seen)
+                         Try
+                             Run(main, "Main_KeyDown", main, New KeyEventArgs(Keys.F12))
+                         Finally
+                             answering.Dispose()
+                         End Try
+                         Assert.Equal({"LoginUserForm"}, seen.Distinct())
+                         Assert.Equal(1, User.UserId)
+                         Assert.Contains("admin", main.Text)
+                     End Sub)
+        Finally
+            Torritix.AppConfig.Settings.Enterprise.IsUsingSpeedLogin = speedLogin
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub SidePanelsOpenOnlySignedInAndFillFromTheDatabase()
+        WithMain(Sub(main)
+                     Dim expand = GetType(DevExpress.XtraBars.Docking.DockPanel).GetMethod("Expand", All)
+                     expand.Invoke(Dock(main, "DockPanelPatientRecords"), Nothing)
+                     Assert.False(Dock(main, "DockPanelPatientRecords").Visible)
+                     Login.CompleteFormAuthenticationAndSetDepartment(Nothing, 1, Nothing)
+                     expand.Invoke(Dock(main, "DockPanelPatientRecords"), Nothing)
+                     Application.DoEvents()
+                     Assert.True(Dock(main, "DockPanelPatientRecords").Visible)
+                     Dim grid = Dock(main, "DockPanelPatientRecords").ControlContainer.Controls(0).Controls.OfType(Of DataGridView).Single()
+                     Using db As New TorriTixDataContext
+                         Assert.Equal(Math.Min(100, db.tbl_Journals.Count()), grid.Rows.Count)
+                     End Using
+                     expand.Invoke(Dock(main, "DockPanelCustomerSearch"), Nothing)
+                     Application.DoEvents()
+                     Assert.True(Dock(main, "DockPanelCustomerSearch").Visible)
+                     Assert.False(Dock(main, "DockPanelPatientRecords").Visible)
+                 End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub AlertShowsAndItsPositionIsRemembered()
+        WithMain(Sub(main)
+                     Run(main, "ShowAlert", "Lab results for Fido", Torritix.Common.Bll.iMDIParent.AlertTypeEnums.ExternalLabMessage, Nothing, 0, "")
+                     Dim alerts = CType(Member(main, "AlertControl1"), DevExpress.XtraBars.Alerter.AlertControl)
+                     Dim alert = alerts.AlertFormList.Single()
+                     Assert.True(alert.Visible)
+                     Assert.Contains("Lab results for Fido", alert.Controls.Cast(Of Control).Select(Function(c) c.Text))
+                     alert.Location = New Drawing.Point(100, 120)
+                     alert.Close()
+                     Assert.Empty(alerts.AlertFormList)
+                     Assert.Equal(New Drawing.Point(100, 120), CType(Member(main, "RememberedAlertPosition"), Drawing.Point))
+                     Assert.Equal(0, CInt(Member(main, "m_AlertCounts")))
+                 End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub ReceiptLetterHeadNamesTheBillsCustomer()
+        WithMain(Sub(main)
+                     Login.CompleteFormAuthenticationAndSetDepartment(Nothing, 1, Nothing)
+                     Dim receipt As New Torritix.Journal.Bll.ReceiptReportParameter With {.ReportTitle = "Receipt", .DepartmentIdForHeaderFooterLayout = 1}
+                     receipt.BillIds.Add(1)
+                     Dim layoutId = 0
+                     Dim head = CType(main.MainHandler.GetReport(New Torritix.Common.Bll.PrintReportParameter With {.Report = Torritix.Common.Bll.TorriTixReport.VarReminder, .ReportParameter = receipt}, False, False, layoutId), Torritix.Reporter.VarReportRichTextHeader)
+                     Assert.Equal(1, head.RecipientId)
+                     Assert.Equal("Receipt", head.Title)
+                     Assert.Equal(1, head.DepartmentId)
+                     Dim foot = CType(main.MainHandler.GetReport(New Torritix.Common.Bll.PrintReportParameter With {.Report = Torritix.Common.Bll.TorriTixReport.VarReminderFooter, .ReportParameter = receipt}, False, False, layoutId), Torritix.Reporter.VarReportRichTextFooter)
+                     Assert.Equal(User.AccountClientId, foot.AccountClientId)
+                 End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub UnhandledExceptionIsReportedToTheErrorReportService()
+        Dim folder = "/tmp/torritix-errorreports"
+        Dim before = If(IO.Directory.Exists(folder), IO.Directory.GetFiles(folder, "*.txt").Length, 0)
+        Dim marker = "Test crash " & Guid.NewGuid().ToString("N")
+        WithMain(Sub(main)
+                     Dim app = Program.GetType("Torritix.Journal.My.MyProject").GetProperty("Application", All).GetValue(Nothing)
+                     Dim crash As Exception
+                     Try
+                         Throw New ApplicationException(marker)
+                     Catch ex As ApplicationException
+                         crash = ex
+                     End Try
+                     Dim seen As New List(Of String)
+                     Dim answering = AnswerDialogs("SimpleButtonCancel", seen)
+                     Try
+                         Run(app, "MyApplication_UnhandledException", app, New Microsoft.VisualBasic.ApplicationServices.UnhandledExceptionEventArgs(False, crash))
+                     Finally
+                         answering.Dispose()
+                     End Try
+                     Assert.Equal("ErrorReporting", seen.First())
+                     Assert.Contains(seen, Function(s) s.Contains("received"))
+                 End Sub)
+        Dim report = IO.Directory.GetFiles(folder, "*.txt").Select(Function(f) IO.File.ReadAllText(f)).Single(Function(t) t.Contains(marker))
+        Assert.Contains("I pressed save", report)
+        Assert.True(IO.Directory.GetFiles(folder, "*.txt").Length > before)
+    End Sub
+
+    <Fact>
+    Public Sub UnfinishedInstallationIsAskedAboutAndReported()
+        Dim log = IO.Path.Combine(Environment.GetFolderPath(Environment.SpecialFolder.ApplicationData), "TorriTix", "Patches", "PatchInstallation.log")
+        Dim marker = "Setup stopped at 40% " & Guid.NewGuid().ToString("N")
+        Using key = Microsoft.Win32.Registry.CurrentUser.CreateSubKey("Software\TorriTix\Clinic")
+            key.SetValue("InstallationIsStarted", "True")
+            key.SetValue("VersionWhichWasLauncheInstallation", Assembly.GetEntryAssembly().GetName().Version.ToString())
+        End Using
+        WithMain(Sub(main)
+                     Dim seen As New List(Of String)
+                     Dim t As New Timer With {.Interval = 100}
+                     AddHandler t.Tick, Sub()
+                                            Dim f = Application.OpenForms.Cast(Of Form).FirstOrDefault(Function(x) TypeOf x Is InstallationFailure AndAlso x.Visible)
+                                            If f Is Nothing Then Return
+                                            seen.Add(f.GetType().Name)
+                                            CType(Member(f, "installationErrorRadioButton"), RadioButton).Checked = True
+                                            CType(Member(f, "ErrorDescriptionTextBox"), TextBox).Text = marker
+                                            CType(Member(f, "ButtonClose"), Button).PerformClick()
+                                        End Sub
+                     t.Start()
+                     Try
+                         Run(main, "SetupAutoUpdateComponent")
+                     Finally
+                         t.Dispose()
+                     End Try
+                     Assert.Equal({"InstallationFailure"}, seen)
+                 End Sub)
+        Assert.Contains("Installation failed: " & marker, IO.File.ReadAllText(log))
+        Using key = Microsoft.Win32.Registry.CurrentUser.OpenSubKey("Software\TorriTix\Clinic")
+            Assert.Equal("False", key.GetValue("InstallationIsStarted"))
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub ClosingSavesTheOpenScreensForTheNextSignInAndStopsTheServices()
+        Dim restore = Torritix.AppConfig.Settings.Clinic.RestoreFormsOnStart
+        Try
+            WithMain(Sub(main)
+                         Login.CompleteFormAuthenticationAndSetDepartment(Nothing, 1, Nothing)
+                         Torritix.AppConfig.Settings.Clinic.RestoreFormsOnStart = True
+                         main.MainHandler.OpenSingleInstance(GetType(Torritix.PatientRecord.LabOverviewForm))
+                         Assert.NotNull(Member(main, "WebServiceTimer"))
+                         main.Close()
+                         Assert.Equal(0, User.UserId)
+                         Assert.True(CType(Member(main, "AutoUpdaterComponent"), Torritix.AutoUpdater.AutoUpdater).IsApplicationShuttingDown)
+                         Assert.False(CType(Member(main, "WebServiceTimer"), Timer).Enabled)
+                         Using db As New TorriTixDataContext
+                             Dim state = db.GetTable(Of tbl_UserSetting)().Single(Function(s) s.col_UserID = 1 AndAlso s.col_Key = "ApplicationState").col_Value
+                             Assert.Contains("Torritix.PatientRecord.LabOverviewForm", state.ToString())
+                             Assert.True(db.GetTable(Of tbl_UserSetting)().Any(Function(s) s.col_UserID = 1 AndAlso s.col_Key = "Docking:Torritix.Journal.Main"))
+                         End Using
+                     End Sub)
+            ' The next sign-in opens the saved screen again.
+            WithMain(Sub(main)
+                         Login.CompleteFormAuthenticationAndSetDepartment(Nothing, 1, Nothing)
+                         Assert.Single(main.MdiChildren.OfType(Of Torritix.PatientRecord.LabOverviewForm))
+                     End Sub)
+        Finally
+            Torritix.AppConfig.Settings.Clinic.RestoreFormsOnStart = restore
+            Using db As New TorriTixDataContext
+                Dim table = db.GetTable(Of tbl_UserSetting)()
+                table.DeleteAllOnSubmit(table.Where(Function(s) s.col_UserID = 1 AndAlso s.col_Key = "ApplicationState"))
+                db.SubmitChanges()
+            End Using
+        End Try
+    End Sub
+
+End Class
