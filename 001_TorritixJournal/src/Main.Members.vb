@@ -211,7 +211,7 @@ Partial Public Class Main
 #Region "Help, language, restart"
 
     Private Sub ShowHelp(pFormName As String)
-        Dim help = CType(MainHandler.OpenSingleInstance(GetType(HelpForm)), HelpForm)
+        Dim help = CType(MainHandler.OpenMdiChildInMain(GetType(HelpForm), pSkipAccessControl:=True), HelpForm)
         If help IsNot Nothing Then help.BindTreeview(ProductName, My.Application.Info.Version.ToString(), My.Application.UICulture.TwoLetterISOLanguageName, pFormName)
     End Sub
 
@@ -277,7 +277,7 @@ Partial Public Class Main
     End Sub
 
     Private Sub OpenTelemedicineBrowserForm()
-        MainHandler.OpenSingleInstance(GetType(TelemedicineBrowserForm))
+        MainHandler.OpenSingleInstance(GetType(TelemedicineBrowserForm), "RibbonPageGroupMedicalDHP")
     End Sub
 
     ''' <summary>The receipt export runs as the export background worker.</summary>

@@ -510,7 +510,8 @@ Public Class MainHandler
     End Function
 
     Private Sub RedrawMain()
-        Utility.FormExtensions.ResumeDrawing(My.Forms.Main)
+        ' Posted while Main was open; once it has closed, My.Forms.Main would make a new one.
+        If Application.OpenForms("Main") IsNot Nothing Then Utility.FormExtensions.ResumeDrawing(My.Forms.Main)
     End Sub
 
     ''' <summary>

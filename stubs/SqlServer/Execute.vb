@@ -503,6 +503,12 @@ Partial Public Class Session
             RunBatch(sql, inner)
             Return
         End If
+        If name.Equals("sp_updatestats", StringComparison.OrdinalIgnoreCase) Then
+            Using cmd As New NpgsqlCommand("ANALYZE", Pg)
+                Guarded(cmd, Function() cmd.ExecuteNonQuery())
+            End Using
+            Return
+        End If
         Dim ps As New List(Of RpcParam)
         For Each p In pr.Parameters
             Dim ev = Evaluate(p.ParameterValue, ctx)

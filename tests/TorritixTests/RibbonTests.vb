@@ -96,4 +96,56 @@ Public Class RibbonTests
                  End Sub)
     End Sub
 
+    <Fact>
+    Public Sub QuickLoginItemSignsInTheUserOfItsAccount()
+        User.SignOut()
+        WithMain(Sub(main)
+                     Dim account As Torritix.Data.tbl_UserAccountClient
+                     Using db As New Torritix.Data.TorriTixDataContext()
+                         account = db.GetTable(Of Torritix.Data.tbl_UserAccountClient)().First(Function(a) a.col_ID = 2)
+                     End Using
+                     Dim ribbon = CType(main.GetType().GetProperty("RibbonControl", All).GetValue(main), DevExpress.XtraBars.Ribbon.RibbonControl)
+                     Dim item As New DevExpress.XtraBars.BarButtonItem With {.Tag = account}
+                     ribbon.Items.Add(item)
+                     item.PerformClick()
+                     Assert.Equal(account.col_RefUserID, User.UserId)
+                     Assert.Equal(account.col_DepartmentID, User.DepartmentId)
+                 End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub MenuVisibilityModesHideOrDisableWhatTheRoleMayNotOpen()
+        Dim roleId, userId As Integer
+        Using db As New Torritix.Data.TorriTixDataContext()
+            db.ExecuteCommand("INSERT INTO tbl_UserRoleName (col_UserRoleName, col_IsSystemAdministrator, col_IsStudent) VALUES ({0}, 0, 0)", "ZqRibbonRole")
+            roleId = db.GetTable(Of Torritix.Data.tbl_UserRoleName)().Where(Function(r) r.col_UserRoleName = "ZqRibbonRole").Max(Function(r) r.col_ID)
+            db.ExecuteCommand("INSERT INTO tbl_User (col_UserName, col_Name, col_UserRoleNameID, col_IsEconomicResponsible, col_IsResponsiblePersonal, col_Mobiltype) VALUES ({0}, {0}, {1}, 0, 0, 0)", "zqribbon", roleId)
+            userId = db.GetTable(Of Torritix.Data.tbl_User)().Where(Function(u) u.col_UserName = "zqribbon").Max(Function(u) u.col_ID)
+            db.ExecuteCommand("INSERT INTO tbl_UserRolesFormAccessRight (col_MenuGroupName, col_UserRoleID, col_AccessPermissionID, col_UserID) VALUES ({0}, {1}, 3, 1)", "RibbonPageGroupCustomerRecords", roleId)
+        End Using
+        Try
+            SignIn(userId, "zqribbon", False)
+            WithMain(Sub(main)
+                         Dim member = Function(n As String) main.GetType().GetProperty(n, All).GetValue(main)
+                         Dim customer = CType(member("BarButtonItemCustomerRecords"), DevExpress.XtraBars.BarItem)
+                         Dim lab = CType(member("BarButtonItemLabSchedule"), DevExpress.XtraBars.BarItem)
+                         CType(member("BarButtonItemAccessibleItemsOnly"), DevExpress.XtraBars.BarItem).PerformClick()
+                         Assert.Equal(DevExpress.XtraBars.BarItemVisibility.Always, customer.Visibility)
+                         Assert.Equal(DevExpress.XtraBars.BarItemVisibility.OnlyInCustomizing, lab.Visibility)
+                         Assert.False(CType(member("RibbonPageGroupLab"), DevExpress.XtraBars.Ribbon.RibbonPageGroup).Visible)
+                         CType(member("BarButtonItemDisableNonAccessItems"), DevExpress.XtraBars.BarItem).PerformClick()
+                         Assert.Equal(DevExpress.XtraBars.BarItemVisibility.Always, lab.Visibility)
+                         Assert.False(lab.Enabled)
+                         Assert.True(customer.Enabled)
+                     End Sub)
+        Finally
+            User.ShowBarItems = User.ShowBarItemsMode.HideInsteadOfDisable
+            Using db As New Torritix.Data.TorriTixDataContext()
+                db.ExecuteCommand("DELETE FROM tbl_UserRolesFormAccessRight WHERE col_UserRoleID = {0}", roleId)
+                db.ExecuteCommand("DELETE FROM tbl_User WHERE col_ID = {0}", userId)
+                db.ExecuteCommand("DELETE FROM tbl_UserRoleName WHERE col_ID = {0}", roleId)
+            End Using
+        End Try
+    End Sub
+
 End Class

@@ -4404,6 +4404,10 @@ GO
 
 CREATE TABLE [dbo].[tbl_ReportLayout] (
     [col_ID] INT IDENTITY(1,1) NOT NULL,
+    [col_ReportName] NVARCHAR(100) NULL,
+    [col_LanguageCode] NVARCHAR(5) NULL,
+    [col_Version] INT NULL,
+    [col_ReportLayoutTypeID] INT NULL,
     CONSTRAINT [PK_tbl_ReportLayout] PRIMARY KEY ([col_ID])
 )
 GO
