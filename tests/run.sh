@@ -7,7 +7,7 @@ cd "$(dirname "$0")/.."
 export MONO_IOMAP=all
 dotnet build TorritixJournal.sln -nologo -v q -clp:ErrorsOnly
 if ! grep -q 'TorritixTests.vbproj' TorritixJournal.sln; then echo "no test project in the solution yet"; echo "0 passed, 0 failed"; exit 0; fi
-if [ -f stubs/start-services.sh ]; then bash stubs/start-services.sh; fi
+if [ -f stubs/start-services.sh ]; then bash stubs/start-services.sh; bash stubs/set-connection.sh; fi
 runner="$(dotnet nuget locals global-packages -l | sed 's/^global-packages: //')/xunit.runner.console/2.9.3/tools/net48/xunit.console.exe"
 out=$(mktemp)
 display=()

@@ -121,6 +121,29 @@ Public Class MainWindowTests
         End Using
     End Sub
 
+    ''' <summary>
+    ''' A user of the test's own, like admin (role, clinic, password): test runs side by side share the database,
+    ''' so the rows a session reads and writes (idle time, saved screens) must not be admin's.
+    ''' </summary>
+    Private Shared Function NewUser() As Integer
+        Dim name = "mw" & Guid.NewGuid().ToString("N").Substring(0, 16)
+        Using db As New TorriTixDataContext
+            db.ExecuteCommand("INSERT INTO tbl_User (col_UserName, col_Name, col_LanguageCode, col_UserRoleNameID, col_UserTitleID, col_UserTypeID, col_StartDate, col_PasswordHash, col_IsLdapUser, col_IsEconomicResponsible, col_IsResponsiblePersonal, col_RDate, col_Mobiltype) " &
+                              "SELECT {0}, col_Name, col_LanguageCode, col_UserRoleNameID, col_UserTitleID, col_UserTypeID, col_StartDate, col_PasswordHash, col_IsLdapUser, col_IsEconomicResponsible, col_IsResponsiblePersonal, col_RDate, col_Mobiltype FROM tbl_User WHERE col_ID = 1", name)
+            Dim id = db.tbl_Users.Single(Function(u) u.col_UserName = name).col_ID
+            db.ExecuteCommand("INSERT INTO tbl_UserAccountClient (col_RefUserID, col_AccountClientID, col_DepartmentID, col_UserID) VALUES ({0}, 1, 1, 1)", id)
+            Return id
+        End Using
+    End Function
+
+    Private Shared Sub DeleteUser(pUserId As Integer)
+        Using db As New TorriTixDataContext
+            db.ExecuteCommand("DELETE FROM tbl_UserSetting WHERE col_UserID = {0}", pUserId)
+            db.ExecuteCommand("DELETE FROM tbl_UserAccountClient WHERE col_RefUserID = {0}", pUserId)
+            db.ExecuteCommand("DELETE FROM tbl_User WHERE col_ID = {0}", pUserId)
+        End Using
+    End Sub
+
     <Fact>
     Public Sub LoadGivesThePanelsTheirListsAndStatusMessagesShow()
         WithMain(Sub(main)
@@ -186,10 +209,11 @@ Public Class MainWindowTests
 
     <Fact>
     Public Sub IdleTimeShowsTheWarningAndItsLogOutSignsOut()
-        SetLogoutInactiveTime(1, 1)
+        Dim userId = NewUser()
+        SetLogoutInactiveTime(userId, 1)
         Try
             WithMain(Sub(main)
-                         Login.CompleteFormAuthenticationAndSetDepartment(Nothing, 1, Nothing)
+                         Login.CompleteFormAuthenticationAndSetDepartment(Nothing, userId, Nothing)
                          Dim seen As New List(Of String)
                          ' Active within the minute: nothing happens.
                          Run(main, "TimerAutoLogout_Tick", main, EventArgs.Empty)
@@ -207,16 +231,17 @@ Public Class MainWindowTests
                          Assert.False(CType(Member(main, "TimerAutoLogout"), Timer).Enabled)
                      End Sub)
         Finally
-            SetLogoutInactiveTime(1, Nothing)
+            DeleteUser(userId)
         End Try
     End Sub
 
     <Fact>
     Public Sub CancelledWarningKeepsTheSession()
-        SetLogoutInactiveTime(1, 1)
+        Dim userId = NewUser()
+        SetLogoutInactiveTime(userId, 1)
         Try
             WithMain(Sub(main)
-                         Login.CompleteFormAuthenticationAndSetDepartment(Nothing, 1, Nothing)
+                         Login.CompleteFormAuthenticationAndSetDepartment(Nothing, userId, Nothing)
                          main.GetType().GetField("m_LastUserActivity", All).SetValue(main, Date.Now.AddMinutes(-2))
                          Dim seen As New List(Of String)
                          Dim answering = AnswerDialogs("SimpleButtonCancel", seen)
@@ -226,11 +251,11 @@ Public Class MainWindowTests
                              answering.Dispose()
                          End Try
                          Assert.Equal({"LogOutUserWarningForm"}, seen)
-                         Assert.Equal(1, User.UserId)
+                         Assert.Equal(userId, User.UserId)
                          Assert.True(CType(Member(main, "TimerAutoLogout"), Timer).Enabled)
                      End Sub)
         Finally
-            SetLogoutInactiveTime(1, Nothing)
+            DeleteUser(userId)
         End Try
     End Sub
 
@@ -259,23 +284,28 @@ Public Class MainWindowTests
 
     <Fact>
     Public Sub SidePanelsOpenOnlySignedInAndFillFromTheDatabase()
-        WithMain(Sub(main)
-                     Dim expand = GetType(DevExpress.XtraBars.Docking.DockPanel).GetMethod("Expand", All)
-                     expand.Invoke(Dock(main, "DockPanelPatientRecords"), Nothing)
-                     Assert.False(Dock(main, "DockPanelPatientRecords").Visible)
-                     Login.CompleteFormAuthenticationAndSetDepartment(Nothing, 1, Nothing)
-                     expand.Invoke(Dock(main, "DockPanelPatientRecords"), Nothing)
-                     Application.DoEvents()
-                     Assert.True(Dock(main, "DockPanelPatientRecords").Visible)
-                     Dim grid = Dock(main, "DockPanelPatientRecords").ControlContainer.Controls(0).Controls.OfType(Of DataGridView).Single()
-                     Using db As New TorriTixDataContext
-                         Assert.Equal(Math.Min(100, db.tbl_Journals.Count()), grid.Rows.Count)
-                     End Using
-                     expand.Invoke(Dock(main, "DockPanelCustomerSearch"), Nothing)
-                     Application.DoEvents()
-                     Assert.True(Dock(main, "DockPanelCustomerSearch").Visible)
-                     Assert.False(Dock(main, "DockPanelPatientRecords").Visible)
-                 End Sub)
+        Dim userId = NewUser()
+        Try
+            WithMain(Sub(main)
+                         Dim expand = GetType(DevExpress.XtraBars.Docking.DockPanel).GetMethod("Expand", All)
+                         expand.Invoke(Dock(main, "DockPanelPatientRecords"), Nothing)
+                         Assert.False(Dock(main, "DockPanelPatientRecords").Visible)
+                         Login.CompleteFormAuthenticationAndSetDepartment(Nothing, userId, Nothing)
+                         expand.Invoke(Dock(main, "DockPanelPatientRecords"), Nothing)
+                         Application.DoEvents()
+                         Assert.True(Dock(main, "DockPanelPatientRecords").Visible)
+                         Dim grid = Dock(main, "DockPanelPatientRecords").ControlContainer.Controls(0).Controls.OfType(Of DataGridView).Single()
+                         Using db As New TorriTixDataContext
+                             Assert.Equal(Math.Min(100, db.tbl_Journals.Count()), grid.Rows.Count)
+                         End Using
+                         expand.Invoke(Dock(main, "DockPanelCustomerSearch"), Nothing)
+                         Application.DoEvents()
+                         Assert.True(Dock(main, "DockPanelCustomerSearch").Visible)
+                         Assert.False(Dock(main, "DockPanelPatientRecords").Visible)
+                     End Sub)
+        Finally
+            DeleteUser(userId)
+        End Try
     End Sub
 
     <Fact>
@@ -374,9 +404,10 @@ Public Class MainWindowTests
     <Fact>
     Public Sub ClosingSavesTheOpenScreensForTheNextSignInAndStopsTheServices()
         Dim restore = Torritix.AppConfig.Settings.Clinic.RestoreFormsOnStart
+        Dim userId = NewUser()
         Try
             WithMain(Sub(main)
-                         Login.CompleteFormAuthenticationAndSetDepartment(Nothing, 1, Nothing)
+                         Login.CompleteFormAuthenticationAndSetDepartment(Nothing, userId, Nothing)
                          Torritix.AppConfig.Settings.Clinic.RestoreFormsOnStart = True
                          main.MainHandler.OpenSingleInstance(GetType(Torritix.PatientRecord.LabOverviewForm))
                          Assert.NotNull(Member(main, "WebServiceTimer"))
@@ -385,23 +416,19 @@ Public Class MainWindowTests
                          Assert.True(CType(Member(main, "AutoUpdaterComponent"), Torritix.AutoUpdater.AutoUpdater).IsApplicationShuttingDown)
                          Assert.False(CType(Member(main, "WebServiceTimer"), Timer).Enabled)
                          Using db As New TorriTixDataContext
-                             Dim state = db.GetTable(Of tbl_UserSetting)().Single(Function(s) s.col_UserID = 1 AndAlso s.col_Key = "ApplicationState").col_Value
+                             Dim state = db.GetTable(Of tbl_UserSetting)().Single(Function(s) s.col_UserID = userId AndAlso s.col_Key = "ApplicationState").col_Value
                              Assert.Contains("Torritix.PatientRecord.LabOverviewForm", state.ToString())
-                             Assert.True(db.GetTable(Of tbl_UserSetting)().Any(Function(s) s.col_UserID = 1 AndAlso s.col_Key = "Docking:Torritix.Journal.Main"))
+                             Assert.True(db.GetTable(Of tbl_UserSetting)().Any(Function(s) s.col_UserID = userId AndAlso s.col_Key = "Docking:Torritix.Journal.Main"))
                          End Using
                      End Sub)
             ' The next sign-in opens the saved screen again.
             WithMain(Sub(main)
-                         Login.CompleteFormAuthenticationAndSetDepartment(Nothing, 1, Nothing)
+                         Login.CompleteFormAuthenticationAndSetDepartment(Nothing, userId, Nothing)
                          Assert.Single(main.MdiChildren.OfType(Of Torritix.PatientRecord.LabOverviewForm))
                      End Sub)
         Finally
             Torritix.AppConfig.Settings.Clinic.RestoreFormsOnStart = restore
-            Using db As New TorriTixDataContext
-                Dim table = db.GetTable(Of tbl_UserSetting)()
-                table.DeleteAllOnSubmit(table.Where(Function(s) s.col_UserID = 1 AndAlso s.col_Key = "ApplicationState"))
-                db.SubmitChanges()
-            End Using
+            DeleteUser(userId)
         End Try
     End Sub
 
