@@ -74,6 +74,14 @@ Partial Public Class CustomerForm
         If TypeOf SearchableGridLookUpEditCustomerSearch.EditValue Is Integer Then GotoRec(CInt(SearchableGridLookUpEditCustomerSearch.EditValue))
     End Sub
 
+    ''' <summary>The chip number's button: the customer and animal search for that chip number, showing which animal already carries it.</summary>
+    Private Sub riButtonEditChipNo_ButtonClick(sender As Object, e As DevExpress.XtraEditors.Controls.ButtonPressedEventArgs) Handles riButtonEditChipNo.ButtonClick
+        Dim vSearch As New CustomerSearch
+        vSearch.StartSearch(CType(sender, DevExpress.XtraEditors.BaseEdit).Text, Nothing)
+        vSearch.MdiParent = MdiParent
+        vSearch.Show()
+    End Sub
+
     ''' <summary>
     ''' The Tasks menu: merge two customers, move an animal to another owner, merge two animals of the customer shown;
     ''' each wizard opens as a dialog and the customer is read again afterwards.

@@ -232,6 +232,7 @@ Partial Public Class CustomerForm
             ' and contact rows queued for deletion from the grids, so those deletes only reach the
             ' database on save.
             Me.m_DataContext.SubmitChanges()
+            Me.bsCustomer.ResetBindings(False)
 
             'Populates the SearchCustomerbindingsource, moved to this section as result of focusedrowchanged turned off.
             bsCustomerSearch.DataSource = From f In Me.m_DataContext.tbl_Customers Where f.col_Anonymized = False

@@ -1063,7 +1063,7 @@ Public Class CustomerSidePanelUC
     End Sub
 
 #Region "Animals grid "
-    Private Sub GridViewAnimals_MasterRowGetRelationCount(ByVal sender As Object, ByVal e As MasterRowGetRelationCountEventArgs)
+    Private Sub GridViewAnimals_MasterRowGetRelationCount(ByVal sender As Object, ByVal e As MasterRowGetRelationCountEventArgs) Handles GridViewAnimals.MasterRowGetRelationCount
         e.RelationCount = 1
     End Sub
 

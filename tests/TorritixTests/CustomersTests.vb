@@ -24,6 +24,7 @@ Public Class CustomersTests
                 db.ExecuteCommand("DELETE FROM tbl_AnimalOwnerChange WHERE col_NewOwnerID = {0} OR col_PreviousOwnerID = {0}", id)
                 db.ExecuteCommand("DELETE FROM tbl_Animal WHERE col_CustomerID = {0}", id)
                 db.ExecuteCommand("DELETE FROM tbl_ContactCustomer WHERE col_CustomerID = {0}", id)
+                db.ExecuteCommand("DELETE FROM tbl_CustomerContactLog WHERE col_CustomerID = {0}", id)
                 db.ExecuteCommand("DELETE FROM tbl_Customer WHERE col_ID = {0}", id)
             Next
         End Using
@@ -102,14 +103,33 @@ Public Class CustomersTests
 
             CType(Member(f, "BarButtonItemNew"), DevExpress.XtraBars.BarButtonItem).PerformClick()
             Dim created = CType(bs.Current, tbl_Customer)
-            created.col_FirstName = "Zqnew"
             created.col_LastName = "Zqperson"
+            CType(Member(f, "Col_FirstNameTextEdit"), DevExpress.XtraEditors.TextEdit).EditValue = "Zqnew"
             CType(Member(f, "BarButtonItemSave"), DevExpress.XtraBars.BarButtonItem).PerformClick()
             Assert.True(created.col_ID > 0)
+            Assert.Equal(created.col_ID, CInt(CType(Member(f, "Col_IDTextEdit"), DevExpress.XtraEditors.BaseEdit).EditValue))
             m_Ids.Add(created.col_ID)
         End Using
         Using db As New TorriTixDataContext
-            Assert.Equal("Zqperson", db.tbl_Customers.Single(Function(c) c.col_ID = m_Ids.Last).col_LastName)
+            Assert.Equal("Zqnew", db.tbl_Customers.Single(Function(c) c.col_ID = m_Ids.Last).col_FirstName)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub ChipNumberButtonSearchesTheChip()
+        Dim id = NewCustomer("Zqchip", "Zqowner", "Zqchipdog")
+        Dim chip = "752" & id.ToString().PadLeft(12, "0"c)
+        Using db As New TorriTixDataContext
+            db.ExecuteCommand("UPDATE tbl_Animal SET col_IDChipNo = {0} WHERE col_CustomerID = {1}", chip, id)
+        End Using
+        Using f As New CustomerForm
+            f.Show()
+            Invoke(f, "riButtonEditChipNo_ButtonClick", New DevExpress.XtraEditors.ButtonEdit With {.EditValue = chip}, Nothing)
+            Using search = Application.OpenForms.OfType(Of CustomerSearch).Single()
+                Dim view = CType(Member(search, "SearchResultView"), DevExpress.XtraGrid.Views.Grid.GridView)
+                PumpUntil(Function() view.RowCount > 0)
+                Assert.Equal("Zqchipdog", Assert.Single(Enumerable.Range(0, view.RowCount).Select(Function(h) view.GetRow(h).AnimalName)))
+            End Using
         End Using
     End Sub
 
@@ -133,6 +153,25 @@ Public Class CustomersTests
     End Sub
 
     <Fact>
+    Public Sub AddressEditorsFollowTheSearchResult()
+        Dim repository As New AddressRepository
+        For Each name In {"Zqaddress one", "Zqaddress two"}
+            Dim address As New AddressView With {.Name = name, .VisitAddress = "Zqvägen 3"}
+            repository.Save(address)
+            m_Ids.Add(address.ID)
+        Next
+        Using f As New AddressForm
+            f.Show()
+            Dim nameEdit = CType(Member(f, "txtName"), DevExpress.XtraEditors.TextEdit)
+            For Each name In {"Zqaddress two", "Zqaddress one"}
+                CType(Member(f, "TextEditSearch"), DevExpress.XtraEditors.TextEdit).EditValue = name
+                PumpUntil(Function() Equals(nameEdit.EditValue, name))
+                Assert.Equal(name, nameEdit.EditValue)
+            Next
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub SidePanelShowsCustomerPickedInQuickLookup()
         Dim id = NewCustomer("Zqpanel", "Zqside", "Zqdog")
         Using host As New Form, panel As New CustomerSidePanelUC
@@ -152,6 +191,9 @@ Public Class CustomersTests
     Public Sub MergeMovesEveryRowOfTheRemovedCustomer()
         Dim keep = NewCustomer("Zqkeep", "Zqmerge", "Zqa")
         Dim remove = NewCustomer("Zqgone", "Zqmerge", "Zqb", "Zqc")
+        Using db As New TorriTixDataContext
+            db.ExecuteCommand("INSERT INTO tbl_CustomerContactLog (col_CustomerID, col_RDate, col_ContactTypeID, col_ResponsibleUserID) VALUES ({0}, {1}, 2, 1)", remove, Date.Now)
+        End Using
         Using f As New FormCustomerMerge
             Invoke(f, "MergeInto", remove, keep)
         End Using
@@ -159,6 +201,7 @@ Public Class CustomersTests
             Assert.False(db.tbl_Customers.Any(Function(c) c.col_ID = remove))
             Assert.Equal(3, db.tbl_Animals.Count(Function(a) a.col_CustomerID = keep))
             Assert.Equal(2, db.tbl_ContactCustomers.Count(Function(c) c.col_CustomerID = keep))
+            Assert.Equal(1, db.tbl_CustomerContactLogs.Count(Function(l) l.col_CustomerID = keep))
             Assert.Equal(1, db.tbl_Customers.Single(Function(c) c.col_ID = keep).col_UserID)
         End Using
     End Sub
@@ -175,7 +218,7 @@ Public Class CustomersTests
             Invoke(f, "Combine")
         End Using
         Using db As New TorriTixDataContext
-            Dim animal = db.tbl_Animals.Single(Function(a) a.col_Name = "Zqmoved")
+            Dim animal = db.tbl_Animals.Single(Function(a) (a.col_CustomerID = newOwner OrElse a.col_CustomerID = oldOwner) AndAlso a.col_Name = "Zqmoved")
             Assert.Equal(newOwner, animal.col_CustomerID)
             Dim change = db.tbl_AnimalOwnerChanges.Single(Function(c) c.col_AnimalID = animal.col_ID)
             Assert.Equal(oldOwner, change.col_PreviousOwnerID)
@@ -189,15 +232,26 @@ Public Class CustomersTests
         Dim owner = NewCustomer("Zqtwo", "Zqanimals", "Zqkeepme", "Zqdropme")
         Using f As New FormAnimalMerge(owner)
             Dim ctx = CType(Member(f, "m_Context"), TorriTixDataContext)
-            Dim keep = ctx.tbl_Animals.Single(Function(a) a.col_Name = "Zqkeepme")
+            Dim keep = ctx.tbl_Animals.Single(Function(a) a.col_CustomerID = owner AndAlso a.col_Name = "Zqkeepme")
             SetMember(f, "m_Animal1", keep)
-            SetMember(f, "m_Animal2", ctx.tbl_Animals.Single(Function(a) a.col_Name = "Zqdropme"))
+            SetMember(f, "m_Animal2", ctx.tbl_Animals.Single(Function(a) a.col_CustomerID = owner AndAlso a.col_Name = "Zqdropme"))
             Invoke(f, "LoadSelectedAnimals")
             CType(Member(f, "RadioGroupCombineTo"), DevExpress.XtraEditors.RadioGroup).EditValue = keep
             Invoke(f, "Combine")
         End Using
         Using db As New TorriTixDataContext
             Assert.Equal("Zqkeepme", db.tbl_Animals.Single(Function(a) a.col_CustomerID = owner).col_Name)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub AnimalMergeListsTheAnimalsFoundByOwnerName()
+        Dim owner = NewCustomer("Zqlist", "Zqlookup", "Zqpuppy", "Zqkitten")
+        Using f As New FormAnimalMerge(owner)
+            f.Show()
+            Dim animals = CType(CType(Member(f, "m_BindingSourceAnimal"), BindingSource).DataSource, IEnumerable).Cast(Of usp_ActiveAnimalAndOwnerByNameResult)()
+            Assert.Equal(2, animals.Count())
+            Assert.All(animals, Sub(a) Assert.EndsWith(" - Zqlist Zqlookup", a.AnimalAndOwner))
         End Using
     End Sub
 
