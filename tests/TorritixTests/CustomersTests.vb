@@ -228,6 +228,24 @@ Public Class CustomersTests
     End Sub
 
     <Fact>
+    Public Sub AnimalMoveLookupListsTheAnimalsOfATypedOwnerName()
+        NewCustomer("Zqper", "Zqtypedowner", "Zqrexo", "Zqbello")
+        Using f As New FormAnimalChangeOwner
+            f.Show()
+            Dim lookup = CType(Member(f, "SearchableGridLookUpEditCurrentOwner"), DevExpress.XtraEditors.GridLookUpEdit)
+            Dim box = CType(Member(lookup, "Box"), TextBox)
+            For Each typed In {"Z", "Zq", "Zqtyped"}
+                box.Text = typed
+            Next
+            lookup.ShowPopup()
+            Assert.True(lookup.IsPopupOpen)
+            Dim view = lookup.Properties.View
+            Assert.Equal({"Zqbello", "Zqrexo"}, Enumerable.Range(0, view.RowCount).Select(Function(h) CStr(view.GetRowCellValue(h, "AnimalAndOwner")).Split(" "c)(0)).OrderBy(Function(t) t))
+            lookup.ClosePopup()
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub AnimalMergeKeepsOneAnimal()
         Dim owner = NewCustomer("Zqtwo", "Zqanimals", "Zqkeepme", "Zqdropme")
         Using f As New FormAnimalMerge(owner)

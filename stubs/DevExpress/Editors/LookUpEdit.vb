@@ -351,10 +351,15 @@ Namespace DevExpress.XtraEditors
             If _popupView.RowCount > 0 Then _popupView.FocusedRowHandle = 0
         End Sub
 
+        ''' <summary>Whether a drop-down row passes the typed text (the repository item's PopupFilterMode on the row's display text).</summary>
+        Protected Overridable Function MatchesTypedText(row As Object, text As String) As Boolean
+            Return Properties.MatchesFilter(row, text)
+        End Function
+
         Protected Overrides Function CreatePopupContent() As Control
             _popupGrid = New GridControl()
             _popupView = Properties.GetPopupView()
-            Dim filterText = Function(row As Object) Properties.MatchesFilter(row, _typedText)
+            Dim filterText = Function(row As Object) MatchesTypedText(row, _typedText)
             _popupView.RowFilter = filterText
             _popupGrid.MainView = _popupView
             _popupGrid.DataSource = Properties.GetRows()

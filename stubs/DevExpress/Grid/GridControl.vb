@@ -203,6 +203,8 @@ Namespace DevExpress.XtraGrid
                                     End If
                                 End Sub
             AddHandler g.GotFocus, Sub(s, e)
+                                       ' The keyboard coming back from the view's own cell editor is no entry into the grid.
+                                       If ViewOf(g) IsNot Nothing AndAlso ViewOf(g).ReturningFocus Then Return
                                        OnGotFocus(e)
                                        Dim v = ViewOf(g)
                                        If v IsNot Nothing AndAlso Not v.ReturningFocus Then v.RaiseGotFocus()
