@@ -72,6 +72,32 @@ Public Class JournalTests
         End Try
     End Sub
 
+    <Fact>
+    Public Sub ConnectionPromptTakesAConfirmedConnectionAndGivesUpAfterSixDialogs()
+        PointConnectionAtStandIn()
+        ConfigureConnections.SetFullConnection()
+        Dim shown As New HashSet(Of Windows.Forms.Form), button = "Cancel"
+        Dim answer As New Windows.Forms.Timer With {.Interval = 100}
+        AddHandler answer.Tick, Sub()
+                                    For Each f In Windows.Forms.Application.OpenForms.OfType(Of ChangeConnectionForm)().Where(Function(x) x.Visible AndAlso shown.Add(x)).ToList()
+                                        Dim all = f.Controls.Cast(Of Windows.Forms.Control).SelectMany(Function(c) c.Controls.Cast(Of Windows.Forms.Control))
+                                        CType(all.First(Function(c) c.Text = button), Windows.Forms.Button).PerformClick()
+                                    Next
+                                End Sub
+        answer.Start()
+        Try
+            Assert.False(ConfigureConnections.PromptForConnectionSucceeded(Torritix.AppConfig.Enums.CheckDbTypeEnum.Clinic))
+            Assert.Equal(6, shown.Count)
+            shown.Clear()
+            button = "OK"
+            Assert.True(ConfigureConnections.PromptForConnectionSucceeded(Torritix.AppConfig.Enums.CheckDbTypeEnum.Clinic))
+            Assert.Equal(1, shown.Count)
+        Finally
+            answer.Dispose()
+            PointConnectionAtStandIn()
+        End Try
+    End Sub
+
     ' The program keeps its one MainHandler subscribed to the sign-in events for its whole run;
     ' the disposed test window's handler must not hear the sign-ins of later tests.
     Friend Shared Sub DetachMainHandlerFromLogin()
