@@ -98,6 +98,31 @@ Public Class JournalTests
         End Try
     End Sub
 
+    ''' <summary>
+    ''' Shows the program's main window as its start does, but without the splash steps (the form's own SetVisibleCore)
+    ''' and without Main_Shown (it would open the login dialog).
+    ''' </summary>
+    Friend Shared Sub ShowWithoutItsStart(pMain As Windows.Forms.Form)
+        pMain.GetType().GetEvent("Shown").RemoveEventHandler(pMain, [Delegate].CreateDelegate(GetType(EventHandler), pMain, "Main_Shown"))
+        Dim show As New Emit.DynamicMethod("FormSetVisibleCore", Nothing, {GetType(Windows.Forms.Form), GetType(Boolean)}, GetType(Windows.Forms.Form), True)
+        Dim il = show.GetILGenerator()
+        il.Emit(Emit.OpCodes.Ldarg_0)
+        il.Emit(Emit.OpCodes.Ldarg_1)
+        il.Emit(Emit.OpCodes.Call, GetType(Windows.Forms.Form).GetMethod("SetVisibleCore", All))
+        il.Emit(Emit.OpCodes.Ret)
+        show.Invoke(Nothing, New Object() {pMain, True})
+        Windows.Forms.Application.DoEvents()
+    End Sub
+
+    Friend Shared Function Descendants(pControl As Windows.Forms.Control) As List(Of Windows.Forms.Control)
+        Dim result As New List(Of Windows.Forms.Control)
+        For Each c As Windows.Forms.Control In pControl.Controls
+            result.Add(c)
+            result.AddRange(Descendants(c))
+        Next
+        Return result
+    End Function
+
     ' The program keeps its one MainHandler subscribed to the sign-in events for its whole run;
     ' the disposed test window's handler must not hear the sign-ins of later tests.
     Friend Shared Sub DetachMainHandlerFromLogin()

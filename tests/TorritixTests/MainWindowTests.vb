@@ -32,15 +32,6 @@ Public Class MainWindowTests
         Return CType(Member(pMain, pName), DevExpress.XtraBars.Docking.DockPanel)
     End Function
 
-    Private Shared Function Descendants(pControl As Control) As List(Of Control)
-        Dim result As New List(Of Control)
-        For Each c As Control In pControl.Controls
-            result.Add(c)
-            result.AddRange(Descendants(c))
-        Next
-        Return result
-    End Function
-
     Private Shared Function Run(pObject As Object, pName As String, ParamArray pArgs As Object()) As Object
         Return pObject.GetType().GetMethods(All).First(Function(m) m.Name = pName AndAlso m.GetParameters().Length = pArgs.Length).Invoke(pObject, pArgs)
     End Function
@@ -49,15 +40,7 @@ Public Class MainWindowTests
         Dim forms = Program.GetType("Torritix.Journal.My.MyProject").GetProperty("Forms", All).GetValue(Nothing)
         Dim main = CType(forms.GetType().GetProperty("Main", All).GetValue(forms), Main)
         Try
-            main.GetType().GetEvent("Shown").RemoveEventHandler(main, [Delegate].CreateDelegate(GetType(EventHandler), main, "Main_Shown"))
-            Dim show As New Emit.DynamicMethod("FormSetVisibleCore", Nothing, {GetType(Form), GetType(Boolean)}, GetType(Form), True)
-            Dim il = show.GetILGenerator()
-            il.Emit(Emit.OpCodes.Ldarg_0)
-            il.Emit(Emit.OpCodes.Ldarg_1)
-            il.Emit(Emit.OpCodes.Call, GetType(Form).GetMethod("SetVisibleCore", All))
-            il.Emit(Emit.OpCodes.Ret)
-            show.Invoke(Nothing, New Object() {main, True})
-            Application.DoEvents()
+            JournalTests.ShowWithoutItsStart(main)
             pAction(main)
         Finally
             If User.UserId <> 0 Then Login.LogOutUser()
@@ -105,8 +88,8 @@ Public Class MainWindowTests
                                            Member(f, "CheckEditSendReport").Checked = True
                                            Member(f, "SimpleButtonOk").PerformClick()
                                        Case "XtraMessageBoxForm"
-                                           pSeen.Add(String.Join(" ", Descendants(f).Select(Function(c) c.Text)))
-                                           Descendants(f).OfType(Of Button).First(Function(b) b.DialogResult = DialogResult.OK OrElse b.DialogResult = DialogResult.No).PerformClick()
+                                           pSeen.Add(String.Join(" ", JournalTests.Descendants(f).Select(Function(c) c.Text)))
+                                           JournalTests.Descendants(f).OfType(Of Button).First(Function(b) b.DialogResult = DialogResult.OK OrElse b.DialogResult = DialogResult.No).PerformClick()
                                    End Select
                                Next
                            End Sub

@@ -23,15 +23,7 @@ Public Class RibbonTests
         Dim forms = Program.GetType("Torritix.Journal.My.MyProject").GetProperty("Forms", All).GetValue(Nothing)
         Dim main = CType(forms.GetType().GetProperty("Main", All).GetValue(forms), Form)
         Try
-            main.GetType().GetEvent("Shown").RemoveEventHandler(main, [Delegate].CreateDelegate(GetType(EventHandler), main, "Main_Shown"))
-            Dim show As New Emit.DynamicMethod("FormSetVisibleCore", Nothing, {GetType(Form), GetType(Boolean)}, GetType(Form), True)
-            Dim il = show.GetILGenerator()
-            il.Emit(Emit.OpCodes.Ldarg_0)
-            il.Emit(Emit.OpCodes.Ldarg_1)
-            il.Emit(Emit.OpCodes.Call, GetType(Form).GetMethod("SetVisibleCore", All))
-            il.Emit(Emit.OpCodes.Ret)
-            show.Invoke(Nothing, New Object() {main, True})
-            Application.DoEvents()
+            JournalTests.ShowWithoutItsStart(main)
             Assert.Same(main, Application.OpenForms("Main"))
             pAction(main)
         Finally

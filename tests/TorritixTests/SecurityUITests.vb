@@ -47,7 +47,7 @@ Public Class SecurityUITests
         AddHandler t.Tick, Sub()
                                For Each fm As Form In Application.OpenForms.Cast(Of Form).ToList()
                                    If fm.GetType().Name <> "XtraMessageBoxForm" Then Continue For
-                                   Dim all = Descendants(fm)
+                                   Dim all = JournalTests.Descendants(fm)
                                    pSeen.Add(String.Join(" ", all.OfType(Of Label).Select(Function(l) l.Text)))
                                    Dim buttons = all.OfType(Of Button).ToList()
                                    Dim b = If(buttons.FirstOrDefault(Function(x) x.DialogResult = pAnswer), buttons.First(Function(x) x.DialogResult = DialogResult.OK))
@@ -56,15 +56,6 @@ Public Class SecurityUITests
                            End Sub
         t.Start()
         Return t
-    End Function
-
-    Private Shared Function Descendants(pControl As Control) As List(Of Control)
-        Dim result As New List(Of Control)
-        For Each c As Control In pControl.Controls
-            result.Add(c)
-            result.AddRange(Descendants(c))
-        Next
-        Return result
     End Function
 
     <Fact>
