@@ -545,6 +545,7 @@ Partial Class CustomerForm
         Me.Col_StdUserIDLookUpEdit.Properties.Columns.AddRange(New DevExpress.XtraEditors.Controls.LookUpColumnInfo() {New DevExpress.XtraEditors.Controls.LookUpColumnInfo("col_Name", "Name", 56, DevExpress.Utils.FormatType.None, "", True, DevExpress.Utils.HorzAlignment.Near)})
         Me.Col_StdUserIDLookUpEdit.Properties.DataSource = Me.bsUser
         Me.Col_StdUserIDLookUpEdit.Properties.DisplayMember = "col_Name"
+        Me.Col_StdUserIDLookUpEdit.Properties.ValueMember = "col_ID"
         Me.Col_StdUserIDLookUpEdit.Properties.NullText = " "
         Me.Col_StdUserIDLookUpEdit.Properties.SearchMode = DevExpress.XtraEditors.Controls.SearchMode.AutoComplete
         Me.Col_StdUserIDLookUpEdit.Size = New System.Drawing.Size(207, 20)

@@ -128,7 +128,7 @@ Namespace Torritix.Common.DevTypes
         SMSJobb = 174
         SMSOvrig = 175
         PhoneWork = 176
-        ContactCustomerEmail = 177
+        ContactCustomerEmail = EMail
     End Enum
 
     ''' <summary>The contact type rows (tbl_ContactType.col_ID) the contact rules look at: e-mail, the SMS-capable mobile phone, another phone.</summary>

@@ -104,6 +104,8 @@ Namespace DevExpress.Data
             End If
             If props Is Nothing Then Return names
             For Each pd As PropertyDescriptor In props
+                Dim display = TryCast(pd.Attributes(GetType(ComponentModel.DataAnnotations.DisplayAttribute)), ComponentModel.DataAnnotations.DisplayAttribute)
+                If display IsNot Nothing AndAlso Not display.GetAutoGenerateField().GetValueOrDefault(True) Then Continue For
                 If pd.IsBrowsable AndAlso Not GetType(IList).IsAssignableFrom(pd.PropertyType) Then names.Add(pd.Name)
             Next
             Return names
