@@ -36,7 +36,7 @@ fi
 # --- the stand-in (built first: the loader is the same program) --------------------------------
 PROJ="$HERE/SqlServer/SqlServerStandIn.vbproj"
 BIN="$HERE/SqlServer/bin/Debug/net10.0/SqlServerStandIn.dll"
-answers() { (exec 3<>"/dev/tcp/127.0.0.1/$TDSPORT") 2>/dev/null; }
+answers() { (exec 3<>"/dev/tcp/127.0.0.1/${1:-$TDSPORT}") 2>/dev/null; }
 running=0; answers && running=1
 if [ "$running" = 0 ] || [ ! -f "$BIN" ]; then
   dotnet build "$PROJ" -nologo -v q >"$LOGDIR/standin-build.log" 2>&1 || { cat "$LOGDIR/standin-build.log"; exit 1; }
@@ -96,11 +96,11 @@ fi
 # --- the error-report stand-in (stubs/ErrorReport): stores the reports the program sends -----------
 ERPORT="$(sed -n 's/^Port=//p' "$HERE/ErrorReport/ErrorReportStandIn.settings" 2>/dev/null || true)"; ERPORT="${ERPORT:-14381}"
 ERBIN="$HERE/ErrorReport/bin/Debug/net10.0/ErrorReportStandIn.dll"
-if ! (exec 3<>"/dev/tcp/127.0.0.1/$ERPORT") 2>/dev/null; then
+if ! answers "$ERPORT"; then
   [ -f "$ERBIN" ] || dotnet build "$HERE/ErrorReport/ErrorReportStandIn.vbproj" -nologo -v q >"$LOGDIR/errorreport-build.log" 2>&1 || { cat "$LOGDIR/errorreport-build.log"; exit 1; }
   nohup dotnet "$ERBIN" >>"$LOGDIR/errorreport.log" 2>&1 &
   echo $! > "$LOGDIR/errorreport.pid"
-  for _ in $(seq 1 20); do (exec 3<>"/dev/tcp/127.0.0.1/$ERPORT") 2>/dev/null && break; sleep 0.5; done
+  for _ in $(seq 1 20); do answers "$ERPORT" && break; sleep 0.5; done
 fi
 
 echo "PostgreSQL 127.0.0.1:$PGPORT (data $PGDATA); SQL Server stand-in 127.0.0.1:$TDSPORT; error reports 127.0.0.1:$ERPORT; logs in $LOGDIR"

@@ -77,19 +77,10 @@ Partial Public Class Main
 
 #Region "Side panels"
 
-    Private Sub DockPanelBills_Expanding(sender As Object, e As DockPanelCancelEventArgs) Handles DockPanelBills.Expanding
+    ''' <summary>The bills, patient records and tasks panels fill their list as they slide out.</summary>
+    Private Sub DockPanelList_Expanding(sender As Object, e As DockPanelCancelEventArgs) Handles DockPanelBills.Expanding, DockPanelPatientRecords.Expanding, DockPanelTasks.Expanding
         e.Cancel = User.UserId = 0
-        If Not e.Cancel Then CType(DockPanelBills.ControlContainer.Controls(0), BillList).PopulateList()
-    End Sub
-
-    Private Sub DockPanelPatientRecords_Expanding(sender As Object, e As DockPanelCancelEventArgs) Handles DockPanelPatientRecords.Expanding
-        e.Cancel = User.UserId = 0
-        If Not e.Cancel Then CType(DockPanelPatientRecords.ControlContainer.Controls(0), PatientsRecordsList).PopulateList()
-    End Sub
-
-    Private Sub DockPanelTasks_Expanding(sender As Object, e As DockPanelCancelEventArgs) Handles DockPanelTasks.Expanding
-        e.Cancel = User.UserId = 0
-        If Not e.Cancel Then CType(DockPanelTasks.ControlContainer.Controls(0), TorriTixTaskUC).PopulateList()
+        If Not e.Cancel Then CType(CType(sender, DockPanel).ControlContainer.Controls(0), SidePanelList).PopulateList()
     End Sub
 
     Private Sub DockPanelCustomerSearch_Expanding(sender As Object, e As DockPanelCancelEventArgs) Handles DockPanelCustomerSearch.Expanding

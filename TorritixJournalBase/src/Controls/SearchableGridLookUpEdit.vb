@@ -49,11 +49,9 @@ Namespace Torritix.Controls.MultiColumnGridLookupEditBase
         ''' The rows are the screen's search result for the typed text, and a row's text may join several searched names
         ''' ("animal - owner"): with PopupFilterMode StartsWith the typed text may start any word of the row's text.
         ''' </summary>
-        Protected Overrides Function MatchesTypedText(row As Object, text As String) As Boolean
-            If MyBase.MatchesTypedText(row, text) Then Return True
+        Protected Overrides Function MatchesTypedText(rowText As String, text As String) As Boolean
+            If MyBase.MatchesTypedText(rowText, text) Then Return True
             If Properties.PopupFilterMode <> DevExpress.XtraEditors.PopupFilterMode.StartsWith OrElse String.IsNullOrWhiteSpace(text) Then Return False
-            Dim field = System.ComponentModel.TypeDescriptor.GetProperties(row).Find(Properties.DisplayMember, True)
-            Dim rowText = If(field Is Nothing, String.Empty, Convert.ToString(field.GetValue(row)))
             Return System.Text.RegularExpressions.Regex.IsMatch(rowText, "(^|[^\p{L}\p{N}])" & System.Text.RegularExpressions.Regex.Escape(text.Trim()), System.Text.RegularExpressions.RegexOptions.IgnoreCase)
         End Function
 

@@ -119,9 +119,8 @@ Namespace DevExpress.XtraEditors.Repository
         End Function
 
         ''' <summary>Whether a row's text passes the drop-down filter for the typed text.</summary>
-        Friend Function MatchesFilter(row As Object, text As String) As Boolean
+        Friend Function MatchesFilter(t As String, text As String) As Boolean
             If String.IsNullOrEmpty(text) Then Return True
-            Dim t = GetRowText(row)
             If PopupFilterMode = DevExpress.XtraEditors.PopupFilterMode.StartsWith Then Return t.StartsWith(text, StringComparison.CurrentCultureIgnoreCase)
             Return t.IndexOf(text, StringComparison.CurrentCultureIgnoreCase) >= 0
         End Function
@@ -351,15 +350,15 @@ Namespace DevExpress.XtraEditors
             If _popupView.RowCount > 0 Then _popupView.FocusedRowHandle = 0
         End Sub
 
-        ''' <summary>Whether a drop-down row passes the typed text (the repository item's PopupFilterMode on the row's display text).</summary>
-        Protected Overridable Function MatchesTypedText(row As Object, text As String) As Boolean
-            Return Properties.MatchesFilter(row, text)
+        ''' <summary>Whether a drop-down row's display text passes the typed text (the repository item's PopupFilterMode).</summary>
+        Protected Overridable Function MatchesTypedText(rowText As String, text As String) As Boolean
+            Return Properties.MatchesFilter(rowText, text)
         End Function
 
         Protected Overrides Function CreatePopupContent() As Control
             _popupGrid = New GridControl()
             _popupView = Properties.GetPopupView()
-            Dim filterText = Function(row As Object) MatchesTypedText(row, _typedText)
+            Dim filterText = Function(row As Object) MatchesTypedText(Properties.GetRowText(row), _typedText)
             _popupView.RowFilter = filterText
             _popupGrid.MainView = _popupView
             _popupGrid.DataSource = Properties.GetRows()
