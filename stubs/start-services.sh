@@ -9,7 +9,7 @@ HERE="$(cd "$(dirname "${BASH_SOURCE[0]}")" && pwd)"
 ROOT="$(cd "$HERE/.." && pwd)"
 PGBIN=/usr/lib/postgresql/15/bin
 PGDATA="${TORRITIX_PGDATA:-/tmp/torritix-pg}"
-PGPORT=55432
+PGPORT="${TORRITIX_PG_PORT:-55432}"
 LOGDIR="${TORRITIX_LOGDIR:-/tmp/torritix-logs}"
 TDSPORT="${TORRITIX_TDS_PORT:-$(sed -n 's/^Port=//p' "$HERE/SqlServer/SqlServerStandIn.settings" 2>/dev/null || true)}"
 TDSPORT="${TDSPORT:-14330}"

@@ -30,6 +30,8 @@ Public Class Settings
         End If
         Dim env = Environment.GetEnvironmentVariable("TORRITIX_TDS_PORT")
         If Not String.IsNullOrEmpty(env) Then s.Port = CInt(env)
+        env = Environment.GetEnvironmentVariable("TORRITIX_PG_PORT")
+        If Not String.IsNullOrEmpty(env) Then s.PostgresPort = CInt(env)
         Return s
     End Function
 End Class

@@ -12,8 +12,9 @@ Imports Xunit
 ''' </summary>
 Public Class JournalTests
 
-    Private Const cClinic As String = "Data Source=127.0.0.1,14330;Initial Catalog=TorriTix Clinic;User ID=torritix;Password=torritix;Encrypt=false"
-    Private Const cBinaries As String = "Data Source=127.0.0.1,14330;Initial Catalog=TorriTix Binaries;User ID=torritix;Password=torritix;Encrypt=false"
+    Private Shared ReadOnly cPort As String = If(Environment.GetEnvironmentVariable("TORRITIX_TDS_PORT"), "14330")
+    Private Shared ReadOnly cClinic As String = "Data Source=127.0.0.1," & cPort & ";Initial Catalog=TorriTix Clinic;User ID=torritix;Password=torritix;Encrypt=false"
+    Private Shared ReadOnly cBinaries As String = "Data Source=127.0.0.1," & cPort & ";Initial Catalog=TorriTix Binaries;User ID=torritix;Password=torritix;Encrypt=false"
     Private Shared ReadOnly All As BindingFlags = BindingFlags.Public Or BindingFlags.NonPublic Or BindingFlags.Instance Or BindingFlags.Static
 
     Private Shared Sub PointConnectionAtStandIn()
@@ -28,7 +29,7 @@ Public Class JournalTests
         PointConnectionAtStandIn()
         ConfigureConnections.SetFullConnection()
         Assert.True(ConfigureConnections.CheckCurrentConnections())
-        Assert.Contains("127.0.0.1,14330", Torritix.AppConfig.Database.ExistingConnectionString)
+        Assert.Contains("127.0.0.1," & cPort, Torritix.AppConfig.Database.ExistingConnectionString)
         Assert.Contains("TorriTix Binaries", Torritix.AppConfig.Database.LoadBinariesConnectionString())
     End Sub
 
@@ -61,7 +62,7 @@ Public Class JournalTests
 
             Assert.NotNull(Torritix.Business.Rules.RuleSets.RuleSetProvider)
             Dim connection = CType(main.GetType().GetProperty("BarStaticItemConnection", All).GetValue(main), DevExpress.XtraBars.BarStaticItem)
-            Assert.Contains("127.0.0.1,14330 / TorriTix Clinic", connection.Caption)
+            Assert.Contains("127.0.0.1," & cPort & " / TorriTix Clinic", connection.Caption)
             ' tbl_ApplicationSettings of the seed: CountryCode SE.
             Dim settings = program.GetType("Torritix.Journal.My.MySettings").GetProperty("Default", All).GetValue(Nothing)
             Assert.Equal("SE", CStr(settings.GetType().GetProperty("Country").GetValue(settings)))
