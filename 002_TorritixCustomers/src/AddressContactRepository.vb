@@ -1,5 +1,4 @@
 Imports Torritix.Data
-Imports Torritix.Security
 Imports Torritix.Utility
 
 ''' <summary>
@@ -24,34 +23,5 @@ Public Class AddressContactRepository
                         .DefaultValue = c.col_IsDefaultContactValue <> 0, .UseSMS = c.col_IsUsingSMS <> 0}).ToList
         End Using
     End Function
-
-    Public Sub Save(pEntity As ContactView) Implements IDetailRepository(Of ContactView).Save
-        Using db As New TorriTixDataContext
-            Dim contact = db.tbl_ContactCustomers.FirstOrDefault(Function(c) c.col_ID = pEntity.ID)
-            If contact Is Nothing Then
-                contact = New tbl_ContactCustomer With {.col_CustomerID = m_Address.ID}
-                db.tbl_ContactCustomers.InsertOnSubmit(contact)
-            End If
-            contact.col_ContactTypeID = pEntity.ContactTypeID
-            contact.col_ContactValue = pEntity.Value
-            contact.col_Comment = pEntity.Comment
-            contact.col_IsDefaultContactValue = If(pEntity.DefaultValue, 1, 0)
-            contact.col_IsUsingSMS = If(pEntity.UseSMS, 1, 0)
-            contact.col_UserID = User.UserId
-            db.SubmitChanges()
-            pEntity.ID = contact.col_ID
-            pEntity.AddressID = contact.col_CustomerID
-        End Using
-    End Sub
-
-    Public Sub Delete(pEntity As ContactView) Implements IDetailRepository(Of ContactView).Delete
-        Using db As New TorriTixDataContext
-            Dim contact = db.tbl_ContactCustomers.FirstOrDefault(Function(c) c.col_ID = pEntity.ID)
-            If contact IsNot Nothing Then
-                db.tbl_ContactCustomers.DeleteOnSubmit(contact)
-                db.SubmitChanges()
-            End If
-        End Using
-    End Sub
 
 End Class

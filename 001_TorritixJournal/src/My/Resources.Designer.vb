@@ -33,20 +33,6 @@ Namespace My.Resources
         End Property
 
         '''<summary>
-        '''  Overrides the current thread's CurrentUICulture property for all
-        '''  resource lookups using this strongly typed resource class.
-        '''</summary>
-        <Global.System.ComponentModel.EditorBrowsableAttribute(Global.System.ComponentModel.EditorBrowsableState.Advanced)>  _
-        Friend Property Culture() As Global.System.Globalization.CultureInfo
-            Get
-                Return resourceCulture
-            End Get
-            Set
-                resourceCulture = value
-            End Set
-        End Property
-
-        '''<summary>
         '''  Looks up a localized string similar to active window.
         '''</summary>
         Friend ReadOnly Property ActiveChildForm() As String

@@ -28,34 +28,6 @@ Namespace Torritix.Common.Resources
             End Set
         End Property
 
-        Public Shared Function GetString(pName As String) As String
-            Return ResourceManager.GetString(pName, resourceCulture)
-        End Function
-
-        Public Shared ReadOnly Property _02001_Erase_Failed_Description As String
-            Get
-                Return ResourceManager.GetString("_02001_Erase_Failed_Description", resourceCulture)
-            End Get
-        End Property
-
-        Public Shared ReadOnly Property _30008_Parameter_IsNothing As String
-            Get
-                Return ResourceManager.GetString("_30008_Parameter_IsNothing", resourceCulture)
-            End Get
-        End Property
-
-        Public Shared ReadOnly Property _30024_RecordIsReadOnly As String
-            Get
-                Return ResourceManager.GetString("_30024_RecordIsReadOnly", resourceCulture)
-            End Get
-        End Property
-
-        Public Shared ReadOnly Property _30025_Function_Error As String
-            Get
-                Return ResourceManager.GetString("_30025_Function_Error", resourceCulture)
-            End Get
-        End Property
-
         Public Shared ReadOnly Property AccessPermissionRequiredOnUserRoleAccessRight As String
             Get
                 Return ResourceManager.GetString("AccessPermissionRequiredOnUserRoleAccessRight", resourceCulture)
@@ -77,18 +49,6 @@ Namespace Torritix.Common.Resources
         Public Shared ReadOnly Property AnimalRequired As String
             Get
                 Return ResourceManager.GetString("AnimalRequired", resourceCulture)
-            End Get
-        End Property
-
-        Public Shared ReadOnly Property AnimalSpeciesIDNotAvailableError As String
-            Get
-                Return ResourceManager.GetString("AnimalSpeciesIDNotAvailableError", resourceCulture)
-            End Get
-        End Property
-
-        Public Shared ReadOnly Property CannotAddDocumentToFolder As String
-            Get
-                Return ResourceManager.GetString("CannotAddDocumentToFolder", resourceCulture)
             End Get
         End Property
 
@@ -143,12 +103,6 @@ Namespace Torritix.Common.Resources
         Public Shared ReadOnly Property EmailAddressInvalidWithCustomerNameParameter As String
             Get
                 Return ResourceManager.GetString("EmailAddressInvalidWithCustomerNameParameter", resourceCulture)
-            End Get
-        End Property
-
-        Public Shared ReadOnly Property error_inserting_into_database As String
-            Get
-                Return ResourceManager.GetString("error_inserting_into_database", resourceCulture)
             End Get
         End Property
 
@@ -260,12 +214,6 @@ Namespace Torritix.Common.Resources
             End Get
         End Property
 
-        Public Shared ReadOnly Property NoCommAvailable As String
-            Get
-                Return ResourceManager.GetString("NoCommAvailable", resourceCulture)
-            End Get
-        End Property
-
         Public Shared ReadOnly Property NoCurrentRecord As String
             Get
                 Return ResourceManager.GetString("NoCurrentRecord", resourceCulture)
@@ -278,39 +226,15 @@ Namespace Torritix.Common.Resources
             End Get
         End Property
 
-        Public Shared ReadOnly Property NoFutureTimeReservationExistsError As String
-            Get
-                Return ResourceManager.GetString("NoFutureTimeReservationExistsError", resourceCulture)
-            End Get
-        End Property
-
-        Public Shared ReadOnly Property NoLastComm As String
-            Get
-                Return ResourceManager.GetString("NoLastComm", resourceCulture)
-            End Get
-        End Property
-
         Public Shared ReadOnly Property NonFatalExceptionPrompt As String
             Get
                 Return ResourceManager.GetString("NonFatalExceptionPrompt", resourceCulture)
             End Get
         End Property
 
-        Public Shared ReadOnly Property NoPrebookedTimeToFind As String
-            Get
-                Return ResourceManager.GetString("NoPrebookedTimeToFind", resourceCulture)
-            End Get
-        End Property
-
         Public Shared ReadOnly Property NoPreviousAppointments As String
             Get
                 Return ResourceManager.GetString("NoPreviousAppointments", resourceCulture)
-            End Get
-        End Property
-
-        Public Shared ReadOnly Property NoPreviousTreatments As String
-            Get
-                Return ResourceManager.GetString("NoPreviousTreatments", resourceCulture)
             End Get
         End Property
 
@@ -323,24 +247,6 @@ Namespace Torritix.Common.Resources
         Public Shared ReadOnly Property PersonalNumberInCorrect As String
             Get
                 Return ResourceManager.GetString("PersonalNumberInCorrect", resourceCulture)
-            End Get
-        End Property
-
-        Public Shared ReadOnly Property PreviousSummonsNotExistsError As String
-            Get
-                Return ResourceManager.GetString("PreviousSummonsNotExistsError", resourceCulture)
-            End Get
-        End Property
-
-        Public Shared ReadOnly Property PriceAlreadyAssociatedWithOtherTemplate As String
-            Get
-                Return ResourceManager.GetString("PriceAlreadyAssociatedWithOtherTemplate", resourceCulture)
-            End Get
-        End Property
-
-        Public Shared ReadOnly Property PriceDefinedInOtherRts As String
-            Get
-                Return ResourceManager.GetString("PriceDefinedInOtherRts", resourceCulture)
             End Get
         End Property
 
@@ -455,12 +361,6 @@ Namespace Torritix.Common.Resources
         Public Shared ReadOnly Property ValueTooLongWithMaxLengthParameter As String
             Get
                 Return ResourceManager.GetString("ValueTooLongWithMaxLengthParameter", resourceCulture)
-            End Get
-        End Property
-
-        Public Shared ReadOnly Property WronglyConfiguredMRNode As String
-            Get
-                Return ResourceManager.GetString("WronglyConfiguredMRNode", resourceCulture)
             End Get
         End Property
 

@@ -19,19 +19,6 @@ Namespace Torritix.Common.Resources
             End Get
         End Property
 
-        Public Shared Property Culture As Global.System.Globalization.CultureInfo
-            Get
-                Return resourceCulture
-            End Get
-            Set(value As Global.System.Globalization.CultureInfo)
-                resourceCulture = value
-            End Set
-        End Property
-
-        Public Shared Function GetString(pName As String) As String
-            Return ResourceManager.GetString(pName, resourceCulture)
-        End Function
-
         Public Shared ReadOnly Property _To As String
             Get
                 Return ResourceManager.GetString("_To", resourceCulture)

@@ -32,18 +32,6 @@ Namespace Torritix.Common.Resources
             Return ResourceManager.GetString(pName, resourceCulture)
         End Function
 
-        Public Shared ReadOnly Property _00093_Question_Create_NewDocument_From_StandardText As String
-            Get
-                Return ResourceManager.GetString("_00093_Question_Create_NewDocument_From_StandardText", resourceCulture)
-            End Get
-        End Property
-
-        Public Shared ReadOnly Property _00094_Question_Delete_Document_based_on_StandardText As String
-            Get
-                Return ResourceManager.GetString("_00094_Question_Delete_Document_based_on_StandardText", resourceCulture)
-            End Get
-        End Property
-
         Public Shared ReadOnly Property AccountClient As String
             Get
                 Return ResourceManager.GetString("AccountClient", resourceCulture)
@@ -59,12 +47,6 @@ Namespace Torritix.Common.Resources
         Public Shared ReadOnly Property Animal As String
             Get
                 Return ResourceManager.GetString("Animal", resourceCulture)
-            End Get
-        End Property
-
-        Public Shared ReadOnly Property ANIMAL_NEEXISTUJE As String
-            Get
-                Return ResourceManager.GetString("ANIMAL_NEEXISTUJE", resourceCulture)
             End Get
         End Property
 
@@ -155,18 +137,6 @@ Namespace Torritix.Common.Resources
         Public Shared ReadOnly Property CannotSaveRecordConfirmCloseFormAnyway As String
             Get
                 Return ResourceManager.GetString("CannotSaveRecordConfirmCloseFormAnyway", resourceCulture)
-            End Get
-        End Property
-
-        Public Shared ReadOnly Property CAS_ODCHODU_NESMI_BYT_NIZSI_NEZ_CAS_PRIJMU_NAKUPU_OPERACE As String
-            Get
-                Return ResourceManager.GetString("CAS_ODCHODU_NESMI_BYT_NIZSI_NEZ_CAS_PRIJMU_NAKUPU_OPERACE", resourceCulture)
-            End Get
-        End Property
-
-        Public Shared ReadOnly Property ConfirmAddingXOfTypeY As String
-            Get
-                Return ResourceManager.GetString("ConfirmAddingXOfTypeY", resourceCulture)
             End Get
         End Property
 
@@ -464,30 +434,6 @@ Namespace Torritix.Common.Resources
             End Get
         End Property
 
-        Public Shared ReadOnly Property msgAnimalIsHospitalized As String
-            Get
-                Return ResourceManager.GetString("msgAnimalIsHospitalized", resourceCulture)
-            End Get
-        End Property
-
-        Public Shared ReadOnly Property msgAnimalIsInactive As String
-            Get
-                Return ResourceManager.GetString("msgAnimalIsInactive", resourceCulture)
-            End Get
-        End Property
-
-        Public Shared ReadOnly Property msgCantFindAnimalForRecord As String
-            Get
-                Return ResourceManager.GetString("msgCantFindAnimalForRecord", resourceCulture)
-            End Get
-        End Property
-
-        Public Shared ReadOnly Property msgHasOpenRecordsExSingle As String
-            Get
-                Return ResourceManager.GetString("msgHasOpenRecordsExSingle", resourceCulture)
-            End Get
-        End Property
-
         Public Shared ReadOnly Property MyClinicAddressChangeRequest As String
             Get
                 Return ResourceManager.GetString("MyClinicAddressChangeRequest", resourceCulture)
@@ -509,18 +455,6 @@ Namespace Torritix.Common.Resources
         Public Shared ReadOnly Property Name As String
             Get
                 Return ResourceManager.GetString("Name", resourceCulture)
-            End Get
-        End Property
-
-        Public Shared ReadOnly Property NewDocument As String
-            Get
-                Return ResourceManager.GetString("NewDocument", resourceCulture)
-            End Get
-        End Property
-
-        Public Shared ReadOnly Property NewFolder As String
-            Get
-                Return ResourceManager.GetString("NewFolder", resourceCulture)
             End Get
         End Property
 
@@ -599,48 +533,6 @@ Namespace Torritix.Common.Resources
         Public Shared ReadOnly Property PrescriptionForNumberOfDays As String
             Get
                 Return ResourceManager.GetString("PrescriptionForNumberOfDays", resourceCulture)
-            End Get
-        End Property
-
-        Public Shared ReadOnly Property PrescriptionReit0 As String
-            Get
-                Return ResourceManager.GetString("PrescriptionReit0", resourceCulture)
-            End Get
-        End Property
-
-        Public Shared ReadOnly Property PrescriptionReit1 As String
-            Get
-                Return ResourceManager.GetString("PrescriptionReit1", resourceCulture)
-            End Get
-        End Property
-
-        Public Shared ReadOnly Property PrescriptionReit2 As String
-            Get
-                Return ResourceManager.GetString("PrescriptionReit2", resourceCulture)
-            End Get
-        End Property
-
-        Public Shared ReadOnly Property PrescriptionReit3 As String
-            Get
-                Return ResourceManager.GetString("PrescriptionReit3", resourceCulture)
-            End Get
-        End Property
-
-        Public Shared ReadOnly Property PrescriptionReit4 As String
-            Get
-                Return ResourceManager.GetString("PrescriptionReit4", resourceCulture)
-            End Get
-        End Property
-
-        Public Shared ReadOnly Property PrescriptionReit5 As String
-            Get
-                Return ResourceManager.GetString("PrescriptionReit5", resourceCulture)
-            End Get
-        End Property
-
-        Public Shared ReadOnly Property PrescriptionReit6 As String
-            Get
-                Return ResourceManager.GetString("PrescriptionReit6", resourceCulture)
             End Get
         End Property
 
@@ -803,24 +695,6 @@ Namespace Torritix.Common.Resources
         Public Shared ReadOnly Property SpeedloginsMustStartWithUserID As String
             Get
                 Return ResourceManager.GetString("SpeedloginsMustStartWithUserID", resourceCulture)
-            End Get
-        End Property
-
-        Public Shared ReadOnly Property t_templates_tree_new_folder_default_text As String
-            Get
-                Return ResourceManager.GetString("t_templates_tree_new_folder_default_text", resourceCulture)
-            End Get
-        End Property
-
-        Public Shared ReadOnly Property t_templates_tree_new_template_copy_text As String
-            Get
-                Return ResourceManager.GetString("t_templates_tree_new_template_copy_text", resourceCulture)
-            End Get
-        End Property
-
-        Public Shared ReadOnly Property t_templates_tree_new_template_default_text As String
-            Get
-                Return ResourceManager.GetString("t_templates_tree_new_template_default_text", resourceCulture)
             End Get
         End Property
 

@@ -6,8 +6,6 @@ Namespace Torritix.Utility
     ''' <summary>A repository of detail records belonging to one root record.</summary>
     Public Interface IDetailRepository(Of T)
         Function FindAll() As List(Of T)
-        Sub Save(pEntity As T)
-        Sub Delete(pEntity As T)
     End Interface
 
     ''' <summary>Something that shows the details of the focused root record.</summary>
