@@ -17,7 +17,7 @@ Namespace CefSharp
             End Get
         End Property
 
-        ''' <summary>The settings of the initialised engine (Nothing before Initialize or after Shutdown).</summary>
+        ''' <summary>The settings of the initialised engine (Nothing before Initialize).</summary>
         Public Shared Property Settings As CefSettings
 
         Public Shared Function Initialize(pSettings As CefSettings, pPerformDependencyCheck As Boolean, pBrowserProcessHandler As Object) As Boolean
@@ -25,15 +25,6 @@ Namespace CefSharp
             Settings = pSettings
             Return True
         End Function
-
-        Public Shared Sub Shutdown()
-            Settings = Nothing
-        End Sub
     End Class
 
-End Namespace
-
-Namespace CefSharp.WinForms
-    Friend Module WinFormsNamespace
-    End Module
 End Namespace

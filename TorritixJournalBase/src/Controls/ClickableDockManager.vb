@@ -1,5 +1,3 @@
-Imports System.ComponentModel
-
 Namespace Torritix.Controls
 
     ''' <summary>The main window's docking manager.</summary>
@@ -8,10 +6,6 @@ Namespace Torritix.Controls
 
         Public Sub New()
             MyBase.New()
-        End Sub
-
-        Public Sub New(pContainer As IContainer)
-            MyBase.New(pContainer)
         End Sub
 
     End Class

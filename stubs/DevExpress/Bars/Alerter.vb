@@ -9,10 +9,6 @@ Namespace DevExpress.XtraBars.Alerter
         Public Sub New()
         End Sub
 
-        Public Sub New(container As IContainer)
-            If container IsNot Nothing Then container.Add(Me)
-        End Sub
-
         ''' <summary>Milliseconds an alert stays open (DevExpress default 7000).</summary>
         Public Property AutoFormDelay As Integer = 7000
 
@@ -21,10 +17,6 @@ Namespace DevExpress.XtraBars.Alerter
 
         Public Event AlertClick As AlertClickEventHandler
         Public Event FormClosing As AlertFormClosingEventHandler
-
-        Public Sub Show(owner As Form, caption As String, text As String)
-            Show(owner, caption, text, String.Empty, Nothing, Nothing)
-        End Sub
 
         Public Sub Show(owner As Form, caption As String, text As String, hotTrackedText As String, image As Image, tag As Object)
             Show(owner, New AlertInfo(caption, text, hotTrackedText, image, tag))
@@ -50,9 +42,6 @@ Namespace DevExpress.XtraBars.Alerter
     End Class
 
     Public Class AlertInfo
-        Public Sub New(caption As String, text As String)
-            Me.New(caption, text, String.Empty, Nothing, Nothing)
-        End Sub
 
         Public Sub New(caption As String, text As String, hotTrackedText As String, image As Image, tag As Object)
             Me.Caption = caption

@@ -13,36 +13,29 @@ Namespace DevExpress.XtraBars
 
     Public Enum BarItemLinkAlignment
         [Default]
-        Left
         Right
     End Enum
 
     Public Enum BarItemPaintStyle
         Standard
         Caption
-        CaptionInMenu
         CaptionGlyph
     End Enum
 
     Public Enum BarButtonStyle
         [Default]
         Check
-        DropDown
         CheckDropDown
     End Enum
 
     Public Enum BarMenuMerge
         Add
         Replace
-        MergeItems
-        Remove
     End Enum
 
     Public Enum MenuDrawMode
         [Default]
-        LargeImagesText
         SmallImagesText
-        LargeImagesTextDescription
     End Enum
 
     Public Class BarItemImageOptions

@@ -7,18 +7,13 @@ Namespace DevExpress.XtraBars
         Top
         Right
         Bottom
-        Standalone
     End Enum
 
     <Flags>
     Public Enum BarCanDockStyle
         None = 0
-        Left = 1
         Top = 2
-        Right = 4
         Bottom = 8
-        Floating = 16
-        Standalone = 32
         All = 63
     End Enum
 

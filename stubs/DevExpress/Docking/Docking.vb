@@ -20,8 +20,6 @@ Namespace DevExpress.XtraBars.Docking
 
     Public Enum VerticalTextOrientation
         [Default]
-        BottomToTop
-        TopToBottom
         Horizontal
     End Enum
 
@@ -125,11 +123,6 @@ Namespace DevExpress.XtraBars.Docking
 
         Public Sub New()
             AutoHideContainers = New AutoHideContainerCollection(Me)
-        End Sub
-
-        Public Sub New(container As IContainer)
-            Me.New()
-            If container IsNot Nothing Then container.Add(Me)
         End Sub
 
         Public ReadOnly Property AutoHideContainers As AutoHideContainerCollection

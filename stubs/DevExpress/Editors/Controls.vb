@@ -9,14 +9,11 @@ Namespace DevExpress.XtraEditors.Controls
 
     Public Enum TextEditStyles
         Standard = 0
-        DisableTextEditor = 1
-        HideTextEditor = 2
     End Enum
 
     Public Enum SearchMode
         OnlyInPopup = 0
         AutoComplete = 1
-        AutoFilter = 2
     End Enum
 
     Public Enum CheckStyles
@@ -27,14 +24,12 @@ Namespace DevExpress.XtraEditors.Controls
 
     Public Enum StyleIndeterminate
         Grayed = 0
-        Checked = 1
         Unchecked = 2
     End Enum
 
     Public Enum BorderStyles
         [Default] = 0
         NoBorder = 1
-        Simple = 2
     End Enum
 
     Public Enum ExceptionMode
@@ -46,13 +41,11 @@ Namespace DevExpress.XtraEditors.Controls
 
     Public Enum ShowDropDown
         SingleClick = 0
-        DoubleClick = 1
         Never = 2
     End Enum
 
     Public Enum ResizeMode
         [Default] = 0
-        FrameResize = 1
         LiveResize = 2
     End Enum
 
@@ -110,13 +103,6 @@ Namespace DevExpress.XtraEditors.Controls
     Public Class InvalidValueExceptionEventArgs
         Inherits EventArgs
 
-        Public Sub New(errorText As String, value As Object)
-            Me.ErrorText = errorText
-            Me.Value = value
-        End Sub
-
-        Public Property ErrorText As String
-        Public ReadOnly Property Value As Object
         Public Property ExceptionMode As ExceptionMode = ExceptionMode.DisplayError
     End Class
 
@@ -232,12 +218,8 @@ Namespace DevExpress.XtraEditors.Mask
     Public Enum MaskType
         None = 0
         DateTime = 1
-        DateTimeAdvancingCaret = 2
         Numeric = 3
         RegEx = 4
-        Regular = 5
-        Simple = 6
-        Custom = 7
     End Enum
 
     Public Class MaskProperties
@@ -261,7 +243,6 @@ Namespace DevExpress.XtraEditors
 
     Public Enum LabelAutoSizeMode
         [Default] = 0
-        None = 1
         Horizontal = 2
         Vertical = 3
     End Enum

@@ -3,7 +3,6 @@ Namespace DevExpress.XtraEditors.DXErrorProvider
 
     Public Enum ErrorType
         None = 0
-        [Default] = 1
         Information = 2
         Warning = 3
         Critical = 4
@@ -17,7 +16,6 @@ Namespace DevExpress.XtraEditors.DXErrorProvider
 
     Public Enum ValidationMode
         [Default] = 0
-        Auto = 1
         Manual = 2
     End Enum
 

@@ -165,15 +165,6 @@ Namespace DevExpress.XtraEditors
             End Get
         End Property
 
-        Public Property Image As Image
-            Get
-                Return _picture.Image
-            End Get
-            Set(value As Image)
-                EditValue = value
-            End Set
-        End Property
-
         Protected Overrides Sub UpdateDisplay()
             If _picture Is Nothing Then Return
             Dim v = EditValue

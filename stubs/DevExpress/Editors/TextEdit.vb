@@ -537,15 +537,6 @@ Namespace DevExpress.XtraEditors
             End Get
         End Property
 
-        Public Property DateTime As DateTime
-            Get
-                Return If(TypeOf EditValue Is DateTime, DirectCast(EditValue, DateTime), DateTime.MinValue)
-            End Get
-            Set(value As DateTime)
-                EditValue = value
-            End Set
-        End Property
-
         Protected Overrides ReadOnly Property CommitsWhileTyping As Boolean
             Get
                 Return False

@@ -1,12 +1,8 @@
-' Stands in for DevExpress.XtraEditors.XtraForm and XtraUserControl: plain Windows Forms form and user control.
+' Stands in for DevExpress.XtraEditors.XtraForm: a plain Windows Forms form.
 Namespace DevExpress.XtraEditors
 
     Public Class XtraForm
         Inherits Form
-    End Class
-
-    Public Class XtraUserControl
-        Inherits UserControl
     End Class
 
 End Namespace

@@ -10,10 +10,6 @@ Namespace DevExpress.XtraEditors
             Return Show(text, "", MessageBoxButtons.OK, MessageBoxIcon.None, MessageBoxDefaultButton.Button1)
         End Function
 
-        Public Shared Function Show(text As String, caption As String) As DialogResult
-            Return Show(text, caption, MessageBoxButtons.OK, MessageBoxIcon.None, MessageBoxDefaultButton.Button1)
-        End Function
-
         Public Shared Function Show(text As String, caption As String, buttons As MessageBoxButtons, icon As MessageBoxIcon) As DialogResult
             Return Show(text, caption, buttons, icon, MessageBoxDefaultButton.Button1)
         End Function

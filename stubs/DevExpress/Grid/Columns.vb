@@ -7,7 +7,6 @@ Namespace DevExpress.XtraGrid
 
     Public Enum ColumnSortMode
         [Default] = 0
-        Value = 1
         DisplayText = 2
         Custom = 3
     End Enum

@@ -23,9 +23,6 @@ Namespace DevExpress.XtraGrid.Views.Base
 
     Public Enum ShowButtonModeEnum
         [Default] = 0
-        ShowAlways = 1
-        ShowForFocusedRow = 2
-        ShowForFocusedCell = 3
         ShowOnlyInEditor = 4
     End Enum
 
@@ -138,25 +135,21 @@ Namespace DevExpress.XtraGrid.Views.Grid
         None = 0
         CellFocus = 1
         RowFocus = 2
-        RowFullFocus = 3
     End Enum
 
     Public Enum NewItemRowPosition
         None = 0
-        Top = 1
         Bottom = 2
     End Enum
 
     Public Enum GridMultiSelectMode
         RowSelect = 0
-        CellSelect = 1
         CheckBoxRowSelect = 2
     End Enum
 
     Public Enum GridEditingMode
         [Default] = 0
         Inplace = 1
-        EditForm = 2
     End Enum
 
     Public Class RowClickEventArgs
@@ -168,7 +161,6 @@ Namespace DevExpress.XtraGrid.Views.Grid
         End Sub
 
         Public ReadOnly Property RowHandle As Integer
-        Public Property Handled As Boolean
     End Class
 
     Public Class InitNewRowEventArgs

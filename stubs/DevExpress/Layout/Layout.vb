@@ -8,7 +8,6 @@ Namespace DevExpress.XtraLayout.Utils
     Public Enum LayoutVisibility
         Always
         Never
-        OnlyInCustomization
         OnlyInRuntime
     End Enum
 
@@ -40,7 +39,6 @@ Namespace DevExpress.XtraLayout
 
     Public Enum SizeConstraintsType
         [Default]
-        SupportHorzAlignment
         Custom
     End Enum
 
@@ -48,7 +46,6 @@ Namespace DevExpress.XtraLayout
         UseParentOptions
         AutoSize
         CustomSize
-        AutoSizeInGroup
     End Enum
 
     Public Enum MoveFocusDirection
@@ -152,13 +149,6 @@ Namespace DevExpress.XtraLayout
         Friend ReadOnly Property ShownAtRuntime As Boolean
             Get
                 Return mVisibility = LayoutVisibility.Always OrElse mVisibility = LayoutVisibility.OnlyInRuntime
-            End Get
-        End Property
-
-        ''' <summary>Shown when it and every group above it are shown.</summary>
-        Friend ReadOnly Property EffectivelyShown As Boolean
-            Get
-                Return ShownAtRuntime AndAlso (Parent Is Nothing OrElse Parent.EffectivelyShown)
             End Get
         End Property
 

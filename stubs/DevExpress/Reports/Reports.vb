@@ -9,10 +9,6 @@ Namespace DevExpress.XtraPrinting
     Public Class PrintDocumentEventArgs
         Inherits EventArgs
 
-        Public Sub New(document As PrintDocument)
-            PrintDocument = document
-        End Sub
-
         Public ReadOnly Property PrintDocument As PrintDocument
     End Class
 

@@ -10,29 +10,16 @@ Namespace DevExpress.XtraBars.Ribbon
         Large = 1
         SmallWithText = 2
         SmallWithoutText = 4
-        All = 7
     End Enum
 
     Public Enum RibbonControlStyle
         [Default]
-        Office2007
-        Office2010
         Office2013
-        MacOffice
-        TabletOffice
-        OfficeUniversal
     End Enum
 
     Public Enum RibbonControlColorScheme
         [Default]
-        Yellow
         Blue
-        Orange
-        Green
-        Red
-        Purple
-        DarkBlue
-        Teal
     End Enum
 
     Public Class RibbonForm
@@ -636,11 +623,6 @@ Namespace DevExpress.XtraBars.Ribbon
 
         Public Sub New()
             ItemLinks = New BarItemLinkCollection(Me) With {.ShowsCaptions = True}
-        End Sub
-
-        Public Sub New(container As IContainer)
-            Me.New()
-            If container IsNot Nothing Then container.Add(Me)
         End Sub
 
         Public Property Name As String = ""

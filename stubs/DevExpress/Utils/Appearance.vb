@@ -17,24 +17,16 @@ Namespace DevExpress.Utils
     Public Enum VertAlignment
         [Default] = 0
         Top = 1
-        Center = 2
-        Bottom = 3
     End Enum
 
     Public Enum Trimming
         [Default] = 0
         None = 1
-        Character = 2
-        Word = 3
-        EllipsisCharacter = 4
-        EllipsisWord = 5
-        EllipsisPath = 6
     End Enum
 
     Public Enum WordWrap
         [Default] = 0
         Wrap = 1
-        NoWrap = 2
     End Enum
 
     Public Enum Locations
@@ -47,7 +39,6 @@ Namespace DevExpress.Utils
 
     Public Enum GroupElementLocation
         [Default] = 0
-        BeforeText = 1
         AfterText = 2
     End Enum
 
@@ -128,7 +119,6 @@ Namespace DevExpress.Utils
 
     Public Enum FormatType
         None = 0
-        Numeric = 1
         DateTime = 2
         Custom = 3
     End Enum
@@ -153,9 +143,6 @@ Namespace DevExpress.Utils
 
     Public Class LayoutAllowEventArgs
         Inherits EventArgs
-        Public Sub New(previousVersion As String)
-            Me.PreviousVersion = previousVersion
-        End Sub
         Public Property Allow As Boolean = True
         Public ReadOnly Property PreviousVersion As String
     End Class
@@ -173,6 +160,5 @@ Namespace DevExpress.Utils.Drawing
     Public Enum ProgressAnimationMode
         [Default] = 0
         Cycle = 1
-        PingPong = 2
     End Enum
 End Namespace

@@ -36,10 +36,6 @@ Namespace DevExpress.Utils
             _lastControl = Nothing
         End Sub
 
-        Friend Sub SetToolTip(ctrl As Control, text As String)
-            _tip.SetToolTip(ctrl, text)
-        End Sub
-
         Protected Overrides Sub Dispose(disposing As Boolean)
             If disposing Then _tip.Dispose()
             MyBase.Dispose(disposing)
