@@ -93,14 +93,14 @@ Public Class CommonTests
     Public Sub SessionHoldsTheSignedInUserUntilSignOut()
         User.SignIn(7, "anna", "Anna Berg", 2, "Client", 3, "Department", 4, "Clinic")
         Try
-            Assert.True(User.IsLoggedIn)
+            Assert.Equal(7, User.UserId)
             Assert.Equal(3, User.DepartmentId)
             User.UserLanguageCode = "da"
             Assert.Equal("da", LookupSystem.LanguageCode)
         Finally
             User.SignOut()
         End Try
-        Assert.False(User.IsLoggedIn)
+        Assert.Equal(0, User.UserId)
         Assert.Equal(0, User.AccountClientId)
         Assert.False(User.IsAllianceAdministrator)
         Assert.Equal(Settings.Enterprise.LanguageCode, LookupSystem.LanguageCode)

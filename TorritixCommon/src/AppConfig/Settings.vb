@@ -92,12 +92,6 @@ Namespace Torritix.AppConfig
             m_KeyPath = pKeyPath
         End Sub
 
-        Public ReadOnly Property KeyPath As String
-            Get
-                Return m_KeyPath
-            End Get
-        End Property
-
         Public Function GetValue(Of T)(pName As String, pDefault As T) As T
             Dim text As String = Nothing
             SyncLock m_Lock

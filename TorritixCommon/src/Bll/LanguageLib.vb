@@ -73,17 +73,10 @@ Namespace Torritix.Common.Bll
             RaiseEvent OnAppointmentStatusWasUpdated(Nothing, EventArgs.Empty)
         End Sub
 
-        Public Shared Sub CustomerDataWasUpdated(pSender As Object, pCustomerId As Integer)
-            RaiseEvent OnCustomerDataWasUpdated(pSender, New CustomerChangedEventArgs(pCustomerId))
-        End Sub
-
     End Class
 
     Public Class CustomerChangedEventArgs
         Inherits EventArgs
-        Public Sub New(pCustomerId As Integer)
-            CustomerId = pCustomerId
-        End Sub
         Public ReadOnly Property CustomerId As Integer
     End Class
 

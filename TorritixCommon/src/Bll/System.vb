@@ -31,13 +31,6 @@ Namespace Torritix.Common.Bll
 
         Private Shared m_ApplicationType As Torritix.Common.DevTypes.ApplicationType
 
-        ''' <summary>The program set by SetApplication.</summary>
-        Public Shared ReadOnly Property CurrentApplicationType As Torritix.Common.DevTypes.ApplicationType
-            Get
-                Return m_ApplicationType
-            End Get
-        End Property
-
         Public Shared Sub SetApplication(pApplication As Torritix.Common.DevTypes.ApplicationType)
             m_ApplicationType = pApplication
         End Sub

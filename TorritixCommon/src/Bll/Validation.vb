@@ -14,9 +14,6 @@ Namespace Torritix.Common.Bll
         Public Sub New(pMessage As String)
             MyBase.New(pMessage)
         End Sub
-        Public Sub New(pMessage As String, pInner As Exception)
-            MyBase.New(pMessage, pInner)
-        End Sub
     End Class
 
     ''' <summary>Thrown when a record cannot be deleted because other records refer to it; Message says which.</summary>
@@ -24,9 +21,6 @@ Namespace Torritix.Common.Bll
         Inherits Torritix.Common.TorriTixException
         Public Sub New(pMessage As String)
             MyBase.New(pMessage)
-        End Sub
-        Public Sub New(pMessage As String, pInner As Exception)
-            MyBase.New(pMessage, pInner)
         End Sub
     End Class
 

@@ -87,9 +87,7 @@ Namespace Torritix.Common.DevTypes
 
     Public Enum AppointmentStatus
         Booked = 0
-        Arrived = 1
         Finished = 2
-        Cancelled = 3
     End Enum
 
     Public Enum RadOrderStatus
@@ -181,7 +179,6 @@ Namespace Torritix.Common.DevTypes
     End Enum
 
     Public Enum ePaymentServicePaymentStatus
-        Paid = 1
         CanceledWithCreditBill = 2
     End Enum
 
@@ -206,13 +203,11 @@ Namespace Torritix.Common.DevTypes
         PatientIsAtTheClinic = 2
         ClosedAsRecovered = 3
         Failure = 4
-        LeaveOut = 5
     End Enum
 
     Public Enum JournalHistoryFilter
         Latest = 0
         LastYear = 1
-        Last3Years = 2
         OlderThan = 3
         AllRecords = 4
     End Enum
@@ -252,8 +247,6 @@ Namespace Torritix.Common.DevTypes
 
     Public Enum SortDirection
         Ascending = 0
-        Descending = 1
-        Desc = 1
     End Enum
 
     Public Enum DiagnosisLocationRegistryType
@@ -325,7 +318,6 @@ Namespace Torritix.Common.DevTypes
         Public Enum RecordPermissions
             AccessGranted = 0
             ReadWriteOwn = 1
-            ShowOnlyUserRecords = 2
             ShowOwnerAndUnassignedRecords = 3
         End Enum
 
@@ -335,22 +327,6 @@ Namespace Torritix.Common.DevTypes
         Public Property Customer As Boolean
         Public Property DocumentTypes As Boolean
     End Class
-
-End Namespace
-
-Namespace Torritix.Common
-
-    Public Enum eStatusType
-        Active = 0
-        ToBeParted = 1
-        Parted = 2
-        ToBeDead = 3
-    End Enum
-
-    Public Enum eJournalStatus
-        JournalDidNotSend = 0
-        JournalSent = 1
-    End Enum
 
 End Namespace
 
@@ -365,7 +341,6 @@ Namespace Torritix.Common.DevTypes
     ''' <summary>What a bill is to the payment service (tbl_PaymentServiceLog.col_PaymentServiceBillType).</summary>
     Public Enum PaymentServiceBillType
         Invoice = 0
-        CreditNote = 1
     End Enum
 
     ''' <summary>How the POS id of a clean cash register is made up.</summary>
@@ -396,13 +371,6 @@ Namespace Torritix.Common.DevTypes
     ''' <summary>Whether the medical record tree shows entry counts on its nodes (col_ShowRecordCountOnNodes).</summary>
     Public Enum recordCountTypes
         none = 0
-        record = 1
-        history = 2
-    End Enum
-
-    ''' <summary>Kinds of medical record structure node (tbl_EnumValue ids).</summary>
-    Public Enum StructureNodeType
-        Journal = 620
     End Enum
 
     ''' <summary>What a metric system unit measures (tbl_MetricSystemUnit.col_MeasurementTypeID).</summary>

@@ -140,10 +140,6 @@ Namespace Torritix.Journal.Bll
                 Return GetType(tbl_JournalTreatmentRow)
             End Function
 
-            Public Function FindBycol_ID(pId As Integer) As tbl_JournalTreatmentRow
-                Return CType(Rows.Find(pId), tbl_JournalTreatmentRow)
-            End Function
-
         End Class
 
         Public Class tbl_JournalInvestigateDataTable
@@ -159,10 +155,6 @@ Namespace Torritix.Journal.Bll
 
             Protected Overrides Function GetRowType() As Type
                 Return GetType(tbl_JournalInvestigateRow)
-            End Function
-
-            Public Function FindBycol_ID(pId As Integer) As tbl_JournalInvestigateRow
-                Return CType(Rows.Find(pId), tbl_JournalInvestigateRow)
             End Function
 
         End Class
@@ -337,13 +329,6 @@ Namespace Torritix.Journal.Bll
         End Sub
         Public Shared Sub Edit(pName As String, pValue As String)
             Torritix.AppConfig.SettingsEditor.Edit(pName, pValue)
-        End Sub
-    End Class
-
-    ''' <summary>The number prefixes of a department, as the journal asks for them (see AppConfig.NumberPrefix).</summary>
-    Public Class NumberPrefix
-        Inherits Torritix.AppConfig.NumberPrefix
-        Private Sub New()
         End Sub
     End Class
 

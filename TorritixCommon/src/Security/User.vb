@@ -36,13 +36,6 @@ Namespace Torritix.Security
         Public Shared Property Layouts As IUserLayouts
         Public Shared Property ApplicationState As IApplicationState
 
-        ''' <summary>True while a user is signed in.</summary>
-        Public Shared ReadOnly Property IsLoggedIn As Boolean
-            Get
-                Return UserId > 0
-            End Get
-        End Property
-
         ''' <summary>Raised by CancelMySubscriptions so that the parts holding change notifications for this user drop them.</summary>
         Public Shared Event SubscriptionsCancelled As EventHandler
 
@@ -91,14 +84,11 @@ Namespace Torritix.Security
     ''' <summary>The payment service accounts of the signed-in user's account client.</summary>
     Public Class PaymentServiceSettings
         Public Property Svea As New PaymentServiceProviderSettings
-        Public Property Klarna As New PaymentServiceProviderSettings
-        Public Property Vipps As New PaymentServiceProviderSettings
     End Class
 
     Public Class PaymentServiceProviderSettings
         ''' <summary>The customer that stands for the payment service provider in the customer register.</summary>
         Public Property PaymentServiceProviderCustomerID As Integer
-        Public Property IsActive As Boolean
     End Class
 
     ''' <summary>Saving and restoring the user's screen layouts; the implementation lives above the data layer.</summary>

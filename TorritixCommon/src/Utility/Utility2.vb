@@ -85,12 +85,6 @@ Namespace Torritix.Utility
             m_Matched = CType(pMatched.Clone(), Boolean())
         End Sub
 
-        Public ReadOnly Property Terms As IList(Of String)
-            Get
-                Return Array.AsReadOnly(m_Terms)
-            End Get
-        End Property
-
         Public Sub ClearMatched()
             Array.Clear(m_Matched, 0, m_Matched.Length)
         End Sub
@@ -164,12 +158,6 @@ Namespace Torritix.Utility
         Public Sub New(pName As String)
             m_Name = pName
         End Sub
-
-        Public ReadOnly Property ElapsedMilliseconds As Long
-            Get
-                Return m_Watch.ElapsedMilliseconds
-            End Get
-        End Property
 
         Public Sub Dispose() Implements IDisposable.Dispose
             If m_Disposed Then Return
