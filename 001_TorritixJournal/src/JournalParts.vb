@@ -323,15 +323,6 @@ Namespace Global.Torritix.Security.UI
         Public Shared Sub DetachSmartCard()
             Torritix.Security.User.UserLoggedInBySmartCard = False
         End Sub
-
-        Friend Shared Sub CardRemoved()
-            If Torritix.Security.User.UserLoggedInBySmartCard Then RaiseEvent LogOutUser()
-        End Sub
-
-        Friend Shared Sub CardInserted()
-            Torritix.Security.User.UserLoggedInBySmartCard = True
-            RaiseEvent UserLoggedIn()
-        End Sub
     End Class
 End Namespace
 

@@ -5,10 +5,6 @@ Namespace Global.Lanbetix.Sql.MergeAndRecover
     Public Class MergeWizard
         Inherits Global.Torritix.Journal.ScreenForm
         Public Event LogFileItemClicked(sender As Object, e As LogFileItemClickArgs)
-
-        Protected Sub OnLogFileItemClicked(pTableName As String, pRowId As Integer)
-            RaiseEvent LogFileItemClicked(Me, New LogFileItemClickArgs With {.TableName = pTableName, .RowID = pRowId})
-        End Sub
     End Class
 
 End Namespace

@@ -60,21 +60,13 @@ Namespace Torritix.Journal
             End Sub
         End Class
 
-        ''' <summary>Stops laying out the main window (or any control) until ResumeDrawing.</summary>
+        ''' <summary>Stops laying out the main window until ResumeDrawing.</summary>
         Protected Sub SuspendDrawing(pMain As IMainForm)
             Global.Torritix.Utility.FormExtensions.SuspendDrawing(TryCast(pMain, Control))
         End Sub
 
         Protected Sub ResumeDrawing(pMain As IMainForm)
             Global.Torritix.Utility.FormExtensions.ResumeDrawing(TryCast(pMain, Control))
-        End Sub
-
-        Protected Sub SuspendDrawing(pControl As Control)
-            Global.Torritix.Utility.FormExtensions.SuspendDrawing(pControl)
-        End Sub
-
-        Protected Sub ResumeDrawing(pControl As Control)
-            Global.Torritix.Utility.FormExtensions.ResumeDrawing(pControl)
         End Sub
 
         ''' <summary>Lays out and draws this screen again after a SuspendDrawing of it.</summary>
