@@ -230,7 +230,7 @@ Namespace DevExpress.XtraBars
             RaiseEvent Changed(Me, EventArgs.Empty)
         End Sub
 
-        ''' <summary>A click raises ItemClick on the item first, then on its bar manager (or ribbon).</summary>
+        ''' <summary>A click raises ItemClick on the item first, then, through its bar manager, on the ribbon.</summary>
         Friend Overridable Sub OnClick(link As BarItemLink)
             If Not mEnabled Then Return
             Dim e As New ItemClickEventArgs(Me, link)

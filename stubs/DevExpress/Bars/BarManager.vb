@@ -42,10 +42,8 @@ Namespace DevExpress.XtraBars
         Public Property StatusBar As Bar
         Public Property MaxItemId As Integer
 
-        ''' <summary>Set for the manager a ribbon owns; its clicks also reach the ribbon's ItemClick.</summary>
+        ''' <summary>Set for the manager a ribbon owns; its clicks reach the ribbon's ItemClick.</summary>
         Friend Ribbon As Ribbon.RibbonControl
-
-        Public Event ItemClick As ItemClickEventHandler
 
         Public Property Form As Control
             Get
@@ -73,7 +71,6 @@ Namespace DevExpress.XtraBars
         End Sub
 
         Friend Sub RaiseItemClick(e As ItemClickEventArgs)
-            RaiseEvent ItemClick(Me, e)
             If Ribbon IsNot Nothing Then Ribbon.RaiseItemClick(e)
         End Sub
 

@@ -125,7 +125,7 @@ Namespace DevExpress.XtraBars
             Me.Owner = owner
         End Sub
 
-        ''' <summary>The bar manager whose ItemClick the links' clicks reach.</summary>
+        ''' <summary>The bar manager through which the links' clicks reach the ribbon's ItemClick.</summary>
         Friend Overridable ReadOnly Property Manager As BarManager
             Get
                 If TypeOf Owner Is BarItem Then Return DirectCast(Owner, BarItem).Manager

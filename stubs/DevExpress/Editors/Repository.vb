@@ -246,17 +246,6 @@ Namespace DevExpress.XtraEditors.Repository
         Public Property CloseOnOuterMouseClick As Boolean = True
         Public Property ShowDropDown As ShowDropDown = ShowDropDown.SingleClick
         Public Property PopupResizeMode As ResizeMode
-
-        Public Event QueryPopUp As CancelEventHandler
-        Public Event CloseUp As EventHandler
-
-        Friend Sub RaiseQueryPopUp(sender As Object, e As CancelEventArgs)
-            RaiseEvent QueryPopUp(sender, e)
-        End Sub
-
-        Friend Sub RaiseCloseUp(sender As Object)
-            RaiseEvent CloseUp(sender, EventArgs.Empty)
-        End Sub
     End Class
 
     Public Class RepositoryItemPopupContainerEdit

@@ -395,7 +395,6 @@ Namespace DevExpress.XtraEditors
         End Property
 
         Public Event QueryPopUp As CancelEventHandler
-        Public Event CloseUp As EventHandler
 
         Public ReadOnly Property IsPopupOpen As Boolean
             Get
@@ -419,7 +418,6 @@ Namespace DevExpress.XtraEditors
             If _popup IsNot Nothing OrElse Properties.ReadOnly AndAlso Not AllowsButtonWhenReadOnly() Then Return
             Dim q As New CancelEventArgs()
             RaiseEvent QueryPopUp(Me, q)
-            Properties.RaiseQueryPopUp(Me, q)
             If q.Cancel Then Return
             Dim content = CreatePopupContent()
             If content Is Nothing Then Return
@@ -427,8 +425,6 @@ Namespace DevExpress.XtraEditors
             AddHandler _popup.PopupClosed, Sub(s, e)
                                                _popup = Nothing
                                                OnPopupClosed(content)
-                                               RaiseEvent CloseUp(Me, EventArgs.Empty)
-                                               Properties.RaiseCloseUp(Me)
                                            End Sub
             _popup.ShowUnder()
         End Sub
