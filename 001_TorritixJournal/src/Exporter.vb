@@ -43,15 +43,15 @@ Namespace Global.Lanbetix.Exporter
             End Using
         End Function
 
-        ''' <summary>Bills up to this date are closed for the accounts: the newest accounts export's date.</summary>
+        ''' <summary>Bills up to this date are closed for the accounts: the newest accounts export's date (before any, the earliest date SQL Server takes).</summary>
         Public Function GetAccountingLockDate() As Date
             Dim v = Scalar("SELECT MAX(col_RDate) FROM dbo.tbl_AccountsExport")
-            Return If(v Is Nothing OrElse IsDBNull(v), Date.MinValue, CDate(v))
+            Return If(v Is Nothing OrElse IsDBNull(v), SqlTypes.SqlDateTime.MinValue.Value, CDate(v))
         End Function
 
         Public Function GetAutomatedExportDefinitions(pExportType As String) As List(Of tbl_ExportDefinition)
             Using dc As New TorriTixDataContext
-                Return dc.GetTable(Of tbl_ExportDefinition)().Where(Function(d) d.col_ExportType = pExportType).ToList()
+                Return dc.GetTable(Of tbl_ExportDefinition)().Where(Function(d) d.col_ExportCategory = pExportType).ToList()
             End Using
         End Function
 

@@ -133,6 +133,7 @@ GO
 
 CREATE TABLE [dbo].[tbl_AccountsExport] (
     [col_ID] INT IDENTITY(1,1) NOT NULL,
+    [col_RDate] DATETIME NOT NULL,
     CONSTRAINT [PK_tbl_AccountsExport] PRIMARY KEY ([col_ID])
 )
 GO
