@@ -15,12 +15,18 @@ Public Class AddressSearch
 
 	Public Sub New(pAddressRepository As AddressRepository)
 		m_AddressRepository = pAddressRepository
+		' A saved or deleted address is read again by the next search.
+		AddHandler m_AddressRepository.ChangeNotification, Sub(s, e)
+			SyncLock m_SyncLock
+				m_Items = Nothing
+			End SyncLock
+		End Sub
 	End Sub
 
 	Private Sub LoadDataIfNeeded()
 		If m_Items Is Nothing Then
-			' Loaded once on the first search and then reused, so later repository changes are
-			' not seen.
+			' Loaded on the first search and then reused until the repository reports a save or
+			' a delete.
 			m_Items = m_AddressRepository.FindAll()
 		End If
 	End Sub

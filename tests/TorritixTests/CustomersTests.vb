@@ -172,6 +172,36 @@ Public Class CustomersTests
     End Sub
 
     <Fact>
+    Public Sub DeletedAddressLeavesTheSearchedList()
+        Dim repository As New AddressRepository
+        Dim addresses = {"Zqdel a", "Zqdel b", "Zqdel c"}.Select(Function(n) New AddressView With {.Name = n}).ToList()
+        For Each address In addresses
+            repository.Save(address)
+            m_Ids.Add(address.ID)
+        Next
+        Using f As New AddressForm, answer As New Timer With {.Interval = 100}
+            f.Show()
+            Dim grid = CType(Member(f, "gridAddress"), DevExpress.XtraGrid.GridControl)
+            Dim view = CType(Member(f, "gvAddress"), DevExpress.XtraGrid.Views.Grid.GridView)
+            CType(Member(f, "TextEditSearch"), DevExpress.XtraEditors.TextEdit).EditValue = "Zqdel"
+            PumpUntil(Function() TypeOf grid.DataSource Is List(Of AddressView) AndAlso view.RowCount = 3)
+            Dim searched = grid.DataSource
+            view.FocusedRowHandle = 1
+            AddHandler answer.Tick, Sub()
+                                        For Each box In Application.OpenForms.Cast(Of Form).Where(Function(o) o.GetType().Name = "XtraMessageBoxForm").ToList()
+                                            JournalTests.Descendants(box).OfType(Of Button).First(Function(b) b.DialogResult = DialogResult.Yes).PerformClick()
+                                        Next
+                                    End Sub
+            answer.Start()
+            CType(Member(f, "barDelete"), DevExpress.XtraBars.BarItem).PerformClick()
+            PumpUntil(Function() TypeOf grid.DataSource Is List(Of AddressView) AndAlso grid.DataSource IsNot searched)
+            Dim shown = CType(grid.DataSource, List(Of AddressView))
+            Assert.DoesNotContain(shown, Function(a) a.ID = addresses(1).ID)
+            Assert.Contains(CType(view.GetFocusedRow(), AddressView), shown)
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub SidePanelShowsCustomerPickedInQuickLookup()
         Dim id = NewCustomer("Zqpanel", "Zqside", "Zqdog")
         Using host As New Form, panel As New CustomerSidePanelUC
