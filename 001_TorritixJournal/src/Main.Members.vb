@@ -233,14 +233,22 @@ Partial Public Class Main
         BarLinkContainerItemLanguages.Caption = Globalization.CultureInfo.CurrentUICulture.Parent.NativeName
     End Sub
 
-    ''' <summary>The new UI culture applies to windows opened from now on; the ribbon is re-read from Main.resx.</summary>
+    ''' <summary>
+    ''' The new UI culture applies to windows opened from now on; the ribbon is re-read from Main.resx, except the captions
+    ''' the program has set since (the session's state: the sign-in item, the web service activity, the active window).
+    ''' </summary>
     Private Sub ChangeLanguage(pLanguageCode As String)
         Dim culture = Globalization.CultureInfo.GetCultureInfo(If(pLanguageCode = "no", "nb-NO", pLanguageCode))
+        Dim previous = Thread.CurrentThread.CurrentUICulture
         Thread.CurrentThread.CurrentUICulture = culture
         My.Application.ChangeUICulture(culture.Name)
         Dim resources As New System.ComponentModel.ComponentResourceManager(GetType(Main))
         For Each bi As BarItem In RibbonControl.Items
-            If Not String.IsNullOrEmpty(bi.Name) Then resources.ApplyResources(bi, bi.Name, culture)
+            If String.IsNullOrEmpty(bi.Name) Then Continue For
+            Dim shown = bi.Caption
+            Dim designed = resources.GetString(bi.Name & ".Caption", previous)
+            resources.ApplyResources(bi, bi.Name, culture)
+            If designed IsNot Nothing AndAlso shown <> designed Then bi.Caption = shown
         Next
     End Sub
 

@@ -159,6 +159,7 @@ Public Class MainWindowTests
                          Assert.Equal("da-DK", Threading.Thread.CurrentThread.CurrentUICulture.Name)
                          Assert.Equal("da", User.UserLanguageCode)
                          Assert.Equal(Threading.Thread.CurrentThread.CurrentUICulture.Parent.NativeName, languages.Caption)
+                         Assert.Equal(Torritix.Common.Resources.StringsRes.Logout, CType(Member(main, "BarButtonItemLoginLogOut"), DevExpress.XtraBars.BarItem).Caption)
                      End Sub)
         Finally
             Threading.Thread.CurrentThread.CurrentUICulture = culture
@@ -320,6 +321,40 @@ Public Class MainWindowTests
                      Assert.Equal(1, head.DepartmentId)
                      Dim foot = CType(main.MainHandler.GetReport(New Torritix.Common.Bll.PrintReportParameter With {.Report = Torritix.Common.Bll.TorriTixReport.VarReminderFooter, .ReportParameter = receipt}, False, False, layoutId), Torritix.Reporter.VarReportRichTextFooter)
                      Assert.Equal(User.AccountClientId, foot.AccountClientId)
+                 End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub ReceiptExportRunsTheActiveDefinitionOverTheBills()
+        WithMain(Sub(main)
+                     Login.CompleteFormAuthenticationAndSetDepartment(Nothing, 1, Nothing)
+                     Using db As New TorriTixDataContext
+                         db.ExecuteCommand("INSERT INTO tbl_ExportDefinition (col_ID, col_ExportName, col_ExportType, col_ExportCategory, col_ExportKey, col_AutomatedSettings, col_ExportQuery) VALUES (24, 'i24 receipts', 'Receipts', 'AccountExport', 'i24', '', {0})",
+                                           "SELECT col_ID FROM tbl_Bill WHERE col_AccountingDate > @LockDate AND col_AccountingDate <= @To")
+                         db.ExecuteCommand("INSERT INTO tbl_AccountClientAutomatedExportSettings (col_AccountClientID, col_ExportDefinitionID, col_Settings) VALUES ({0}, 24, '<Settings><ExportActive>Aktiv</ExportActive></Settings>')", User.AccountClientId)
+                     End Using
+                     Dim ran = Function()
+                                   Using db As New TorriTixDataContext
+                                       Dim settings = db.ExecuteQuery(Of String)("SELECT col_Settings FROM tbl_AccountClientAutomatedExportSettings WHERE col_ExportDefinitionID = 24").Single()
+                                       Dim stamp = XElement.Parse(settings).Element("ExportDateRun")
+                                       Return stamp IsNot Nothing AndAlso CDate(stamp.Value).Date = Date.Today
+                                   End Using
+                               End Function
+                     Try
+                         Dim ribbon = CType(Member(main, "RibbonControl"), DevExpress.XtraBars.Ribbon.RibbonControl)
+                         ribbon.Items.Cast(Of DevExpress.XtraBars.BarItem).First(Function(i) Equals(i.Tag, "ReceiptExportForm")).PerformClick()
+                         Dim until = Date.Now.AddSeconds(20)
+                         While Not ran() AndAlso Date.Now < until
+                             Application.DoEvents()
+                             Threading.Thread.Sleep(50)
+                         End While
+                         Assert.True(ran())
+                     Finally
+                         Using db As New TorriTixDataContext
+                             db.ExecuteCommand("DELETE FROM tbl_AccountClientAutomatedExportSettings WHERE col_ExportDefinitionID = 24")
+                             db.ExecuteCommand("DELETE FROM tbl_ExportDefinition WHERE col_ID = 24")
+                         End Using
+                     End Try
                  End Sub)
     End Sub
 
