@@ -13,7 +13,8 @@ INSERT INTO [dbo].[tbl_ApplicationSettings] ([col_SettingsDefinition]) VALUES
     (N'<Properties><CountryCode>SE</CountryCode><LanguageCode>sv</LanguageCode></Properties>')
 GO
 
--- enum values: ProtectionLevel (access of a role to a ribbon group), BillPaymentMethod, ContactTypeForLog (customer contact log)
+-- enum values: ProtectionLevel (access of a role to a ribbon group), BillPaymentMethod, ContactTypeForLog (customer contact log),
+-- AnimalType (540: the type tbl_Animal gives a new animal)
 INSERT INTO [dbo].[tbl_EnumValue] ([col_ID], [col_EnumType], [col_RDate]) VALUES
     (3, N'ProtectionLevel', '2024-01-02T09:00:00'),
     (1, N'ProtectionLevel', '2024-01-02T09:00:00'),
@@ -21,7 +22,8 @@ INSERT INTO [dbo].[tbl_EnumValue] ([col_ID], [col_EnumType], [col_RDate]) VALUES
     (50, N'BillPaymentMethod', '2024-01-02T09:00:00'),
     (51, N'BillPaymentMethod', '2024-01-02T09:00:00'),
     (60, N'ContactTypeForLog', '2024-01-02T09:00:00'),
-    (61, N'ContactTypeForLog', '2024-01-02T09:00:00')
+    (61, N'ContactTypeForLog', '2024-01-02T09:00:00'),
+    (540, N'AnimalType', '2024-01-02T09:00:00')
 GO
 
 -- enum texts
@@ -47,7 +49,10 @@ INSERT INTO [dbo].[tbl_EnumValueTranslation] ([col_ID], [col_RefEnumValueID], [c
     (18, 60, N'en', N'Phone call'),
     (19, 61, N'sv', N'E-post'),
     (20, 61, N'no', N'E-post'),
-    (21, 61, N'en', N'E-mail')
+    (21, 61, N'en', N'E-mail'),
+    (22, 540, N'sv', N'Enskilt djur'),
+    (23, 540, N'no', N'Enkeltdyr'),
+    (24, 540, N'en', N'Single animal')
 SET IDENTITY_INSERT [dbo].[tbl_EnumValueTranslation] OFF
 GO
 
@@ -254,13 +259,15 @@ INSERT INTO [dbo].[tbl_UserRolesFormAccessRight] ([col_ID], [col_UserRoleID], [c
 SET IDENTITY_INSERT [dbo].[tbl_UserRolesFormAccessRight] OFF
 GO
 
--- contact types
+-- contact types (col_ContactTypeEnumID = DevTypes.ContactTypeCode; 195 and 196 = DevTypes.PyramidionContactTypeCode, a user's credentials)
 SET IDENTITY_INSERT [dbo].[tbl_ContactType] ON
 INSERT INTO [dbo].[tbl_ContactType] ([col_ID], [col_ContactTypeEnumID], [col_pvRef], [col_ShowByDef]) VALUES
     (1, 170, N'Email', 1),
     (2, 171, N'PhoneMobile', 1),
     (3, 172, N'PhoneHome', 0),
-    (4, 176, N'PhoneWork', 0)
+    (4, 176, N'PhoneWork', 0),
+    (5, 195, N'PyramidionUserName', 0),
+    (6, 196, N'PyramidionPassword', 0)
 SET IDENTITY_INSERT [dbo].[tbl_ContactType] OFF
 GO
 
@@ -278,7 +285,13 @@ INSERT INTO [dbo].[tbl_ContactTypeTranslation] ([col_ID], [col_refID], [col_Lang
     (9, 3, N'en', N'Home phone'),
     (10, 4, N'sv', N'Telefon arbete'),
     (11, 4, N'no', N'Telefon arbeid'),
-    (12, 4, N'en', N'Work phone')
+    (12, 4, N'en', N'Work phone'),
+    (13, 5, N'sv', N'Pyramidion användarnamn'),
+    (14, 5, N'no', N'Pyramidion brukernavn'),
+    (15, 5, N'en', N'Pyramidion user name'),
+    (16, 6, N'sv', N'Pyramidion lösenord'),
+    (17, 6, N'no', N'Pyramidion passord'),
+    (18, 6, N'en', N'Pyramidion password')
 SET IDENTITY_INSERT [dbo].[tbl_ContactTypeTranslation] OFF
 GO
 
@@ -389,7 +402,8 @@ GO
 -- animal statuses (col_StatusTypeEnumID = DevTypes.AnimalStatusID)
 SET IDENTITY_INSERT [dbo].[tbl_AnimalStatus] ON
 INSERT INTO [dbo].[tbl_AnimalStatus] ([col_ID], [col_pvRef], [col_StatusTypeEnumID]) VALUES
-    (1, N'Active', 0)
+    (1, N'Active', 0),
+    (2, N'NeedsReview', 3)
 SET IDENTITY_INSERT [dbo].[tbl_AnimalStatus] OFF
 GO
 
@@ -398,7 +412,10 @@ SET IDENTITY_INSERT [dbo].[tbl_AnimalStatusTranslation] ON
 INSERT INTO [dbo].[tbl_AnimalStatusTranslation] ([col_ID], [col_refID], [col_LanguageCode], [col_Status]) VALUES
     (1, 1, N'sv', N'Aktiv'),
     (2, 1, N'no', N'Aktiv'),
-    (3, 1, N'en', N'Active')
+    (3, 1, N'en', N'Active'),
+    (4, 2, N'sv', N'Behöver granskas'),
+    (5, 2, N'no', N'Må gjennomgås'),
+    (6, 2, N'en', N'Needs review')
 SET IDENTITY_INSERT [dbo].[tbl_AnimalStatusTranslation] OFF
 GO
 
@@ -422,7 +439,8 @@ GO
 SET IDENTITY_INSERT [dbo].[tbl_JournalStatus] ON
 INSERT INTO [dbo].[tbl_JournalStatus] ([col_ID], [col_pvRef], [col_StatusTypeEnumID]) VALUES
     (1, N'Open', 0),
-    (2, N'Closed', 3)
+    (2, N'Closed', 3),
+    (3, N'Opened', 1)
 SET IDENTITY_INSERT [dbo].[tbl_JournalStatus] OFF
 GO
 
@@ -434,7 +452,10 @@ INSERT INTO [dbo].[tbl_JournalStatusTranslation] ([col_ID], [col_refID], [col_La
     (3, 1, N'en', N'Open'),
     (4, 2, N'sv', N'Avslutad'),
     (5, 2, N'no', N'Avsluttet'),
-    (6, 2, N'en', N'Closed')
+    (6, 2, N'en', N'Closed'),
+    (7, 3, N'sv', N'Påbörjad'),
+    (8, 3, N'no', N'Påbegynt'),
+    (9, 3, N'en', N'Opened')
 SET IDENTITY_INSERT [dbo].[tbl_JournalStatusTranslation] OFF
 GO
 
@@ -643,8 +664,9 @@ INSERT INTO [dbo].[tbl_InventoryClinicPermission] ([col_ID], [col_ClinicID], [co
     (1, 1, 1, 1)
 GO
 
--- VAT: one tax group at 25 % since 2020, and the accounts booked on it (the medicines account above, fees, and the VAT account
--- itself, DevTypes.AccountKey.Fees = 14 / AddedTax = 27)
+-- VAT: one tax group at 25 % since 2020, and the accounts booked on it (the medicines account above, fees, and the VAT accounts
+-- DevTypes.AccountKey.Fees = 14 / AddedTax = 27, which medicine charges book the tax on / VATLiabilities = 28, which bill lines
+-- priced through tbl_BillSub book it on)
 SET IDENTITY_INSERT [dbo].[tbl_TaxGroup] ON
 INSERT INTO [dbo].[tbl_TaxGroup] ([col_ID], [col_UserID], [col_Name]) VALUES
     (1, 1, N'Moms 25 %')
@@ -660,7 +682,8 @@ GO
 SET IDENTITY_INSERT [dbo].[tbl_Account] ON
 INSERT INTO [dbo].[tbl_Account] ([col_ID], [col_TaxGroupID], [col_IsDefaultAccount], [col_Name], [col_Number], [col_AccountKeyEnumID]) VALUES
     (2, 1, 1, N'Arvoden', N'3020', 14),
-    (3, 1, 1, N'Utgående moms', N'2610', 27)
+    (3, 1, 1, N'Utgående moms', N'2610', 27),
+    (4, 1, 1, N'Momsskuld', N'2650', 28)
 SET IDENTITY_INSERT [dbo].[tbl_Account] OFF
 GO
 
