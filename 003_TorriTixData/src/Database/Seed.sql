@@ -14,7 +14,7 @@ INSERT INTO [dbo].[tbl_ApplicationSettings] ([col_SettingsDefinition]) VALUES
 GO
 
 -- enum values: ProtectionLevel (access of a role to a ribbon group), BillPaymentMethod, ContactTypeForLog (customer contact log),
--- AnimalType (540: the type tbl_Animal gives a new animal)
+-- AnimalType (540: the type tbl_Animal gives a new animal), ObjectState (640: how a new medical record structure node shows its sub items)
 INSERT INTO [dbo].[tbl_EnumValue] ([col_ID], [col_EnumType], [col_RDate]) VALUES
     (3, N'ProtectionLevel', '2024-01-02T09:00:00'),
     (1, N'ProtectionLevel', '2024-01-02T09:00:00'),
@@ -23,7 +23,8 @@ INSERT INTO [dbo].[tbl_EnumValue] ([col_ID], [col_EnumType], [col_RDate]) VALUES
     (51, N'BillPaymentMethod', '2024-01-02T09:00:00'),
     (60, N'ContactTypeForLog', '2024-01-02T09:00:00'),
     (61, N'ContactTypeForLog', '2024-01-02T09:00:00'),
-    (540, N'AnimalType', '2024-01-02T09:00:00')
+    (540, N'AnimalType', '2024-01-02T09:00:00'),
+    (640, N'ObjectState', '2024-01-02T09:00:00')
 GO
 
 -- enum texts
@@ -52,7 +53,10 @@ INSERT INTO [dbo].[tbl_EnumValueTranslation] ([col_ID], [col_RefEnumValueID], [c
     (21, 61, N'en', N'E-mail'),
     (22, 540, N'sv', N'Enskilt djur'),
     (23, 540, N'no', N'Enkeltdyr'),
-    (24, 540, N'en', N'Single animal')
+    (24, 540, N'en', N'Single animal'),
+    (25, 640, N'sv', N'Visa underposter'),
+    (26, 640, N'no', N'Vis underposter'),
+    (27, 640, N'en', N'Show sub items')
 SET IDENTITY_INSERT [dbo].[tbl_EnumValueTranslation] OFF
 GO
 
@@ -440,7 +444,8 @@ SET IDENTITY_INSERT [dbo].[tbl_JournalStatus] ON
 INSERT INTO [dbo].[tbl_JournalStatus] ([col_ID], [col_pvRef], [col_StatusTypeEnumID]) VALUES
     (1, N'Open', 0),
     (2, N'Closed', 3),
-    (3, N'Opened', 1)
+    (3, N'Opened', 1),
+    (4, N'PatientIsAtTheClinic', 2)
 SET IDENTITY_INSERT [dbo].[tbl_JournalStatus] OFF
 GO
 
@@ -455,7 +460,10 @@ INSERT INTO [dbo].[tbl_JournalStatusTranslation] ([col_ID], [col_refID], [col_La
     (6, 2, N'en', N'Closed'),
     (7, 3, N'sv', N'Påbörjad'),
     (8, 3, N'no', N'Påbegynt'),
-    (9, 3, N'en', N'Opened')
+    (9, 3, N'en', N'Opened'),
+    (10, 4, N'sv', N'Patienten på kliniken'),
+    (11, 4, N'no', N'Pasienten på klinikken'),
+    (12, 4, N'en', N'Patient at the clinic')
 SET IDENTITY_INSERT [dbo].[tbl_JournalStatusTranslation] OFF
 GO
 
