@@ -673,8 +673,8 @@ INSERT INTO [dbo].[tbl_InventoryClinicPermission] ([col_ID], [col_ClinicID], [co
 GO
 
 -- VAT: one tax group at 25 % since 2020, and the accounts booked on it (the medicines account above, fees, and the VAT accounts
--- DevTypes.AccountKey.Fees = 14 / AddedTax = 27, which medicine charges book the tax on / VATLiabilities = 28, which bill lines
--- priced through tbl_BillSub book it on)
+-- DevTypes.AccountKey.Fees = 14 / AddedTax = 27, the one medicine charges look up / VATLiabilities = 28, the one a price put on
+-- a bill through tbl_BillSub looks up)
 SET IDENTITY_INSERT [dbo].[tbl_TaxGroup] ON
 INSERT INTO [dbo].[tbl_TaxGroup] ([col_ID], [col_UserID], [col_Name]) VALUES
     (1, 1, N'Moms 25 %')
