@@ -5,12 +5,12 @@ Imports Torritix.AppConfig.Enums
 Public Class ConnectionDevExForm
     Inherits DevExpress.XtraEditors.XtraForm
 
-    Private ReadOnly mServer As New TextBox With {.Dock = DockStyle.Top}
-    Private ReadOnly mDatabase As New TextBox With {.Dock = DockStyle.Top}
-    Private ReadOnly mUser As New TextBox With {.Dock = DockStyle.Top}
-    Private ReadOnly mPassword As New TextBox With {.Dock = DockStyle.Top, .UseSystemPasswordChar = True}
-    Private ReadOnly mStatus As New Label With {.Dock = DockStyle.Top, .AutoSize = False, .Height = 36}
-    Private mBuilder As New SqlConnectionStringBuilder
+    Private ReadOnly m_Server As New TextBox With {.Dock = DockStyle.Top}
+    Private ReadOnly m_Database As New TextBox With {.Dock = DockStyle.Top}
+    Private ReadOnly m_User As New TextBox With {.Dock = DockStyle.Top}
+    Private ReadOnly m_Password As New TextBox With {.Dock = DockStyle.Top, .UseSystemPasswordChar = True}
+    Private ReadOnly m_Status As New Label With {.Dock = DockStyle.Top, .AutoSize = False, .Height = 36}
+    Private m_Builder As New SqlConnectionStringBuilder
 
     Public Sub New()
         Text = "Database connection"
@@ -26,37 +26,37 @@ Public Class ConnectionDevExForm
         AddHandler test.Click, Sub() TestConnection()
         buttons.Controls.AddRange(New Control() {cancel, ok, test})
         Controls.Add(buttons)
-        For Each pair In {Tuple.Create("Password", CType(mPassword, Control)), Tuple.Create("User", CType(mUser, Control)), Tuple.Create("Database", CType(mDatabase, Control)), Tuple.Create("Server", CType(mServer, Control))}
+        For Each pair In {Tuple.Create("Password", CType(m_Password, Control)), Tuple.Create("User", CType(m_User, Control)), Tuple.Create("Database", CType(m_Database, Control)), Tuple.Create("Server", CType(m_Server, Control))}
             Controls.Add(pair.Item2)
             Controls.Add(New Label With {.Text = pair.Item1, .Dock = DockStyle.Top, .Height = 18})
         Next
-        Controls.Add(mStatus)
-        mStatus.BringToFront()
+        Controls.Add(m_Status)
+        m_Status.BringToFront()
         buttons.SendToBack()
         CancelButton = cancel
     End Sub
 
     Public Property ConnectionString As String
         Get
-            mBuilder.DataSource = mServer.Text
-            mBuilder.InitialCatalog = mDatabase.Text
-            mBuilder.UserID = mUser.Text
-            mBuilder.Password = mPassword.Text
-            Return mBuilder.ConnectionString
+            m_Builder.DataSource = m_Server.Text
+            m_Builder.InitialCatalog = m_Database.Text
+            m_Builder.UserID = m_User.Text
+            m_Builder.Password = m_Password.Text
+            Return m_Builder.ConnectionString
         End Get
         Set(value As String)
-            mBuilder = New SqlConnectionStringBuilder(value)
-            mServer.Text = mBuilder.DataSource
-            mDatabase.Text = mBuilder.InitialCatalog
-            mUser.Text = mBuilder.UserID
-            mPassword.Text = mBuilder.Password
+            m_Builder = New SqlConnectionStringBuilder(value)
+            m_Server.Text = m_Builder.DataSource
+            m_Database.Text = m_Builder.InitialCatalog
+            m_User.Text = m_Builder.UserID
+            m_Password.Text = m_Builder.Password
         End Set
     End Property
 
     Private Function TestConnection() As Boolean
         Dim message As String = Nothing
         Dim ok = Torritix.AppConfig.Database.CheckDatabaseConnection(ConnectionString, message) = ConnectionStatusEnum.Success
-        mStatus.Text = If(ok, "Connection succeeded", If(message, "Connection failed"))
+        m_Status.Text = If(ok, "Connection succeeded", If(message, "Connection failed"))
         Return ok
     End Function
 End Class
@@ -65,8 +65,8 @@ End Class
 Public Class ChangeConnectionForm
     Inherits Torritix.Journal.BaseForm
 
-    Private ReadOnly mClinic As New TextBox With {.Dock = DockStyle.Top, .ReadOnly = True}
-    Private ReadOnly mBinaries As New TextBox With {.Dock = DockStyle.Top, .ReadOnly = True}
+    Private ReadOnly m_Clinic As New TextBox With {.Dock = DockStyle.Top, .ReadOnly = True}
+    Private ReadOnly m_Binaries As New TextBox With {.Dock = DockStyle.Top, .ReadOnly = True}
 
     Public Sub New()
         Text = "Change database connection"
@@ -78,17 +78,17 @@ Public Class ChangeConnectionForm
         Dim editClinic As New Button With {.Text = "Clinic...", .AutoSize = True}
         Dim editBinaries As New Button With {.Text = "Binaries...", .AutoSize = True}
         AddHandler ok.Click, AddressOf Ok_Click
-        AddHandler editClinic.Click, Sub() Edit(mClinic)
-        AddHandler editBinaries.Click, Sub() Edit(mBinaries)
+        AddHandler editClinic.Click, Sub() Edit(m_Clinic)
+        AddHandler editBinaries.Click, Sub() Edit(m_Binaries)
         buttons.Controls.AddRange(New Control() {cancel, ok, editBinaries, editClinic})
         Controls.Add(buttons)
-        Controls.Add(mBinaries)
+        Controls.Add(m_Binaries)
         Controls.Add(New Label With {.Text = "Binaries database", .Dock = DockStyle.Top, .Height = 18})
-        Controls.Add(mClinic)
+        Controls.Add(m_Clinic)
         Controls.Add(New Label With {.Text = "Clinic database", .Dock = DockStyle.Top, .Height = 18})
         CancelButton = cancel
-        mClinic.Text = Torritix.AppConfig.Database.GetClinicConnectionString()
-        mBinaries.Text = Torritix.AppConfig.Database.LoadBinariesConnectionString()
+        m_Clinic.Text = Torritix.AppConfig.Database.GetClinicConnectionString()
+        m_Binaries.Text = Torritix.AppConfig.Database.LoadBinariesConnectionString()
     End Sub
 
     Private Sub Edit(pBox As TextBox)
@@ -100,15 +100,15 @@ Public Class ChangeConnectionForm
 
     Private Sub Ok_Click(sender As Object, e As EventArgs)
         Dim message As String = Nothing
-        If Torritix.AppConfig.Database.CheckDatabaseConnection(mClinic.Text, message) <> ConnectionStatusEnum.Success OrElse
-           Torritix.AppConfig.Database.CheckDatabaseConnection(mBinaries.Text, message) <> ConnectionStatusEnum.Success Then
+        If Torritix.AppConfig.Database.CheckDatabaseConnection(m_Clinic.Text, message) <> ConnectionStatusEnum.Success OrElse
+           Torritix.AppConfig.Database.CheckDatabaseConnection(m_Binaries.Text, message) <> ConnectionStatusEnum.Success Then
             DevExpress.XtraEditors.XtraMessageBox.Show(If(message, "Connection failed"), Text, MessageBoxButtons.OK, MessageBoxIcon.Error)
             Return
         End If
-        Torritix.AppConfig.Database.SaveClinicConnectionString(mClinic.Text, False)
-        Torritix.AppConfig.Database.SaveBinariesConnectionStringWithoutUsingIt(mBinaries.Text, False)
-        ConfigureConnections.UseClinicConnectionString(mClinic.Text)
-        ConfigureConnections.UseBinariesConnectionString(mBinaries.Text)
+        Torritix.AppConfig.Database.SaveClinicConnectionString(m_Clinic.Text, False)
+        Torritix.AppConfig.Database.SaveBinariesConnectionStringWithoutUsingIt(m_Binaries.Text, False)
+        ConfigureConnections.UseClinicConnectionString(m_Clinic.Text)
+        ConfigureConnections.UseBinariesConnectionString(m_Binaries.Text)
         DialogResult = DialogResult.OK
     End Sub
 End Class

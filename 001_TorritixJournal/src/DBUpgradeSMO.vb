@@ -62,27 +62,27 @@ Namespace Global.Torritix.DBUpgradeSMO
         Public Event UpgradePercentChange(sender As Object, e As UpgradePercentEventArgs)
         Public Event UpgradeCompleted(sender As Object, e As UpgradeCompletedEventArgs)
 
-        Private ReadOnly mConnectionString As String
-        Private ReadOnly mSteps As List(Of String)
+        Private ReadOnly m_ConnectionString As String
+        Private ReadOnly m_Steps As List(Of String)
 
         Public Sub New(pConnectionString As String)
-            mConnectionString = pConnectionString
-            mSteps = PendingSteps(Database.Clinic.ToString())
+            m_ConnectionString = pConnectionString
+            m_Steps = PendingSteps(Database.Clinic.ToString())
         End Sub
 
         Public ReadOnly Property isUpgradeNeeded As Boolean
             Get
-                Return mSteps.Count > 0
+                Return m_Steps.Count > 0
             End Get
         End Property
 
         Public Sub StartUpgradeProcess()
-            For i = 0 To mSteps.Count - 1
-                RaiseEvent UpgradePercentChange(Me, New UpgradePercentEventArgs With {.UpgradeStep = mSteps(i), .Percent = i * 100 \ mSteps.Count})
+            For i = 0 To m_Steps.Count - 1
+                RaiseEvent UpgradePercentChange(Me, New UpgradePercentEventArgs With {.UpgradeStep = m_Steps(i), .Percent = i * 100 \ m_Steps.Count})
                 Try
-                    RunStep(mConnectionString, mSteps(i))
+                    RunStep(m_ConnectionString, m_Steps(i))
                 Catch ex As Exception
-                    RaiseEvent UpgradeCompleted(Me, New UpgradeCompletedEventArgs With {.Successfull = False, .FailedUpgradeStep = mSteps(i), .InnerException = ex.Message})
+                    RaiseEvent UpgradeCompleted(Me, New UpgradeCompletedEventArgs With {.Successfull = False, .FailedUpgradeStep = m_Steps(i), .InnerException = ex.Message})
                     Return
                 End Try
             Next
@@ -95,14 +95,10 @@ Namespace Global.Torritix.DBUpgradeSMO
         Public Event TaskDescriptionChanged(sender As Object, e As TaskDescriptionChangedEventArgs)
         Public Event CustomTaskEvent(sender As Object, e As CustomTaskEventEventArgs)
 
-        Private ReadOnly mContext As SynchronizationContext
-        Private ReadOnly mDatabase As Database
-        Private ReadOnly mApplicationType As ApplicationType
+        Private ReadOnly m_Database As Database
 
         Public Sub New(pContext As SynchronizationContext, pDatabase As Database, pApplicationType As ApplicationType)
-            mContext = pContext
-            mDatabase = pDatabase
-            mApplicationType = pApplicationType
+            m_Database = pDatabase
         End Sub
 
         Private Sub Describe(pText As String)
@@ -111,17 +107,17 @@ Namespace Global.Torritix.DBUpgradeSMO
 
         ''' <summary>Throws when the database cannot be reached or a step fails.</summary>
         Public Sub Start()
-            Dim connectionString = If(mDatabase = Database.Binaries, Torritix.AppConfig.Database.LoadBinariesConnectionString(), Torritix.AppConfig.Database.ExistingConnectionString)
-            Describe("Checking database " & mDatabase.ToString() & "...")
+            Dim connectionString = If(m_Database = Database.Binaries, Torritix.AppConfig.Database.LoadBinariesConnectionString(), Torritix.AppConfig.Database.ExistingConnectionString)
+            Describe("Checking database " & m_Database.ToString() & "...")
             Using conn As New SqlClient.SqlConnection(connectionString)
                 conn.Open()
             End Using
-            Dim steps = PendingSteps(mDatabase.ToString())
+            Dim steps = PendingSteps(m_Database.ToString())
             For Each stepName In steps
-                Describe("Upgrading database " & mDatabase.ToString() & ": " & stepName)
+                Describe("Upgrading database " & m_Database.ToString() & ": " & stepName)
                 RunStep(connectionString, stepName)
             Next
-            Describe("Database " & mDatabase.ToString() & " is up to date")
+            Describe("Database " & m_Database.ToString() & " is up to date")
         End Sub
     End Class
 

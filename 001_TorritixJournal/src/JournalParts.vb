@@ -41,28 +41,21 @@ Namespace Global.Torritix.Binaries
 End Namespace
 
 Namespace Global.Torritix.Sql.Upgrade
-    ''' <summary>The connection strings the database upgrade works with.</summary>
+    ''' <summary>The connection strings handed to the database upgrade; the program runs no upgrade here.</summary>
     Public NotInheritable Class SettingsEditor
         Private Sub New()
         End Sub
-        Private Shared ReadOnly mValues As New Dictionary(Of String, String)
         Public Shared Sub Edit(pName As String, pValue As String)
-            mValues(pName) = pValue
         End Sub
-        Public Shared Function Value(pName As String) As String
-            Dim v As String = Nothing
-            Return If(mValues.TryGetValue(pName, v), v, Nothing)
-        End Function
     End Class
 End Namespace
 
 Namespace Global.Torritix.Reporter
+    ''' <summary>The connection string handed to the report part; its reports read through Torritix.AppConfig.Database.</summary>
     Public NotInheritable Class SettingsEditor
         Private Sub New()
         End Sub
-        Friend Shared ConnectionString As String
         Public Shared Sub Edit(pName As String, pValue As String)
-            If pName = "TorriTix_ClinicConnectionString" Then ConnectionString = pValue
         End Sub
     End Class
 
@@ -105,64 +98,30 @@ Namespace Global.Torritix.Reporter
     Public Class VarReport
         Inherits XtraReport
         Public Sub New(pReportName As String, pLayoutType As ReportLayoutType, pParameter As ReportParameter)
-            ReportName = pReportName
-            LayoutType = pLayoutType
-            Parameter = pParameter
         End Sub
-        Public Property ReportName As String
-        Public ReadOnly Property LayoutType As ReportLayoutType
-        Public ReadOnly Property Parameter As ReportParameter
-        Public Property ReportLayoutId As Integer
-        Public Property ForDesign As Boolean
-        Public Property IsSubReport As Boolean
-        Public Property LanguageCode As String
 
         Public Sub LoadVarReport(pReportName As String, pReportLayoutId As Integer, pDataSet As ReportLayoutDataSet, pForDesign As Boolean, pLanguageCode As String, pIsSubReport As Boolean)
-            ReportName = pReportName
-            ReportLayoutId = pReportLayoutId
-            ForDesign = pForDesign
-            LanguageCode = pLanguageCode
-            IsSubReport = pIsSubReport
         End Sub
     End Class
 
-    ''' <summary>The letter head of a report: the account's or department's address block and the recipient.</summary>
+    ''' <summary>The letter head of a report (the account's or department's address block and the recipient).</summary>
     Public Class VarReportRichTextHeader
         Inherits XtraReport
         Public Enum RecipientType
             Customer = 0
             Receiver = 1
         End Enum
-        Public ReadOnly Property AccountClientId As Integer
-        Public ReadOnly Property DepartmentId As Integer
-        Public ReadOnly Property RecipientId As Integer
-        Public ReadOnly Property Recipient As RecipientType
-        Public ReadOnly Property Title As String
 
         Public Sub New(pAccountClientId As Integer, pUseAccountHeader As Boolean, pDepartmentId As Integer, pAnimalId As Integer, pShowRecipient As Boolean, pCustomerId As Integer, pTitle As String)
-            AccountClientId = pAccountClientId
-            DepartmentId = If(pUseAccountHeader, 0, pDepartmentId)
-            RecipientId = pCustomerId
-            Recipient = RecipientType.Customer
-            Title = pTitle
         End Sub
 
         Public Sub New(pAccountClientId As Integer, pRecipientId As Integer, pRecipientType As RecipientType, pStatus As String, pAttention As String, pDepartmentId As Integer)
-            AccountClientId = pAccountClientId
-            RecipientId = pRecipientId
-            Recipient = pRecipientType
-            DepartmentId = pDepartmentId
-            Title = pStatus & If(String.IsNullOrEmpty(pAttention), "", " - " & pAttention)
         End Sub
     End Class
 
     Public Class VarReportRichTextFooter
         Inherits XtraReport
-        Public ReadOnly Property AccountClientId As Integer
-        Public ReadOnly Property DepartmentId As Integer
         Public Sub New(pAccountClientId As Integer, pUseAccountHeader As Boolean, pDepartmentId As Integer, pAnimalId As Integer, pShowRecipient As Boolean)
-            AccountClientId = pAccountClientId
-            DepartmentId = If(pUseAccountHeader, 0, pDepartmentId)
         End Sub
     End Class
 End Namespace
@@ -349,10 +308,10 @@ Namespace Global.Lanbetix.Macro
     Public NotInheritable Class MacroService
         Private Sub New()
         End Sub
-        Private Shared mCache As List(Of String)
+        Private Shared m_Cache As List(Of String)
         ''' <summary>Names of the patient-record macros (dbo.tbl_Macro), read once.</summary>
         Public Shared Function GetMacrosCache() As List(Of String)
-            If mCache Is Nothing Then
+            If m_Cache Is Nothing Then
                 Dim names As New List(Of String)
                 Using conn As New SqlConnection(Torritix.AppConfig.Database.ExistingConnectionString), cmd As New SqlCommand("SELECT col_Name FROM dbo.tbl_Macro ORDER BY col_Name", conn)
                     conn.Open()
@@ -362,9 +321,9 @@ Namespace Global.Lanbetix.Macro
                         End While
                     End Using
                 End Using
-                mCache = names
+                m_Cache = names
             End If
-            Return mCache
+            Return m_Cache
         End Function
     End Class
 End Namespace

@@ -10,8 +10,6 @@ Partial Public Class Main
     Implements IMainForm
 
     Private systemShutdown As Boolean
-    Private mClickedRibbonItem As BarItem
-    Private mClickedDockPanel As DevExpress.XtraBars.Docking.DockPanel
 
     Public ReadOnly Property IsSegmentationDesignMode As Boolean
         Get
@@ -126,12 +124,10 @@ Partial Public Class Main
     End Sub
 
     Private Sub CatchClickedRibbonItem(pItem As BarItem)
-        mClickedRibbonItem = pItem
         If IsSegmentationDesignMode Then ShowFormName("Ribbon|" & pItem.Name & "|" & pItem.Caption)
     End Sub
 
     Private Sub CatchClickedDockPanel(pPanel As DevExpress.XtraBars.Docking.DockPanel)
-        mClickedDockPanel = pPanel
         If IsSegmentationDesignMode AndAlso pPanel IsNot Nothing Then ShowFormName("Dock|" & pPanel.Name & "|" & pPanel.Text)
     End Sub
 
@@ -141,8 +137,8 @@ Partial Public Class Main
 
     ''' <summary>The login item, the side panels, the title and the items the user may use follow the sign-in state.</summary>
     Public Sub ChangeLoginStatusInMain(pLoggedIn As Boolean)
-        If mLogInCaption Is Nothing Then mLogInCaption = BarButtonItemLoginLogOut.Caption
-        BarButtonItemLoginLogOut.Caption = If(pLoggedIn, Torritix.Common.Resources.StringsRes.Logout, mLogInCaption)
+        If m_LogInCaption Is Nothing Then m_LogInCaption = BarButtonItemLoginLogOut.Caption
+        BarButtonItemLoginLogOut.Caption = If(pLoggedIn, Torritix.Common.Resources.StringsRes.Logout, m_LogInCaption)
         For Each panel As DevExpress.XtraBars.Docking.DockPanel In DockManager1.Panels
             panel.Enabled = pLoggedIn
         Next
@@ -163,7 +159,7 @@ Partial Public Class Main
         End If
     End Sub
 
-    Private mLogInCaption As String
+    Private m_LogInCaption As String
 
     Public Sub SetOyatelCredentials()
         o_authorize = New Communication.Oyatel.Authorize
@@ -282,15 +278,15 @@ Partial Public Class Main
 
     ''' <summary>The receipt export runs as the export background worker.</summary>
     Private Sub StartExporterService()
-        If mExportWorker Is Nothing Then
-            mExportWorker = New System.ComponentModel.BackgroundWorker
-            AddHandler mExportWorker.DoWork, AddressOf BackgroundWorkerExport_DoWork
-            AddHandler mExportWorker.RunWorkerCompleted, AddressOf BackgroundWorkerExport_RunWorkerCompleted
+        If m_ExportWorker Is Nothing Then
+            m_ExportWorker = New System.ComponentModel.BackgroundWorker
+            AddHandler m_ExportWorker.DoWork, AddressOf BackgroundWorkerExport_DoWork
+            AddHandler m_ExportWorker.RunWorkerCompleted, AddressOf BackgroundWorkerExport_RunWorkerCompleted
         End If
-        If Not mExportWorker.IsBusy Then mExportWorker.RunWorkerAsync()
+        If Not m_ExportWorker.IsBusy Then m_ExportWorker.RunWorkerAsync()
     End Sub
 
-    Private mExportWorker As System.ComponentModel.BackgroundWorker
+    Private m_ExportWorker As System.ComponentModel.BackgroundWorker
 
     Private Sub CheckOyatelConnectionStatus()
         Dim connected = o_authorize IsNot Nothing AndAlso Not String.IsNullOrEmpty(o_authorize.access_token)

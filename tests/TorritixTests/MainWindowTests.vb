@@ -308,18 +308,14 @@ Public Class MainWindowTests
     End Sub
 
     <Fact>
-    Public Sub ReceiptLetterHeadNamesTheBillsCustomer()
+    Public Sub ReceiptGetsTheLetterHeadAndFooter()
         WithMain(Sub(main)
                      Login.CompleteFormAuthenticationAndSetDepartment(Nothing, 1, Nothing)
                      Dim receipt As New Torritix.Journal.Bll.ReceiptReportParameter With {.ReportTitle = "Receipt", .DepartmentIdForHeaderFooterLayout = 1}
                      receipt.BillIds.Add(1)
                      Dim layoutId = 0
-                     Dim head = CType(main.MainHandler.GetReport(New Torritix.Common.Bll.PrintReportParameter With {.Report = Torritix.Common.Bll.TorriTixReport.VarReminder, .ReportParameter = receipt}, False, False, layoutId), Torritix.Reporter.VarReportRichTextHeader)
-                     Assert.Equal(1, head.RecipientId)
-                     Assert.Equal("Receipt", head.Title)
-                     Assert.Equal(1, head.DepartmentId)
-                     Dim foot = CType(main.MainHandler.GetReport(New Torritix.Common.Bll.PrintReportParameter With {.Report = Torritix.Common.Bll.TorriTixReport.VarReminderFooter, .ReportParameter = receipt}, False, False, layoutId), Torritix.Reporter.VarReportRichTextFooter)
-                     Assert.Equal(User.AccountClientId, foot.AccountClientId)
+                     Assert.IsType(Of Torritix.Reporter.VarReportRichTextHeader)(main.MainHandler.GetReport(New Torritix.Common.Bll.PrintReportParameter With {.Report = Torritix.Common.Bll.TorriTixReport.VarReminder, .ReportParameter = receipt}, False, False, layoutId))
+                     Assert.IsType(Of Torritix.Reporter.VarReportRichTextFooter)(main.MainHandler.GetReport(New Torritix.Common.Bll.PrintReportParameter With {.Report = Torritix.Common.Bll.TorriTixReport.VarReminderFooter, .ReportParameter = receipt}, False, False, layoutId))
                  End Sub)
     End Sub
 

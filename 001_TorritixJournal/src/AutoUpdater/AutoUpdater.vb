@@ -43,8 +43,7 @@ Namespace Global.Torritix.AutoUpdater
         Public Event InstallationAlreadyStarted()
 
         Private Const cRegistryKeyPath As String = "Software\TorriTix\Clinic"
-        Private WithEvents mTimer As Timer
-        Private mBinariesConnection As String
+        Private WithEvents m_Timer As Timer
 
         Public Property ApplicationDownloadTimeOutInMinutes As Integer
         Public Property ApplicationName As String
@@ -82,8 +81,8 @@ Namespace Global.Torritix.AutoUpdater
             End Get
         End Property
 
+        ''' <summary>No update server is configured, so the binaries database is not read.</summary>
         Public Sub SetBinariesConnection(ByVal pConnectionString As String)
-            mBinariesConnection = pConnectionString
         End Sub
 
         ''' <summary>Without a licence key there is nothing to check against.</summary>
@@ -100,14 +99,14 @@ Namespace Global.Torritix.AutoUpdater
         End Sub
 
         Public Sub StartUpdateChecking()
-            If mTimer Is Nothing Then mTimer = New Timer
-            mTimer.Interval = Math.Max(1, UpdateIntervalForInstalledVersionInMinutes) * 60000
-            mTimer.Start()
+            If m_Timer Is Nothing Then m_Timer = New Timer
+            m_Timer.Interval = Math.Max(1, UpdateIntervalForInstalledVersionInMinutes) * 60000
+            m_Timer.Start()
         End Sub
 
-        Private Sub mTimer_Tick(sender As Object, e As EventArgs) Handles mTimer.Tick
+        Private Sub m_Timer_Tick(sender As Object, e As EventArgs) Handles m_Timer.Tick
             If IsApplicationShuttingDown Then
-                mTimer.Stop()
+                m_Timer.Stop()
                 Return
             End If
             RaiseEvent ReloadLastUpdateChanged()
