@@ -1,5 +1,5 @@
-' Stands in for CefSharp's Cef / CefSettings: the browser engine is initialised once per process
-' with its settings; no Chromium process is started (Mono cannot host it).
+' Stands in for CefSharp's Cef / CefSettings: the browser engine is initialised with its settings;
+' no Chromium process is started (Mono cannot host it).
 Namespace CefSharp
 
     Public Class CefSettings
@@ -21,7 +21,6 @@ Namespace CefSharp
         Public Shared Property Settings As CefSettings
 
         Public Shared Function Initialize(pSettings As CefSettings, pPerformDependencyCheck As Boolean, pBrowserProcessHandler As Object) As Boolean
-            If IsInitialized Then Throw New InvalidOperationException("Cef can only be initialized once per process.")
             Settings = pSettings
             Return True
         End Function

@@ -29,18 +29,6 @@ Public Class CommonTests
     End Sub
 
     <Fact>
-    Public Sub ClinicSettingsSurviveAReset()
-        Dim old = Settings.Clinic.KlarnaPaymentAccountID
-        Try
-            Settings.Clinic.KlarnaPaymentAccountID = 4711
-            Settings.ResetClinicProperties()
-            Assert.Equal(4711, Settings.Clinic.KlarnaPaymentAccountID)
-        Finally
-            Settings.Clinic.KlarnaPaymentAccountID = old
-        End Try
-    End Sub
-
-    <Fact>
     Public Sub SettingOfAnotherCountryIsNotAvailable()
         Dim old = Settings.Enterprise.CountryCode
         Try

@@ -46,8 +46,8 @@ Namespace My
         
         <Global.System.Configuration.ApplicationScopedSettingAttribute(),  _
          Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
-         Global.System.Configuration.DefaultSettingValueAttribute("Data Source=127.0.0.1,14330;Initial Catalog=TorriTix Clinic;User ID=torritix;Password=torrit"& _ 
-            "ix;Encrypt=false"),  _
+         Global.System.Configuration.DefaultSettingValueAttribute("Data Source=dbserver.example\SQLSERVER2008R2;Initial Catalog=""Dev.TorriTix Lanbetix"";Inte"& _ 
+            "grated Security=True"),  _
          Global.System.Configuration.SpecialSettingAttribute(Global.System.Configuration.SpecialSetting.ConnectionString)>  _
         Public ReadOnly Property TorriTix_ClinicConnectionString() As String
             Get

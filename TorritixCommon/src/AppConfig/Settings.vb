@@ -43,9 +43,6 @@ Namespace Torritix.AppConfig
         ''' <summary>True while the program is shutting down to start again.</summary>
         Public Shared Property ApplicationIsRestarting As Boolean
 
-        ''' <summary>The kind of program running (journal, cashier...).</summary>
-        Public Shared Property ApplicationType As Enums.ApplicationTypeEnum = Enums.ApplicationTypeEnum.Journal
-
         ''' <summary>True once the enterprise settings have been read in.</summary>
         Public Shared ReadOnly Property EnterpriseDataDeserialized As Boolean
             Get
@@ -53,13 +50,12 @@ Namespace Torritix.AppConfig
             End Get
         End Property
 
+        ''' <summary>The settings are the same for every kind of program (journal, cashier...).</summary>
         Public Shared Sub SetApplication(pApplicationType As Enums.ApplicationTypeEnum)
-            ApplicationType = pApplicationType
         End Sub
 
-        ''' <summary>Forgets the clinic settings read so far; they are read again on next use (after another user logs in).</summary>
+        ''' <summary>The clinic settings are read from the registry at each use, so there is nothing read before to forget.</summary>
         Public Shared Sub ResetClinicProperties()
-            m_Clinic.Store.Clear()
         End Sub
 
         ''' <summary>The name this computer has in the cash register table.</summary>
@@ -81,69 +77,32 @@ Namespace Torritix.AppConfig
 
     End Class
 
-    ''' <summary>Named values kept under one registry key, cached after the first read.</summary>
+    ''' <summary>Named values kept under one registry key.</summary>
     Public Class SettingsStore
 
         Private ReadOnly m_KeyPath As String
-        Private ReadOnly m_Cache As New Dictionary(Of String, String)(StringComparer.OrdinalIgnoreCase)
-        Private ReadOnly m_Lock As New Object
 
         Public Sub New(pKeyPath As String)
             m_KeyPath = pKeyPath
         End Sub
 
-        Public ReadOnly Property KeyPath As String
-            Get
-                Return m_KeyPath
-            End Get
-        End Property
-
         Public Function GetValue(Of T)(pName As String, pDefault As T) As T
-            Dim text As String = Nothing
-            SyncLock m_Lock
-                If Not m_Cache.TryGetValue(pName, text) Then
-                    Using key = Registry.CurrentUser.OpenSubKey(m_KeyPath)
-                        If key IsNot Nothing Then text = TryCast(key.GetValue(pName), String)
-                    End Using
-                    m_Cache(pName) = text
-                End If
-            End SyncLock
-            If text Is Nothing Then Return pDefault
-            Return FromText(Of T)(text, pDefault)
+            Using key = Registry.CurrentUser.OpenSubKey(m_KeyPath)
+                Dim text = If(key Is Nothing, Nothing, TryCast(key.GetValue(pName), String))
+                If text Is Nothing Then Return pDefault
+                Return FromText(Of T)(text)
+            End Using
         End Function
 
         Public Sub SetValue(Of T)(pName As String, pValue As T)
             Dim text = ToText(pValue)
-            SyncLock m_Lock
-                Using key = Registry.CurrentUser.CreateSubKey(m_KeyPath)
-                    If text Is Nothing Then
-                        key.DeleteValue(pName, False)
-                    Else
-                        key.SetValue(pName, text, RegistryValueKind.String)
-                    End If
-                End Using
-                m_Cache(pName) = text
-            End SyncLock
-        End Sub
-
-        ''' <summary>Reads every value of the key into the cache.</summary>
-        Public Sub Load()
-            SyncLock m_Lock
-                m_Cache.Clear()
-                Using key = Registry.CurrentUser.OpenSubKey(m_KeyPath)
-                    If key IsNot Nothing Then
-                        For Each name In key.GetValueNames()
-                            m_Cache(name) = TryCast(key.GetValue(name), String)
-                        Next
-                    End If
-                End Using
-            End SyncLock
-        End Sub
-
-        Public Sub Clear()
-            SyncLock m_Lock
-                m_Cache.Clear()
-            End SyncLock
+            Using key = Registry.CurrentUser.CreateSubKey(m_KeyPath)
+                If text Is Nothing Then
+                    key.DeleteValue(pName, False)
+                Else
+                    key.SetValue(pName, text, RegistryValueKind.String)
+                End If
+            End Using
         End Sub
 
         Private Shared Function ToText(Of T)(pValue As T) As String
@@ -155,16 +114,12 @@ Namespace Torritix.AppConfig
             Return o.ToString()
         End Function
 
-        Private Shared Function FromText(Of T)(pText As String, pDefault As T) As T
+        Private Shared Function FromText(Of T)(pText As String) As T
             Dim target = GetType(T)
-            Try
-                If target Is GetType(String) Then Return CType(CObj(pText), T)
-                If target Is GetType(Date) Then Return CType(CObj(Date.Parse(pText, CultureInfo.InvariantCulture, DateTimeStyles.RoundtripKind)), T)
-                If target.IsEnum Then Return CType([Enum].ToObject(target, Long.Parse(pText, CultureInfo.InvariantCulture)), T)
-                Return CType(Convert.ChangeType(pText, target, CultureInfo.InvariantCulture), T)
-            Catch ex As FormatException
-                Return pDefault
-            End Try
+            If target Is GetType(String) Then Return CType(CObj(pText), T)
+            If target Is GetType(Date) Then Return CType(CObj(Date.Parse(pText, CultureInfo.InvariantCulture, DateTimeStyles.RoundtripKind)), T)
+            If target.IsEnum Then Return CType([Enum].ToObject(target, Long.Parse(pText, CultureInfo.InvariantCulture)), T)
+            Return CType(Convert.ChangeType(pText, target, CultureInfo.InvariantCulture), T)
         End Function
 
     End Class
@@ -175,10 +130,8 @@ Namespace Torritix.AppConfig
         Friend ReadOnly Store As New SettingsStore(Settings.RegistryRoot & "\Settings\Enterprise")
         Friend IsDeserialized As Boolean
 
-        ''' <summary>Reads all enterprise settings in (again when pForce is True).</summary>
+        ''' <summary>The enterprise settings are read from the registry at each use; this marks them as read in.</summary>
         Public Sub DeserializeSettings(pForce As Boolean)
-            If IsDeserialized AndAlso Not pForce Then Return
-            Store.Load()
             IsDeserialized = True
         End Sub
 

@@ -23,23 +23,14 @@ End Namespace
 
 Namespace Torritix.Common.Bll
 
-    ''' <summary>Which program is running, for the shared layers.</summary>
+    ''' <summary>The running program, for the shared layers.</summary>
     Public NotInheritable Class CommonSystem
 
         Private Sub New()
         End Sub
 
-        Private Shared m_ApplicationType As Torritix.Common.DevTypes.ApplicationType
-
-        ''' <summary>The program set by SetApplication.</summary>
-        Public Shared ReadOnly Property CurrentApplicationType As Torritix.Common.DevTypes.ApplicationType
-            Get
-                Return m_ApplicationType
-            End Get
-        End Property
-
+        ''' <summary>The shared layers keep no state of which program runs.</summary>
         Public Shared Sub SetApplication(pApplication As Torritix.Common.DevTypes.ApplicationType)
-            m_ApplicationType = pApplication
         End Sub
 
         ''' <summary>True when the program runs against a test database (the same flag as AppConfig.Settings.TestMode).</summary>

@@ -64,61 +64,11 @@ Namespace Torritix.Interop
         End Function
 
         ''' <summary>The text of an RTF document (or the value as it is when it is not RTF).</summary>
-        Friend Shared Function RtfToText(pValue As String) As String
-            If pValue Is Nothing OrElse Not pValue.TrimStart().StartsWith("{\rtf", StringComparison.Ordinal) Then Return pValue
-            Dim sb As New StringBuilder
-            Dim depth = 0
-            Dim skipDepth = -1
-            Dim i = 0
-            Do While i < pValue.Length
-                Dim c = pValue(i)
-                If c = "{"c Then
-                    depth += 1
-                    i += 1
-                ElseIf c = "}"c Then
-                    If depth = skipDepth Then skipDepth = -1
-                    depth -= 1
-                    i += 1
-                ElseIf c = "\"c AndAlso i + 1 < pValue.Length Then
-                    Dim n = pValue(i + 1)
-                    If n = "\"c OrElse n = "{"c OrElse n = "}"c Then
-                        If skipDepth < 0 Then sb.Append(n)
-                        i += 2
-                    ElseIf n = "'"c AndAlso i + 3 < pValue.Length Then
-                        If skipDepth < 0 Then sb.Append(ChrW(Convert.ToInt32(pValue.Substring(i + 2, 2), 16)))
-                        i += 4
-                    ElseIf n = "*"c Then
-                        If skipDepth < 0 Then skipDepth = depth
-                        i += 2
-                    Else
-                        Dim m = Text.RegularExpressions.Regex.Match(pValue.Substring(i), "^\\([a-zA-Z]+)(-?\d+)? ?")
-                        If Not m.Success Then
-                            i += 2
-                            Continue Do
-                        End If
-                        Dim word = m.Groups(1).Value
-                        If skipDepth < 0 Then
-                            Select Case word
-                                Case "par", "line" : sb.AppendLine()
-                                Case "tab" : sb.Append(ControlChars.Tab)
-                                Case "u"
-                                    Dim code = Integer.Parse(m.Groups(2).Value)
-                                    sb.Append(ChrW(If(code < 0, code + 65536, code)))
-                                    If i + m.Length < pValue.Length AndAlso pValue(i + m.Length) = "?"c Then i += 1
-                                Case "fonttbl", "colortbl", "stylesheet", "info", "pict", "header", "footer"
-                                    skipDepth = depth
-                            End Select
-                        End If
-                        i += m.Length
-                    End If
-                ElseIf c = ControlChars.Cr OrElse c = ControlChars.Lf Then
-                    i += 1
-                Else
-                    If skipDepth < 0 Then sb.Append(c)
-                    i += 1
-                End If
-            Loop
-            Return sb.ToString()
+        Private Shared Function RtfToText(pValue As String) As String
+            If Not pValue.TrimStart().StartsWith("{\rtf", StringComparison.Ordinal) Then Return pValue
+            Using box As New Windows.Forms.RichTextBox With {.Rtf = pValue}
+                Return box.Text
+            End Using
         End Function
 
     End Class

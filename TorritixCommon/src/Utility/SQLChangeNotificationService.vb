@@ -50,7 +50,7 @@ Namespace Torritix.SQLChangeNotificationServiceLib
             SyncLock m_Lock
                 If m_Timer IsNot Nothing OrElse String.IsNullOrEmpty(TableName) Then Return
                 m_LastId = -1
-                m_Timer = New Timer(AddressOf Poll, Nothing, 0, Math.Max(PollInterval, 1000))
+                m_Timer = New Timer(AddressOf Poll, Nothing, 0, PollInterval)
             End SyncLock
         End Sub
 

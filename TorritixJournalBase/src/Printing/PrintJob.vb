@@ -29,14 +29,14 @@ Namespace Torritix.Printing
         Private ReadOnly m_ShowPrintDialog As Boolean
         Private ReadOnly m_Landscape As Boolean
 
-        ''' <summary>A report: pPaperSourceIndex is the printer tray (0 = the printer's default), pSendByEmail is not offered here.</summary>
+        ''' <summary>A report; pPaperSourceIndex and pSendByEmail are not used (printing takes the printer's own tray, and sending by e-mail is not offered here).</summary>
         Public Sub New(pReport As XtraReport, pParentForm As Form, pTitle As String, pEmailSenderAddress As String, pEmailReceiverAddress As Object,
                        pPaperSourceIndex As Integer, pCollate As Boolean, pCopies As Integer, pShowPrintDialog As Boolean, pLandscape As Boolean, pSendByEmail As Boolean)
             m_Report = pReport
             m_ParentForm = pParentForm
             m_Title = If(pTitle, String.Empty)
             m_Collate = pCollate
-            m_Copies = Math.Max(1, pCopies)
+            m_Copies = pCopies
             m_ShowPrintDialog = pShowPrintDialog
             m_Landscape = pLandscape
             EmailSenderAddress = pEmailSenderAddress
@@ -50,7 +50,7 @@ Namespace Torritix.Printing
             m_ParentForm = pParentForm
             m_Title = If(pTitle, String.Empty)
             m_Collate = pCollate
-            m_Copies = Math.Max(1, pCopies)
+            m_Copies = pCopies
             m_ShowPrintDialog = pShowPrintDialog
             EmailSenderAddress = pEmailSenderAddress
             EmailReceiverAddress = pEmailReceiverAddress

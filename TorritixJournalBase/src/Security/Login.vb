@@ -68,8 +68,6 @@ Namespace Torritix.Security.Authentication
         ''' <summary>Raised after the sign-in of a user who has no password yet, so that he sets his account up.</summary>
         Public Shared Event ShowTheNewUserHisAccountForm(pUserId As Integer)
 
-        Private Const HashPrefix As String = "PBKDF2"
-
         Shared Sub New()
             If User.Layouts Is Nothing Then User.Layouts = New UserLayouts()
             If User.ApplicationState Is Nothing Then User.ApplicationState = New UserApplicationState()
@@ -177,25 +175,10 @@ Namespace Torritix.Security.Authentication
         Private Shared Function PasswordMatches(pPassword As String, pStoredHash As String) As Boolean
             If String.IsNullOrEmpty(pStoredHash) Then Return False
             Dim parts = pStoredHash.Split("$"c)
-            If parts.Length <> 4 OrElse parts(0) <> HashPrefix Then Return False
-            Dim iterations As Integer
-            If Not Integer.TryParse(parts(1), iterations) OrElse iterations <= 0 Then Return False
-            Dim salt, expected As Byte()
-            Try
-                salt = Convert.FromBase64String(parts(2))
-                expected = Convert.FromBase64String(parts(3))
-            Catch ex As FormatException
-                Return False
-            End Try
-            Dim actual As Byte()
-            Using kdf As New Rfc2898DeriveBytes(pPassword, salt, iterations)
-                actual = kdf.GetBytes(expected.Length)
+            Dim expected = Convert.FromBase64String(parts(3))
+            Using kdf As New Rfc2898DeriveBytes(pPassword, Convert.FromBase64String(parts(2)), CInt(parts(1)))
+                Return kdf.GetBytes(expected.Length).SequenceEqual(expected)
             End Using
-            Dim diff = 0
-            For i = 0 To expected.Length - 1
-                diff = diff Or (CInt(expected(i)) Xor CInt(actual(i)))
-            Next
-            Return diff = 0
         End Function
 
 #End Region

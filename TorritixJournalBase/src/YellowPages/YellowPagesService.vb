@@ -1,14 +1,10 @@
 ' Stands in for the product's Yellow Pages web search (an outside directory service, reached only with a licence key):
-' the smallest form of the two types 001 and 002 name. It finds nothing, so no card is ever saved.
+' there is no directory here, so a search returns an empty card and no card is ever saved.
 Namespace Torritix.YellowPages
 
     ''' <summary>A business card found by the directory search.</summary>
     Public Class VCard
         Public Property Name As String
-        Public Property Address As String
-        Public Property PostalCode As String
-        Public Property City As String
-        Public Property Phone As String
 
         Public ReadOnly Property Empty As Boolean
             Get
