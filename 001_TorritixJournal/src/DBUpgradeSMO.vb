@@ -7,7 +7,6 @@ Namespace Global.Torritix.DBUpgradeSMO
     Public Class UpgradePercentEventArgs
         Inherits EventArgs
         Public Property UpgradeStep As String
-        Public Property Percent As Integer
     End Class
 
     Public Class UpgradeCompletedEventArgs
@@ -78,7 +77,7 @@ Namespace Global.Torritix.DBUpgradeSMO
 
         Public Sub StartUpgradeProcess()
             For i = 0 To m_Steps.Count - 1
-                RaiseEvent UpgradePercentChange(Me, New UpgradePercentEventArgs With {.UpgradeStep = m_Steps(i), .Percent = i * 100 \ m_Steps.Count})
+                RaiseEvent UpgradePercentChange(Me, New UpgradePercentEventArgs With {.UpgradeStep = m_Steps(i)})
                 Try
                     RunStep(m_ConnectionString, m_Steps(i))
                 Catch ex As Exception

@@ -14,6 +14,7 @@ Public Class CustomersTests
     Private ReadOnly m_Ids As New List(Of Integer)
 
     Public Sub New()
+        JournalTests.UseStandIn()
         Torritix.Security.User.SignIn(1, "admin", "Administrator", 1, "Torritix Djurklinik AB", 1, "Smådjur", 1, "Torritix Djurklinik")
         If Torritix.Security.User.Layouts Is Nothing Then Torritix.Security.User.Layouts = New Torritix.Security.UserLayouts
     End Sub

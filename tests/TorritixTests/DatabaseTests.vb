@@ -7,6 +7,10 @@ Imports Xunit
 ''' </summary>
 Public Class DatabaseTests
 
+    Public Sub New()
+        JournalTests.UseStandIn()
+    End Sub
+
     <Fact>
     Public Sub CustomerTableReadsSeededCustomer()
         Using db As New TorriTixDataContext

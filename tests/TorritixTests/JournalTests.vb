@@ -24,10 +24,15 @@ Public Class JournalTests
         End Using
     End Sub
 
-    <Fact>
-    Public Sub ConnectionGoesThroughTheStandIn()
+    ' The program hands its connection to every part at start (ConfigureConnections); the tests do the same.
+    Friend Shared Sub UseStandIn()
         PointConnectionAtStandIn()
         ConfigureConnections.SetFullConnection()
+    End Sub
+
+    <Fact>
+    Public Sub ConnectionGoesThroughTheStandIn()
+        UseStandIn()
         Assert.True(ConfigureConnections.CheckCurrentConnections())
         Assert.Contains("127.0.0.1," & cPort, Torritix.AppConfig.Database.ExistingConnectionString)
         Assert.Contains("TorriTix Binaries", Torritix.AppConfig.Database.LoadBinariesConnectionString())
@@ -35,8 +40,7 @@ Public Class JournalTests
 
     <Fact>
     Public Sub DatabaseUpgradesFindNothingToDo()
-        PointConnectionAtStandIn()
-        ConfigureConnections.SetFullConnection()
+        UseStandIn()
         For Each db In {Database.CommonJournal, Database.VetTypes, Database.TorriTixTypes}
             Dim steps As New List(Of String)
             Dim task As New UpgradeCommonJournalDatabaseTask(Threading.SynchronizationContext.Current, db, ApplicationType.Clinic)
@@ -75,8 +79,7 @@ Public Class JournalTests
 
     <Fact>
     Public Sub ConnectionPromptTakesAConfirmedConnectionAndGivesUpAfterSixDialogs()
-        PointConnectionAtStandIn()
-        ConfigureConnections.SetFullConnection()
+        UseStandIn()
         Dim shown As New HashSet(Of Windows.Forms.Form), button = "Cancel"
         Dim answer As New Windows.Forms.Timer With {.Interval = 100}
         AddHandler answer.Tick, Sub()

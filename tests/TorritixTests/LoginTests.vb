@@ -11,6 +11,7 @@ Public Class LoginTests
 
     ' A main window an earlier test made stays subscribed to the sign-in events; these tests sign in without one.
     Public Sub New()
+        JournalTests.UseStandIn()
         JournalTests.DetachMainHandlerFromLogin()
     End Sub
 

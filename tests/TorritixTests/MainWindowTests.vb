@@ -18,6 +18,7 @@ Public Class MainWindowTests
     Private Shared ReadOnly Program As Assembly = GetType(ConfigureConnections).Assembly
 
     Public Sub New()
+        JournalTests.UseStandIn()
         JournalTests.DetachMainHandlerFromLogin()
         User.SignOut()
     End Sub

@@ -9,6 +9,10 @@ Imports Xunit
 ''' </summary>
 Public Class RibbonTests
 
+    Public Sub New()
+        JournalTests.UseStandIn()
+    End Sub
+
     Private Shared ReadOnly All As BindingFlags = BindingFlags.Public Or BindingFlags.NonPublic Or BindingFlags.Instance Or BindingFlags.Static
     Private Shared ReadOnly Program As Assembly = GetType(Torritix.Journal.ConfigureConnections).Assembly
 

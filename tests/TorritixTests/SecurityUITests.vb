@@ -13,6 +13,7 @@ Public Class SecurityUITests
 
     ' A main window an earlier test made stays subscribed to the sign-in events; these tests sign in without one.
     Public Sub New()
+        JournalTests.UseStandIn()
         JournalTests.DetachMainHandlerFromLogin()
     End Sub
 
