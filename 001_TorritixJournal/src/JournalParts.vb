@@ -127,20 +127,14 @@ Namespace Global.Torritix.Reporter
 End Namespace
 
 Namespace Global.Torritix.Backup
-    ''' <summary>One database the backup saves: its name, what it holds, its server and connection.</summary>
+    ''' <summary>One database the backup saves: its name and its server.</summary>
     Public Class BackupParameter
         Public Sub New(pDatabaseName As String, pDescription As String, pServerName As String, pConnectionString As String, pIsClinicDatabase As Boolean)
             DatabaseName = pDatabaseName
-            Description = pDescription
             ServerName = pServerName
-            ConnectionString = pConnectionString
-            IsClinicDatabase = pIsClinicDatabase
         End Sub
         Public ReadOnly Property DatabaseName As String
-        Public ReadOnly Property Description As String
         Public ReadOnly Property ServerName As String
-        Public ReadOnly Property ConnectionString As String
-        Public ReadOnly Property IsClinicDatabase As Boolean
     End Class
 End Namespace
 

@@ -39,8 +39,6 @@ Namespace Torritix.Printing
             m_Copies = pCopies
             m_ShowPrintDialog = pShowPrintDialog
             m_Landscape = pLandscape
-            EmailSenderAddress = pEmailSenderAddress
-            EmailReceiverAddress = pEmailReceiverAddress
         End Sub
 
         ''' <summary>The rows of a grid (its main view's visible columns) under the title.</summary>
@@ -52,12 +50,7 @@ Namespace Torritix.Printing
             m_Collate = pCollate
             m_Copies = pCopies
             m_ShowPrintDialog = pShowPrintDialog
-            EmailSenderAddress = pEmailSenderAddress
-            EmailReceiverAddress = pEmailReceiverAddress
         End Sub
-
-        Public ReadOnly Property EmailSenderAddress As String
-        Public ReadOnly Property EmailReceiverAddress As Object
 
         ''' <summary>Shows the pages in a preview window beside the parent form.</summary>
         Public Sub Preview()
