@@ -163,7 +163,6 @@ Partial Public Class Main
 
     Public Sub SetOyatelCredentials()
         o_authorize = New Communication.Oyatel.Authorize
-        o_userid = CStr(User.UserId)
     End Sub
 
     ''' <summary>Closes the modal dialogs still open over the main window.</summary>
@@ -195,7 +194,6 @@ Partial Public Class Main
             Invoke(New Action(Sub() ShowAlert(pMessage, pType, pFormType, pRecordId, pTag)))
             Return
         End If
-        m_AlertType = pType
         m_AlertCounts += 1
         AlertControl1.Show(Me, pType.ToString(), pMessage, String.Empty, Nothing, Tuple.Create(pFormType, pRecordId, pTag))
         mAlertForm = AlertControl1.AlertFormList.Last()
