@@ -23,6 +23,10 @@ End Class
 ''' </summary>
 Public Class DatabaseTests
 
+    Public Sub New()
+        JournalTests.UseStandIn()
+    End Sub
+
     <Fact>
     Public Sub CustomerTableReadsSeededCustomer()
         Using db As New TorriTixDataContext
