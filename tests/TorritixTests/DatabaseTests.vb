@@ -1,22 +1,6 @@
 Imports TorriTix.Data
 Imports Xunit
 
-<Assembly: TestFramework("Torritix.Tests.ClinicConnectionTestFramework", "TorritixTests")>
-
-''' <summary>
-''' Points the data layer at the clinic database of this run (stubs/set-connection.sh), as the program's start does, before
-''' any test makes a context; else the first tests take the data layer's default connection.
-''' </summary>
-Public Class ClinicConnectionTestFramework
-    Inherits Xunit.Sdk.XunitTestFramework
-
-    Public Sub New(pMessageSink As Xunit.Abstractions.IMessageSink)
-        MyBase.New(pMessageSink)
-        Torritix.Journal.ConfigureConnections.SetFullConnection()
-    End Sub
-
-End Class
-
 ''' <summary>
 ''' The clinic database (003_TorriTixData/src/Database) reached through the data layer: the SQL Server stand-in
 ''' must run with the seeded database (stubs/start-services.sh).
