@@ -74,7 +74,6 @@ Namespace Global.Lanbetix.Exporter
     ''' <summary>Runs an export definition's queries over a period (@From, @To, @LockDate).</summary>
     Public Class Exporter
         Public Property ExportDefinition As tbl_ExportDefinition
-        Private mRows As DataTable
 
         Private Function Run(pSql As String, pLockDate As Date, pFrom As Date, pTo As Date) As DataTable
             Dim table As New DataTable
@@ -91,7 +90,7 @@ Namespace Global.Lanbetix.Exporter
         End Function
 
         Public Sub SetAutomatedRows(pSettings As AutomatedExportSettings, pLockDate As Date, pFrom As Date, pTo As Date)
-            mRows = Run(ExportDefinition.col_PreExportSearchQuery, pLockDate, pFrom, pTo)
+            Run(ExportDefinition.col_PreExportSearchQuery, pLockDate, pFrom, pTo)
         End Sub
 
         Public Sub ExecuteValidationQueryAutomated(pLockDate As Date, pFrom As Date, pTo As Date)

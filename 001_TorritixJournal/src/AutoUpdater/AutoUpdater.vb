@@ -13,8 +13,6 @@ Namespace Global.Torritix.AutoUpdater
 
         Public Enum RevisionCheckingStatusType
             WaitingForResponse = 0
-            NoRevisionAvailable = 1
-            RevisionAvailable = 2
         End Enum
 
         Public Event NewVersionAvailable()
@@ -217,8 +215,6 @@ Namespace Global.Torritix.AutoUpdater
 
         Public Enum InstallationOptionType
             InstallNow = 0
-            InstallOnRestart = 1
-            RestartRequired = 2
         End Enum
 
         Public Property InstallationType As InstallationOptionType

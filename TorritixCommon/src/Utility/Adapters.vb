@@ -32,12 +32,6 @@ Namespace Torritix.Utility
             Reload()
         End Sub
 
-        Public ReadOnly Property Items As IList(Of TModel)
-            Get
-                Return m_List
-            End Get
-        End Property
-
         Public ReadOnly Property FocusedModel As TModel
             Get
                 Return TryCast(m_View.GetFocusedRow(), TModel)
