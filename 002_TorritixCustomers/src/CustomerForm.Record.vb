@@ -45,6 +45,17 @@ Partial Public Class CustomerForm
         bsContactLog.DataMember = "tbl_CustomerContactLogs"
     End Sub
 
+    ''' <summary>
+    ''' A preferred vet picked in the lookup goes into the customer's tbl_User association before the lookup's binding writes
+    ''' col_StdUserID: EntityBase.BeginEdit, which the binding manager calls on the current row of a customer list, reads
+    ''' (so loads) that association, and a loaded association refuses a changed col_StdUserID.
+    ''' </summary>
+    Private Sub Col_StdUserIDLookUpEdit_Validating(sender As Object, e As System.ComponentModel.CancelEventArgs) Handles Col_StdUserIDLookUpEdit.Validating
+        Dim customer = TryCast(bsCustomer.Current, tbl_Customer)
+        If customer Is Nothing OrElse Equals(customer.col_StdUserID, Col_StdUserIDLookUpEdit.EditValue) Then Exit Sub
+        customer.tbl_User = CType(Col_StdUserIDLookUpEdit.GetSelectedDataRow(), tbl_User)
+    End Sub
+
     Public Function GetID() As Long Implements IPVForm.GetID
         Dim customer = TryCast(bsCustomer.Current, tbl_Customer)
         Return If(customer Is Nothing, 0, customer.col_ID)

@@ -116,6 +116,32 @@ Public Class CustomersTests
     End Sub
 
     <Fact>
+    Public Sub PreferredVetOfACustomerFoundInTheFindBoxIsSavedAndCleared()
+        Dim id = NewCustomer("Zqvet", "Zqpreferred")
+        Using f As New CustomerForm
+            f.GotoRec(id)
+            f.Show()
+            ' Found again as typed in the find box: the first key drops the box's list, the text searches, the row is picked.
+            Dim find = CType(Member(f, "SearchableGridLookUpEditCustomerSearch"), DevExpress.XtraEditors.GridLookUpEdit)
+            find.Focus()
+            Invoke(find, "OnKeyDown", New KeyEventArgs(Keys.Z))
+            CType(Member(find, "Box"), TextBox).Text = "Zqpreferred"
+            find.EditValue = find.Properties.View.GetFocusedRow()
+            Assert.Equal(id, CType(CType(Member(f, "bsCustomer"), BindingSource).Current, tbl_Customer).col_ID)
+            Dim vet = CType(Member(f, "Col_StdUserIDLookUpEdit"), DevExpress.XtraEditors.LookUpEdit)
+            For Each pick In New Integer?() {1, Nothing}
+                vet.Focus()
+                vet.EditValue = pick
+                Assert.True(f.Validate())
+                CType(Member(f, "BarButtonItemSave"), DevExpress.XtraBars.BarButtonItem).PerformClick()
+                Using db As New TorriTixDataContext
+                    Assert.Equal(pick, db.tbl_Customers.Single(Function(c) c.col_ID = id).col_StdUserID)
+                End Using
+            Next
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub ChipNumberButtonSearchesTheChip()
         Dim id = NewCustomer("Zqchip", "Zqowner", "Zqchipdog")
         Dim chip = "752" & id.ToString().PadLeft(12, "0"c)

@@ -18,6 +18,15 @@ Namespace DevExpress.XtraEditors
             AddHandler properties.PropertiesChanged, Sub(s, e) OnPropertiesChanged()
             SetStyle(ControlStyles.Selectable, True)
             SetStyle(ControlStyles.SupportsTransparentBackColor, True)
+            AddHandler DataBindings.CollectionChanged, AddressOf OnBindingAdded
+        End Sub
+
+        ''' <summary>
+        ''' An empty EditValue is written to the data source as Nothing, as Windows Forms writes it to a Nullable or object
+        ''' property; Mono's binding hands on DBNull, which such a property refuses (its Validating is then cancelled).
+        ''' </summary>
+        Private Shared Sub OnBindingAdded(sender As Object, e As CollectionChangeEventArgs)
+            If e.Action = CollectionChangeAction.Add Then AddHandler CType(e.Element, Binding).Parse, Sub(s, p) If TypeOf p.Value Is DBNull Then p.Value = Nothing
         End Sub
 
         Public ReadOnly Property Properties As RepositoryItem
