@@ -129,13 +129,13 @@ Public Class CustomersTests
             find.EditValue = find.Properties.View.GetFocusedRow()
             Assert.Equal(id, CType(CType(Member(f, "bsCustomer"), BindingSource).Current, tbl_Customer).col_ID)
             Dim vet = CType(Member(f, "Col_StdUserIDLookUpEdit"), DevExpress.XtraEditors.LookUpEdit)
-            For Each pick In New Integer?() {1, Nothing}
+            For Each typed In {"Adm", ""}
                 vet.Focus()
-                vet.EditValue = pick
+                CType(Member(vet, "Box"), TextBox).Text = typed
                 Assert.True(f.Validate())
                 CType(Member(f, "BarButtonItemSave"), DevExpress.XtraBars.BarButtonItem).PerformClick()
                 Using db As New TorriTixDataContext
-                    Assert.Equal(pick, db.tbl_Customers.Single(Function(c) c.col_ID = id).col_StdUserID)
+                    Assert.Equal(If(typed = "", Nothing, CType(1, Integer?)), db.tbl_Customers.Single(Function(c) c.col_ID = id).col_StdUserID)
                 End Using
             Next
         End Using

@@ -180,6 +180,12 @@ Namespace DevExpress.XtraEditors
             UpdateDisplay()
         End Sub
 
+        ' Text typed and not yet taken is taken before the value is validated (and written to a bound data source).
+        Protected Overrides Sub OnValidating(e As CancelEventArgs)
+            If Not CommitsWhileTyping AndAlso Not _showingPrompt AndAlso TypingPending AndAlso Not CommitText() Then UpdateDisplayAfterTyping()
+            MyBase.OnValidating(e)
+        End Sub
+
         Protected Overrides Sub OnKeyDown(e As KeyEventArgs)
             If e.KeyCode = Keys.Enter AndAlso Not CommitsWhileTyping AndAlso TypingPending AndAlso Not CommitText() Then UpdateDisplayAfterTyping()
             MyBase.OnKeyDown(e)
