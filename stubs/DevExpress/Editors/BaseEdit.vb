@@ -144,8 +144,10 @@ Namespace DevExpress.XtraEditors
             AddHandler inner.MouseDown, Sub(s, e) OnMouseDown(e)
             AddHandler inner.MouseUp, Sub(s, e) OnMouseUp(e)
             AddHandler inner.GotFocus, Sub(s, e) FocusIn()
+            ' Focus moved on within the form (a mouse press on a button) leaves at once, before that press's Click; focus
+            ' that went elsewhere (a drop-down window) is known only once the move is done.
             AddHandler inner.LostFocus, Sub(s, e)
-                                            If IsHandleCreated Then BeginInvoke(New MethodInvoker(AddressOf CheckFocusOut)) Else CheckFocusOut()
+                                            If Not IsHandleCreated OrElse (InplaceOwner Is Nothing AndAlso If(FindForm()?.ContainsFocus, False)) Then CheckFocusOut() Else BeginInvoke(New MethodInvoker(AddressOf CheckFocusOut))
                                         End Sub
             AddHandler inner.PreviewKeyDown, Sub(s, e)
                                                  If InplaceOwner IsNot Nothing AndAlso (e.KeyCode = Keys.Tab OrElse e.KeyCode = Keys.Enter OrElse e.KeyCode = Keys.Escape) Then e.IsInputKey = True

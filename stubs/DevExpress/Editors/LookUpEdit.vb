@@ -85,6 +85,13 @@ Namespace DevExpress.XtraEditors.Repository
             Return Convert.ToString(v)
         End Function
 
+        ''' <summary>The value of a picked row; its text stays known for the value when the row leaves the data source.</summary>
+        Friend Function PickValue(row As Object) As Object
+            Dim v = GetRowValue(row)
+            If v IsNot Nothing AndAlso Not TypeOf v Is DBNull Then _knownTexts(v) = GetRowText(row)
+            Return v
+        End Function
+
         ''' <summary>The row whose value is the given value; Nothing when no row has it.</summary>
         Friend Function FindRow(value As Object) As Object
             If value Is Nothing OrElse TypeOf value Is DBNull Then Return Nothing
@@ -261,6 +268,7 @@ Namespace DevExpress.XtraEditors
         End Sub
 
         Protected Overrides Function GetEditText(value As Object) As String
+            If value Is Nothing OrElse TypeOf value Is DBNull Then Return ""
             Return Properties.GetDisplayText(value)
         End Function
 
@@ -332,7 +340,11 @@ Namespace DevExpress.XtraEditors
             End If
             _typedText = text
             If Not IsPopupOpen AndAlso text <> "" AndAlso ContainsFocus Then
+                ' The shown drop-down takes the keyboard (Mono focuses a shown window's first control); typing goes on in the box.
+                Dim caret = Box.SelectionStart
                 ShowPopup()
+                Box.Focus()
+                Box.Select(caret, 0)
             ElseIf _popupView IsNot Nothing Then
                 _popupView.RefreshData()
                 FocusBestMatch()
@@ -408,7 +420,7 @@ Namespace DevExpress.XtraEditors
         Private Sub PickRow(row As Object)
             _typedText = Nothing
             TypingPending = False
-            If row IsNot Nothing AndAlso Not Properties.ReadOnly Then SetEditValueCore(Properties.GetRowValue(row), True)
+            If row IsNot Nothing AndAlso Not Properties.ReadOnly Then SetEditValueCore(Properties.PickValue(row), True)
             ClosePopup()
             UpdateDisplay()
         End Sub

@@ -671,7 +671,8 @@ Namespace DevExpress.XtraGrid.Views.Base
                 Dim h = GridRowToHandle(r.Index)
                 If h <> GridControl.InvalidRowHandle Then rowHandles.Add(h)
             Next
-            If rowHandles.Count = 0 AndAlso _focusedRowHandle <> GridControl.InvalidRowHandle Then rowHandles.Add(_focusedRowHandle)
+            ' Only a single-selection view has its focused row selected; with multiple selection the focused row may be unselected.
+            If rowHandles.Count = 0 AndAlso Not OptionsSelectionMulti AndAlso _focusedRowHandle <> GridControl.InvalidRowHandle Then rowHandles.Add(_focusedRowHandle)
             rowHandles.Sort()
             Return rowHandles.ToArray()
         End Function

@@ -251,10 +251,11 @@ Namespace DevExpress.XtraGrid
             RaiseEvent ProcessGridKey(Me, e)
         End Sub
 
+        ' A form's Validate posts the open cell editor's value into its row; the row itself is committed when it is left.
         Protected Overrides Sub OnValidating(e As CancelEventArgs)
             For Each v In Views
                 Dim cv = TryCast(v, ColumnView)
-                If cv IsNot Nothing AndAlso Not cv.UpdateCurrentRow() Then
+                If cv IsNot Nothing AndAlso Not cv.PostEditor() Then
                     e.Cancel = True
                     Return
                 End If

@@ -53,6 +53,9 @@ Namespace DevExpress.XtraSplashScreen
             If sDefault IsNot Nothing Then Return
             Dim m As New SplashScreenManager()
             Dim parent = Form.ActiveForm
+            ' Under Mono every Windows Forms synchronization context posts through one control, made on the thread that first
+            ' makes a control: make it here on the caller's (the UI) thread, not on the splash thread, which ends with the splash.
+            If Not TypeOf SynchronizationContext.Current Is WindowsFormsSynchronizationContext Then SynchronizationContext.SetSynchronizationContext(New WindowsFormsSynchronizationContext())
             Dim ready As New ManualResetEvent(False)
             Dim failure As Exception = Nothing
             m.mThread = New Thread(Sub()
@@ -98,7 +101,16 @@ Namespace DevExpress.XtraSplashScreen
             Dim f = mForm
             If f Is Nothing OrElse f.IsDisposed OrElse Not f.IsHandleCreated Then Return
             Try
-                If f.InvokeRequired Then f.Invoke(action) Else action()
+                If Not f.InvokeRequired Then
+                    action()
+                    Return
+                End If
+                ' Waits only while the splash thread runs: a thread that has ended runs nothing more.
+                Dim r = f.BeginInvoke(action)
+                While Not r.AsyncWaitHandle.WaitOne(100)
+                    If Not mThread.IsAlive Then Return
+                End While
+                f.EndInvoke(r)
             Catch ex As ObjectDisposedException
             End Try
         End Sub
