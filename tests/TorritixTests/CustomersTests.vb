@@ -296,6 +296,31 @@ Public Class CustomersTests
     End Sub
 
     <Fact>
+    Public Sub AnonymiseAfterClearSelectionAsksForASelection()
+        ' The screen's message boxes: OK alone for its "select customers" note, Yes/No for its confirmation (answered No).
+        Dim boxes As New List(Of String)
+        Dim answer As New Timer With {.Interval = 50}
+        AddHandler answer.Tick, Sub()
+                                    For Each box In Application.OpenForms.Cast(Of Form).Where(Function(b) b.GetType().Name = "MessageBoxForm").ToList()
+                                        Dim buttons = JournalTests.Descendants(box).OfType(Of Button).ToList()
+                                        boxes.Add(String.Join("/", buttons.Select(Function(b) b.Text)))
+                                        buttons.First(Function(b) b.Text = "OK" OrElse b.Text = "No").PerformClick()
+                                    Next
+                                End Sub
+        answer.Start()
+        Try
+            Using f As New CustomerAnonymization
+                f.Show()
+                CType(Member(f, "btnClearSelection"), DevExpress.XtraBars.BarItem).PerformClick()
+                CType(Member(f, "btnAnonymize"), DevExpress.XtraBars.BarItem).PerformClick()
+            End Using
+        Finally
+            answer.Dispose()
+        End Try
+        Assert.Equal({"OK"}, boxes)
+    End Sub
+
+    <Fact>
     Public Sub ConsentSearchFindsSeededAnswer()
         Using f As New CustomerConsentSearchForm
             f.Show()

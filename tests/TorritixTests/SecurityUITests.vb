@@ -29,8 +29,10 @@ Public Class SecurityUITests
             Ctl(f, "SimpleButtonOk").PerformClick()
             Assert.Equal(0, User.UserId)
             Assert.False(f.IsDisposed)
+            ' As typed, then OK pressed with the mouse: the press takes the focus (the field's Leave), then the click.
+            Ctl(f, "TextEditPassword").Focus()
             Ctl(f, "TextEditPassword").EditValue = "admin"
-            Ctl(f, "SimpleButtonOk").PerformClick()
+            Ctl(f, "SimpleButtonOk").Focus()
             Ctl(f, "SimpleButtonOk").PerformClick()
             Try
                 Assert.Equal(1, User.UserId)
@@ -177,7 +179,10 @@ Public Class SecurityUITests
             Using f As New SpeedLoginDefinitionForm
                 f.Show()
                 Dim view = CType(Ctl(f, "GridViewUserAccountClient"), DevExpress.XtraGrid.Views.Grid.GridView)
-                view.SetRowCellValue(0, "DecryptedSpeedLogin", "12399")
+                ' Typed into the cell's editor, still open when Save is pressed.
+                view.FocusedColumn = CType(Ctl(f, "gcSpeedLogin"), DevExpress.XtraGrid.Columns.GridColumn)
+                view.ShowEditor()
+                view.ActiveEditor.Text = "12399"
                 Ctl(f, "BarButtonItemSave").PerformClick()
                 Assert.Contains(seen, Function(t) t.Contains(String.Format(Torritix.Common.Resources.StringsRes.SpeedloginsMustStartWithUserID, 2)))
                 view.SetRowCellValue(0, "DecryptedSpeedLogin", "29988")
