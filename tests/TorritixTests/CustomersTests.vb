@@ -187,6 +187,51 @@ Public Class CustomersTests
         End Using
     End Sub
 
+    ''' <summary>
+    ''' The side panel's Refresh loads the shown customer in the background and shows it when the load completes. It
+    ''' runs in an application domain of its own, which starts as the program does: the splash is its first window.
+    ''' </summary>
+    <Fact>
+    Public Sub SidePanelRefreshShowsAChangeMadeInTheDatabase()
+        Torritix.Journal.ConfigureConnections.SetFullConnection()
+        Dim id = NewCustomer("Zqrefresh", "Zqside")
+        Dim here = GetType(CustomersTests).Assembly.Location
+        Dim domain = AppDomain.CreateDomain("start", Nothing, New AppDomainSetup With {.ApplicationBase = IO.Path.GetDirectoryName(here), .ConfigurationFile = here & ".config"})
+        Try
+            domain.SetData("id", id)
+            domain.DoCallBack(AddressOf RefreshSidePanelAfterTheSplash)
+            Assert.StartsWith("Zqvägen 2", CStr(domain.GetData("shown")))
+        Finally
+            AppDomain.Unload(domain)
+        End Try
+    End Sub
+
+    Private Shared Sub RefreshSidePanelAfterTheSplash()
+        Dim id = CInt(AppDomain.CurrentDomain.GetData("id"))
+        Dim all = BindingFlags.Public Or BindingFlags.NonPublic Or BindingFlags.Instance Or BindingFlags.Static
+        DevExpress.XtraSplashScreen.SplashScreenManager.ShowForm(GetType(Torritix.Journal.SplashScreen1), False, False)
+        Torritix.Journal.ConfigureConnections.SetFullConnection()
+        Torritix.AppConfig.Settings.Enterprise.DeserializeSettings(True)
+        Torritix.Security.User.SignIn(1, "admin", "Administrator", 1, "Torritix Djurklinik AB", 1, "Smådjur", 1, "Torritix Djurklinik")
+        Torritix.Security.User.Layouts = New Torritix.Security.UserLayouts
+        Dim forms = GetType(Torritix.Journal.Main).Assembly.GetType("Torritix.Journal.My.MyProject").GetProperty("Forms", all).GetValue(Nothing)
+        Using main = CType(forms.GetType().GetProperty("Main", all).GetValue(forms), Torritix.Journal.Main)
+            JournalTests.ShowWithoutItsStart(main)
+            DevExpress.XtraSplashScreen.SplashScreenManager.CloseForm(False)
+            Dim dock = CType(Member(main, "DockPanelCustomerSearch"), DevExpress.XtraBars.Docking.DockPanel)
+            dock.GetType().GetMethod("Expand", all).Invoke(dock, Nothing)
+            Dim panel = CType(dock.ControlContainer.Controls(0), CustomerSidePanelUC)
+            panel.LoadCustomer(id)
+            Using db As New TorriTixDataContext
+                db.ExecuteCommand("UPDATE tbl_Customer SET col_Address = {0} WHERE col_ID = {1}", "Zqvägen 2", id)
+            End Using
+            Dim address = CType(Member(panel, "LabelCustomerAddress"), Control)
+            CType(Member(panel, "BarButtonItemRefresh"), DevExpress.XtraBars.BarItem).PerformClick()
+            PumpUntil(Function() address.Text.StartsWith("Zqvägen"))
+            AppDomain.CurrentDomain.SetData("shown", address.Text)
+        End Using
+    End Sub
+
     <Fact>
     Public Sub MergeMovesEveryRowOfTheRemovedCustomer()
         Dim keep = NewCustomer("Zqkeep", "Zqmerge", "Zqa")
