@@ -68,11 +68,13 @@ Partial Public Class Main
             ' Items with no Tag are not dispatched, but they still reach the layout resume below.
             If e.Item.Tag IsNot Nothing Then
                 ' grouped holds the Name of the ribbon page group that contains the clicked link
-                ' and is passed to OpenSingleInstance. It stays empty when the link's LinkedObject
-                ' is not a page group link collection.
+                ' and is passed to OpenSingleInstance. A link elsewhere (the command search's
+                ' results) gets the group that holds the item on the ribbon, empty when none does.
                 Dim grouped = String.Empty
                 If e.Link IsNot Nothing AndAlso TypeOf e.Link.LinkedObject Is DevExpress.XtraBars.Ribbon.RibbonPageGroupItemLinkCollection Then
                     grouped = TryCast(e.Link.LinkedObject, DevExpress.XtraBars.Ribbon.RibbonPageGroupItemLinkCollection).PageGroup.Name
+                Else
+                    grouped = Security.Authorization.GroupHolding(e.Item)
                 End If
                 ' A NullReferenceException raised by any branch is caught, and the click ends
                 ' without a message. Other exceptions leave the handler after the Finally block

@@ -199,12 +199,13 @@ Partial Public Class Main
 
     ''' <summary>
     ''' Each quick-search item selects its ribbon page and then opens its form through
-    ''' OpenSingleInstance. The advanced search leaves the selected page unchanged.
+    ''' OpenSingleInstance. The advanced search leaves the selected page unchanged. The customer
+    ''' search gets the right of the ribbon group holding its ribbon item, tagged other than the form.
     ''' </summary>
     Private Sub BarButtonItemQuickSearchCustomer_ItemClick(ByVal sender As System.Object, ByVal e As DevExpress.XtraBars.ItemClickEventArgs) Handles BarButtonItemQuickSearchCustomer.ItemClick
 
         Ribbon.SelectedPage = RibbonPageCustomer
-        MainHandler.OpenSingleInstance(GetType(Customers.CustomerSearch), "", False, False, False)
+        MainHandler.OpenSingleInstance(GetType(Customers.CustomerSearch), GroupHolding(BarButtonItemCustomerSearch), False, False, False)
 
     End Sub
     Private Sub BarButtonItemQuickSearchAppointments_ItemClick(ByVal sender As System.Object, ByVal e As DevExpress.XtraBars.ItemClickEventArgs) Handles BarButtonItemQuickSearchAppointments.ItemClick
@@ -405,7 +406,7 @@ Partial Public Class Main
         User.Layouts.SaveUserSettings(DockManager1)
 
     End Sub
-    Private Sub BarLinkContainerItemLayout_Popup(ByVal sender As Object, ByVal e As EventArgs)
+    Private Sub BarLinkContainerItemLayout_Popup(ByVal sender As Object, ByVal e As EventArgs) Handles BarLinkContainerItemLayouts.Popup
 
         ' When no child window is active, the caption falls back to the generic resource text.
         Dim formCaption As String = My.Resources.ActiveChildForm

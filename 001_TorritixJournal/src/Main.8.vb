@@ -503,7 +503,7 @@ Partial Public Class Main
         HideAllAutoHideDockPanels()
     End Sub
 
-    Private Sub MdiChild_GotFocus(ByVal sender As Object, ByVal e As EventArgs)
+    Private Sub MdiChild_GotFocus(ByVal sender As Object, ByVal e As EventArgs) Handles Me.MdiChildActivate
         HideAllAutoHideDockPanels()
         Me.Cursor = Cursors.Default
     End Sub

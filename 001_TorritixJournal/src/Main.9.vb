@@ -151,7 +151,7 @@ Partial Public Class Main
     ''' Hides the auto-hide panels before switching to the medical page, so the selected record
     ''' is not covered by a panel.
     ''' </summary>
-    Private Sub PatientsRecordsList1_PatientRecordSelected()
+    Private Sub PatientsRecordsList1_PatientRecordSelected() Handles PatientsRecordsList1.PatientRecordSelected
         Me.HideAllAutoHideDockPanels()
 
         Me.Ribbon.SelectedPage = RibbonPageMedical

@@ -7,6 +7,8 @@ Partial Public Class Main
 
 #Region "Load and closing"
 
+    Private WithEvents PatientsRecordsList1 As PatientsRecordsList
+
     ''' <summary>
     ''' The side panels get their lists, the ribbon its size handler and the language menu its
     ''' languages; caches fill in the background and the update component starts 15 seconds later.
@@ -16,7 +18,8 @@ Partial Public Class Main
         CustomerSidePanelUC1 = New Torritix.Customers.CustomerSidePanelUC With {.Dock = DockStyle.Fill}
         DockPanelCustomerSearch.ControlContainer.Controls.Add(CustomerSidePanelUC1)
         DockPanelBills.ControlContainer.Controls.Add(New BillList With {.Dock = DockStyle.Fill})
-        DockPanelPatientRecords.ControlContainer.Controls.Add(New PatientsRecordsList With {.Dock = DockStyle.Fill})
+        PatientsRecordsList1 = New PatientsRecordsList With {.Dock = DockStyle.Fill}
+        DockPanelPatientRecords.ControlContainer.Controls.Add(PatientsRecordsList1)
         DockPanelTasks.ControlContainer.Controls.Add(New TorriTixTaskUC With {.Dock = DockStyle.Fill})
         AddHandler RibbonControl.SizeChanged, AddressOf DirectCast(MainHandler, MainHandler).MainSizeChanged
         LoadInstalledLanguages()
@@ -26,14 +29,14 @@ Partial Public Class Main
 
     ''' <summary>
     ''' Signing out records the open forms and saves the user's layouts; a form that refuses to
-    ''' close keeps the program open. Then the background work stops.
+    ''' close keeps the user signed in and so the program open. Then the background work stops.
+    ''' The sign-in state alone decides: the Cancel a screen's own closing passed on (Mono validates
+    ''' every editor of each open screen first) is replaced, as the sign-out has asked each screen.
     ''' </summary>
     Private Sub Main_FormClosing(sender As Object, e As FormClosingEventArgs) Handles Me.FormClosing
         MainHandler.ShutdownApplication()
-        If User.UserId <> 0 AndAlso Not Settings.ApplicationIsRestarting Then
-            e.Cancel = True
-            Return
-        End If
+        e.Cancel = User.UserId <> 0 AndAlso Not Settings.ApplicationIsRestarting
+        If e.Cancel Then Return
         TimerAutoLogout.Stop()
         StopServiceMonitor()
         AutoUpdaterComponent.IsApplicationShuttingDown = True

@@ -9,7 +9,7 @@ Public NotInheritable Class SettingsEditor
     End Sub
 End Class
 
-''' <summary>A side panel's list of the signed-in user's records; a double click opens one.</summary>
+''' <summary>A side panel's list of records, filled while someone is signed in; a double click opens one.</summary>
 Public MustInherit Class SidePanelList
     Inherits UserControl
 
@@ -38,12 +38,12 @@ Public MustInherit Class SidePanelList
     End Sub
 End Class
 
-''' <summary>Open bills of the department.</summary>
+''' <summary>The newest open bills written in the signed-in user's department.</summary>
 Public Class BillList
     Inherits SidePanelList
     Protected Overrides Function Query(pDc As TorriTixDataContext) As IEnumerable(Of Object)
         Dim department = Torritix.Security.User.DepartmentId
-        Return pDc.tbl_Bills.Where(Function(b) b.col_BillStatusEnumID = 0).OrderByDescending(Function(b) b.col_ID).Take(100).
+        Return pDc.tbl_Bills.Where(Function(b) b.col_BillStatusEnumID = 0 AndAlso b.col_ReceiptWrittenFromDepartmentID = department).OrderByDescending(Function(b) b.col_ID).Take(100).
             Select(Function(b) CObj(New With {.Id = b.col_ID, .Customer = b.tbl_Customer.col_Customer}))
     End Function
     Protected Overrides Sub OpenRecord(pId As Integer)
@@ -51,24 +51,28 @@ Public Class BillList
     End Sub
 End Class
 
-''' <summary>The newest patient records.</summary>
+''' <summary>The newest patient records; opening one raises PatientRecordSelected.</summary>
 Public Class PatientsRecordsList
     Inherits SidePanelList
+    Public Event PatientRecordSelected()
     Protected Overrides Function Query(pDc As TorriTixDataContext) As IEnumerable(Of Object)
         Return pDc.tbl_Journals.OrderByDescending(Function(j) j.col_ID).Take(100).
             Select(Function(j) CObj(New With {.Id = j.col_ID, .Animal = j.tbl_Animal.col_Name}))
     End Function
     Protected Overrides Sub OpenRecord(pId As Integer)
         My.Forms.Main.MainHandler.GotoRec(GetType(Torritix.PatientRecord.MedicalRecord), pId)
+        RaiseEvent PatientRecordSelected()
     End Sub
 End Class
 
-''' <summary>The user's upcoming appointments as tasks.</summary>
+''' <summary>The signed-in user's upcoming appointments as tasks: those from today that name his roster employee.</summary>
 Public Class TorriTixTaskUC
     Inherits SidePanelList
     Protected Overrides Function Query(pDc As TorriTixDataContext) As IEnumerable(Of Object)
         Dim today = Date.Today
-        Return pDc.GetTable(Of tbl_RosterAppointment)().Where(Function(a) a.col_StartDate >= today).OrderBy(Function(a) a.col_StartDate).Take(100).
+        Dim employeeId = New RosterAppointmentRepository().GetEmployeeIdByUserId(Torritix.Security.User.UserId)
+        Return pDc.GetTable(Of tbl_RosterAppointment)().Where(Function(a) a.col_StartDate >= today).OrderBy(Function(a) a.col_StartDate).AsEnumerable().
+            Where(Function(a) RosterAppointmentRepository.DeserializeResourceIds(a.col_EmployeeID).Contains(employeeId)).Take(100).
             Select(Function(a) CObj(New With {.Id = a.col_ID, .Start = a.col_StartDate}))
     End Function
     Protected Overrides Sub OpenRecord(pId As Integer)

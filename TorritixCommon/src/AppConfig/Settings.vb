@@ -37,8 +37,12 @@ Namespace Torritix.AppConfig
             End Get
         End Property
 
-        ''' <summary>True when the program runs against a test database (set at start from the connection chosen).</summary>
-        Public Shared Property TestMode As Boolean
+        ''' <summary>True when the program runs against a test database: the application setting TestMode, first read at start.</summary>
+        Public Shared ReadOnly Property TestMode As Boolean
+            Get
+                Return m_Application.TestMode
+            End Get
+        End Property
 
         ''' <summary>True while the program is shutting down to start again.</summary>
         Public Shared Property ApplicationIsRestarting As Boolean
@@ -792,6 +796,16 @@ Namespace Torritix.AppConfig
             End Get
             Set(value As String)
                 Store.SetValue("LanguageCode", value)
+            End Set
+        End Property
+
+        ''' <summary>True to run against a test database (HKCU\Software\TorriTix\Clinic "TestModeLanbetixClinic ConnectionString" and its Binaries value).</summary>
+        Public Property TestMode As Boolean
+            Get
+                Return Store.GetValue(Of Boolean)("TestMode", False)
+            End Get
+            Set(value As Boolean)
+                Store.SetValue("TestMode", value)
             End Set
         End Property
 

@@ -28,6 +28,20 @@ Namespace Torritix.Security.Authorization
             Return RightOf(GroupsHolding({pItemTag}), DefaultRight())
         End Function
 
+        ''' <summary>The name of the main window's ribbon group holding pItem, whose right a click on it there gets; empty when none holds it.</summary>
+        Public Function GroupHolding(pItem As DevExpress.XtraBars.BarItem) As String
+            Dim main = Torritix.Interop.Interfaces.Main
+            If main Is Nothing OrElse main.RibbonMain Is Nothing Then Return String.Empty
+            For Each page As DevExpress.XtraBars.Ribbon.RibbonPage In main.RibbonMain.Pages
+                For Each group As DevExpress.XtraBars.Ribbon.RibbonPageGroup In page.Groups
+                    For Each link As DevExpress.XtraBars.BarItemLink In group.ItemLinks
+                        If link IsNot Nothing AndAlso link.Item Is pItem Then Return group.Name
+                    Next
+                Next
+            Next
+            Return String.Empty
+        End Function
+
         ''' <summary>Forgets the rights read for the signed-in user (they are read again on the next question).</summary>
         Public Sub Reset()
             SyncLock SyncRoot

@@ -495,8 +495,12 @@ Namespace DevExpress.XtraBars
 
         Public ReadOnly Property LinksPersistInfo As LinksInfo
 
+        ''' <summary>Raised as the drop-down opens, before its links are shown.</summary>
+        Public Event Popup As EventHandler
+
         ''' <summary>Fills a drop-down just before it opens.</summary>
         Friend Overridable Sub FillDropDown(menu As ToolStrip)
+            RaiseEvent Popup(Me, EventArgs.Empty)
             LinkBinder.Bind(menu, ItemLinks, True)
         End Sub
 
