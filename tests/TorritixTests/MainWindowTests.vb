@@ -415,4 +415,83 @@ Public Class MainWindowTests
         End Try
     End Sub
 
+    <Fact>
+    Public Sub FileCloseWithScreensOpenEndsTheMainWindow()
+        Dim userId As Integer
+        Try
+            WithMain(Sub(main)
+                         ' Made once the window has set the connection (a first test would write elsewhere).
+                         userId = NewUser()
+                         Login.CompleteFormAuthenticationAndSetDepartment(Nothing, userId, Nothing)
+                         main.MainHandler.OpenSingleInstance(GetType(Torritix.Customers.CustomerForm))
+                         main.MainHandler.OpenSingleInstance(GetType(Torritix.Customers.AddressForm))
+                         CType(Member(main, "BarButtonItemClose"), DevExpress.XtraBars.BarItem).PerformClick()
+                         Application.DoEvents()
+                         Assert.Equal(0, User.UserId)
+                         Assert.True(main.IsDisposed)
+                     End Sub)
+        Finally
+            DeleteUser(userId)
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub TestModeSettingTakesTheTestConnectionsAtStart()
+        Dim clinic = Torritix.AppConfig.Database.GetClinicConnectionString()
+        Dim binaries = Torritix.AppConfig.Database.LoadBinariesConnectionString()
+        Using key = Microsoft.Win32.Registry.CurrentUser.CreateSubKey("Software\TorriTix\Clinic")
+            key.SetValue("TestModeLanbetixClinic ConnectionString", clinic & ";Application Name=TestMode20")
+            key.SetValue("TestModeLanbetixBinaries ConnectionString", binaries & ";Application Name=TestMode20")
+        End Using
+        Try
+            Torritix.AppConfig.Settings.Application.TestMode = True
+            WithMain(Sub(main)
+                         Run(main, "SetConnection")
+                         Dim settings = CType(Program.GetType("Torritix.Journal.My.MySettings").GetProperty("Default", All).GetValue(Nothing), Configuration.ApplicationSettingsBase)
+                         Assert.Contains("TestMode20", CStr(settings("TorriTix_ClinicConnectionString")))
+                         Assert.Contains("TestMode20", CStr(settings("TorriTix_BinariesConnectionString")))
+                     End Sub)
+        Finally
+            Torritix.AppConfig.Settings.Application.TestMode = False
+            ConfigureConnections.UseClinicConnectionString(clinic)
+            ConfigureConnections.UseBinariesConnectionString(binaries)
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub LayoutsMenuScreenFocusAndPickedPatientRecordReachTheirHandlers()
+        Dim userId As Integer
+        Try
+            WithMain(Sub(main)
+                         ' Made once the window has set the connection (a first test would write elsewhere).
+                         userId = NewUser()
+                         Login.CompleteFormAuthenticationAndSetDepartment(Nothing, userId, Nothing)
+                         Dim expand = GetType(DevExpress.XtraBars.Docking.DockPanel).GetMethod("Expand", All)
+                         expand.Invoke(Dock(main, "DockPanelBills"), Nothing)
+                         Application.DoEvents()
+                         Assert.True(Dock(main, "DockPanelBills").Visible)
+                         main.MainHandler.OpenSingleInstance(GetType(Torritix.PatientRecord.LabOverviewForm))
+                         Application.DoEvents()
+                         Assert.False(Dock(main, "DockPanelBills").Visible)
+
+                         Dim ribbon = CType(Member(main, "RibbonControl"), DevExpress.XtraBars.Ribbon.RibbonControl)
+                         Dim layouts = ribbon.Toolbar.ItemLinks.Cast(Of DevExpress.XtraBars.BarItemLink).Single(Function(l) l.Item.Name = "BarLinkContainerItemLayouts")
+                         Dim button = JournalTests.Descendants(ribbon).OfType(Of ToolStrip).SelectMany(Function(t) t.Items.OfType(Of ToolStripDropDownItem)).First(Function(i) i.Text.Contains(layouts.Item.Caption))
+                         button.ShowDropDown()
+                         button.HideDropDown()
+                         Assert.EndsWith(main.ActiveMdiChild.Text, CType(Member(main, "BarButtonItemSaveCustomLayout"), DevExpress.XtraBars.BarItem).Caption)
+
+                         expand.Invoke(Dock(main, "DockPanelPatientRecords"), Nothing)
+                         Application.DoEvents()
+                         Dim grid = Dock(main, "DockPanelPatientRecords").ControlContainer.Controls(0).Controls.OfType(Of DataGridView).Single()
+                         GetType(DataGridView).GetMethod("OnCellDoubleClick", All).Invoke(grid, {New DataGridViewCellEventArgs(0, 0)})
+                         Application.DoEvents()
+                         Assert.Same(Member(main, "RibbonPageMedical"), main.Ribbon.SelectedPage)
+                         Assert.False(Dock(main, "DockPanelPatientRecords").Visible)
+                     End Sub)
+        Finally
+            DeleteUser(userId)
+        End Try
+    End Sub
+
 End Class

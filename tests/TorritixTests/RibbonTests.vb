@@ -140,4 +140,36 @@ Public Class RibbonTests
         End Try
     End Sub
 
+    <Fact>
+    Public Sub CommandSearchAndQuickSearchOpenWhatTheRibbonGroupAllows()
+        SignIn(2, "user", False)
+        WithMain(Sub(main)
+                     Dim member = Function(n As String) main.GetType().GetProperty(n, All).GetValue(main)
+                     Dim refused As New List(Of String)
+                     Dim boxes As New Timer With {.Interval = 100}
+                     AddHandler boxes.Tick, Sub()
+                                                For Each f In Application.OpenForms.Cast(Of Form).Where(Function(x) x.Visible AndAlso x.GetType().Name = "XtraMessageBoxForm").ToList()
+                                                    refused.Add(String.Join(" ", JournalTests.Descendants(f).Select(Function(c) c.Text)))
+                                                    JournalTests.Descendants(f).OfType(Of Button).First().PerformClick()
+                                                Next
+                                            End Sub
+                     boxes.Start()
+                     Try
+                         main.GetType().GetMethod("GetMatchingMenuItems", All).Invoke(main, {"customer"})
+                         Dim menu = CType(member("ApplicationMenuMain"), DevExpress.XtraBars.Ribbon.ApplicationMenu)
+                         Dim found = menu.ItemLinks.Cast(Of DevExpress.XtraBars.BarItemLink).Single(Function(l) l.Item Is member("BarButtonItemCustomerSearch"))
+                         found.GetType().GetMethod("RaiseClick", All).Invoke(found, Nothing)
+                         Application.DoEvents()
+                         Dim opened = main.MdiChildren.OfType(Of Torritix.Customers.CustomerSearch).Single()
+                         opened.Dispose()
+                         CType(member("BarButtonItemQuickSearchCustomer"), DevExpress.XtraBars.BarItem).PerformClick()
+                         Application.DoEvents()
+                         Assert.Single(main.MdiChildren.OfType(Of Torritix.Customers.CustomerSearch).Where(Function(f) Not f.IsDisposed))
+                     Finally
+                         boxes.Dispose()
+                     End Try
+                     Assert.Empty(refused)
+                 End Sub)
+    End Sub
+
 End Class
