@@ -466,11 +466,14 @@ Public Class MainWindowTests
                          ' Made once the window has set the connection (a first test would write elsewhere).
                          userId = NewUser()
                          Login.CompleteFormAuthenticationAndSetDepartment(Nothing, userId, Nothing)
+                         Dim lab = main.MainHandler.OpenSingleInstance(GetType(Torritix.PatientRecord.LabOverviewForm))
+                         main.MainHandler.OpenSingleInstance(GetType(Torritix.Customers.AddressForm))
+                         Application.DoEvents()
                          Dim expand = GetType(DevExpress.XtraBars.Docking.DockPanel).GetMethod("Expand", All)
                          expand.Invoke(Dock(main, "DockPanelBills"), Nothing)
                          Application.DoEvents()
                          Assert.True(Dock(main, "DockPanelBills").Visible)
-                         main.MainHandler.OpenSingleInstance(GetType(Torritix.PatientRecord.LabOverviewForm))
+                         lab.Activate()
                          Application.DoEvents()
                          Assert.False(Dock(main, "DockPanelBills").Visible)
 
