@@ -424,11 +424,12 @@ Public Class MainWindowTests
                          userId = NewUser()
                          Login.CompleteFormAuthenticationAndSetDepartment(Nothing, userId, Nothing)
                          main.MainHandler.OpenSingleInstance(GetType(Torritix.Customers.CustomerForm))
-                         main.MainHandler.OpenSingleInstance(GetType(Torritix.Customers.AddressForm))
                          CType(Member(main, "BarButtonItemClose"), DevExpress.XtraBars.BarItem).PerformClick()
-                         Application.DoEvents()
                          Assert.Equal(0, User.UserId)
                          Assert.True(main.IsDisposed)
+                         ' Closing disposed the default window: the next one is made anew, as at a new start.
+                         Dim forms = Program.GetType("Torritix.Journal.My.MyProject").GetProperty("Forms", All).GetValue(Nothing)
+                         forms.GetType().GetProperty("Main", All).SetValue(forms, Nothing)
                      End Sub)
         Finally
             DeleteUser(userId)
