@@ -220,10 +220,12 @@ Public Class MainWindowTests
 
     <Fact>
     Public Sub CancelledWarningKeepsTheSession()
-        Dim userId = NewUser()
-        SetLogoutInactiveTime(userId, 1)
+        Dim userId As Integer
         Try
             WithMain(Sub(main)
+                         ' Made once the window has set the connection (a test before may have closed it).
+                         userId = NewUser()
+                         SetLogoutInactiveTime(userId, 1)
                          Login.CompleteFormAuthenticationAndSetDepartment(Nothing, userId, Nothing)
                          main.GetType().GetField("m_LastUserActivity", All).SetValue(main, Date.Now.AddMinutes(-2))
                          Dim seen As New List(Of String)
@@ -418,6 +420,7 @@ Public Class MainWindowTests
     <Fact>
     Public Sub FileCloseWithScreensOpenEndsTheMainWindow()
         Dim userId As Integer
+        Dim forms = Program.GetType("Torritix.Journal.My.MyProject").GetProperty("Forms", All).GetValue(Nothing)
         Try
             WithMain(Sub(main)
                          ' Made once the window has set the connection (a first test would write elsewhere).
@@ -428,7 +431,6 @@ Public Class MainWindowTests
                          Assert.Equal(0, User.UserId)
                          Assert.True(main.IsDisposed)
                          ' Closing disposed the default window: the next one is made anew, as at a new start.
-                         Dim forms = Program.GetType("Torritix.Journal.My.MyProject").GetProperty("Forms", All).GetValue(Nothing)
                          forms.GetType().GetProperty("Main", All).SetValue(forms, Nothing)
                      End Sub)
         Finally
