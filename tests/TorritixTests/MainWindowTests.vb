@@ -269,9 +269,10 @@ Public Class MainWindowTests
 
     <Fact>
     Public Sub SidePanelsOpenOnlySignedInAndFillFromTheDatabase()
-        Dim userId = NewUser()
+        Dim userId As Integer
         Try
             WithMain(Sub(main)
+                         userId = NewUser()
                          Dim expand = GetType(DevExpress.XtraBars.Docking.DockPanel).GetMethod("Expand", All)
                          expand.Invoke(Dock(main, "DockPanelPatientRecords"), Nothing)
                          Assert.False(Dock(main, "DockPanelPatientRecords").Visible)
