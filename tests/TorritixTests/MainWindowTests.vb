@@ -273,6 +273,8 @@ Public Class MainWindowTests
         Try
             WithMain(Sub(main)
                          userId = NewUser()
+                         ' The pointer off the screens' area: a move over it hides the panels (MDI_MouseMove).
+                         Cursor.Position = main.PointToScreen(Drawing.Point.Empty)
                          Dim expand = GetType(DevExpress.XtraBars.Docking.DockPanel).GetMethod("Expand", All)
                          expand.Invoke(Dock(main, "DockPanelPatientRecords"), Nothing)
                          Assert.False(Dock(main, "DockPanelPatientRecords").Visible)
@@ -431,11 +433,11 @@ Public Class MainWindowTests
                          CType(Member(main, "BarButtonItemClose"), DevExpress.XtraBars.BarItem).PerformClick()
                          Assert.Equal(0, User.UserId)
                          Assert.True(main.IsDisposed)
-                         ' Closing disposed the default window: the next one is made anew, as at a new start.
+                         ' A requery the click's message pump ran after the close made the default window anew: drop it.
                          forms.GetType().GetProperty("Main", All).SetValue(forms, Nothing)
                      End Sub)
         Finally
-            DeleteUser(userId)
+            If userId <> 0 Then DeleteUser(userId)
         End Try
     End Sub
 
@@ -447,19 +449,23 @@ Public Class MainWindowTests
             key.SetValue("TestModeLanbetixClinic ConnectionString", clinic & ";Application Name=TestMode20")
             key.SetValue("TestModeLanbetixBinaries ConnectionString", binaries & ";Application Name=TestMode20")
         End Using
-        Try
-            Torritix.AppConfig.Settings.Application.TestMode = True
-            WithMain(Sub(main)
+        WithMain(Sub(main)
+                     Try
+                         Torritix.AppConfig.Settings.Application.TestMode = True
                          Run(main, "SetConnection")
                          Dim settings = CType(Program.GetType("Torritix.Journal.My.MySettings").GetProperty("Default", All).GetValue(Nothing), Configuration.ApplicationSettingsBase)
                          Assert.Contains("TestMode20", CStr(settings("TorriTix_ClinicConnectionString")))
                          Assert.Contains("TestMode20", CStr(settings("TorriTix_BinariesConnectionString")))
-                     End Sub)
-        Finally
-            Torritix.AppConfig.Settings.Application.TestMode = False
-            ConfigureConnections.UseClinicConnectionString(clinic)
-            ConfigureConnections.UseBinariesConnectionString(binaries)
-        End Try
+                     Finally
+                         Torritix.AppConfig.Settings.Application.TestMode = False
+                         Using key = Microsoft.Win32.Registry.CurrentUser.CreateSubKey("Software\TorriTix\Clinic")
+                             key.DeleteValue("TestModeLanbetixClinic ConnectionString", False)
+                             key.DeleteValue("TestModeLanbetixBinaries ConnectionString", False)
+                         End Using
+                         ' Back to the full-mode connections, as a start without the setting takes them.
+                         Run(main, "SetConnection")
+                     End Try
+                 End Sub)
     End Sub
 
     <Fact>
