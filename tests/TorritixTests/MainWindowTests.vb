@@ -223,7 +223,7 @@ Public Class MainWindowTests
         Dim userId As Integer
         Try
             WithMain(Sub(main)
-                         ' Made once the window has set the connection (a test before may have closed it).
+                         ' Made once the window has set the connection (before, the data layer's default one is used).
                          userId = NewUser()
                          SetLogoutInactiveTime(userId, 1)
                          Login.CompleteFormAuthenticationAndSetDepartment(Nothing, userId, Nothing)
@@ -272,6 +272,7 @@ Public Class MainWindowTests
         Dim userId As Integer
         Try
             WithMain(Sub(main)
+                         ' Made once the window has set the connection (before, the data layer's default one is used).
                          userId = NewUser()
                          ' The pointer off the screens' area: a move over it hides the panels (MDI_MouseMove).
                          Cursor.Position = main.PointToScreen(Drawing.Point.Empty)
@@ -426,7 +427,7 @@ Public Class MainWindowTests
         Dim forms = Program.GetType("Torritix.Journal.My.MyProject").GetProperty("Forms", All).GetValue(Nothing)
         Try
             WithMain(Sub(main)
-                         ' Made once the window has set the connection (a first test would write elsewhere).
+                         ' Made once the window has set the connection (before, the data layer's default one is used).
                          userId = NewUser()
                          Login.CompleteFormAuthenticationAndSetDepartment(Nothing, userId, Nothing)
                          main.MainHandler.OpenSingleInstance(GetType(Torritix.Customers.CustomerForm))
@@ -473,9 +474,11 @@ Public Class MainWindowTests
         Dim userId As Integer
         Try
             WithMain(Sub(main)
-                         ' Made once the window has set the connection (a first test would write elsewhere).
+                         ' Made once the window has set the connection (before, the data layer's default one is used).
                          userId = NewUser()
                          Login.CompleteFormAuthenticationAndSetDepartment(Nothing, userId, Nothing)
+                         ' The pointer off the screens' area: a move over it hides the panels (MDI_MouseMove).
+                         Cursor.Position = main.PointToScreen(Drawing.Point.Empty)
                          Dim lab = main.MainHandler.OpenSingleInstance(GetType(Torritix.PatientRecord.LabOverviewForm))
                          main.MainHandler.OpenSingleInstance(GetType(Torritix.Customers.AddressForm))
                          Application.DoEvents()
@@ -503,7 +506,7 @@ Public Class MainWindowTests
                          Assert.False(Dock(main, "DockPanelPatientRecords").Visible)
                      End Sub)
         Finally
-            DeleteUser(userId)
+            If userId <> 0 Then DeleteUser(userId)
         End Try
     End Sub
 
