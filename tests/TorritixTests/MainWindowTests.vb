@@ -222,10 +222,12 @@ Public Class MainWindowTests
 
     <Fact>
     Public Sub CancelledWarningKeepsTheSession()
-        Dim userId = NewUser()
-        SetLogoutInactiveTime(userId, 1)
+        Dim userId As Integer
         Try
             WithMain(Sub(main)
+                         ' Made once the window has set the connection (before, the data layer's default one is used).
+                         userId = NewUser()
+                         SetLogoutInactiveTime(userId, 1)
                          Login.CompleteFormAuthenticationAndSetDepartment(Nothing, userId, Nothing)
                          main.GetType().GetField("m_LastUserActivity", All).SetValue(main, Date.Now.AddMinutes(-2))
                          Dim seen As New List(Of String)
@@ -269,9 +271,13 @@ Public Class MainWindowTests
 
     <Fact>
     Public Sub SidePanelsOpenOnlySignedInAndFillFromTheDatabase()
-        Dim userId = NewUser()
+        Dim userId As Integer
         Try
             WithMain(Sub(main)
+                         ' Made once the window has set the connection (before, the data layer's default one is used).
+                         userId = NewUser()
+                         ' The pointer off the screens' area: a move over it hides the panels (MDI_MouseMove).
+                         Cursor.Position = main.PointToScreen(Drawing.Point.Empty)
                          Dim expand = GetType(DevExpress.XtraBars.Docking.DockPanel).GetMethod("Expand", All)
                          expand.Invoke(Dock(main, "DockPanelPatientRecords"), Nothing)
                          Assert.False(Dock(main, "DockPanelPatientRecords").Visible)
@@ -444,6 +450,95 @@ Public Class MainWindowTests
         Finally
             Torritix.AppConfig.Settings.Clinic.RestoreFormsOnStart = restore
             DeleteUser(userId)
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub FileCloseWithScreensOpenEndsTheMainWindow()
+        Dim userId As Integer
+        Dim forms = Program.GetType("Torritix.Journal.My.MyProject").GetProperty("Forms", All).GetValue(Nothing)
+        Try
+            WithMain(Sub(main)
+                         ' Made once the window has set the connection (before, the data layer's default one is used).
+                         userId = NewUser()
+                         Login.CompleteFormAuthenticationAndSetDepartment(Nothing, userId, Nothing)
+                         main.MainHandler.OpenSingleInstance(GetType(Torritix.Customers.CustomerForm))
+                         CType(Member(main, "BarButtonItemClose"), DevExpress.XtraBars.BarItem).PerformClick()
+                         Assert.Equal(0, User.UserId)
+                         Assert.True(main.IsDisposed)
+                         ' A requery the click's message pump ran after the close made the default window anew: drop it.
+                         forms.GetType().GetProperty("Main", All).SetValue(forms, Nothing)
+                     End Sub)
+        Finally
+            If userId <> 0 Then DeleteUser(userId)
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub TestModeSettingTakesTheTestConnectionsAtStart()
+        Dim clinic = Torritix.AppConfig.Database.GetClinicConnectionString()
+        Dim binaries = Torritix.AppConfig.Database.LoadBinariesConnectionString()
+        Using key = Microsoft.Win32.Registry.CurrentUser.CreateSubKey("Software\TorriTix\Clinic")
+            key.SetValue("TestModeLanbetixClinic ConnectionString", clinic & ";Application Name=TestMode20")
+            key.SetValue("TestModeLanbetixBinaries ConnectionString", binaries & ";Application Name=TestMode20")
+        End Using
+        WithMain(Sub(main)
+                     Try
+                         Torritix.AppConfig.Settings.Application.TestMode = True
+                         Run(main, "SetConnection")
+                         Dim settings = CType(Program.GetType("Torritix.Journal.My.MySettings").GetProperty("Default", All).GetValue(Nothing), Configuration.ApplicationSettingsBase)
+                         Assert.Contains("TestMode20", CStr(settings("TorriTix_ClinicConnectionString")))
+                         Assert.Contains("TestMode20", CStr(settings("TorriTix_BinariesConnectionString")))
+                     Finally
+                         Torritix.AppConfig.Settings.Application.TestMode = False
+                         Using key = Microsoft.Win32.Registry.CurrentUser.CreateSubKey("Software\TorriTix\Clinic")
+                             key.DeleteValue("TestModeLanbetixClinic ConnectionString", False)
+                             key.DeleteValue("TestModeLanbetixBinaries ConnectionString", False)
+                         End Using
+                         ' Back to the full-mode connections, as a start without the setting takes them.
+                         Run(main, "SetConnection")
+                     End Try
+                 End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub LayoutsMenuScreenFocusAndPickedPatientRecordReachTheirHandlers()
+        Dim userId As Integer
+        Try
+            WithMain(Sub(main)
+                         ' Made once the window has set the connection (before, the data layer's default one is used).
+                         userId = NewUser()
+                         Login.CompleteFormAuthenticationAndSetDepartment(Nothing, userId, Nothing)
+                         ' The pointer off the screens' area: a move over it hides the panels (MDI_MouseMove).
+                         Cursor.Position = main.PointToScreen(Drawing.Point.Empty)
+                         Dim lab = main.MainHandler.OpenSingleInstance(GetType(Torritix.PatientRecord.LabOverviewForm))
+                         main.MainHandler.OpenSingleInstance(GetType(Torritix.Customers.AddressForm))
+                         Application.DoEvents()
+                         Dim expand = GetType(DevExpress.XtraBars.Docking.DockPanel).GetMethod("Expand", All)
+                         expand.Invoke(Dock(main, "DockPanelBills"), Nothing)
+                         Application.DoEvents()
+                         Assert.True(Dock(main, "DockPanelBills").Visible)
+                         lab.Activate()
+                         Application.DoEvents()
+                         Assert.False(Dock(main, "DockPanelBills").Visible)
+
+                         Dim ribbon = CType(Member(main, "RibbonControl"), DevExpress.XtraBars.Ribbon.RibbonControl)
+                         Dim layouts = ribbon.Toolbar.ItemLinks.Cast(Of DevExpress.XtraBars.BarItemLink).Single(Function(l) l.Item.Name = "BarLinkContainerItemLayouts")
+                         Dim button = JournalTests.Descendants(ribbon).OfType(Of ToolStrip).SelectMany(Function(t) t.Items.OfType(Of ToolStripDropDownItem)).First(Function(i) i.Text.Contains(layouts.Item.Caption))
+                         button.ShowDropDown()
+                         button.HideDropDown()
+                         Assert.EndsWith(main.ActiveMdiChild.Text, CType(Member(main, "BarButtonItemSaveCustomLayout"), DevExpress.XtraBars.BarItem).Caption)
+
+                         expand.Invoke(Dock(main, "DockPanelPatientRecords"), Nothing)
+                         Application.DoEvents()
+                         Dim grid = Dock(main, "DockPanelPatientRecords").ControlContainer.Controls(0).Controls.OfType(Of DataGridView).Single()
+                         GetType(DataGridView).GetMethod("OnCellDoubleClick", All).Invoke(grid, {New DataGridViewCellEventArgs(0, 0)})
+                         Application.DoEvents()
+                         Assert.Same(Member(main, "RibbonPageMedical"), main.Ribbon.SelectedPage)
+                         Assert.False(Dock(main, "DockPanelPatientRecords").Visible)
+                     End Sub)
+        Finally
+            If userId <> 0 Then DeleteUser(userId)
         End Try
     End Sub
 
