@@ -583,11 +583,12 @@ Namespace Torritix.AppConfig
             Return countries.Contains(Settings.Enterprise.CountryCode, StringComparer.OrdinalIgnoreCase)
         End Function
 
-        Public Property ApplyPrescriptionFee As Boolean
+        ''' <summary>The price put on the bill for a prescription (MedicineRepository.ApplyPrescriptionFee).</summary>
+        Public Property ApplyPrescriptionFee As Integer
             Get
-                Return Store.GetValue(Of Boolean)("ApplyPrescriptionFee", False)
+                Return Store.GetValue(Of Integer)("ApplyPrescriptionFee", 0)
             End Get
-            Set(value As Boolean)
+            Set(value As Integer)
                 Store.SetValue("ApplyPrescriptionFee", value)
             End Set
         End Property
