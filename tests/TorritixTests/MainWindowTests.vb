@@ -397,25 +397,24 @@ Public Class MainWindowTests
             key.SetValue("InstallationIsStarted", "True")
             key.SetValue("VersionWhichWasLauncheInstallation", Assembly.GetEntryAssembly().GetName().Version.ToString())
         End Using
-        WithMain(Sub(main)
-                     Dim seen As New List(Of String)
-                     Dim t As New Timer With {.Interval = 100}
-                     AddHandler t.Tick, Sub()
-                                            Dim f = Application.OpenForms.Cast(Of Form).FirstOrDefault(Function(x) TypeOf x Is InstallationFailure AndAlso x.Visible)
-                                            If f Is Nothing Then Return
-                                            seen.Add(f.GetType().Name)
-                                            CType(Member(f, "installationErrorRadioButton"), RadioButton).Checked = True
-                                            CType(Member(f, "ErrorDescriptionTextBox"), TextBox).Text = marker
-                                            CType(Member(f, "ButtonClose"), Button).PerformClick()
-                                        End Sub
-                     t.Start()
-                     Try
-                         Run(main, "SetupAutoUpdateComponent")
-                     Finally
-                         t.Dispose()
-                     End Try
-                     Assert.Equal({"InstallationFailure"}, seen)
-                 End Sub)
+        ' Answering from before the window shows: a window left by an earlier test may ask first.
+        Dim seen As New List(Of String)
+        Dim t As New Timer With {.Interval = 100}
+        AddHandler t.Tick, Sub()
+                               Dim f = Application.OpenForms.Cast(Of Form).FirstOrDefault(Function(x) TypeOf x Is InstallationFailure AndAlso x.Visible)
+                               If f Is Nothing Then Return
+                               seen.Add(f.GetType().Name)
+                               CType(Member(f, "installationErrorRadioButton"), RadioButton).Checked = True
+                               CType(Member(f, "ErrorDescriptionTextBox"), TextBox).Text = marker
+                               CType(Member(f, "ButtonClose"), Button).PerformClick()
+                           End Sub
+        t.Start()
+        Try
+            WithMain(Sub(main) Run(main, "SetupAutoUpdateComponent"))
+        Finally
+            t.Dispose()
+        End Try
+        Assert.Equal({"InstallationFailure"}, seen)
         Assert.Contains("Installation failed: " & marker, IO.File.ReadAllText(log))
         Using key = Microsoft.Win32.Registry.CurrentUser.OpenSubKey("Software\TorriTix\Clinic")
             Assert.Equal("False", key.GetValue("InstallationIsStarted"))

@@ -233,7 +233,6 @@ Namespace DevExpress.XtraEditors
         Private _popupGrid As GridControl
         Private _popupView As GridView
         Private _typedText As String
-        Private _settingText As Boolean
 
         Protected Friend Sub New(properties As RepositoryItemLookUpEditBase)
             MyBase.New(properties)

@@ -357,12 +357,6 @@ Namespace DevExpress.XtraGrid.Views.Base
             Return GetRow(FocusedRowHandle)
         End Function
 
-        Public Function GetDataRow(rowHandle As Integer) As DataRow
-            Dim r = GetRow(rowHandle)
-            If TypeOf r Is DataRowView Then Return DirectCast(r, DataRowView).Row
-            Return TryCast(r, DataRow)
-        End Function
-
         Public Function GetRowCellValue(rowHandle As Integer, column As GridColumn) As Object
             If column Is Nothing OrElse column.FieldName = "" Then Return Nothing
             Return ListData.GetValue(GetRow(rowHandle), column.FieldName)
@@ -1214,8 +1208,6 @@ Namespace DevExpress.XtraGrid.Views.Base
         Public Sub New(button As MouseButtons, clicks As Integer, x As Integer, y As Integer, delta As Integer)
             MyBase.New(button, clicks, x, y, delta)
         End Sub
-
-        Public Property Handled As Boolean
     End Class
 
 End Namespace
