@@ -250,7 +250,6 @@ Public Class CustomersTests
     ''' </summary>
     <Fact>
     Public Sub SidePanelRefreshShowsAChangeMadeInTheDatabase()
-        Torritix.Journal.ConfigureConnections.SetFullConnection()
         Dim id = NewCustomer("Zqrefresh", "Zqside")
         Dim here = GetType(CustomersTests).Assembly.Location
         Dim domain = AppDomain.CreateDomain("start", Nothing, New AppDomainSetup With {.ApplicationBase = IO.Path.GetDirectoryName(here), .ConfigurationFile = here & ".config"})

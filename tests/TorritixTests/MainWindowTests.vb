@@ -222,12 +222,10 @@ Public Class MainWindowTests
 
     <Fact>
     Public Sub CancelledWarningKeepsTheSession()
-        Dim userId As Integer
+        Dim userId = NewUser()
+        SetLogoutInactiveTime(userId, 1)
         Try
             WithMain(Sub(main)
-                         ' Made once the window has set the connection (before, the data layer's default one is used).
-                         userId = NewUser()
-                         SetLogoutInactiveTime(userId, 1)
                          Login.CompleteFormAuthenticationAndSetDepartment(Nothing, userId, Nothing)
                          main.GetType().GetField("m_LastUserActivity", All).SetValue(main, Date.Now.AddMinutes(-2))
                          Dim seen As New List(Of String)
@@ -271,11 +269,9 @@ Public Class MainWindowTests
 
     <Fact>
     Public Sub SidePanelsOpenOnlySignedInAndFillFromTheDatabase()
-        Dim userId As Integer
+        Dim userId = NewUser()
         Try
             WithMain(Sub(main)
-                         ' Made once the window has set the connection (before, the data layer's default one is used).
-                         userId = NewUser()
                          ' The pointer off the screens' area: a move over it hides the panels (MDI_MouseMove).
                          Cursor.Position = main.PointToScreen(Drawing.Point.Empty)
                          Dim expand = GetType(DevExpress.XtraBars.Docking.DockPanel).GetMethod("Expand", All)
@@ -454,12 +450,10 @@ Public Class MainWindowTests
 
     <Fact>
     Public Sub FileCloseWithScreensOpenEndsTheMainWindow()
-        Dim userId As Integer
+        Dim userId = NewUser()
         Dim forms = Program.GetType("Torritix.Journal.My.MyProject").GetProperty("Forms", All).GetValue(Nothing)
         Try
             WithMain(Sub(main)
-                         ' Made once the window has set the connection (before, the data layer's default one is used).
-                         userId = NewUser()
                          Login.CompleteFormAuthenticationAndSetDepartment(Nothing, userId, Nothing)
                          main.MainHandler.OpenSingleInstance(GetType(Torritix.Customers.CustomerForm))
                          CType(Member(main, "BarButtonItemClose"), DevExpress.XtraBars.BarItem).PerformClick()
@@ -469,7 +463,7 @@ Public Class MainWindowTests
                          forms.GetType().GetProperty("Main", All).SetValue(forms, Nothing)
                      End Sub)
         Finally
-            If userId <> 0 Then DeleteUser(userId)
+            DeleteUser(userId)
         End Try
     End Sub
 
@@ -502,11 +496,9 @@ Public Class MainWindowTests
 
     <Fact>
     Public Sub LayoutsMenuScreenFocusAndPickedPatientRecordReachTheirHandlers()
-        Dim userId As Integer
+        Dim userId = NewUser()
         Try
             WithMain(Sub(main)
-                         ' Made once the window has set the connection (before, the data layer's default one is used).
-                         userId = NewUser()
                          Login.CompleteFormAuthenticationAndSetDepartment(Nothing, userId, Nothing)
                          ' The pointer off the screens' area: a move over it hides the panels (MDI_MouseMove).
                          Cursor.Position = main.PointToScreen(Drawing.Point.Empty)
@@ -537,7 +529,7 @@ Public Class MainWindowTests
                          Assert.False(Dock(main, "DockPanelPatientRecords").Visible)
                      End Sub)
         Finally
-            If userId <> 0 Then DeleteUser(userId)
+            DeleteUser(userId)
         End Try
     End Sub
 

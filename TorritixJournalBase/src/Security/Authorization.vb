@@ -30,16 +30,7 @@ Namespace Torritix.Security.Authorization
 
         ''' <summary>The name of the main window's ribbon group holding pItem, whose right a click on it there gets; empty when none holds it.</summary>
         Public Function GroupHolding(pItem As DevExpress.XtraBars.BarItem) As String
-            Dim main = Torritix.Interop.Interfaces.Main
-            If main Is Nothing OrElse main.RibbonMain Is Nothing Then Return String.Empty
-            For Each page As DevExpress.XtraBars.Ribbon.RibbonPage In main.RibbonMain.Pages
-                For Each group As DevExpress.XtraBars.Ribbon.RibbonPageGroup In page.Groups
-                    For Each link As DevExpress.XtraBars.BarItemLink In group.ItemLinks
-                        If link IsNot Nothing AndAlso link.Item Is pItem Then Return group.Name
-                    Next
-                Next
-            Next
-            Return String.Empty
+            Return If(GroupLinks().Where(Function(l) l.Item2 Is pItem).Select(Function(l) l.Item1).FirstOrDefault(), String.Empty)
         End Function
 
         ''' <summary>Forgets the rights read for the signed-in user (they are read again on the next question).</summary>
@@ -74,18 +65,21 @@ Namespace Torritix.Security.Authorization
 
         ''' <summary>The names of the ribbon groups of the main window holding an item tagged with one of pTags.</summary>
         Private Function GroupsHolding(pTags As IEnumerable(Of String)) As List(Of String)
-            Dim result As New List(Of String)
+            Return GroupLinks().Where(Function(l) l.Item2 IsNot Nothing AndAlso l.Item2.Tag IsNot Nothing AndAlso pTags.Contains(l.Item2.Tag.ToString())).
+                Select(Function(l) l.Item1).Distinct().ToList()
+        End Function
+
+        ''' <summary>Each item linked in a ribbon group of the main window, with the group's name (none while there is no main window).</summary>
+        Private Iterator Function GroupLinks() As IEnumerable(Of Tuple(Of String, DevExpress.XtraBars.BarItem))
             Dim main = Torritix.Interop.Interfaces.Main
-            If main Is Nothing OrElse main.RibbonMain Is Nothing Then Return result
+            If main Is Nothing OrElse main.RibbonMain Is Nothing Then Return
             For Each page As DevExpress.XtraBars.Ribbon.RibbonPage In main.RibbonMain.Pages
                 For Each group As DevExpress.XtraBars.Ribbon.RibbonPageGroup In page.Groups
                     For Each link As DevExpress.XtraBars.BarItemLink In group.ItemLinks
-                        If link Is Nothing OrElse link.Item Is Nothing OrElse link.Item.Tag Is Nothing Then Continue For
-                        If pTags.Contains(link.Item.Tag.ToString()) AndAlso Not result.Contains(group.Name) Then result.Add(group.Name)
+                        If link IsNot Nothing Then Yield Tuple.Create(group.Name, link.Item)
                     Next
                 Next
             Next
-            Return result
         End Function
 
         ''' <summary>The rights of the signed-in user's role per ribbon group, read once per sign-in.</summary>
