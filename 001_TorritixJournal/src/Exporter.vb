@@ -98,8 +98,26 @@ Namespace Global.Lanbetix.Exporter
             If invalid.Rows.Count > 0 Then Throw New InvalidOperationException(ExportDefinition.col_ExportName & ": " & invalid.Rows.Count & " rows fail validation")
         End Sub
 
+        ''' <summary>Runs the export query and keeps the run: a tbl_Export row with the exported rows, and an accounts export dated the period's end (the next run's lock date).</summary>
         Public Function AutomatedExport(pSettings As AutomatedExportSettings, pAccountSettings As String, pLockDate As Date, pFrom As Date, pTo As Date, pDefinitionId As Integer) As DataTable
-            Return Run(ExportDefinition.col_ExportQuery, pLockDate, pFrom, pTo)
+            Dim data = Run(ExportDefinition.col_ExportQuery, pLockDate, pFrom, pTo)
+            Dim rows As New DataSet
+            rows.Tables.Add(data.Copy())
+            Using conn As New SqlConnection(Torritix.AppConfig.Database.ExistingConnectionString),
+                  cmd As New SqlCommand("INSERT INTO dbo.tbl_Export (col_ExportDefinitionID, col_Name, col_UserID, col_ExportDate, col_ExportedData, col_AccountClientID, col_ModeRunning, col_IsSynced) " &
+                                        "VALUES (@Definition, @Name, @User, @Date, @Data, @AccountClient, 0, @Synced); INSERT INTO dbo.tbl_AccountsExport (col_RDate) VALUES (@LockDate)", conn)
+                cmd.Parameters.AddWithValue("@Definition", pDefinitionId)
+                cmd.Parameters.AddWithValue("@Name", ExportDefinition.col_ExportName)
+                cmd.Parameters.AddWithValue("@User", Torritix.Security.User.UserId)
+                cmd.Parameters.AddWithValue("@Date", Date.Now)
+                cmd.Parameters.AddWithValue("@Data", rows.GetXml())
+                cmd.Parameters.AddWithValue("@AccountClient", Torritix.Security.User.AccountClientId)
+                cmd.Parameters.AddWithValue("@Synced", False)
+                cmd.Parameters.AddWithValue("@LockDate", pTo)
+                conn.Open()
+                cmd.ExecuteNonQuery()
+            End Using
+            Return data
         End Function
     End Class
 

@@ -583,6 +583,16 @@ INSERT INTO [dbo].[tbl_BillSub] ([col_ID], [col_BillID], [col_AccountUserID], [c
 SET IDENTITY_INSERT [dbo].[tbl_BillSub] OFF
 GO
 
+-- the receipt export (Main's export worker runs the AccountExport definitions): its queries select the bills after the lock
+-- date up to the period's end; automated for the accounting client, switched off (ExportActive Aktiv switches it on)
+INSERT INTO [dbo].[tbl_ExportDefinition] ([col_ID], [col_ExportName], [col_ExportType], [col_ExportCategory], [col_ExportKey], [col_AutomatedSettings], [col_PreExportSearchQuery], [col_ExportQuery]) VALUES
+    (1, N'Receipts', N'Receipts', N'AccountExport', N'Receipts', N'',
+     N'SELECT col_ID FROM dbo.tbl_Bill WHERE col_AccountingDate > @LockDate AND col_AccountingDate <= @To',
+     N'SELECT col_ID, col_AccountClientID, col_BillPrefix, col_BillNo, col_AccountingDate, col_AmountExclTax, col_AmountInclTax FROM dbo.tbl_Bill WHERE col_AccountingDate > @LockDate AND col_AccountingDate <= @To')
+INSERT INTO [dbo].[tbl_AccountClientAutomatedExportSettings] ([col_AccountClientID], [col_ExportDefinitionID], [col_Settings]) VALUES
+    (1, 1, N'<Settings><ExportActive>Inaktiv</ExportActive></Settings>')
+GO
+
 -- a consent customers are asked for
 SET IDENTITY_INSERT [dbo].[tbl_Consent] ON
 INSERT INTO [dbo].[tbl_Consent] ([col_ID], [col_Type], [col_Title], [col_Content], [col_AcceptancePrompt], [col_CreatedDate], [col_ModifiedDate], [col_Active], [col_UserID]) VALUES
