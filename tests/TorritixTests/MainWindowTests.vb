@@ -324,34 +324,35 @@ Public Class MainWindowTests
     End Sub
 
     <Fact>
-    Public Sub ReceiptExportRunsTheActiveDefinitionOverTheBills()
+    Public Sub ReceiptExportKeepsTheBillsAndTheLockDateOncePerDay()
         WithMain(Sub(main)
                      Login.CompleteFormAuthenticationAndSetDepartment(Nothing, 1, Nothing)
                      Using db As New TorriTixDataContext
-                         db.ExecuteCommand("INSERT INTO tbl_ExportDefinition (col_ID, col_ExportName, col_ExportType, col_ExportCategory, col_ExportKey, col_AutomatedSettings, col_ExportQuery) VALUES (24, 'i24 receipts', 'Receipts', 'AccountExport', 'i24', '', {0})",
-                                           "SELECT col_ID FROM tbl_Bill WHERE col_AccountingDate > @LockDate AND col_AccountingDate <= @To")
-                         db.ExecuteCommand("INSERT INTO tbl_AccountClientAutomatedExportSettings (col_AccountClientID, col_ExportDefinitionID, col_Settings) VALUES ({0}, 24, '<Settings><ExportActive>Aktiv</ExportActive></Settings>')", User.AccountClientId)
+                         db.ExecuteCommand("UPDATE tbl_AccountClientAutomatedExportSettings SET col_Settings = '<Settings><ExportActive>Aktiv</ExportActive></Settings>' WHERE col_AccountClientID = {0} AND col_ExportDefinitionID = 1", User.AccountClientId)
                      End Using
-                     Dim ran = Function()
-                                   Using db As New TorriTixDataContext
-                                       Dim settings = db.ExecuteQuery(Of String)("SELECT col_Settings FROM tbl_AccountClientAutomatedExportSettings WHERE col_ExportDefinitionID = 24").Single()
-                                       Dim stamp = XElement.Parse(settings).Element("ExportDateRun")
-                                       Return stamp IsNot Nothing AndAlso CDate(stamp.Value).Date = Date.Today
-                                   End Using
-                               End Function
+                     Dim export = Sub()
+                                      Dim ribbon = CType(Member(main, "RibbonControl"), DevExpress.XtraBars.Ribbon.RibbonControl)
+                                      ribbon.Items.Cast(Of DevExpress.XtraBars.BarItem).First(Function(i) Equals(i.Tag, "ReceiptExportForm")).PerformClick()
+                                      Dim worker = CType(Member(main, "m_ExportWorker"), System.ComponentModel.BackgroundWorker)
+                                      Dim until = Date.Now.AddSeconds(20)
+                                      While worker.IsBusy AndAlso Date.Now < until
+                                          Application.DoEvents()
+                                          Threading.Thread.Sleep(50)
+                                      End While
+                                  End Sub
                      Try
-                         Dim ribbon = CType(Member(main, "RibbonControl"), DevExpress.XtraBars.Ribbon.RibbonControl)
-                         ribbon.Items.Cast(Of DevExpress.XtraBars.BarItem).First(Function(i) Equals(i.Tag, "ReceiptExportForm")).PerformClick()
-                         Dim until = Date.Now.AddSeconds(20)
-                         While Not ran() AndAlso Date.Now < until
-                             Application.DoEvents()
-                             Threading.Thread.Sleep(50)
-                         End While
-                         Assert.True(ran())
+                         export()
+                         export()
+                         Using db As New TorriTixDataContext
+                             Dim kept = db.ExecuteQuery(Of String)("SELECT col_ExportedData FROM tbl_Export WHERE col_ExportDefinitionID = 1 AND col_AccountClientID = {0} AND col_UserID = {1}", User.AccountClientId, User.UserId).Single()
+                             Assert.Contains(1, XElement.Parse(kept).Elements().Select(Function(r) CInt(r.Element("col_ID"))))
+                         End Using
+                         Assert.Equal(Date.Today, Lanbetix.Exporter.Factory.Instance.GetExportDefinitionService.GetAccountingLockDate())
                      Finally
                          Using db As New TorriTixDataContext
-                             db.ExecuteCommand("DELETE FROM tbl_AccountClientAutomatedExportSettings WHERE col_ExportDefinitionID = 24")
-                             db.ExecuteCommand("DELETE FROM tbl_ExportDefinition WHERE col_ID = 24")
+                             db.ExecuteCommand("DELETE FROM tbl_Export WHERE col_ExportDefinitionID = 1")
+                             db.ExecuteCommand("DELETE FROM tbl_AccountsExport")
+                             db.ExecuteCommand("UPDATE tbl_AccountClientAutomatedExportSettings SET col_Settings = '<Settings><ExportActive>Inaktiv</ExportActive></Settings>' WHERE col_ExportDefinitionID = 1")
                          End Using
                      End Try
                  End Sub)
