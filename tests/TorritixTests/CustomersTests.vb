@@ -289,6 +289,33 @@ Public Class CustomersTests
     End Sub
 
     <Fact>
+    Public Sub MergeConfirmationNamesNoEmptyOwners()
+        Dim first = NewCustomer("Zqfirst", "Zqjoin")
+        Dim second = NewCustomer("Zqsecond", "Zqjoin")
+        Dim seen As New List(Of String)
+        Dim answering = SecurityUITests.AnswerBoxes(DialogResult.No, seen)
+        Try
+            Using f As New FormCustomerMerge
+                f.Show()
+                CType(Member(f, "SearchableGridLookUpEditCustomer1"), DevExpress.XtraEditors.BaseEdit).EditValue = first
+                CType(Member(f, "SearchableGridLookUpEditCustomer2"), DevExpress.XtraEditors.BaseEdit).EditValue = second
+                Dim nextButton = JournalTests.Descendants(f).OfType(Of Button).Single(Function(b) b.Text = "Next >")
+                nextButton.PerformClick()
+                Dim keep = CType(Member(f, "RadioGroupCombineTo"), DevExpress.XtraEditors.RadioGroup)
+                keep.EditValue = keep.Properties.Items(0).Value
+                nextButton.PerformClick()
+            End Using
+        Finally
+            answering.Stop()
+        End Try
+        ' An owner left empty shows as a doubled space or a space before the question mark.
+        Assert.DoesNotMatch("\s\s|\s\?", Assert.Single(seen))
+        Using db As New TorriTixDataContext
+            Assert.Equal(2, db.tbl_Customers.Count(Function(c) c.col_ID = first OrElse c.col_ID = second))
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub MergeMovesEveryRowOfTheRemovedCustomer()
         Dim keep = NewCustomer("Zqkeep", "Zqmerge", "Zqa")
         Dim remove = NewCustomer("Zqgone", "Zqmerge", "Zqb", "Zqc")

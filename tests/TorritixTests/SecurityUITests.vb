@@ -45,7 +45,7 @@ Public Class SecurityUITests
     End Sub
 
     ''' <summary>Answers every message box the screen shows with pAnswer (OK when it has no such button) and keeps its texts.</summary>
-    Private Shared Function AnswerBoxes(pAnswer As DialogResult, pSeen As List(Of String)) As Timer
+    Friend Shared Function AnswerBoxes(pAnswer As DialogResult, pSeen As List(Of String)) As Timer
         Dim t As New Timer With {.Interval = 50}
         AddHandler t.Tick, Sub()
                                For Each fm As Form In Application.OpenForms.Cast(Of Form).ToList()
