@@ -1162,7 +1162,7 @@ Partial Public Class tbl_Customer
         End Set
     End Property
 
-    <Global.System.Data.Linq.Mapping.ColumnAttribute(Storage:="_col_CustomerNumber", DbType:="Int")> _
+    <Global.System.Data.Linq.Mapping.ColumnAttribute(Storage:="_col_CustomerNumber", AutoSync:=AutoSync.OnInsert, DbType:="Int")> _
     Public Property col_CustomerNumber() As System.Nullable(Of Integer)
         Get
             Return Me._col_CustomerNumber

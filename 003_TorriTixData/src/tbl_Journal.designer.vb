@@ -626,7 +626,7 @@ Partial Public Class tbl_Journal
     End Property
 
 
-    <Column(Storage:="_col_JournalNo", DbType:="Int")>
+    <Column(Storage:="_col_JournalNo", AutoSync:=AutoSync.OnInsert, DbType:="Int")>
     Public Property col_JournalNo() As System.Nullable(Of Integer)
         Get
             Return Me._col_JournalNo

@@ -1,4 +1,4 @@
-' Stands in for Microsoft SQL Server: T-SQL DDL (CREATE TABLE / VIEW / FUNCTION / PROCEDURE / INDEX, ALTER TABLE ADD,
+' Stands in for Microsoft SQL Server: T-SQL DDL (CREATE TABLE / VIEW / FUNCTION / PROCEDURE / TRIGGER / INDEX, ALTER TABLE ADD,
 ' DROP, CREATE DATABASE) turned into PostgreSQL objects, with the declared T-SQL types kept in public.standin_columns.
 Imports Microsoft.SqlServer.TransactSql.ScriptDom
 Imports Npgsql
@@ -15,6 +15,7 @@ Partial Public Class Session
             Case TypeOf s Is ViewStatementBody : CreateView(CType(s, ViewStatementBody))
             Case TypeOf s Is FunctionStatementBody : CreateFunction(CType(s, FunctionStatementBody))
             Case TypeOf s Is ProcedureStatementBody : CreateProcedure(CType(s, ProcedureStatementBody))
+            Case TypeOf s Is TriggerStatementBody : CreateTrigger(CType(s, TriggerStatementBody))
             Case TypeOf s Is CreateSchemaStatement
                 Exec("CREATE SCHEMA IF NOT EXISTS " & Translator.Ident(CType(s, CreateSchemaStatement).Name.Value))
             Case TypeOf s Is DropProcedureStatement
@@ -296,6 +297,31 @@ Partial Public Class Session
         Exec("INSERT INTO public.standin_routines VALUES ($1, $2, 'P', $3) ON CONFLICT (schema_name, name) DO UPDATE SET definition = excluded.definition",
              SchemaOf(n), n.BaseIdentifier.Value.ToLowerInvariant(), text)
     End Sub
+
+    ''' <summary>AFTER trigger: its statements run in a PostgreSQL statement trigger, whose transition tables are inserted and deleted.</summary>
+    Private Sub CreateTrigger(s As TriggerStatementBody)
+        If s.TriggerType = TriggerType.InsteadOf Then Throw New SqlError(50000, "INSTEAD OF triggers are not supported by this server.")
+        Dim tr As New Translator(s)
+        Dim name = ObjectName(s.Name)
+        Dim body = String.Join(vbLf, TriggerStatements(s.StatementList.Statements).Select(Function(x) tr.Translate(x) & ";"))
+        Exec($"CREATE OR REPLACE FUNCTION {name}() RETURNS trigger LANGUAGE plpgsql AS $standin${vbLf}BEGIN{vbLf}{body}{vbLf}RETURN NULL;{vbLf}END{vbLf}$standin$")
+        For Each a In s.TriggerActions
+            Dim ev = a.TriggerActionType.ToString().ToUpperInvariant()
+            Dim tables = If(a.TriggerActionType = TriggerActionType.Insert, "", "OLD TABLE AS deleted ") & If(a.TriggerActionType = TriggerActionType.Delete, "", "NEW TABLE AS inserted")
+            Exec($"CREATE TRIGGER {Translator.Ident(s.Name.BaseIdentifier.Value & "_" & ev)} AFTER {ev} ON {ObjectName(s.TriggerObject.Name)} REFERENCING {tables} FOR EACH STATEMENT EXECUTE FUNCTION {name}()")
+        Next
+    End Sub
+
+    ''' <summary>The statements a trigger body runs (SET options left out).</summary>
+    Private Shared Iterator Function TriggerStatements(list As IList(Of TSqlStatement)) As IEnumerable(Of TSqlStatement)
+        For Each st In list
+            If TypeOf st Is BeginEndBlockStatement Then
+                For Each x In TriggerStatements(CType(st, BeginEndBlockStatement).StatementList.Statements) : Yield x : Next
+            ElseIf Not TypeOf st Is PredicateSetStatement Then
+                Yield st
+            End If
+        Next
+    End Function
 
     ''' <summary>CREATE DATABASE (T-SQL or load mode): a PostgreSQL database with the compatibility objects.</summary>
     Public Sub CreateDatabase(name As String, Optional u As String = Nothing, Optional p As String = Nothing)

@@ -42,6 +42,27 @@ Public Class DatabaseTests
     End Sub
 
     <Fact>
+    Public Sub NewCustomersAreNumberedInTurn()
+        Using db As New TorriTixDataContext
+            Dim highest = db.tbl_Customers.Max(Function(c) c.col_CustomerNumber).Value
+            Dim first As New tbl_Customer With {.col_Customer = "Zq28 A"}, second As New tbl_Customer With {.col_Customer = "Zq28 B"}
+            Try
+                db.tbl_Customers.InsertOnSubmit(first)
+                db.SubmitChanges()
+                db.tbl_Customers.InsertOnSubmit(second)
+                db.SubmitChanges()
+                Assert.Equal({highest + 1, highest + 2}, {first.col_CustomerNumber.Value, second.col_CustomerNumber.Value})
+                first.col_FirstName = "Zq"
+                db.SubmitChanges()
+                Dim merge As New TorriTixDataContext.RichTextTemplateContent(db)
+                Assert.Equal(CStr(highest + 1), merge.ChangeMergeCodesIntoActualValuesMail(Torritix.Common.Bll.MergeCodes.CustomerNo.Id, Nothing, first, Nothing, Nothing))
+            Finally
+                db.ExecuteCommand("DELETE FROM tbl_Customer WHERE col_ID IN ({0}, {1})", first.col_ID, second.col_ID)
+            End Try
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub ActiveAnimalAndOwnerByNameFindsAnimalByNameStart()
         Using db As New TorriTixDataContext
             Dim rows = db.usp_ActiveAnimalAndOwnerByName("Fi").ToList()

@@ -7459,6 +7459,33 @@ BEGIN
 END
 GO
 
+-- A new customer without a number gets the next one after the highest given (in turn when several come at once).
+CREATE TRIGGER [dbo].[trg_tbl_Customer_CustomerNumber] ON [dbo].[tbl_Customer] AFTER INSERT
+AS
+BEGIN
+    SET NOCOUNT ON
+    UPDATE [dbo].[tbl_Customer]
+       SET [col_CustomerNumber] = (SELECT COALESCE(MAX(c.[col_CustomerNumber]), 0) FROM [dbo].[tbl_Customer] c)
+                                + (SELECT COUNT(*) FROM inserted i WHERE i.[col_CustomerNumber] IS NULL AND i.[col_ID] <= [tbl_Customer].[col_ID])
+     WHERE [col_CustomerNumber] IS NULL AND [col_ID] IN (SELECT i.[col_ID] FROM inserted i)
+END
+GO
+
+-- A new journal without a number gets the next one within its prefix (none being a prefix of its own) and year.
+CREATE TRIGGER [dbo].[trg_tbl_Journal_JournalNo] ON [dbo].[tbl_Journal] AFTER INSERT
+AS
+BEGIN
+    SET NOCOUNT ON
+    UPDATE [dbo].[tbl_Journal]
+       SET [col_JournalNo] = (SELECT COALESCE(MAX(j.[col_JournalNo]), 0) FROM [dbo].[tbl_Journal] j
+                               WHERE ISNULL(j.[col_JournalPrefix], '') = ISNULL([tbl_Journal].[col_JournalPrefix], '') AND j.[col_JournalYear] = [tbl_Journal].[col_JournalYear])
+                           + (SELECT COUNT(*) FROM inserted i
+                               WHERE i.[col_JournalNo] IS NULL AND i.[col_ID] <= [tbl_Journal].[col_ID]
+                                 AND ISNULL(i.[col_JournalPrefix], '') = ISNULL([tbl_Journal].[col_JournalPrefix], '') AND i.[col_JournalYear] = [tbl_Journal].[col_JournalYear])
+     WHERE [col_JournalNo] IS NULL AND [col_ID] IN (SELECT i.[col_ID] FROM inserted i)
+END
+GO
+
 -- The language of each translation row and of a user is one of tbl_Country's cultures.
 ALTER TABLE [dbo].[tbl_AnimalColorTranslation] ADD CONSTRAINT [FK_tbl_AnimalColorTranslation_col_LanguageCode] FOREIGN KEY ([col_LanguageCode]) REFERENCES [dbo].[tbl_Country] ([col_Culturename])
 GO
