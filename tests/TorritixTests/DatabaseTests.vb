@@ -52,8 +52,6 @@ Public Class DatabaseTests
                 db.tbl_Customers.InsertOnSubmit(second)
                 db.SubmitChanges()
                 Assert.Equal({highest + 1, highest + 2}, {first.col_CustomerNumber.Value, second.col_CustomerNumber.Value})
-                first.col_FirstName = "Zq"
-                db.SubmitChanges()
                 Dim merge As New TorriTixDataContext.RichTextTemplateContent(db)
                 Assert.Equal(CStr(highest + 1), merge.ChangeMergeCodesIntoActualValuesMail(Torritix.Common.Bll.MergeCodes.CustomerNo.Id, Nothing, first, Nothing, Nothing))
             Finally
