@@ -708,11 +708,12 @@ Partial Public Class Main
                 Catch ex As NullReferenceException
                 Finally
                     ' These steps run on every path through the dispatch, including exceptions.
-                    ' The wait form is closed, queued messages are processed, and the click count
-                    ' is cleared so the next click on this link counts as a first click. The
-                    ' default cursor is then restored.
+                    ' The wait form is closed, queued messages are processed while the window is
+                    ' open (once a click has closed it, Mono's DoEvents would take the quit message
+                    ' that ends the program), and the click count is cleared so the next click on
+                    ' this link counts as a first click. The default cursor is then restored.
                     HideWaitForm()
-                    Application.DoEvents()
+                    If Not IsDisposed Then Application.DoEvents()
                     If e.Link IsNot Nothing Then
                         e.Link.ClickCount = 0
                     End If
