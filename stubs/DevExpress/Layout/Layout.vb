@@ -1,5 +1,6 @@
 ' Stands in for DevExpress.XtraLayout: a layout control that places each item's control and caption at the item's designed rectangle,
-' stretches the items on the right and bottom edges with the control, and closes up rows and columns whose items are all hidden.
+' stretches the items on the right and bottom edges with the control, closes up rows and columns whose items are all hidden,
+' and gives the items' controls the tab order of the layout.
 Imports DevExpress.Utils
 Imports DevExpress.XtraLayout.Utils
 
@@ -668,6 +669,8 @@ Namespace DevExpress.XtraLayout
         Private mRoot As LayoutControlGroup
         Private mInit As Boolean
         Private mArranging As Boolean
+        ''' <summary>Each control's tab index as Controls.Add (or the last tab ordering here) gave it.</summary>
+        Private ReadOnly mGivenTabIndex As New Dictionary(Of Control, Integer)
 
         Public Sub New()
             HiddenItems = New HiddenItemCollection(Me)
@@ -726,10 +729,40 @@ Namespace DevExpress.XtraLayout
                     h.HideControls()
                 Next
                 If mRoot.ShownAtRuntime Then mRoot.Arrange(New Rectangle(Point.Empty, ClientSize)) Else mRoot.HideControls()
+                ' The automatic tab order; with it off, the tab indexes the designer gave stand (none given, as where a
+                ' form's resources hold none, the layout's order too).
+                If OptionsFocus.EnableAutoTabOrder OrElse mGivenTabIndex.All(Function(p) p.Key.TabIndex = p.Value) Then OrderTabs(mRoot, 0)
             Finally
                 mArranging = False
             End Try
             Invalidate()
+        End Sub
+
+        ''' <summary>Gives the items' controls the tab order of the layout, group by group: row by row from the top,
+        ''' left to right (column by column for DownThenAcross). Returns the next tab index.</summary>
+        Private Function OrderTabs(g As LayoutControlGroup, index As Integer) As Integer
+            Dim across = OptionsFocus.MoveFocusDirection = MoveFocusDirection.AcrossThenDown
+            For Each i In g.ItemList.OrderBy(Function(x) If(across, x.Bounds.Top, x.Bounds.Left)).ThenBy(Function(x) If(across, x.Bounds.Left, x.Bounds.Top))
+                Dim c = If(TypeOf i Is LayoutControlItem, DirectCast(i, LayoutControlItem).Control, Nothing)
+                If c IsNot Nothing AndAlso c.Parent Is Me Then
+                    c.TabIndex = index
+                    mGivenTabIndex(c) = index
+                    index += 1
+                ElseIf TypeOf i Is LayoutControlGroup Then
+                    index = OrderTabs(DirectCast(i, LayoutControlGroup), index)
+                End If
+            Next
+            Return index
+        End Function
+
+        Protected Overrides Sub OnControlAdded(e As ControlEventArgs)
+            MyBase.OnControlAdded(e)
+            mGivenTabIndex(e.Control) = e.Control.TabIndex
+        End Sub
+
+        Protected Overrides Sub OnControlRemoved(e As ControlEventArgs)
+            MyBase.OnControlRemoved(e)
+            mGivenTabIndex.Remove(e.Control)
         End Sub
 
         Protected Overrides Sub OnPaint(e As PaintEventArgs)
