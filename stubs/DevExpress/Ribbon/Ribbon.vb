@@ -1,4 +1,4 @@
-' Stands in for DevExpress.XtraBars.Ribbon: a ribbon (page tabs, groups of item buttons, quick access toolbar, application menu) and its status bar, on Windows Forms controls.
+' Stands in for DevExpress.XtraBars.Ribbon: a ribbon (page tabs, groups of item buttons, quick access toolbar, page-header links, application menu) and its status bar, on Windows Forms controls.
 Imports DevExpress.Utils
 Imports DevExpress.XtraEditors.Repository
 
@@ -62,7 +62,8 @@ Namespace DevExpress.XtraBars.Ribbon
             Manager = New BarManager() With {.Ribbon = Me}
             Pages = New RibbonPageCollection(Me)
             Toolbar = New RibbonQuickAccessToolbar(Me)
-            PageHeaderItemLinks = New BarItemLinkCollection(Me)
+            ' Page-header links sit after the page tabs with their captions (as small items with text in a ribbon).
+            PageHeaderItemLinks = New BarItemLinkCollection(Me) With {.ShowsCaptions = True}
             TotalPageCategory = New RibbonPageCategory(Me)
             ExpandCollapseItem = New BarButtonItem() With {.Caption = ChrW(&H25B4), .Name = "ExpandCollapseItem"}
             AddHandler ExpandCollapseItem.ItemClick, Sub(s, e) Minimized = Not Minimized
