@@ -449,14 +449,27 @@ Public Class MainWindowTests
     End Sub
 
     <Fact>
-    Public Sub FileCloseWithScreensOpenEndsTheMainWindow()
+    Public Sub FileCloseWithScreensOpenEndsTheMainWindowAndItsMessageLoop()
         Dim userId = NewUser()
         Dim forms = Program.GetType("Torritix.Journal.My.MyProject").GetProperty("Forms", All).GetValue(Nothing)
         Try
             WithMain(Sub(main)
                          Login.CompleteFormAuthenticationAndSetDepartment(Nothing, userId, Nothing)
                          main.MainHandler.OpenSingleInstance(GetType(Torritix.Customers.CustomerForm))
-                         CType(Member(main, "BarButtonItemClose"), DevExpress.XtraBars.BarItem).PerformClick()
+                         ' Clicked from the window's message loop, as the program runs it (Application.Run); the loop must end
+                         ' with the window (after 10 s the test ends it itself).
+                         Dim context As New ApplicationContext(main)
+                         Dim ticks = 0
+                         Dim t As New Timer With {.Interval = 100}
+                         AddHandler t.Tick, Sub()
+                                                ticks += 1
+                                                If ticks = 1 Then CType(Member(main, "BarButtonItemClose"), DevExpress.XtraBars.BarItem).PerformClick()
+                                                If ticks = 100 Then context.MainForm = Nothing : context.ExitThread()
+                                            End Sub
+                         t.Start()
+                         Application.Run(context)
+                         t.Dispose()
+                         Assert.InRange(ticks, 1, 99)
                          Assert.Equal(0, User.UserId)
                          Assert.True(main.IsDisposed)
                          ' A requery the click's message pump ran after the close made the default window anew: drop it.

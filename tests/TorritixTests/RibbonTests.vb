@@ -62,6 +62,23 @@ Public Class RibbonTests
     End Sub
 
     <Fact>
+    Public Sub HelpButtonBesideThePageTabsOpensTheHelpTree()
+        SignIn(1, "admin", True)
+        WithMain(Sub(main)
+                     Dim ribbon = CType(main.GetType().GetProperty("RibbonControl", All).GetValue(main), DevExpress.XtraBars.Ribbon.RibbonControl)
+                     Dim item = CType(main.GetType().GetProperty("BarButtonGlobalHelp", All).GetValue(main), DevExpress.XtraBars.BarItem)
+                     Dim header = ribbon.Controls.OfType(Of ToolStrip).Single()
+                     ' Its placeholder image is blank, so the caption is what can be seen.
+                     Dim button = header.Items.Cast(Of ToolStripItem).Single(Function(i) i.Text = item.Caption)
+                     Assert.True(button.Visible)
+                     Assert.Equal(ToolStripItemDisplayStyle.ImageAndText, button.DisplayStyle)
+                     button.PerformClick()
+                     Application.DoEvents()
+                     Assert.Single(main.MdiChildren.OfType(Of Torritix.Journal.HelpForm))
+                 End Sub)
+    End Sub
+
+    <Fact>
     Public Sub AccessCheckRefusesAScreenNoGroupOfTheRoleNames()
         SignIn(2, "user", False)
         WithMain(Sub(main)

@@ -44,6 +44,21 @@ Public Class SecurityUITests
         End Using
     End Sub
 
+    <Fact>
+    Public Sub TabInTheLoginGoesFromUserNameToPasswordToOk()
+        Using f As New LoginUserForm
+            f.Show()
+            Ctl(f, "TextEditUserName").Focus()
+            For Each name In {"TextEditPassword", "SimpleButtonOk"}
+                ' The Tab key as the message loop hands it to the focused control.
+                Dim focused = JournalTests.Descendants(f).First(Function(c) c.Focused)
+                Dim tab = Message.Create(focused.Handle, &H100, New IntPtr(Keys.Tab), IntPtr.Zero)
+                focused.PreProcessMessage(tab)
+                Assert.True(CType(Ctl(f, name), Control).ContainsFocus, name)
+            Next
+        End Using
+    End Sub
+
     ''' <summary>Answers every message box the screen shows with pAnswer (OK when it has no such button) and keeps its texts.</summary>
     Private Shared Function AnswerBoxes(pAnswer As DialogResult, pSeen As List(Of String)) As Timer
         Dim t As New Timer With {.Interval = 50}
