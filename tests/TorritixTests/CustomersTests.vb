@@ -117,6 +117,27 @@ Public Class CustomersTests
     End Sub
 
     <Fact>
+    Public Sub NewCustomerShowsTheNameItBuildsAndTabbingThroughKeepsIt()
+        Using f As New CustomerForm
+            f.Show()
+            ' The form opens on a new customer.
+            Dim created = CType(CType(Member(f, "bsCustomer"), BindingSource).Current, tbl_Customer)
+            ' Typed and left with Tab, field by field, through the Customer field to the next.
+            For Each field In {"Col_FirstNameTextEdit:Zqanna", "Col_LastNameTextEdit:Zqverify", "Col_CustomerTextEdit", "Col_BirthDateDateEdit"}
+                Dim parts = field.Split(":"c)
+                Dim edit = CType(Member(f, parts(0)), DevExpress.XtraEditors.BaseEdit)
+                edit.Focus()
+                If parts.Length > 1 Then CType(Member(edit, "Box"), TextBox).Text = parts(1)
+            Next
+            Assert.Contains("Zqverify", created.col_Customer)
+            Assert.Equal(created.col_Customer, CType(Member(f, "Col_CustomerTextEdit"), DevExpress.XtraEditors.BaseEdit).EditValue)
+            CType(Member(f, "BarButtonItemSave"), DevExpress.XtraBars.BarButtonItem).PerformClick()
+            Assert.True(created.col_ID > 0)
+            m_Ids.Add(created.col_ID)
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub PreferredVetOfACustomerFoundInTheFindBoxIsSavedAndCleared()
         Dim id = NewCustomer("Zqvet", "Zqpreferred")
         Using f As New CustomerForm

@@ -24,9 +24,18 @@ Namespace DevExpress.XtraEditors
         ''' <summary>
         ''' An empty EditValue is written to the data source as Nothing, as Windows Forms writes it to a Nullable or object
         ''' property; Mono's binding hands on DBNull, which such a property refuses (its Validating is then cancelled).
+        ''' A property of the current item changed by the item itself (a value it builds from others) is shown, as Windows
+        ''' Forms shows it; Mono's currency manager passes an item's change on to its bindings only while it edits.
         ''' </summary>
         Private Shared Sub OnBindingAdded(sender As Object, e As CollectionChangeEventArgs)
-            If e.Action = CollectionChangeAction.Add Then AddHandler CType(e.Element, Binding).Parse, Sub(s, p) If TypeOf p.Value Is DBNull Then p.Value = Nothing
+            If e.Action <> CollectionChangeAction.Add Then Return
+            Dim b = CType(e.Element, Binding)
+            AddHandler b.Parse, Sub(s, p) If TypeOf p.Value Is DBNull Then p.Value = Nothing
+            Dim list = TryCast(b.DataSource, IBindingList)
+            If list IsNot Nothing Then AddHandler list.ListChanged, Sub(s, l)
+                                                                       If l.ListChangedType = ListChangedType.ItemChanged AndAlso b.IsBinding AndAlso l.NewIndex = b.BindingManagerBase.Position AndAlso
+                                                                          (l.PropertyDescriptor Is Nothing OrElse l.PropertyDescriptor.Name = b.BindingMemberInfo.BindingField) Then b.ReadValue()
+                                                                   End Sub
         End Sub
 
         Public ReadOnly Property Properties As RepositoryItem
