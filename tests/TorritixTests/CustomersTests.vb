@@ -220,6 +220,36 @@ Public Class CustomersTests
     End Sub
 
     <Fact>
+    Public Sub NewAddressJoinsTheShownListAndSavesTheContactsTypedForIt()
+        Dim repository As New AddressRepository
+        Dim previous As New AddressView With {.Name = "Zqaddress before"}
+        previous.Contacts.Add(New ContactView With {.ContactTypeID = 3, .Value = "031-111111"})
+        repository.Save(previous)
+        m_Ids.Add(previous.ID)
+        Dim created As AddressView
+        Using f As New AddressForm
+            f.Show()
+            Dim view = CType(Member(f, "gvAddress"), DevExpress.XtraGrid.Views.Grid.GridView)
+            Dim contacts = CType(Member(f, "gvContactTypes"), DevExpress.XtraGrid.Views.Grid.GridView)
+            view.FocusedRowHandle = Enumerable.Range(0, view.RowCount).First(Function(h) CType(view.GetRow(h), AddressView).ID = previous.ID)
+            Assert.Equal(1, contacts.RowCount)
+            CType(Member(f, "barNew"), DevExpress.XtraBars.BarItem).PerformClick()
+            created = CType(view.GetFocusedRow(), AddressView)
+            Assert.Equal(0, created.ID)
+            Assert.Equal(0, contacts.RowCount)
+            CType(Member(f, "txtName"), DevExpress.XtraEditors.TextEdit).EditValue = "Zqaddress new"
+            contacts.AddNewRow()
+            contacts.SetRowCellValue(DevExpress.XtraGrid.GridControl.NewItemRowHandle, "ContactTypeID", 4)
+            contacts.SetRowCellValue(DevExpress.XtraGrid.GridControl.NewItemRowHandle, "Value", "031-222222")
+            Assert.True(contacts.UpdateCurrentRow())
+            CType(Member(f, "barSave"), DevExpress.XtraBars.BarItem).PerformClick()
+        End Using
+        m_Ids.Add(created.ID)
+        Assert.Equal("031-222222", Assert.Single(New AddressContactRepository(created).FindAll()).Value)
+        Assert.Equal("031-111111", Assert.Single(New AddressContactRepository(previous).FindAll()).Value)
+    End Sub
+
+    <Fact>
     Public Sub DeletedAddressLeavesTheSearchedList()
         Dim repository As New AddressRepository
         Dim addresses = {"Zqdel a", "Zqdel b", "Zqdel c"}.Select(Function(n) New AddressView With {.Name = n}).ToList()

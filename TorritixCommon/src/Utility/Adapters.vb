@@ -22,7 +22,6 @@ Namespace Torritix.Utility
         Private ReadOnly m_View As ColumnView
         Private ReadOnly m_Repository As IRootRepository(Of TModel)
         Private ReadOnly m_Details As New List(Of IDetailAdapter(Of TModel))
-        Private m_List As BindingList(Of TModel)
 
         Public Sub New(pView As ColumnView, pRepository As IRootRepository(Of TModel))
             m_View = pView
@@ -43,17 +42,16 @@ Namespace Torritix.Utility
             pDetail.ShowDetailsOf(FocusedModel)
         End Sub
 
-        ''' <summary>Adds a new record to the list and focuses it.</summary>
+        ''' <summary>Adds a new record to the list the grid shows (the form may have put its own there) and focuses it.</summary>
         Public Sub Add(pModel As TModel)
-            m_List.Add(pModel)
+            CType(m_View.GridControl.DataSource, IList).Add(pModel)
             m_View.RefreshData()
             Focus(pModel)
         End Sub
 
         Public Sub Reload()
             Dim focused = FocusedModel
-            m_List = New BindingList(Of TModel)(m_Repository.FindAll())
-            m_View.GridControl.DataSource = m_List
+            m_View.GridControl.DataSource = New BindingList(Of TModel)(m_Repository.FindAll())
             m_View.RefreshData()
             If focused IsNot Nothing Then Focus(focused)
             ShowDetails()
