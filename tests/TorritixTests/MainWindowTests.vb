@@ -468,6 +468,39 @@ Public Class MainWindowTests
     End Sub
 
     <Fact>
+    Public Sub ViewOnlyScreenWritesNothingUntilItsRightIsFull()
+        Dim roles = Function()
+                        Using db As New TorriTixDataContext
+                            Return db.tbl_UserRoleNames.Count()
+                        End Using
+                    End Function
+        Dim before = roles()
+        Dim seen As New List(Of String)
+        Dim answering = AnswerDialogs("SimpleButtonCancel", seen)
+        Try
+            WithMain(Sub(main)
+                         ' Reception (user) only reads the users' group, which holds Roles And Access.
+                         Login.CompleteFormAuthenticationAndSetDepartment(Nothing, 2, Nothing)
+                         Dim form = main.MainHandler.OpenSingleInstance(GetType(Torritix.Security.UI.UserRoleAccessControlForm))
+                         Dim command = Function(pName As String) CType(Member(form, pName), DevExpress.XtraBars.BarItem)
+                         command("BarButtonItemNew").PerformClick()
+                         command("BarButtonItemSave").PerformClick()
+                         Assert.Equal(before, roles())
+                         Assert.False(CType(Member(form, "LookUpEditUserRoleName"), DevExpress.XtraEditors.BaseEdit).Properties.ReadOnly)
+                         Login.CompleteFormAuthenticationAndSetDepartment(Nothing, 1, Nothing)
+                         Assert.Equal(Authorization.FormAccessEnum.FullAccess, main.MainHandler.GetFormAccessRights(form, ""))
+                         Assert.True(command("BarButtonItemNew").Enabled)
+                     End Sub)
+        Finally
+            answering.Dispose()
+            Using db As New TorriTixDataContext
+                ' The name a new role has until one is typed.
+                db.ExecuteCommand("DELETE FROM tbl_UserRoleName WHERE col_UserRoleName = {0}", "[" & Torritix.Common.Resources.StringsRes.Role & "]")
+            End Using
+        End Try
+    End Sub
+
+    <Fact>
     Public Sub TestModeSettingTakesTheTestConnectionsAtStart()
         Dim clinic = Torritix.AppConfig.Database.GetClinicConnectionString()
         Dim binaries = Torritix.AppConfig.Database.LoadBinariesConnectionString()

@@ -66,7 +66,10 @@ Namespace Torritix.Common.Bll
 
         Private Shared ReadOnly Changed As New ConditionalWeakTable(Of Form, List(Of Action))
 
-        ''' <summary>Every editor, text box and grid of the form becomes read-only, except controls tagged "NotReadOnly".</summary>
+        ''' <summary>
+        ''' Every editor, text box and grid of the form becomes read-only and its bar commands that write (New, Save, Delete)
+        ''' do nothing, except controls and items tagged "NotReadOnly".
+        ''' </summary>
         Public Shared Sub MakeControlReadOnly(pForm As Form)
             If pForm Is Nothing Then Return
             Dim undo = Changed.GetValue(pForm, Function(f) New List(Of Action))
@@ -105,6 +108,14 @@ Namespace Torritix.Common.Bll
                         view.OptionsBehavior.ReadOnly = True
                         pUndo.Add(Sub() view.OptionsBehavior.ReadOnly = False)
                     End If
+                ElseIf TypeOf c Is DevExpress.XtraBars.BarDockControl AndAlso DirectCast(c, DevExpress.XtraBars.BarDockControl).Manager IsNot Nothing Then
+                    For Each item As DevExpress.XtraBars.BarItem In DirectCast(c, DevExpress.XtraBars.BarDockControl).Manager.Items
+                        If item.Enabled AndAlso Not (TypeOf item.Tag Is String AndAlso CStr(item.Tag) = "NotReadOnly") AndAlso
+                           {"New", "Save", "Delete"}.Any(Function(w) item.Name.EndsWith(w)) Then
+                            item.Enabled = False
+                            pUndo.Add(Sub() item.Enabled = True)
+                        End If
+                    Next
                 End If
                 If c.HasChildren Then MakeReadOnly(c, pUndo)
             Next
