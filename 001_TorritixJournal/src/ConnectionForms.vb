@@ -42,10 +42,21 @@ Public Class ConnectionDevExForm
             m_Builder.InitialCatalog = m_Database.Text
             m_Builder.UserID = m_User.Text
             m_Builder.Password = m_Password.Text
+            ' A user given signs in with it (the default test-mode string has Windows sign-in); none, with Windows sign-in.
+            m_Builder.IntegratedSecurity = m_User.Text = ""
             Return m_Builder.ConnectionString
         End Get
         Set(value As String)
-            m_Builder = New SqlConnectionStringBuilder(value)
+            ' Taken part by part: a keyword Mono's SqlClient does not take (Asynchronous Processing, which the default
+            ' test-mode string holds) is dropped.
+            m_Builder = New SqlConnectionStringBuilder
+            Dim parts As New Global.System.Data.Common.DbConnectionStringBuilder With {.ConnectionString = value}
+            For Each key As String In parts.Keys
+                Try
+                    m_Builder(key) = parts(key)
+                Catch ex As Exception When TypeOf ex Is ArgumentException OrElse TypeOf ex Is NotSupportedException
+                End Try
+            Next
             m_Server.Text = m_Builder.DataSource
             m_Database.Text = m_Builder.InitialCatalog
             m_User.Text = m_Builder.UserID

@@ -528,6 +528,38 @@ Public Class MainWindowTests
     End Sub
 
     <Fact>
+    Public Sub TestModeConnectionEditorOpensOnTheDefaultTestString()
+        Dim shown As New List(Of String)
+        Dim answer As New Timer With {.Interval = 100}
+        AddHandler answer.Tick, Sub()
+                                    For Each f In Application.OpenForms.OfType(Of ConnectionDevExForm)().Where(Function(x) x.Visible).ToList()
+                                        shown.Add(CType(Member(f, "m_Server"), TextBox).Text & " / " & CType(Member(f, "m_Database"), TextBox).Text)
+                                        f.DialogResult = DialogResult.Cancel
+                                    Next
+                                End Sub
+        Using key = Microsoft.Win32.Registry.CurrentUser.CreateSubKey("Software\TorriTix\Clinic")
+            key.DeleteValue("TestModeLanbetixClinic ConnectionString", False)
+        End Using
+        Try
+            ' With no test connection stored, the program stores its default one.
+            ConfigureConnections.SetTestConnection()
+            answer.Start()
+            Using f As New TestModeConnectionForm
+                f.Show()
+                Run(f, "ClinicConnectionStringRepositoryItemButtonEdit_ButtonClick", Nothing, Nothing)
+            End Using
+            Assert.Equal({"dbserver.example / Lanbetix Clinic"}, shown)
+        Finally
+            answer.Dispose()
+            Using key = Microsoft.Win32.Registry.CurrentUser.CreateSubKey("Software\TorriTix\Clinic")
+                key.DeleteValue("TestModeLanbetixClinic ConnectionString", False)
+                key.DeleteValue("TestModeLanbetixBinaries ConnectionString", False)
+            End Using
+            JournalTests.UseStandIn()
+        End Try
+    End Sub
+
+    <Fact>
     Public Sub LayoutsMenuScreenFocusAndPickedPatientRecordReachTheirHandlers()
         Dim userId = NewUser()
         Try
