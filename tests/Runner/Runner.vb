@@ -1,6 +1,9 @@
 Imports System.Reflection
 Imports System.Reflection.Emit
 
+' My.Application.Info reads the entry assembly, here this runner: it names the product as the program's assembly does.
+<Assembly: AssemblyProduct("TorriTix")>
+
 ''' <summary>
 ''' Starts the program the way its own start does, but behind the licence check: the start-up
 ''' (MyApplication_Startup), the main window (My.Forms.Main) and the steps of its first show run
