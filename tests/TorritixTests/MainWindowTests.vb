@@ -537,12 +537,16 @@ Public Class MainWindowTests
                                         f.DialogResult = DialogResult.Cancel
                                     Next
                                 End Sub
+        Dim clinic = Torritix.AppConfig.Database.GetClinicConnectionString()
+        Dim binaries = Torritix.AppConfig.Database.LoadBinariesConnectionString()
         Using key = Microsoft.Win32.Registry.CurrentUser.CreateSubKey("Software\TorriTix\Clinic")
             key.DeleteValue("TestModeLanbetixClinic ConnectionString", False)
         End Using
         Try
-            ' With no test connection stored, the program stores its default one.
+            ' With no test connection stored, the program stores its default one (and uses it: back to the stand-in's).
             ConfigureConnections.SetTestConnection()
+            ConfigureConnections.UseClinicConnectionString(clinic)
+            ConfigureConnections.UseBinariesConnectionString(binaries)
             answer.Start()
             Using f As New TestModeConnectionForm
                 f.Show()
@@ -555,7 +559,6 @@ Public Class MainWindowTests
                 key.DeleteValue("TestModeLanbetixClinic ConnectionString", False)
                 key.DeleteValue("TestModeLanbetixBinaries ConnectionString", False)
             End Using
-            JournalTests.UseStandIn()
         End Try
     End Sub
 
