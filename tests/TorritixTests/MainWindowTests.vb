@@ -537,16 +537,12 @@ Public Class MainWindowTests
                                         f.DialogResult = DialogResult.Cancel
                                     Next
                                 End Sub
-        Dim clinic = Torritix.AppConfig.Database.GetClinicConnectionString()
-        Dim binaries = Torritix.AppConfig.Database.LoadBinariesConnectionString()
+        ' The test connection the program stores when none is (SetTestConnection, which would also use it).
+        Dim defaultString = GetType(ConfigureConnections).GetMethod("GetDefaultTestModeConnectionString", All).Invoke(Nothing, {Torritix.AppConfig.Enums.DatabaseEnum.Clinic})
         Using key = Microsoft.Win32.Registry.CurrentUser.CreateSubKey("Software\TorriTix\Clinic")
-            key.DeleteValue("TestModeLanbetixClinic ConnectionString", False)
+            key.SetValue("TestModeLanbetixClinic ConnectionString", defaultString)
         End Using
         Try
-            ' With no test connection stored, the program stores its default one (and uses it: back to the stand-in's).
-            ConfigureConnections.SetTestConnection()
-            ConfigureConnections.UseClinicConnectionString(clinic)
-            ConfigureConnections.UseBinariesConnectionString(binaries)
             answer.Start()
             Using f As New TestModeConnectionForm
                 f.Show()
@@ -555,9 +551,11 @@ Public Class MainWindowTests
             Assert.Equal({"dbserver.example / Lanbetix Clinic"}, shown)
         Finally
             answer.Dispose()
+            ' A requery an earlier window's timer ran in the dialog's message loop made the default window anew: drop it.
+            Dim forms = Program.GetType("Torritix.Journal.My.MyProject").GetProperty("Forms", All).GetValue(Nothing)
+            forms.GetType().GetProperty("Main", All).SetValue(forms, Nothing)
             Using key = Microsoft.Win32.Registry.CurrentUser.CreateSubKey("Software\TorriTix\Clinic")
                 key.DeleteValue("TestModeLanbetixClinic ConnectionString", False)
-                key.DeleteValue("TestModeLanbetixBinaries ConnectionString", False)
             End Using
         End Try
     End Sub
