@@ -117,6 +117,27 @@ Public Class CustomersTests
     End Sub
 
     <Fact>
+    Public Sub NewCustomerShowsTheNameItBuildsAndTabbingThroughKeepsIt()
+        Using f As New CustomerForm
+            f.Show()
+            ' The form opens on a new customer.
+            Dim created = CType(CType(Member(f, "bsCustomer"), BindingSource).Current, tbl_Customer)
+            ' Typed and left with Tab, field by field, through the Customer field to the next.
+            For Each field In {"Col_FirstNameTextEdit:Zqanna", "Col_LastNameTextEdit:Zqverify", "Col_CustomerTextEdit", "Col_BirthDateDateEdit"}
+                Dim parts = field.Split(":"c)
+                Dim edit = CType(Member(f, parts(0)), DevExpress.XtraEditors.BaseEdit)
+                edit.Focus()
+                If parts.Length > 1 Then CType(Member(edit, "Box"), TextBox).Text = parts(1)
+            Next
+            Assert.Contains("Zqverify", created.col_Customer)
+            Assert.Equal(created.col_Customer, CType(Member(f, "Col_CustomerTextEdit"), DevExpress.XtraEditors.BaseEdit).EditValue)
+            CType(Member(f, "BarButtonItemSave"), DevExpress.XtraBars.BarButtonItem).PerformClick()
+            Assert.True(created.col_ID > 0)
+            m_Ids.Add(created.col_ID)
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub PreferredVetOfACustomerFoundInTheFindBoxIsSavedAndCleared()
         Dim id = NewCustomer("Zqvet", "Zqpreferred")
         Using f As New CustomerForm
@@ -196,6 +217,36 @@ Public Class CustomersTests
                 Assert.Equal(name, nameEdit.EditValue)
             Next
         End Using
+    End Sub
+
+    <Fact>
+    Public Sub NewAddressJoinsTheShownListAndSavesTheContactsTypedForIt()
+        Dim repository As New AddressRepository
+        Dim previous As New AddressView With {.Name = "Zqaddress before"}
+        previous.Contacts.Add(New ContactView With {.ContactTypeID = 3, .Value = "031-111111"})
+        repository.Save(previous)
+        m_Ids.Add(previous.ID)
+        Dim created As AddressView
+        Using f As New AddressForm
+            f.Show()
+            Dim view = CType(Member(f, "gvAddress"), DevExpress.XtraGrid.Views.Grid.GridView)
+            Dim contacts = CType(Member(f, "gvContactTypes"), DevExpress.XtraGrid.Views.Grid.GridView)
+            view.FocusedRowHandle = Enumerable.Range(0, view.RowCount).First(Function(h) CType(view.GetRow(h), AddressView).ID = previous.ID)
+            Assert.Equal(1, contacts.RowCount)
+            CType(Member(f, "barNew"), DevExpress.XtraBars.BarItem).PerformClick()
+            created = CType(view.GetFocusedRow(), AddressView)
+            Assert.Equal(0, created.ID)
+            Assert.Equal(0, contacts.RowCount)
+            CType(Member(f, "txtName"), DevExpress.XtraEditors.TextEdit).EditValue = "Zqaddress new"
+            contacts.AddNewRow()
+            contacts.SetRowCellValue(DevExpress.XtraGrid.GridControl.NewItemRowHandle, "ContactTypeID", 4)
+            contacts.SetRowCellValue(DevExpress.XtraGrid.GridControl.NewItemRowHandle, "Value", "031-222222")
+            Assert.True(contacts.UpdateCurrentRow())
+            CType(Member(f, "barSave"), DevExpress.XtraBars.BarItem).PerformClick()
+        End Using
+        m_Ids.Add(created.ID)
+        Assert.Equal("031-222222", Assert.Single(New AddressContactRepository(created).FindAll()).Value)
+        Assert.Equal("031-111111", Assert.Single(New AddressContactRepository(previous).FindAll()).Value)
     End Sub
 
     <Fact>

@@ -482,6 +482,39 @@ Public Class MainWindowTests
     End Sub
 
     <Fact>
+    Public Sub ViewOnlyScreenWritesNothingUntilItsRightIsFull()
+        Dim roles = Function()
+                        Using db As New TorriTixDataContext
+                            Return db.tbl_UserRoleNames.Count()
+                        End Using
+                    End Function
+        Dim before = roles()
+        Dim seen As New List(Of String)
+        Dim answering = AnswerDialogs("SimpleButtonCancel", seen)
+        Try
+            WithMain(Sub(main)
+                         ' Reception (user) only reads the users' group, which holds Roles And Access.
+                         Login.CompleteFormAuthenticationAndSetDepartment(Nothing, 2, Nothing)
+                         Dim form = main.MainHandler.OpenSingleInstance(GetType(Torritix.Security.UI.UserRoleAccessControlForm))
+                         Dim command = Function(pName As String) CType(Member(form, pName), DevExpress.XtraBars.BarItem)
+                         command("BarButtonItemNew").PerformClick()
+                         command("BarButtonItemSave").PerformClick()
+                         Assert.Equal(before, roles())
+                         Assert.False(CType(Member(form, "LookUpEditUserRoleName"), DevExpress.XtraEditors.BaseEdit).Properties.ReadOnly)
+                         Login.CompleteFormAuthenticationAndSetDepartment(Nothing, 1, Nothing)
+                         Assert.Equal(Authorization.FormAccessEnum.FullAccess, main.MainHandler.GetFormAccessRights(form, ""))
+                         Assert.True(command("BarButtonItemNew").Enabled)
+                     End Sub)
+        Finally
+            answering.Dispose()
+            Using db As New TorriTixDataContext
+                ' The name a new role has until one is typed.
+                db.ExecuteCommand("DELETE FROM tbl_UserRoleName WHERE col_UserRoleName = {0}", "[" & Torritix.Common.Resources.StringsRes.Role & "]")
+            End Using
+        End Try
+    End Sub
+
+    <Fact>
     Public Sub TestModeSettingTakesTheTestConnectionsAtStart()
         Dim clinic = Torritix.AppConfig.Database.GetClinicConnectionString()
         Dim binaries = Torritix.AppConfig.Database.LoadBinariesConnectionString()
@@ -506,6 +539,39 @@ Public Class MainWindowTests
                          Run(main, "SetConnection")
                      End Try
                  End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub TestModeConnectionEditorOpensOnTheDefaultTestString()
+        Dim shown As New List(Of String)
+        Dim answer As New Timer With {.Interval = 100}
+        AddHandler answer.Tick, Sub()
+                                    For Each f In Application.OpenForms.OfType(Of ConnectionDevExForm)().Where(Function(x) x.Visible).ToList()
+                                        shown.Add(CType(Member(f, "m_Server"), TextBox).Text & " / " & CType(Member(f, "m_Database"), TextBox).Text)
+                                        f.DialogResult = DialogResult.Cancel
+                                    Next
+                                End Sub
+        ' The test connection the program stores when none is (SetTestConnection, which would also use it).
+        Dim defaultString = GetType(ConfigureConnections).GetMethod("GetDefaultTestModeConnectionString", All).Invoke(Nothing, {Torritix.AppConfig.Enums.DatabaseEnum.Clinic})
+        Using key = Microsoft.Win32.Registry.CurrentUser.CreateSubKey("Software\TorriTix\Clinic")
+            key.SetValue("TestModeLanbetixClinic ConnectionString", defaultString)
+        End Using
+        Try
+            answer.Start()
+            Using f As New TestModeConnectionForm
+                f.Show()
+                Run(f, "ClinicConnectionStringRepositoryItemButtonEdit_ButtonClick", Nothing, Nothing)
+            End Using
+            Assert.Equal({"dbserver.example / Lanbetix Clinic"}, shown)
+        Finally
+            answer.Dispose()
+            ' A requery an earlier window's timer ran in the dialog's message loop made the default window anew: drop it.
+            Dim forms = Program.GetType("Torritix.Journal.My.MyProject").GetProperty("Forms", All).GetValue(Nothing)
+            forms.GetType().GetProperty("Main", All).SetValue(forms, Nothing)
+            Using key = Microsoft.Win32.Registry.CurrentUser.CreateSubKey("Software\TorriTix\Clinic")
+                key.DeleteValue("TestModeLanbetixClinic ConnectionString", False)
+            End Using
+        End Try
     End Sub
 
     <Fact>
