@@ -45,9 +45,10 @@ Partial Public Class Main
         BarStaticItemVersion.Caption = My.Application.Info.Version.ToString()
         Dim builder As New SqlClient.SqlConnectionStringBuilder(My.Settings.TorriTix_ClinicConnectionString)
         BarStaticItemConnection.Caption = builder.DataSource & " / " & builder.InitialCatalog
-        ' Its caption is in Main.resx; no designer line applies it.
+        ' Its caption is in Main.resx; no designer line applies it. Given in test mode only: signing in shows the
+        ' ApplicationMode item in either mode.
         Dim resources As New System.ComponentModel.ComponentResourceManager(GetType(Main))
-        resources.ApplyResources(BarStaticItemTestMode, BarStaticItemTestMode.Name)
+        If Settings.TestMode Then resources.ApplyResources(BarStaticItemTestMode, BarStaticItemTestMode.Name)
         BarStaticItemTestMode.Visibility = If(Settings.TestMode, BarItemVisibility.Always, BarItemVisibility.Never)
         DevExpress.XtraSplashScreen.SplashScreenManager.Default?.SendCommand(SplashScreen1.SplashScreenCommand.UpdateVersion, My.Application.Info.Version.ToString())
     End Sub
