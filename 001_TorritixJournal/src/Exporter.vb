@@ -33,7 +33,7 @@ Namespace Global.Lanbetix.Exporter
     End Class
 
     Public Class ExportDefinitionService
-        Private Shared Function Scalar(pSql As String, ParamArray pParameters() As Tuple(Of String, Object)) As Object
+        Friend Shared Function Scalar(pSql As String, ParamArray pParameters() As Tuple(Of String, Object)) As Object
             Using conn As New SqlConnection(Torritix.AppConfig.Database.ExistingConnectionString), cmd As New SqlCommand(pSql, conn)
                 For Each p In pParameters
                     cmd.Parameters.AddWithValue(p.Item1, p.Item2)
@@ -103,20 +103,12 @@ Namespace Global.Lanbetix.Exporter
             Dim data = Run(ExportDefinition.col_ExportQuery, pLockDate, pFrom, pTo)
             Dim rows As New DataSet
             rows.Tables.Add(data.Copy())
-            Using conn As New SqlConnection(Torritix.AppConfig.Database.ExistingConnectionString),
-                  cmd As New SqlCommand("INSERT INTO dbo.tbl_Export (col_ExportDefinitionID, col_Name, col_UserID, col_ExportDate, col_ExportedData, col_AccountClientID, col_ModeRunning, col_IsSynced) " &
-                                        "VALUES (@Definition, @Name, @User, @Date, @Data, @AccountClient, 0, @Synced); INSERT INTO dbo.tbl_AccountsExport (col_RDate) VALUES (@LockDate)", conn)
-                cmd.Parameters.AddWithValue("@Definition", pDefinitionId)
-                cmd.Parameters.AddWithValue("@Name", ExportDefinition.col_ExportName)
-                cmd.Parameters.AddWithValue("@User", Torritix.Security.User.UserId)
-                cmd.Parameters.AddWithValue("@Date", Date.Now)
-                cmd.Parameters.AddWithValue("@Data", rows.GetXml())
-                cmd.Parameters.AddWithValue("@AccountClient", Torritix.Security.User.AccountClientId)
-                cmd.Parameters.AddWithValue("@Synced", False)
-                cmd.Parameters.AddWithValue("@LockDate", pTo)
-                conn.Open()
-                cmd.ExecuteNonQuery()
-            End Using
+            ExportDefinitionService.Scalar("INSERT INTO dbo.tbl_Export (col_ExportDefinitionID, col_Name, col_UserID, col_ExportDate, col_ExportedData, col_AccountClientID, col_ModeRunning, col_IsSynced) " &
+                                           "VALUES (@Definition, @Name, @User, @Date, @Data, @AccountClient, 0, @Synced); INSERT INTO dbo.tbl_AccountsExport (col_RDate) VALUES (@LockDate)",
+                                           Tuple.Create(Of String, Object)("@Definition", pDefinitionId), Tuple.Create(Of String, Object)("@Name", ExportDefinition.col_ExportName),
+                                           Tuple.Create(Of String, Object)("@User", Torritix.Security.User.UserId), Tuple.Create(Of String, Object)("@Date", Date.Now),
+                                           Tuple.Create(Of String, Object)("@Data", rows.GetXml()), Tuple.Create(Of String, Object)("@AccountClient", Torritix.Security.User.AccountClientId),
+                                           Tuple.Create(Of String, Object)("@Synced", False), Tuple.Create(Of String, Object)("@LockDate", pTo))
             Return data
         End Function
     End Class
