@@ -21,7 +21,7 @@ Namespace Global.Lanbetix.Exporter
             result.ExportActive = If(CStr(x.Element("ExportActive")) = "Aktiv", ExportActive.Aktiv, ExportActive.Inaktiv)
             result.ExportDateRun = If(CStr(x.Element("ExportDateRun")), result.ExportDateRun)
             For Each t In x.Elements("ExportTime")
-                result.ExportTimes.Add(Tuple.Create(Of Object, Object)(CDate(t.Attribute("From")), CDate(t.Attribute("To"))))
+                result.ExportTimes.Add(Tuple.Create(Of Object, Object)(CStr(t.Attribute("From")), CStr(t.Attribute("To"))))
             Next
             Return result
         End Function

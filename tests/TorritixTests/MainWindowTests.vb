@@ -323,37 +323,66 @@ Public Class MainWindowTests
                  End Sub)
     End Sub
 
+    ''' <summary>Gives account export definition 1 active automated settings with these export times (Nothing: keeps its settings), and clicks Reports → Receipt Export.</summary>
+    Private Shared Sub ReceiptExport(pMain As Main, pExportTimes As String)
+        If pExportTimes IsNot Nothing Then
+            Using db As New TorriTixDataContext
+                db.ExecuteCommand("UPDATE tbl_AccountClientAutomatedExportSettings SET col_Settings = {0} WHERE col_AccountClientID = {1} AND col_ExportDefinitionID = 1", "<Settings><ExportActive>Aktiv</ExportActive>" & pExportTimes & "</Settings>", User.AccountClientId)
+            End Using
+        End If
+        Dim ribbon = CType(Member(pMain, "RibbonControl"), DevExpress.XtraBars.Ribbon.RibbonControl)
+        ribbon.Items.Cast(Of DevExpress.XtraBars.BarItem).First(Function(i) Equals(i.Tag, "ReceiptExportForm")).PerformClick()
+        Dim worker = CType(Member(pMain, "m_ExportWorker"), System.ComponentModel.BackgroundWorker)
+        Dim until = Date.Now.AddSeconds(20)
+        While worker.IsBusy AndAlso Date.Now < until
+            Application.DoEvents()
+            Threading.Thread.Sleep(50)
+        End While
+    End Sub
+
+    Private Shared Sub EndReceiptExports()
+        Using db As New TorriTixDataContext
+            db.ExecuteCommand("DELETE FROM tbl_Export WHERE col_ExportDefinitionID = 1")
+            db.ExecuteCommand("DELETE FROM tbl_AccountsExport")
+            db.ExecuteCommand("UPDATE tbl_AccountClientAutomatedExportSettings SET col_Settings = '<Settings><ExportActive>Inaktiv</ExportActive></Settings>' WHERE col_ExportDefinitionID = 1")
+        End Using
+    End Sub
+
     <Fact>
     Public Sub ReceiptExportKeepsTheBillsAndTheLockDateOncePerDay()
         WithMain(Sub(main)
                      Login.CompleteFormAuthenticationAndSetDepartment(Nothing, 1, Nothing)
-                     Using db As New TorriTixDataContext
-                         db.ExecuteCommand("UPDATE tbl_AccountClientAutomatedExportSettings SET col_Settings = '<Settings><ExportActive>Aktiv</ExportActive></Settings>' WHERE col_AccountClientID = {0} AND col_ExportDefinitionID = 1", User.AccountClientId)
-                     End Using
-                     Dim export = Sub()
-                                      Dim ribbon = CType(Member(main, "RibbonControl"), DevExpress.XtraBars.Ribbon.RibbonControl)
-                                      ribbon.Items.Cast(Of DevExpress.XtraBars.BarItem).First(Function(i) Equals(i.Tag, "ReceiptExportForm")).PerformClick()
-                                      Dim worker = CType(Member(main, "m_ExportWorker"), System.ComponentModel.BackgroundWorker)
-                                      Dim until = Date.Now.AddSeconds(20)
-                                      While worker.IsBusy AndAlso Date.Now < until
-                                          Application.DoEvents()
-                                          Threading.Thread.Sleep(50)
-                                      End While
-                                  End Sub
                      Try
-                         export()
-                         export()
+                         ReceiptExport(main, "")
+                         ReceiptExport(main, Nothing)
                          Using db As New TorriTixDataContext
                              Dim kept = db.ExecuteQuery(Of String)("SELECT col_ExportedData FROM tbl_Export WHERE col_ExportDefinitionID = 1 AND col_AccountClientID = {0} AND col_UserID = {1}", User.AccountClientId, User.UserId).Single()
                              Assert.Contains(1, XElement.Parse(kept).Elements().Select(Function(r) CInt(r.Element("col_ID"))))
                          End Using
                          Assert.Equal(Date.Today, Lanbetix.Exporter.Factory.Instance.GetExportDefinitionService.GetAccountingLockDate())
                      Finally
-                         Using db As New TorriTixDataContext
-                             db.ExecuteCommand("DELETE FROM tbl_Export WHERE col_ExportDefinitionID = 1")
-                             db.ExecuteCommand("DELETE FROM tbl_AccountsExport")
-                             db.ExecuteCommand("UPDATE tbl_AccountClientAutomatedExportSettings SET col_Settings = '<Settings><ExportActive>Inaktiv</ExportActive></Settings>' WHERE col_ExportDefinitionID = 1")
-                         End Using
+                         EndReceiptExports()
+                     End Try
+                 End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub ReceiptExportRunsInsideItsExportTimesAndTakesATimeThatDoesNotConvertAsOpen()
+        WithMain(Sub(main)
+                     Login.CompleteFormAuthenticationAndSetDepartment(Nothing, 1, Nothing)
+                     Dim exports = Function()
+                                       Using db As New TorriTixDataContext
+                                           Return db.ExecuteQuery(Of Integer)("SELECT COUNT(*) FROM tbl_Export WHERE col_ExportDefinitionID = 1").Single()
+                                       End Using
+                                   End Function
+                     Try
+                         ReceiptExport(main, String.Format("<ExportTime From=""{0:HH:mm}"" To=""{1:HH:mm}""/>", Date.Now.AddHours(1), Date.Now.AddHours(2)))
+                         Assert.Equal(0, exports())
+                         ReceiptExport(main, "<ExportTime From=""25:99"" To=""02:00""/>")
+                         Assert.Equal(1, exports())
+                         Assert.Equal(Date.Today, Lanbetix.Exporter.Factory.Instance.GetExportDefinitionService.GetAccountingLockDate())
+                     Finally
+                         EndReceiptExports()
                      End Try
                  End Sub)
     End Sub
