@@ -310,6 +310,43 @@ Public Class SecurityUITests
         End Try
     End Sub
 
+    <Fact>
+    Public Sub RightsAddedOneAtATimeAfterASaveAreEachSaved()
+        Login.CompleteFormAuthenticationAndSetDepartment(Nothing, 1, Nothing)
+        Dim seen As New List(Of String)
+        Dim answering = AnswerBoxes(DialogResult.OK, seen)
+        Try
+            Using f As New UserRoleAccessControlForm
+                f.Show()
+                Ctl(f, "BarButtonItemNew").PerformClick()
+                Ctl(f, "TextEditNewName").EditValue = "Test three rights"
+                Ctl(f, "BarButtonItemSave").PerformClick()
+                Dim view = CType(Ctl(f, "GridViewRolePermissions"), DevExpress.XtraGrid.Views.Grid.GridView)
+                For Each group In {"RibbonPageGroupCustomerRecords", "RibbonPageGroupRoster", "RibbonPageGroupBackup"}
+                    ' Given in the new-item row, the permission's editor still open when Save is pressed.
+                    view.SetRowCellValue(DevExpress.XtraGrid.GridControl.NewItemRowHandle, "col_MenuGroupName", group)
+                    view.FocusedColumn = view.Columns("col_AccessPermissionID")
+                    view.ShowEditor()
+                    view.ActiveEditor.EditValue = CInt(Authorization.FormAccessEnum.FullAccess)
+                    Ctl(f, "BarButtonItemSave").PerformClick()
+                Next
+            End Using
+            Using db As New TorriTixDataContext
+                Assert.Equal(3, db.tbl_UserRolesFormAccessRights.Count(Function(r) r.tbl_UserRoleName.col_UserRoleName = "Test three rights"))
+            End Using
+            Assert.Empty(seen)
+        Finally
+            answering.Stop()
+            Using db As New TorriTixDataContext
+                Dim made = db.tbl_UserRoleNames.Where(Function(r) r.col_UserRoleName = "Test three rights").ToList()
+                db.tbl_UserRolesFormAccessRights.DeleteAllOnSubmit(made.SelectMany(Function(r) r.tbl_UserRolesFormAccessRights))
+                db.tbl_UserRoleNames.DeleteAllOnSubmit(made)
+                db.SubmitChanges()
+            End Using
+            Login.LogOutUser()
+        End Try
+    End Sub
+
     Private Shared Sub DeleteTestConsents()
         Using db As New TorriTixDataContext
             Dim made = db.tbl_Consents.Where(Function(c) c.col_Title.StartsWith("Test consent")).ToList()

@@ -462,6 +462,13 @@ Namespace DevExpress.XtraGrid.Views.Base
         Protected Overridable Sub OnInitNewRow(rowHandle As Integer)
         End Sub
 
+        ' True while a new row (its list's new item) is being edited.
+        Friend ReadOnly Property EditsNewRow As Boolean
+            Get
+                Return _pendingNew IsNot Nothing
+            End Get
+        End Property
+
         Public Sub CancelUpdateCurrentRow()
             CloseEditorCore(False)
             If _pendingNew IsNot Nothing Then
@@ -525,6 +532,9 @@ Namespace DevExpress.XtraGrid.Views.Base
                 _inRefresh = True
                 Try
                     If TypeOf _list Is ICancelAddNew AndAlso i >= 0 Then DirectCast(_list, ICancelAddNew).EndNew(i)
+                    ' Mono's binding source ends only its own new item: the list beneath it is told too, as .NET's binding source does.
+                    Dim inner = If(TypeOf _list Is BindingSource, TryCast(DirectCast(_list, BindingSource).List, ICancelAddNew), Nothing)
+                    If inner IsNot Nothing Then inner.EndNew(DirectCast(inner, IList).IndexOf(row))
                 Finally
                     _inRefresh = False
                 End Try

@@ -251,11 +251,12 @@ Namespace DevExpress.XtraGrid
             RaiseEvent ProcessGridKey(Me, e)
         End Sub
 
-        ' A form's Validate posts the open cell editor's value into its row; the row itself is committed when it is left.
+        ' A form's Validate posts the open cell editor's value into its row and commits a new row (its list's new item is ended);
+        ' another changed row is committed when it is left.
         Protected Overrides Sub OnValidating(e As CancelEventArgs)
             For Each v In Views
                 Dim cv = TryCast(v, ColumnView)
-                If cv IsNot Nothing AndAlso Not cv.PostEditor() Then
+                If cv IsNot Nothing AndAlso Not If(cv.EditsNewRow, cv.UpdateCurrentRow(), cv.PostEditor()) Then
                     e.Cancel = True
                     Return
                 End If
