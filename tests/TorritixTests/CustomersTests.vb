@@ -250,6 +250,32 @@ Public Class CustomersTests
     End Sub
 
     <Fact>
+    Public Sub ContactTypeOfAnAddressWithNoContactsOpensOnAClickAndIsSaved()
+        Dim address As New AddressView With {.Name = "Zqaddress no contacts"}
+        Call New AddressRepository().Save(address)
+        m_Ids.Add(address.ID)
+        Using f As New AddressForm
+            f.Show()
+            Dim view = CType(Member(f, "gvAddress"), DevExpress.XtraGrid.Views.Grid.GridView)
+            Dim contacts = CType(Member(f, "gvContactTypes"), DevExpress.XtraGrid.Views.Grid.GridView)
+            view.FocusedRowHandle = Enumerable.Range(0, view.RowCount).First(Function(h) CType(view.GetRow(h), AddressView).ID = address.ID)
+            ' A left click on the Contact Type cell of the new-item row, the only row: press, release, click.
+            Dim grid = JournalTests.Descendants(CType(Member(f, "gridContactTypes"), Control)).OfType(Of DataGridView).Single(Function(g) g.Visible)
+            Dim cell = grid.GetCellDisplayRectangle(grid.Columns("col_ContactTypeID").Index, 0, False)
+            Dim click As New MouseEventArgs(MouseButtons.Left, 1, cell.X + cell.Width \ 2, cell.Y + cell.Height \ 2, 0)
+            For Each name In {"OnMouseDown", "OnMouseUp", "OnMouseClick"}
+                GetType(DataGridView).GetMethod(name, BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(grid, {click})
+            Next
+            Assert.IsType(Of DevExpress.XtraEditors.LookUpEdit)(contacts.ActiveEditor)
+            contacts.ActiveEditor.EditValue = 2
+            contacts.SetRowCellValue(contacts.FocusedRowHandle, "Value", "0709999999")
+            Assert.True(contacts.UpdateCurrentRow())
+            CType(Member(f, "barSave"), DevExpress.XtraBars.BarItem).PerformClick()
+        End Using
+        Assert.Equal(2, Assert.Single(New AddressContactRepository(address).FindAll()).ContactTypeID)
+    End Sub
+
+    <Fact>
     Public Sub DeletedAddressLeavesTheSearchedList()
         Dim repository As New AddressRepository
         Dim addresses = {"Zqdel a", "Zqdel b", "Zqdel c"}.Select(Function(n) New AddressView With {.Name = n}).ToList()

@@ -916,6 +916,8 @@ Namespace DevExpress.XtraGrid.Views.Base
             If e.RowIndex < 0 OrElse e.ColumnIndex < 0 Then Return
             Dim handle = GridRowToHandle(e.RowIndex)
             Dim col = ColumnOfGrid(e.ColumnIndex)
+            ' The grid's current cell can already be on the new-item row of an empty view (then no change of it came): the click focuses it.
+            If _focusedRowHandle = GridControl.InvalidRowHandle AndAlso handle <> GridControl.InvalidRowHandle Then FocusedRowHandle = handle
             OnRowClickCore(handle, New MouseEventArgs(e.Button, e.Clicks, e.X, e.Y, e.Delta))
             If e.Button <> MouseButtons.Left OrElse col Is Nothing Then Return
             If TypeOf EditOf(col) Is RepositoryItemCheckEdit OrElse TypeOf col.ColumnEdit Is RepositoryItemHyperLinkEdit Then
