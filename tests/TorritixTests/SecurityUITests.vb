@@ -330,6 +330,10 @@ Public Class SecurityUITests
                     view.ActiveEditor.EditValue = CInt(Authorization.FormAccessEnum.FullAccess)
                     Ctl(f, "BarButtonItemSave").PerformClick()
                 Next
+                ' A Tab past the last cell opens the new-item row's editor: a Save with nothing chosen there adds no row.
+                view.FocusedRowHandle = DevExpress.XtraGrid.GridControl.NewItemRowHandle
+                view.ShowEditor()
+                Ctl(f, "BarButtonItemSave").PerformClick()
             End Using
             Using db As New TorriTixDataContext
                 Assert.Equal(3, db.tbl_UserRolesFormAccessRights.Count(Function(r) r.tbl_UserRoleName.col_UserRoleName = "Test three rights"))

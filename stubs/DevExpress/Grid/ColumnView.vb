@@ -996,7 +996,7 @@ Namespace DevExpress.XtraGrid.Views.Base
             Dim showing As New CancelEventArgs()
             RaiseEvent ShowingEditor(Me, showing)
             If showing.Cancel Then Return
-            If _focusedRowHandle = GridControl.NewItemRowHandle AndAlso _pendingNew Is Nothing Then AddNewRow()
+            ' An editor on the new-item row starts no row: its first posted value does (SetRowCellValue), as a user's first edit there does.
             Dim handle = _focusedRowHandle
             Dim r = HandleToGridRow(handle)
             Dim ci = GridColumnIndex(col)
