@@ -101,12 +101,7 @@ Public Class SecurityUITests
             End Using
         Finally
             answering.Stop()
-            Using db As New TorriTixDataContext
-                Dim made = db.tbl_UserRoleNames.Where(Function(r) r.col_UserRoleName.StartsWith("Test role")).ToList()
-                db.tbl_UserRolesFormAccessRights.DeleteAllOnSubmit(made.SelectMany(Function(r) r.tbl_UserRolesFormAccessRights))
-                db.tbl_UserRoleNames.DeleteAllOnSubmit(made)
-                db.SubmitChanges()
-            End Using
+            DeleteTestRoles("Test role")
             Login.LogOutUser()
         End Try
     End Sub
@@ -300,12 +295,7 @@ Public Class SecurityUITests
             Assert.Empty(seen)
         Finally
             answering.Stop()
-            Using db As New TorriTixDataContext
-                Dim made = db.tbl_UserRoleNames.Where(Function(r) r.col_UserRoleName = "Test no access").ToList()
-                db.tbl_UserRolesFormAccessRights.DeleteAllOnSubmit(made.SelectMany(Function(r) r.tbl_UserRolesFormAccessRights))
-                db.tbl_UserRoleNames.DeleteAllOnSubmit(made)
-                db.SubmitChanges()
-            End Using
+            DeleteTestRoles("Test no access")
             Login.LogOutUser()
         End Try
     End Sub
@@ -341,14 +331,18 @@ Public Class SecurityUITests
             Assert.Empty(seen)
         Finally
             answering.Stop()
-            Using db As New TorriTixDataContext
-                Dim made = db.tbl_UserRoleNames.Where(Function(r) r.col_UserRoleName = "Test three rights").ToList()
-                db.tbl_UserRolesFormAccessRights.DeleteAllOnSubmit(made.SelectMany(Function(r) r.tbl_UserRolesFormAccessRights))
-                db.tbl_UserRoleNames.DeleteAllOnSubmit(made)
-                db.SubmitChanges()
-            End Using
+            DeleteTestRoles("Test three rights")
             Login.LogOutUser()
         End Try
+    End Sub
+
+    Private Shared Sub DeleteTestRoles(pNameStart As String)
+        Using db As New TorriTixDataContext
+            Dim made = db.tbl_UserRoleNames.Where(Function(r) r.col_UserRoleName.StartsWith(pNameStart)).ToList()
+            db.tbl_UserRolesFormAccessRights.DeleteAllOnSubmit(made.SelectMany(Function(r) r.tbl_UserRolesFormAccessRights))
+            db.tbl_UserRoleNames.DeleteAllOnSubmit(made)
+            db.SubmitChanges()
+        End Using
     End Sub
 
     Private Shared Sub DeleteTestConsents()
