@@ -340,51 +340,49 @@ Public Class MainWindowTests
         End While
     End Sub
 
-    Private Shared Sub EndReceiptExports()
-        Using db As New TorriTixDataContext
-            db.ExecuteCommand("DELETE FROM tbl_Export WHERE col_ExportDefinitionID = 1")
-            db.ExecuteCommand("DELETE FROM tbl_AccountsExport")
-            db.ExecuteCommand("UPDATE tbl_AccountClientAutomatedExportSettings SET col_Settings = '<Settings><ExportActive>Inaktiv</ExportActive></Settings>' WHERE col_ExportDefinitionID = 1")
-        End Using
+    ''' <summary>Runs pAction on a main window signed in to department 1, then removes the receipt exports it made and turns the automated export off again.</summary>
+    Private Shared Sub WithReceiptExports(pAction As Action(Of Main))
+        WithMain(Sub(main)
+                     Login.CompleteFormAuthenticationAndSetDepartment(Nothing, 1, Nothing)
+                     Try
+                         pAction(main)
+                     Finally
+                         Using db As New TorriTixDataContext
+                             db.ExecuteCommand("DELETE FROM tbl_Export WHERE col_ExportDefinitionID = 1")
+                             db.ExecuteCommand("DELETE FROM tbl_AccountsExport")
+                             db.ExecuteCommand("UPDATE tbl_AccountClientAutomatedExportSettings SET col_Settings = '<Settings><ExportActive>Inaktiv</ExportActive></Settings>' WHERE col_ExportDefinitionID = 1")
+                         End Using
+                     End Try
+                 End Sub)
     End Sub
 
     <Fact>
     Public Sub ReceiptExportKeepsTheBillsAndTheLockDateOncePerDay()
-        WithMain(Sub(main)
-                     Login.CompleteFormAuthenticationAndSetDepartment(Nothing, 1, Nothing)
-                     Try
-                         ReceiptExport(main, "")
-                         ReceiptExport(main, Nothing)
-                         Using db As New TorriTixDataContext
-                             Dim kept = db.ExecuteQuery(Of String)("SELECT col_ExportedData FROM tbl_Export WHERE col_ExportDefinitionID = 1 AND col_AccountClientID = {0} AND col_UserID = {1}", User.AccountClientId, User.UserId).Single()
-                             Assert.Contains(1, XElement.Parse(kept).Elements().Select(Function(r) CInt(r.Element("col_ID"))))
-                         End Using
-                         Assert.Equal(Date.Today, Lanbetix.Exporter.Factory.Instance.GetExportDefinitionService.GetAccountingLockDate())
-                     Finally
-                         EndReceiptExports()
-                     End Try
-                 End Sub)
+        WithReceiptExports(Sub(main)
+                               ReceiptExport(main, "")
+                               ReceiptExport(main, Nothing)
+                               Using db As New TorriTixDataContext
+                                   Dim kept = db.ExecuteQuery(Of String)("SELECT col_ExportedData FROM tbl_Export WHERE col_ExportDefinitionID = 1 AND col_AccountClientID = {0} AND col_UserID = {1}", User.AccountClientId, User.UserId).Single()
+                                   Assert.Contains(1, XElement.Parse(kept).Elements().Select(Function(r) CInt(r.Element("col_ID"))))
+                               End Using
+                               Assert.Equal(Date.Today, Lanbetix.Exporter.Factory.Instance.GetExportDefinitionService.GetAccountingLockDate())
+                           End Sub)
     End Sub
 
     <Fact>
     Public Sub ReceiptExportRunsInsideItsExportTimesAndTakesATimeThatDoesNotConvertAsOpen()
-        WithMain(Sub(main)
-                     Login.CompleteFormAuthenticationAndSetDepartment(Nothing, 1, Nothing)
-                     Dim exports = Function()
-                                       Using db As New TorriTixDataContext
-                                           Return db.ExecuteQuery(Of Integer)("SELECT COUNT(*) FROM tbl_Export WHERE col_ExportDefinitionID = 1").Single()
-                                       End Using
-                                   End Function
-                     Try
-                         ReceiptExport(main, String.Format("<ExportTime From=""{0:HH:mm}"" To=""{1:HH:mm}""/>", Date.Now.AddHours(1), Date.Now.AddHours(2)))
-                         Assert.Equal(0, exports())
-                         ReceiptExport(main, "<ExportTime From=""25:99"" To=""02:00""/>")
-                         Assert.Equal(1, exports())
-                         Assert.Equal(Date.Today, Lanbetix.Exporter.Factory.Instance.GetExportDefinitionService.GetAccountingLockDate())
-                     Finally
-                         EndReceiptExports()
-                     End Try
-                 End Sub)
+        WithReceiptExports(Sub(main)
+                               Dim exports = Function()
+                                                 Using db As New TorriTixDataContext
+                                                     Return db.ExecuteQuery(Of Integer)("SELECT COUNT(*) FROM tbl_Export WHERE col_ExportDefinitionID = 1").Single()
+                                                 End Using
+                                             End Function
+                               ReceiptExport(main, String.Format("<ExportTime From=""{0:HH:mm}"" To=""{1:HH:mm}""/>", Date.Now.AddHours(1), Date.Now.AddHours(2)))
+                               Assert.Equal(0, exports())
+                               ReceiptExport(main, "<ExportTime From=""25:99"" To=""02:00""/>")
+                               Assert.Equal(1, exports())
+                               Assert.Equal(Date.Today, Lanbetix.Exporter.Factory.Instance.GetExportDefinitionService.GetAccountingLockDate())
+                           End Sub)
     End Sub
 
     <Fact>

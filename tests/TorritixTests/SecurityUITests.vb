@@ -76,34 +76,50 @@ Public Class SecurityUITests
         Return t
     End Function
 
-    <Fact>
-    Public Sub RoleIsAddedDuplicatedAndNotDeletedWhileUsersHoldIt()
+    ''' <summary>
+    ''' Signed in, opens Roles And Access, saves a new role of this name and hands on the form and the texts of the
+    ''' message boxes, which are answered with pAnswer. The roles whose names start with it are deleted after.
+    ''' </summary>
+    Private Shared Sub WithNewRole(pName As String, pAnswer As DialogResult, pAction As Action(Of UserRoleAccessControlForm, List(Of String)))
         Login.CompleteFormAuthenticationAndSetDepartment(Nothing, 1, Nothing)
         Dim seen As New List(Of String)
-        Dim answering = AnswerBoxes(DialogResult.Yes, seen)
+        Dim answering = AnswerBoxes(pAnswer, seen)
         Try
             Using f As New UserRoleAccessControlForm
                 f.Show()
                 Ctl(f, "BarButtonItemNew").PerformClick()
-                Ctl(f, "TextEditNewName").EditValue = "Test role"
+                Ctl(f, "TextEditNewName").EditValue = pName
                 Ctl(f, "BarButtonItemSave").PerformClick()
-                Ctl(f, "BarButtonItemDuplicate").PerformClick()
-                Dim bs = CType(Ctl(f, "bsUserRoleNames"), BindingSource)
-                Ctl(f, "LookUpEditUserRoleName").EditValue = bs.Cast(Of tbl_UserRoleName).Single(Function(r) r.col_UserRoleName = "Reception")
-                Ctl(f, "BarButtonItemDelete").PerformClick()
-            End Using
-            Assert.Contains(seen, Function(t) t.Contains(Torritix.Common.Resources.StringsRes.SelectedRoleInUseCannotBeDeleted))
-            Using db As New TorriTixDataContext
-                Dim names = db.tbl_UserRoleNames.Select(Function(r) r.col_UserRoleName).ToList()
-                Assert.Contains("Reception", names)
-                Assert.Contains("Test role", names)
-                Assert.Contains("Test role (" & Torritix.Common.Resources.GlossaryRes.Copy & ")", names)
+                pAction(f, seen)
             End Using
         Finally
             answering.Stop()
-            DeleteTestRoles("Test role")
+            Using db As New TorriTixDataContext
+                Dim made = db.tbl_UserRoleNames.Where(Function(r) r.col_UserRoleName.StartsWith(pName)).ToList()
+                db.tbl_UserRolesFormAccessRights.DeleteAllOnSubmit(made.SelectMany(Function(r) r.tbl_UserRolesFormAccessRights))
+                db.tbl_UserRoleNames.DeleteAllOnSubmit(made)
+                db.SubmitChanges()
+            End Using
             Login.LogOutUser()
         End Try
+    End Sub
+
+    <Fact>
+    Public Sub RoleIsAddedDuplicatedAndNotDeletedWhileUsersHoldIt()
+        WithNewRole("Test role", DialogResult.Yes,
+                    Sub(f, seen)
+                        Ctl(f, "BarButtonItemDuplicate").PerformClick()
+                        Dim bs = CType(Ctl(f, "bsUserRoleNames"), BindingSource)
+                        Ctl(f, "LookUpEditUserRoleName").EditValue = bs.Cast(Of tbl_UserRoleName).Single(Function(r) r.col_UserRoleName = "Reception")
+                        Ctl(f, "BarButtonItemDelete").PerformClick()
+                        Assert.Contains(seen, Function(t) t.Contains(Torritix.Common.Resources.StringsRes.SelectedRoleInUseCannotBeDeleted))
+                        Using db As New TorriTixDataContext
+                            Dim names = db.tbl_UserRoleNames.Select(Function(r) r.col_UserRoleName).ToList()
+                            Assert.Contains("Reception", names)
+                            Assert.Contains("Test role", names)
+                            Assert.Contains("Test role (" & Torritix.Common.Resources.GlossaryRes.Copy & ")", names)
+                        End Using
+                    End Sub)
     End Sub
 
     <Fact>
@@ -270,79 +286,46 @@ Public Class SecurityUITests
 
     <Fact>
     Public Sub RoleIsGivenNoAccessAndSaved()
-        Login.CompleteFormAuthenticationAndSetDepartment(Nothing, 1, Nothing)
-        Dim seen As New List(Of String)
-        Dim answering = AnswerBoxes(DialogResult.OK, seen)
-        Try
-            Using f As New UserRoleAccessControlForm
-                f.Show()
-                Ctl(f, "BarButtonItemNew").PerformClick()
-                Ctl(f, "TextEditNewName").EditValue = "Test no access"
-                Ctl(f, "BarButtonItemSave").PerformClick()
-                Dim view = CType(Ctl(f, "GridViewRolePermissions"), DevExpress.XtraGrid.Views.Grid.GridView)
-                view.AddNewRow()
-                view.SetRowCellValue(view.FocusedRowHandle, "col_MenuGroupName", "RibbonPageGroupBackup")
-                view.SetRowCellValue(view.FocusedRowHandle, "col_AccessPermissionID", CInt(Authorization.FormAccessEnum.NoAccess))
-                Assert.True(view.UpdateCurrentRow())
-                Ctl(f, "BarButtonItemSave").PerformClick()
-            End Using
-            Using db As New TorriTixDataContext
-                Dim right = db.tbl_UserRolesFormAccessRights.Single(Function(r) r.tbl_UserRoleName.col_UserRoleName = "Test no access")
-                Assert.Equal("RibbonPageGroupBackup", right.col_MenuGroupName)
-                Assert.Equal(Authorization.FormAccessEnum.NoAccess, CType(right.col_AccessPermissionID, Authorization.FormAccessEnum))
-                Assert.Contains(db.tbl_EnumValues, Function(e) e.col_EnumType = "ProtectionLevel" AndAlso e.col_ID = right.col_AccessPermissionID)
-            End Using
-            Assert.Empty(seen)
-        Finally
-            answering.Stop()
-            DeleteTestRoles("Test no access")
-            Login.LogOutUser()
-        End Try
+        WithNewRole("Test no access", DialogResult.OK,
+                    Sub(f, seen)
+                        Dim view = CType(Ctl(f, "GridViewRolePermissions"), DevExpress.XtraGrid.Views.Grid.GridView)
+                        view.AddNewRow()
+                        view.SetRowCellValue(view.FocusedRowHandle, "col_MenuGroupName", "RibbonPageGroupBackup")
+                        view.SetRowCellValue(view.FocusedRowHandle, "col_AccessPermissionID", CInt(Authorization.FormAccessEnum.NoAccess))
+                        Assert.True(view.UpdateCurrentRow())
+                        Ctl(f, "BarButtonItemSave").PerformClick()
+                        Using db As New TorriTixDataContext
+                            Dim right = db.tbl_UserRolesFormAccessRights.Single(Function(r) r.tbl_UserRoleName.col_UserRoleName = "Test no access")
+                            Assert.Equal("RibbonPageGroupBackup", right.col_MenuGroupName)
+                            Assert.Equal(Authorization.FormAccessEnum.NoAccess, CType(right.col_AccessPermissionID, Authorization.FormAccessEnum))
+                            Assert.Contains(db.tbl_EnumValues, Function(e) e.col_EnumType = "ProtectionLevel" AndAlso e.col_ID = right.col_AccessPermissionID)
+                        End Using
+                        Assert.Empty(seen)
+                    End Sub)
     End Sub
 
     <Fact>
     Public Sub RightsAddedOneAtATimeAfterASaveAreEachSaved()
-        Login.CompleteFormAuthenticationAndSetDepartment(Nothing, 1, Nothing)
-        Dim seen As New List(Of String)
-        Dim answering = AnswerBoxes(DialogResult.OK, seen)
-        Try
-            Using f As New UserRoleAccessControlForm
-                f.Show()
-                Ctl(f, "BarButtonItemNew").PerformClick()
-                Ctl(f, "TextEditNewName").EditValue = "Test three rights"
-                Ctl(f, "BarButtonItemSave").PerformClick()
-                Dim view = CType(Ctl(f, "GridViewRolePermissions"), DevExpress.XtraGrid.Views.Grid.GridView)
-                For Each group In {"RibbonPageGroupCustomerRecords", "RibbonPageGroupRoster", "RibbonPageGroupBackup"}
-                    ' Given in the new-item row, the permission's editor still open when Save is pressed.
-                    view.SetRowCellValue(DevExpress.XtraGrid.GridControl.NewItemRowHandle, "col_MenuGroupName", group)
-                    view.FocusedColumn = view.Columns("col_AccessPermissionID")
-                    view.ShowEditor()
-                    view.ActiveEditor.EditValue = CInt(Authorization.FormAccessEnum.FullAccess)
-                    Ctl(f, "BarButtonItemSave").PerformClick()
-                Next
-                ' A Tab past the last cell opens the new-item row's editor: a Save with nothing chosen there adds no row.
-                view.FocusedRowHandle = DevExpress.XtraGrid.GridControl.NewItemRowHandle
-                view.ShowEditor()
-                Ctl(f, "BarButtonItemSave").PerformClick()
-            End Using
-            Using db As New TorriTixDataContext
-                Assert.Equal(3, db.tbl_UserRolesFormAccessRights.Count(Function(r) r.tbl_UserRoleName.col_UserRoleName = "Test three rights"))
-            End Using
-            Assert.Empty(seen)
-        Finally
-            answering.Stop()
-            DeleteTestRoles("Test three rights")
-            Login.LogOutUser()
-        End Try
-    End Sub
-
-    Private Shared Sub DeleteTestRoles(pNameStart As String)
-        Using db As New TorriTixDataContext
-            Dim made = db.tbl_UserRoleNames.Where(Function(r) r.col_UserRoleName.StartsWith(pNameStart)).ToList()
-            db.tbl_UserRolesFormAccessRights.DeleteAllOnSubmit(made.SelectMany(Function(r) r.tbl_UserRolesFormAccessRights))
-            db.tbl_UserRoleNames.DeleteAllOnSubmit(made)
-            db.SubmitChanges()
-        End Using
+        WithNewRole("Test three rights", DialogResult.OK,
+                    Sub(f, seen)
+                        Dim view = CType(Ctl(f, "GridViewRolePermissions"), DevExpress.XtraGrid.Views.Grid.GridView)
+                        For Each group In {"RibbonPageGroupCustomerRecords", "RibbonPageGroupRoster", "RibbonPageGroupBackup"}
+                            ' Given in the new-item row, the permission's editor still open when Save is pressed.
+                            view.SetRowCellValue(DevExpress.XtraGrid.GridControl.NewItemRowHandle, "col_MenuGroupName", group)
+                            view.FocusedColumn = view.Columns("col_AccessPermissionID")
+                            view.ShowEditor()
+                            view.ActiveEditor.EditValue = CInt(Authorization.FormAccessEnum.FullAccess)
+                            Ctl(f, "BarButtonItemSave").PerformClick()
+                        Next
+                        ' A Tab past the last cell opens the new-item row's editor: a Save with nothing chosen there adds no row.
+                        view.FocusedRowHandle = DevExpress.XtraGrid.GridControl.NewItemRowHandle
+                        view.ShowEditor()
+                        Ctl(f, "BarButtonItemSave").PerformClick()
+                        Using db As New TorriTixDataContext
+                            Assert.Equal(3, db.tbl_UserRolesFormAccessRights.Count(Function(r) r.tbl_UserRoleName.col_UserRoleName = "Test three rights"))
+                        End Using
+                        Assert.Empty(seen)
+                    End Sub)
     End Sub
 
     Private Shared Sub DeleteTestConsents()
