@@ -220,12 +220,12 @@ Partial Public Class CustomerForm
     Private Sub BarButtonItemSave_ItemClick(sender As Object, e As ItemClickEventArgs) Handles BarButtonItemSave.ItemClick
 
         Dim curentCustomer As tbl_Customer = Me.bsCustomer.Current
-        ' Empty contact fields are removed before Validate and SubmitChanges so the default fields
-        ' added for display are not inserted as blank rows.
-        curentCustomer.RemoveEmptyContactFields(Me.m_DataContext)
-
         ' Validate pushes the focused editor's pending value into the bound object before submit.
         Me.Validate()
+
+        ' Empty contact fields are removed after Validate, so a value still being typed counts, and
+        ' before SubmitChanges so the default fields added for display are not inserted as blank rows.
+        curentCustomer.RemoveEmptyContactFields(Me.m_DataContext)
 
         Try
             ' SubmitChanges commits everything pending in the shared context, including the animal

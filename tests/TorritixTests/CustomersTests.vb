@@ -164,6 +164,46 @@ Public Class CustomersTests
     End Sub
 
     <Fact>
+    Public Sub TabInTheContactsGridStaysInTheRowsItMovesThroughAndANewContactKeepsItsValue()
+        Dim id = NewCustomer("Zqtab", "Zqcontacts")
+        Using db As New TorriTixDataContext
+            db.tbl_ContactCustomers.InsertOnSubmit(New tbl_ContactCustomer With {.tbl_Customer = db.tbl_Customers.Single(Function(c) c.col_ID = id), .col_ContactTypeID = 1, .col_ContactValue = "zqtab" & id & "@example.se"})
+            db.SubmitChanges()
+        End Using
+        Dim before As List(Of String)
+        Using f As New CustomerForm
+            f.GotoRec(id)
+            f.Show()
+            Dim view = CType(Member(f, "GridViewContactDetails"), DevExpress.XtraGrid.Views.Grid.GridView)
+            before = Enumerable.Range(0, 2).Select(Function(h) CStr(view.GetRowCellValue(h, "col_ContactValue"))).ToList()
+            ' From the first name, a left click on the second contact's Value cell (the press selects the grid), then Tab after Tab.
+            CType(Member(f, "Col_FirstNameTextEdit"), Control).Focus()
+            Dim grid = JournalTests.Descendants(CType(Member(f, "GridControlContactsCustomer"), Control)).OfType(Of DataGridView).Single(Function(g) g.Visible)
+            Dim cell = grid.GetCellDisplayRectangle(grid.Columns("gcContactValue").Index, 1, False)
+            Dim click As New MouseEventArgs(MouseButtons.Left, 1, cell.X + cell.Width \ 2, cell.Y + cell.Height \ 2, 0)
+            grid.Focus()
+            For Each name In {"OnMouseDown", "OnMouseUp", "OnMouseClick"}
+                GetType(DataGridView).GetMethod(name, BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(grid, {click})
+            Next
+            Dim tab = Sub() Invoke(view.ActiveEditor, "OnKeyDown", New KeyEventArgs(Keys.Tab))
+            For Each expected In {"1 col_IsUsingSMS", "1 col_Comment", DevExpress.XtraGrid.GridControl.NewItemRowHandle & " tbl_ContactType"}
+                tab()
+                Assert.Equal(expected, view.FocusedRowHandle & " " & view.FocusedColumn.FieldName)
+            Next
+            ' A type picked from the list, Tab, a value typed, Save.
+            view.ActiveEditor.EditValue = CType(Member(f, "bsContactType"), BindingSource).Cast(Of tbl_ContactType).Single(Function(t) t.col_ID = 3)
+            tab()
+            Assert.Equal("col_ContactValue", view.FocusedColumn.FieldName)
+            CType(Member(view.ActiveEditor, "Box"), TextBox).Text = "08" & id
+            CType(Member(f, "BarButtonItemSave"), DevExpress.XtraBars.BarButtonItem).PerformClick()
+        End Using
+        Using db As New TorriTixDataContext
+            Dim saved = db.tbl_ContactCustomers.Where(Function(c) c.col_CustomerID = id).OrderBy(Function(c) c.col_ID).Select(Function(c) c.col_ContactValue).ToList()
+            Assert.Equal(before.Concat({"08" & id}), saved)
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub ChipNumberButtonSearchesTheChip()
         Dim id = NewCustomer("Zqchip", "Zqowner", "Zqchipdog")
         Dim chip = "752" & id.ToString().PadLeft(12, "0"c)
