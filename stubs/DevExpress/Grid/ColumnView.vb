@@ -579,6 +579,8 @@ Namespace DevExpress.XtraGrid.Views.Base
                         value = Math.Max(0, Math.Min(RowCount - 1, value))
                     End If
                 End If
+                ' Another row taking the focus closes the editor left open on the row before.
+                If _activeEditor IsNot Nothing AndAlso value <> _editorHandle Then CloseEditor()
                 SetFocusedRow(value, False)
             End Set
         End Property
@@ -1151,11 +1153,9 @@ Namespace DevExpress.XtraGrid.Views.Base
             If ed Is Nothing Then Return
             If post Then PostEditor()
             _activeEditor = Nothing
-            Dim hadFocus = ed.ContainsFocus
             RemoveHandler ed.Leave, AddressOf Editor_Leave
-            If Grid IsNot Nothing Then Grid.Controls.Remove(ed)
-            ed.Dispose()
-            If hadFocus AndAlso Grid IsNot Nothing AndAlso Grid.CanFocus Then
+            ' The keyboard goes back to the grid before the editor is removed, so it never rests on a removed control.
+            If ed.ContainsFocus AndAlso Grid IsNot Nothing AndAlso Grid.CanFocus Then
                 ReturningFocus = True
                 Try
                     Grid.Focus()
@@ -1163,6 +1163,8 @@ Namespace DevExpress.XtraGrid.Views.Base
                     ReturningFocus = False
                 End Try
             End If
+            If Grid IsNot Nothing Then Grid.Controls.Remove(ed)
+            ed.Dispose()
         End Sub
 
         Friend Sub HandleGridKey(e As KeyEventArgs)

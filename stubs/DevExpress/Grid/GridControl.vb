@@ -64,6 +64,8 @@ Namespace DevExpress.XtraGrid
 
         Public Sub New()
             ViewCollection = New ViewRepositoryCollection(Me)
+            ' The grid control is the tab stop, not its parts, so the form's SelectNextControl from the grid goes on past it.
+            CType(_split, Control).TabStop = False
             _split.Panel1.Controls.Add(_mainGrid)
             _split.Panel2.Controls.Add(_detailGrid)
             Controls.Add(_split)
