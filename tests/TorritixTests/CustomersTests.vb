@@ -196,6 +196,11 @@ Public Class CustomersTests
             Assert.Equal("col_ContactValue", view.FocusedColumn.FieldName)
             CType(Member(view.ActiveEditor, "Box"), TextBox).Text = "08" & id
             CType(Member(f, "BarButtonItemSave"), DevExpress.XtraBars.BarButtonItem).PerformClick()
+            ' Tab from the last cell of the new-item row leaves the grid for the next control.
+            view.FocusedRowHandle = DevExpress.XtraGrid.GridControl.NewItemRowHandle
+            view.FocusedColumn = view.Columns("col_Comment")
+            tab()
+            Assert.False(grid.ContainsFocus)
         End Using
         Using db As New TorriTixDataContext
             Dim saved = db.tbl_ContactCustomers.Where(Function(c) c.col_CustomerID = id).OrderBy(Function(c) c.col_ID).Select(Function(c) c.col_ContactValue).ToList()

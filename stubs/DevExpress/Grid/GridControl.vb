@@ -267,7 +267,7 @@ Namespace DevExpress.XtraGrid
         End Sub
 
         ' Enter is raised when the keyboard comes from outside the grid, not when it passes between the grid and its own cell
-        ' editors or their lists (Mono raises it again for a focused editor that is removed, or focused from inside Enter).
+        ' editors or their lists (Mono raises it again for an editor focused from inside Enter).
         Private _entered As Boolean
 
         Protected Overrides Sub OnEnter(e As EventArgs)
