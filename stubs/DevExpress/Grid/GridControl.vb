@@ -266,21 +266,6 @@ Namespace DevExpress.XtraGrid
             MyBase.OnValidating(e)
         End Sub
 
-        ' Enter is raised when the keyboard comes from outside the grid, not when it passes between the grid and its own cell
-        ' editors or their lists (Mono raises it again for an editor focused from inside Enter).
-        Private _entered As Boolean
-
-        Protected Overrides Sub OnEnter(e As EventArgs)
-            If _entered Then Return
-            _entered = True
-            MyBase.OnEnter(e)
-        End Sub
-
-        Protected Overrides Sub OnLeave(e As EventArgs)
-            MyBase.OnLeave(e)
-            If IsHandleCreated Then BeginInvoke(New MethodInvoker(Sub() _entered = ContainsFocus)) Else _entered = False
-        End Sub
-
         Protected Overrides Sub OnGotFocus(e As EventArgs)
             MyBase.OnGotFocus(e)
             If Not _mainGrid.ContainsFocus AndAlso Not _detailGrid.ContainsFocus Then _mainGrid.Focus()
