@@ -146,6 +146,7 @@ Partial Public Class CustomerForm
             Dim customer As tbl_Customer = .GetRow(.FocusedRowHandle)
             If customer IsNot Nothing Then
 
+                Me.DropQueuedForShownCustomer()
                 With customer
                     .AmountDue()
                     .AmountOverdue()
@@ -192,6 +193,7 @@ Partial Public Class CustomerForm
 
         ' The new customer is queued with InsertOnSubmit and then made the only DataSource. Saving
         ' therefore inserts it, and the form edits that single object.
+        Me.DropQueuedForShownCustomer()
         Dim customer As tbl_Customer = Me.bsCustomer.AddNew()
         customer.AddDefaultContactFields(Me.m_DataContext)
 
@@ -215,6 +217,17 @@ Partial Public Class CustomerForm
         ' Focus goes to first name so entry starts there.
         Me.Col_FirstNameTextEdit.Focus()
 
+    End Sub
+
+    ''' <summary>
+    ''' Before another customer is shown, takes out of the context what was queued only to show this one: the
+    ''' customer itself while it was never saved, and its default contact fields still empty.
+    ''' </summary>
+    Private Sub DropQueuedForShownCustomer()
+        Dim shown = TryCast(Me.bsCustomer.Current, tbl_Customer)
+        If shown Is Nothing Then Exit Sub
+        shown.RemoveEmptyContactFields(Me.m_DataContext)
+        If shown.col_ID = 0 Then Me.m_DataContext.tbl_Customers.DeleteOnSubmit(shown)
     End Sub
 
     Private Sub BarButtonItemSave_ItemClick(sender As Object, e As ItemClickEventArgs) Handles BarButtonItemSave.ItemClick
@@ -438,8 +451,9 @@ Partial Public Class CustomerForm
                 view.ShowEditor()
             End If
         Else
-            ' A non-empty grid always starts at the first column of row 0.
-            view.FocusedColumn = view.Columns(0)
+            ' A non-empty grid always starts at the first shown column of row 0 (the animals' first
+            ' column, Reg ID, is shown last by SetVisibleFields).
+            view.FocusedColumn = view.VisibleColumns(0)
             view.SelectCell(0, view.FocusedColumn)
         End If
     End Sub

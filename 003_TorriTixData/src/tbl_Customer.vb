@@ -793,10 +793,11 @@ Partial Public Class tbl_Customer
         ' Set by OnSaving for a delete, so a customer being deleted is not held back by
         ' validation of its fields or its contacts.
         If Not m_SuspendValidation Then
-            ' Re-runs the age check so that a birth date loaded from the database, and never
-            ' edited, is checked as well.
-            CheckDateOfBirth(col_BirthDate)
             ValidateRequiredFields()
+            ' Re-runs the age check so that a birth date loaded from the database, and never
+            ' edited, is checked as well. It runs after the required fields, which clear each
+            ' field's earlier errors.
+            CheckDateOfBirth(col_BirthDate)
             ' HasErrors includes errors on the contact rows, so a faulty contact also blocks
             ' the save here.
             If HasErrors Then

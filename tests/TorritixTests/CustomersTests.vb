@@ -209,6 +209,87 @@ Public Class CustomersTests
     End Sub
 
     <Fact>
+    Public Sub FindBoxShowsTheCustomerPickedByClickOrEnterAndSavesOnlyIt()
+        Dim first = NewCustomer("Zqpick", "Zqfindone", "Zqdog", "Zqcat")
+        Dim second = NewCustomer("Zqpick", "Zqfindtwo", "Zqbird")
+        Dim seen As New List(Of String)
+        Dim answering = SecurityUITests.AnswerBoxes(DialogResult.OK, seen)
+        Try
+            Using f As New CustomerForm
+                f.Show()
+                ' The form opens on a new customer. The first key drops the box's list, the text lists both customers.
+                Dim bs = CType(Member(f, "bsCustomer"), BindingSource)
+                Dim find = CType(Member(f, "SearchableGridLookUpEditCustomerSearch"), DevExpress.XtraEditors.GridLookUpEdit)
+                Dim box = CType(Member(find, "Box"), TextBox)
+                find.Focus()
+                Invoke(find, "OnKeyDown", New KeyEventArgs(Keys.Z))
+                box.Text = "Zqfi"
+                find.ShowPopup()
+                ' With the second customer highlighted, a click on the first.
+                Dim popupView = find.Properties.View
+                Dim rowOf = Function(id As Integer) Enumerable.Range(0, popupView.RowCount).First(Function(h) CType(popupView.GetRow(h), tbl_Customer).col_ID = id)
+                popupView.FocusedRowHandle = rowOf(second)
+                Dim grid = JournalTests.Descendants(CType(Member(find, "_popupGrid"), Control)).OfType(Of DataGridView).First(Function(g) g.Visible)
+                Dim cell = grid.GetCellDisplayRectangle(0, rowOf(first), False)
+                Dim click As New MouseEventArgs(MouseButtons.Left, 1, cell.X + cell.Width \ 2, cell.Y + cell.Height \ 2, 0)
+                For Each name In {"OnMouseDown", "OnMouseUp", "OnMouseClick"}
+                    GetType(DataGridView).GetMethod(name, BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(grid, {click})
+                Next
+                PumpUntil(Function() Not find.IsPopupOpen)
+                Assert.Equal(first, CType(bs.Current, tbl_Customer).col_ID)
+                ' The first customer's second animal focused, then the second customer (one animal) typed and picked with Enter.
+                Dim animals = CType(Member(f, "GridViewAnimals"), DevExpress.XtraGrid.Views.Grid.GridView)
+                animals.FocusedRowHandle = 1
+                find.Focus()
+                box.Text = "Zqfindt"
+                find.ShowPopup()
+                Invoke(find, "OnKeyDown", New KeyEventArgs(Keys.Enter))
+                Dim names = Enumerable.Range(0, animals.RowCount).Select(Function(h) animals.GetRowCellValue(h, "col_Name"))
+                Assert.Equal(second & " Zqbird", CType(bs.Current, tbl_Customer).col_ID & " " & String.Join(",", names))
+                ' A changed sales comment is saved with no message.
+                Dim sales = CType(Member(f, "Col_SaleCommentMemoEdit"), DevExpress.XtraEditors.BaseEdit)
+                sales.Focus()
+                sales.EditValue = "Zqsales"
+                CType(Member(f, "BarButtonItemSave"), DevExpress.XtraBars.BarButtonItem).PerformClick()
+            End Using
+        Finally
+            answering.Stop()
+        End Try
+        Assert.Empty(seen)
+        Using db As New TorriTixDataContext
+            Assert.Equal("Zqsales", db.tbl_Customers.Single(Function(c) c.col_ID = second).col_SaleComment)
+            ' The default contact field added to show the first customer is not stored for it.
+            Assert.Equal(1, db.tbl_ContactCustomers.Count(Function(c) c.col_CustomerID = first))
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub CustomerUnderEighteenIsNotSaved()
+        Dim seen As New List(Of String)
+        Dim answering = SecurityUITests.AnswerBoxes(DialogResult.OK, seen)
+        Try
+            Using f As New CustomerForm
+                f.Show()
+                Dim created = CType(CType(Member(f, "bsCustomer"), BindingSource).Current, tbl_Customer)
+                created.col_FirstName = "Zqyoung"
+                created.col_LastName = "Zqage"
+                Dim born = CType(Member(f, "Col_BirthDateDateEdit"), DevExpress.XtraEditors.BaseEdit)
+                For Each day In {#1/1/2020#, #5/5/1980#}
+                    born.Focus()
+                    born.EditValue = day
+                    CType(Member(f, "BarButtonItemSave"), DevExpress.XtraBars.BarButtonItem).PerformClick()
+                    Assert.Equal(day.Year = 2020, created.col_ID = 0)
+                Next
+                m_Ids.Add(created.col_ID)
+                Assert.Equal(#5/5/1980#, created.col_BirthDate.Value)
+            End Using
+        Finally
+            answering.Stop()
+        End Try
+        Assert.Single(seen)
+    End Sub
+
+    <Fact>
     Public Sub ChipNumberButtonSearchesTheChip()
         Dim id = NewCustomer("Zqchip", "Zqowner", "Zqchipdog")
         Dim chip = "752" & id.ToString().PadLeft(12, "0"c)

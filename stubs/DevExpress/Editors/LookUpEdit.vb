@@ -419,6 +419,8 @@ Namespace DevExpress.XtraEditors
         Private Sub PickRow(row As Object)
             _typedText = Nothing
             TypingPending = False
+            ' The picked row is the focused row of the popup's view while EditValueChanged runs.
+            If row IsNot Nothing AndAlso _popupView IsNot Nothing AndAlso _popupView.GetRowHandleOf(row) >= 0 Then _popupView.FocusedRowHandle = _popupView.GetRowHandleOf(row)
             If row IsNot Nothing AndAlso Not Properties.ReadOnly Then SetEditValueCore(Properties.PickValue(row), True)
             ClosePopup()
             UpdateDisplay()

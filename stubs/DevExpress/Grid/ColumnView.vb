@@ -627,7 +627,8 @@ Namespace DevExpress.XtraGrid.Views.Base
             If i < 0 Then Return
             Try
                 Dim cm = GridControl.BindingContext(GridControl.DataSource, If(GridControl.DataMember, ""))
-                If cm.Count > i AndAlso cm.Position <> i Then cm.Position = i
+                ' A position the changed list no longer holds is the currency manager's own to correct.
+                If cm.Count > i AndAlso cm.Position <> i AndAlso cm.Position < cm.Count Then cm.Position = i
             Catch ex As ArgumentException
             End Try
         End Sub
