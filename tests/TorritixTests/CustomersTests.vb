@@ -209,6 +209,22 @@ Public Class CustomersTests
     End Sub
 
     <Fact>
+    Public Sub TabFromTheFirstCellOfTheAnimalsGridOpensTheSameAnimalsName()
+        Dim id = NewCustomer("Zqtab", "Zqanimals", "Zqrex", "Zqfia")
+        Using f As New CustomerForm
+            f.GotoRec(id)
+            f.Show()
+            ' Entering the grid focuses the first cell of the first row (Reg No, read-only: no editor); Tab is then taken by the grid.
+            Dim view = CType(Member(f, "GridViewAnimals"), DevExpress.XtraGrid.Views.Grid.GridView)
+            Dim grid = JournalTests.Descendants(view.GridControl).OfType(Of DataGridView).Single(Function(g) g.Visible)
+            grid.Focus()
+            grid.GetType().GetMethod("ProcessDialogKey", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(grid, {Keys.Tab})
+            Assert.Equal("0 col_Name", view.FocusedRowHandle & " " & view.FocusedColumn.FieldName)
+            Assert.True(view.ActiveEditor.ContainsFocus)
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub FindBoxShowsTheCustomerPickedByClickOrEnterAndSavesOnlyIt()
         Dim first = NewCustomer("Zqpick", "Zqfindone", "Zqdog", "Zqcat")
         Dim second = NewCustomer("Zqpick", "Zqfindtwo", "Zqbird")

@@ -1186,8 +1186,10 @@ Namespace DevExpress.XtraGrid.Views.Base
                         e.Handled = True
                     End If
                 Case Keys.Tab
+                    Dim cell = Tuple.Create(_focusedRowHandle, FocusedColumn)
                     MoveFocus(If(e.Shift, -1, 1), True)
-                    e.Handled = True
+                    ' Past the first or the last cell, Tab is left to the form, which moves on to the next control.
+                    e.Handled = Not cell.Equals(Tuple.Create(_focusedRowHandle, FocusedColumn))
                 Case Keys.Escape
                     If _dirtyHandle <> GridControl.InvalidRowHandle Then
                         CancelUpdateCurrentRow()

@@ -304,8 +304,10 @@ Namespace DevExpress.XtraGrid
                 Return MyBase.ProcessDialogKey(keyData)
             End Function
 
+            ' Mono's OnKeyDown sets Handled to this answer after the KeyDown handlers ran: a key they took (Tab moving the
+            ' focused cell) stays handled, so the form does not move the keyboard on as well.
             Protected Overrides Function ProcessDataGridViewKey(e As KeyEventArgs) As Boolean
-                If e.KeyCode = Keys.Enter OrElse e.KeyCode = Keys.Tab OrElse e.KeyCode = Keys.F2 Then Return False
+                If e.KeyCode = Keys.Enter OrElse e.KeyCode = Keys.Tab OrElse e.KeyCode = Keys.F2 Then Return e.Handled
                 Return MyBase.ProcessDataGridViewKey(e)
             End Function
         End Class
