@@ -66,6 +66,15 @@ Public Class CustomersTests
         pObject.GetType().GetMethod(pName, BindingFlags.NonPublic Or BindingFlags.Public Or BindingFlags.Instance).Invoke(pObject, pArgs)
     End Sub
 
+    ''' <summary>A left click in the middle of a cell of the grid: press, release, click.</summary>
+    Private Shared Sub ClickCell(pGrid As DataGridView, pColumn As Integer, pRow As Integer)
+        Dim cell = pGrid.GetCellDisplayRectangle(pColumn, pRow, False)
+        Dim click As New MouseEventArgs(MouseButtons.Left, 1, cell.X + cell.Width \ 2, cell.Y + cell.Height \ 2, 0)
+        For Each name In {"OnMouseDown", "OnMouseUp", "OnMouseClick"}
+            GetType(DataGridView).GetMethod(name, BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(pGrid, {click})
+        Next
+    End Sub
+
     Private Shared Sub PumpUntil(pDone As Func(Of Boolean))
         Dim until = Date.Now.AddSeconds(20)
         While Not pDone() AndAlso Date.Now < until
@@ -179,12 +188,8 @@ Public Class CustomersTests
             ' From the first name, a left click on the second contact's Value cell (the press selects the grid), then Tab after Tab.
             CType(Member(f, "Col_FirstNameTextEdit"), Control).Focus()
             Dim grid = JournalTests.Descendants(CType(Member(f, "GridControlContactsCustomer"), Control)).OfType(Of DataGridView).Single(Function(g) g.Visible)
-            Dim cell = grid.GetCellDisplayRectangle(grid.Columns("gcContactValue").Index, 1, False)
-            Dim click As New MouseEventArgs(MouseButtons.Left, 1, cell.X + cell.Width \ 2, cell.Y + cell.Height \ 2, 0)
             grid.Focus()
-            For Each name In {"OnMouseDown", "OnMouseUp", "OnMouseClick"}
-                GetType(DataGridView).GetMethod(name, BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(grid, {click})
-            Next
+            ClickCell(grid, grid.Columns("gcContactValue").Index, 1)
             Dim tab = Sub() Invoke(view.ActiveEditor, "OnKeyDown", New KeyEventArgs(Keys.Tab))
             For Each expected In {"1 col_IsUsingSMS", "1 col_Comment", DevExpress.XtraGrid.GridControl.NewItemRowHandle & " tbl_ContactType"}
                 tab()
@@ -246,11 +251,7 @@ Public Class CustomersTests
                 Dim rowOf = Function(id As Integer) Enumerable.Range(0, popupView.RowCount).First(Function(h) CType(popupView.GetRow(h), tbl_Customer).col_ID = id)
                 popupView.FocusedRowHandle = rowOf(second)
                 Dim grid = JournalTests.Descendants(CType(Member(find, "_popupGrid"), Control)).OfType(Of DataGridView).First(Function(g) g.Visible)
-                Dim cell = grid.GetCellDisplayRectangle(0, rowOf(first), False)
-                Dim click As New MouseEventArgs(MouseButtons.Left, 1, cell.X + cell.Width \ 2, cell.Y + cell.Height \ 2, 0)
-                For Each name In {"OnMouseDown", "OnMouseUp", "OnMouseClick"}
-                    GetType(DataGridView).GetMethod(name, BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(grid, {click})
-                Next
+                ClickCell(grid, 0, rowOf(first))
                 PumpUntil(Function() Not find.IsPopupOpen)
                 Assert.Equal(first, CType(bs.Current, tbl_Customer).col_ID)
                 ' The first customer's second animal focused, then the second customer (one animal) typed and picked with Enter.
@@ -403,11 +404,7 @@ Public Class CustomersTests
             view.FocusedRowHandle = Enumerable.Range(0, view.RowCount).First(Function(h) CType(view.GetRow(h), AddressView).ID = address.ID)
             ' A left click on the Contact Type cell of the new-item row, the only row: press, release, click.
             Dim grid = JournalTests.Descendants(CType(Member(f, "gridContactTypes"), Control)).OfType(Of DataGridView).Single(Function(g) g.Visible)
-            Dim cell = grid.GetCellDisplayRectangle(grid.Columns("col_ContactTypeID").Index, 0, False)
-            Dim click As New MouseEventArgs(MouseButtons.Left, 1, cell.X + cell.Width \ 2, cell.Y + cell.Height \ 2, 0)
-            For Each name In {"OnMouseDown", "OnMouseUp", "OnMouseClick"}
-                GetType(DataGridView).GetMethod(name, BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(grid, {click})
-            Next
+            ClickCell(grid, grid.Columns("col_ContactTypeID").Index, 0)
             Assert.IsType(Of DevExpress.XtraEditors.LookUpEdit)(contacts.ActiveEditor)
             contacts.ActiveEditor.EditValue = 2
             contacts.SetRowCellValue(contacts.FocusedRowHandle, "Value", "0709999999")

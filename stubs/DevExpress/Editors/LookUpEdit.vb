@@ -420,7 +420,8 @@ Namespace DevExpress.XtraEditors
             _typedText = Nothing
             TypingPending = False
             ' The picked row is the focused row of the popup's view while EditValueChanged runs.
-            If row IsNot Nothing AndAlso _popupView IsNot Nothing AndAlso _popupView.GetRowHandleOf(row) >= 0 Then _popupView.FocusedRowHandle = _popupView.GetRowHandleOf(row)
+            Dim handle = If(row Is Nothing OrElse _popupView Is Nothing, -1, _popupView.GetRowHandleOf(row))
+            If handle >= 0 Then _popupView.FocusedRowHandle = handle
             If row IsNot Nothing AndAlso Not Properties.ReadOnly Then SetEditValueCore(Properties.PickValue(row), True)
             ClosePopup()
             UpdateDisplay()
