@@ -230,6 +230,32 @@ Public Class CustomersTests
     End Sub
 
     <Fact>
+    Public Sub F4DownAndEnterInTheContactTypeCellStoresTheHighlightedType()
+        Dim id = NewCustomer("Zqkeys", "Zqlookup")
+        Using f As New CustomerForm
+            f.GotoRec(id)
+            f.Show()
+            ' The customer's Mobil contact: its Contact Type cell's editor, F4 opens the list with Mobil highlighted.
+            Dim view = CType(Member(f, "GridViewContactDetails"), DevExpress.XtraGrid.Views.Grid.GridView)
+            Dim mobile = Enumerable.Range(0, view.RowCount).First(Function(h) CType(view.GetRow(h), tbl_ContactCustomer).col_ContactTypeID = 2)
+            view.FocusedRowHandle = mobile
+            view.FocusedColumn = CType(Member(f, "gcContactType"), DevExpress.XtraGrid.Columns.GridColumn)
+            view.ShowEditor()
+            Dim editor = view.ActiveEditor
+            Invoke(editor, "OnKeyDown", New KeyEventArgs(Keys.F4))
+            ' The shown list has the keyboard: Down and Enter reach its grid as the message loop hands them on.
+            Dim list = JournalTests.Descendants(CType(Member(editor, "_popupGrid"), Control)).OfType(Of DataGridView).First(Function(g) g.Visible)
+            Dim listView = CType(Member(editor, "_popupView"), DevExpress.XtraGrid.Views.Grid.GridView)
+            PumpUntil(Function() list.ContainsFocus AndAlso list.CurrentCell IsNot Nothing AndAlso list.CurrentCell.RowIndex = listView.FocusedRowHandle)
+            Dim keyDown = GetType(DataGridView).GetMethod("OnKeyDown", BindingFlags.NonPublic Or BindingFlags.Instance)
+            keyDown.Invoke(list, {New KeyEventArgs(Keys.Down)})
+            keyDown.Invoke(list, {New KeyEventArgs(Keys.Enter)})
+            Assert.True(view.PostEditor())
+            Assert.Equal("PhoneHome", CType(view.GetRow(mobile), tbl_ContactCustomer).tbl_ContactType.col_pvRef)
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub FindBoxShowsTheCustomerPickedByClickOrEnterAndSavesOnlyIt()
         Dim first = NewCustomer("Zqpick", "Zqfindone", "Zqdog", "Zqcat")
         Dim second = NewCustomer("Zqpick", "Zqfindtwo", "Zqbird")

@@ -16,6 +16,8 @@ Namespace DevExpress.XtraEditors.Popup
             ShowInTaskbar = False
             StartPosition = FormStartPosition.Manual
             KeyPreview = True
+            ' Its own binding context at once: one made on first use rebinds the shown grid, whose current row goes back to the first.
+            BindingContext = New BindingContext()
             TopMost = True
             Dim frame As New Panel() With {.Dock = DockStyle.Fill, .BorderStyle = BorderStyle.FixedSingle, .Padding = New Padding(1)}
             content.Dock = DockStyle.Fill
