@@ -247,9 +247,8 @@ Public Class CustomersTests
             Dim list = JournalTests.Descendants(CType(Member(editor, "_popupGrid"), Control)).OfType(Of DataGridView).First(Function(g) g.Visible)
             Dim listView = CType(Member(editor, "_popupView"), DevExpress.XtraGrid.Views.Grid.GridView)
             PumpUntil(Function() list.ContainsFocus AndAlso list.CurrentCell IsNot Nothing AndAlso list.CurrentCell.RowIndex = listView.FocusedRowHandle)
-            Dim keyDown = GetType(DataGridView).GetMethod("OnKeyDown", BindingFlags.NonPublic Or BindingFlags.Instance)
-            keyDown.Invoke(list, {New KeyEventArgs(Keys.Down)})
-            keyDown.Invoke(list, {New KeyEventArgs(Keys.Enter)})
+            Invoke(list, "OnKeyDown", New KeyEventArgs(Keys.Down))
+            Invoke(list, "OnKeyDown", New KeyEventArgs(Keys.Enter))
             Assert.True(view.PostEditor())
             Assert.Equal("PhoneHome", CType(view.GetRow(mobile), tbl_ContactCustomer).tbl_ContactType.col_pvRef)
         End Using
