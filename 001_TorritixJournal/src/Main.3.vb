@@ -108,6 +108,8 @@ Partial Public Class Main
                 ' The splash screen is closed only after the main window has been made visible, so
                 ' there is no moment with neither window on screen.
                 Call DevExpress.XtraSplashScreen.SplashScreenManager.CloseForm(False)
+            Else
+                MyBase.SetVisibleCore(value)
             End If
         Catch ex As ObjectDisposedException
 
