@@ -104,7 +104,7 @@ Partial Public Class Main
                         min = min.AddDays(-1)
                         Dim max As Date = Date.Now.Date
                         If max > min Then
-                            Me.BarStaticItemExportingNotice.Visibility = BarItemVisibility.Always
+                            Me.Invoke(New MethodInvoker(Sub() Me.BarStaticItemExportingNotice.Visibility = BarItemVisibility.Always))
                             exporter.SetAutomatedRows(automated, accountLockDate, min, max)
                             exporter.ExecuteValidationQueryAutomated(accountLockDate, min, max)
                             Dim data = exporter.AutomatedExport(automated, settings, accountLockDate, min, max, exporter.ExportDefinition.col_ID)
@@ -215,9 +215,9 @@ Partial Public Class Main
     Private Sub SetCountryCode()
         Dim countryCode = Thread.CurrentThread.CurrentCulture.TwoLetterISOLanguageName
         Dim connectionString = CType(My.Settings("TorriTix_ClinicConnectionString"), String)
-        Dim conn = New SqlClient.SqlConnection(connectionString)
+        Using conn = New SqlClient.SqlConnection(connectionString)
         Dim sql = "SELECT TOP (1) col_SettingsDefinition.value('(/Properties/CountryCode)[1]', 'NVARCHAR(2)') FROM dbo.tbl_ApplicationSettings ORDER BY col_ID DESC"
-        Dim cmd = New SqlClient.SqlCommand
+        Using cmd = New SqlClient.SqlCommand
         cmd.CommandType = CommandType.Text
         cmd.Connection = conn
         cmd.CommandText = sql
@@ -227,6 +227,8 @@ Partial Public Class Main
             countryCode = CType(var, String)
         End If
         conn.Close()
+        End Using
+        End Using
 
         ' The result is saved to the user settings so that it persists across sessions.
         My.Settings.Country = countryCode
@@ -391,6 +393,7 @@ Partial Public Class Main
             ' RunSplashOperations before it assigns them, since DoDatabaseUpgrades is called
             ' first.
             regEntry = My.Computer.Registry.CurrentUser.OpenSubKey(cRegistryKeyPath, True)
+            Using regEntry
             If Not regEntry Is Nothing Then
                 ' The restore runs only when the registry flag reads "True". It is reset to
                 ' "False" before restoring, so one flagged installation triggers one restore.
@@ -418,6 +421,7 @@ Partial Public Class Main
 
                 End If
             End If
+            End Using
 
             If DevExpress.XtraSplashScreen.SplashScreenManager.Default IsNot Nothing Then
                 DevExpress.XtraSplashScreen.SplashScreenManager.Default.SendCommand(SplashScreen1.SplashScreenCommand.UpdateTaskTitle, My.Resources.SplashMsgStartingManualConnectionConfiguration & "...")
