@@ -718,6 +718,7 @@ Partial Public Class Main
                 End If
 
             Catch ex As Exception
+                XtraMessageBox.Show(ex.Message, Me.Text, MessageBoxButtons.OK, MessageBoxIcon.Error)
             Finally
 
                 ' This runs after every mode, including after an exception. Disabled items keep
@@ -824,6 +825,7 @@ Partial Public Class Main
             End If
 
         Catch ex As Exception
+            XtraMessageBox.Show(ex.Message, Logout, MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
 
     End Sub
