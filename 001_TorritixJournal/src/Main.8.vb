@@ -448,10 +448,12 @@ Partial Public Class Main
     End Sub
 
     Private Sub BackgroundWorkerMain_Completed(ByVal sender As Object, ByVal e As System.ComponentModel.RunWorkerCompletedEventArgs)
-        ' Only a run that ends without error or cancellation clears the activity item and starts
-        ' pending reindexing. DoWork sets no Result, so pResult arrives as Nothing.
+        ' Only a run that ends without error or cancellation starts pending reindexing; any other
+        ' run just clears the activity item. DoWork sets no Result, so pResult arrives as Nothing.
         If (e.Error Is Nothing) AndAlso (Not e.Cancelled) Then
             Invoke(New UpdateWebServiceStatusCallback(AddressOf UpdateWebSerivceStatus), e.Result)
+        Else
+            m_MainHandler_HideWebServiceActivity()
         End If
     End Sub
 
