@@ -244,7 +244,7 @@ Partial Public Class Main
             Me.AutoUpdaterComponent.SetBinariesConnection(dc.Connection.ConnectionString)
             Me.AutoUpdaterComponent.ApplicationDownloadTimeOutInMinutes = Settings.Enterprise.ApplicationDownloadTimeOutInMinutes
 
-            Dim key As Microsoft.Win32.RegistryKey = My.Computer.Registry.CurrentUser.OpenSubKey(cRegistryKeyPath, True)
+            Using key As Microsoft.Win32.RegistryKey = My.Computer.Registry.CurrentUser.OpenSubKey(cRegistryKeyPath, True)
             If key IsNot Nothing Then
                 If key.GetValue("InstallationIsStarted") IsNot Nothing Then
                     If key.GetValue("InstallationIsStarted").ToString = "True" Then
@@ -263,6 +263,7 @@ Partial Public Class Main
                     End If
                 End If
             End If
+            End Using
         End If
 
     End Sub
@@ -277,7 +278,7 @@ Partial Public Class Main
         If Me.InvokeRequired Then
             Me.Invoke(New System.Windows.Forms.MethodInvoker(AddressOf Me.SetupAutoUpdateComponent))
         Else
-            Dim key As Microsoft.Win32.RegistryKey = My.Computer.Registry.CurrentUser.OpenSubKey(cRegistryKeyPath, True)
+            Using key As Microsoft.Win32.RegistryKey = My.Computer.Registry.CurrentUser.OpenSubKey(cRegistryKeyPath, True)
             If key IsNot Nothing Then
                 If key.GetValue("InstallationIsStarted") IsNot Nothing Then
                     If key.GetValue("InstallationIsStarted").ToString = "True" Then
@@ -306,6 +307,7 @@ Partial Public Class Main
                     End If
                 End If
             End If
+            End Using
 
             Try
                 Me.AutoUpdaterComponent.CheckForUpdate()
