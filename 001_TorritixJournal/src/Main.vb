@@ -363,7 +363,7 @@ Partial Public Class Main
 	''' Alias "#60" binds the entry by its export ordinal in shell32 rather than by name, so
 	''' ShutDownDialog is only the local name.
 	''' </summary>
-	Private Declare Function ShutDownDialog Lib "shell32" Alias "#60" (ByVal [any] As Long) As Long
+	Private Declare Function ShutDownDialog Lib "shell32" Alias "#60" (ByVal [any] As Integer) As Long
 
 	''' <summary>
 	''' wParam and lParam are IntPtr, so they keep pointer width in both 32- and 64-bit
