@@ -87,8 +87,8 @@ Public Class MainHandler
 #Region "Constructor"
 
     ''' <summary>
-    ''' Each construction subscribes again to the shared login events, so create the handler only
-    ''' through GetInstance.
+    ''' Each construction subscribes again to the shared login events, so create one handler and
+    ''' reach it through GetInstance.
     ''' </summary>
     Public Sub New()
         AddHandler Authentication.Login.UserLoggedOut, AddressOf UserLoggedOut
@@ -106,12 +106,12 @@ Public Class MainHandler
 
     Private Shared m_Instance As MainHandler
     ''' <summary>
-    ''' The first call creates the shared instance, and later calls return that same object.
+    ''' The first call makes this object the shared instance, and later calls return that same object.
     ''' </summary>
     Public Function GetInstance() As iMDIParentHandler Implements iMDIParentHandler.GetInstance
 
         If m_Instance Is Nothing Then
-            m_Instance = New MainHandler()
+            m_Instance = Me
         End If
 
         Return m_Instance
@@ -321,10 +321,10 @@ Public Class MainHandler
                     If CType(pResponseForm, BaseForm).HideOnClose Then
                         CType(pResponseForm, BaseForm).OverrideHideOnClose = True
                     End If
-                    If pResponseForm.IsHandleCreated Then pResponseForm.Close()
-                    If pResponseForm IsNot Nothing AndAlso Not pResponseForm.IsDisposed Then pResponseForm.Dispose()
-                    Return Nothing
                 End If
+                If pResponseForm.IsHandleCreated Then pResponseForm.Close()
+                If pResponseForm IsNot Nothing AndAlso Not pResponseForm.IsDisposed Then pResponseForm.Dispose()
+                Return Nothing
             End If
 
             ' Hide-on-close is applied only after the access check has passed.
@@ -450,13 +450,19 @@ Public Class MainHandler
                         If CType(pResponseForm, BaseForm).HideOnClose Then
                             CType(pResponseForm, BaseForm).OverrideHideOnClose = True
                         End If
-                        pResponseForm.Close()
-                        If pResponseForm IsNot Nothing AndAlso Not pResponseForm.IsDisposed Then pResponseForm.Dispose()
-                        Return Nothing
                     End If
+                    pResponseForm.Close()
+                    If pResponseForm IsNot Nothing AndAlso Not pResponseForm.IsDisposed Then pResponseForm.Dispose()
+                    Return Nothing
                 End If
 
 
+
+                If HideOnClose Then
+                    If TypeOf pResponseForm Is BaseForm Then
+                        CType(pResponseForm, BaseForm).HideOnClose = True
+                    End If
+                End If
 
                 pResponseForm.MdiParent = oM
 
@@ -586,6 +592,7 @@ Public Class MainHandler
 
         If pSingleInstance AndAlso ResponseForm IsNot Nothing Then
             ShowMdiChild(ResponseForm, pOwner, pAllowUserCustomization)
+            Utility.FormExtensions.ResumeDrawing(ResponseForm)
             Return ResponseForm
         End If
 
@@ -641,7 +648,11 @@ Public Class MainHandler
         End If
         ' A new instance is created only when none is open. With pSingleInstance False, an open
         ' instance is reused as the dialog instead of being replaced.
-        If ResponseForm Is Nothing Then ResponseForm = Activator.CreateInstance(pFormType)
+        Dim CreatedHere As Boolean = False
+        If ResponseForm Is Nothing Then
+            ResponseForm = Activator.CreateInstance(pFormType)
+            CreatedHere = True
+        End If
         ' ShowDialog only accepts a top-level form, so an instance that was used as an MDI child
         ' must be made top-level first.
         If Not ResponseForm.TopLevel Then ResponseForm.TopLevel = True
@@ -660,6 +671,7 @@ Public Class MainHandler
             ' NoAccess blocks the dialog, and NoDefault falls through to the editable branch.
             Dim pAccessRight = Security.Authorization.GetUsersFormAccessRights(ResponseForm, "", Authorization.FormAccessEnum.NoDefault)
             If pAccessRight = Authorization.FormAccessEnum.NoAccess Then
+                If CreatedHere Then ResponseForm.Dispose()
                 Return DialogResult.None
             ElseIf pAccessRight = Authorization.FormAccessEnum.ViewOnly Then
                 WriteProtection.MakeControlReadOnly(ResponseForm)
@@ -681,7 +693,9 @@ Public Class MainHandler
         ' throws.
         CType(ResponseForm, MovementRestrictedForm).PrepareDialogWindow(oM, MovementRestrictedForm.RestrictionType.DoNotRestrict, True, MovementRestrictedForm.SystemMenuClose.Disabled, pOwnerForm)
         ResponseForm.ShowInTaskbar = False
-        Return ResponseForm.ShowDialog()
+        Dim aDialogResult As DialogResult = ResponseForm.ShowDialog()
+        If CreatedHere Then ResponseForm.Dispose()
+        Return aDialogResult
 
     End Function
 
@@ -752,7 +766,7 @@ Public Class MainHandler
 
         Dim pOwnerForm As Form = Nothing
         If pOwner IsNot Nothing Then
-            pOwnerForm = CType(pOwner, Form)
+            pOwnerForm = If(TypeOf pOwner Is Form, CType(pOwner, Form), CType(pOwner, Control).FindForm)
         End If
 
         pForm.MinimizeBox = False
@@ -1016,10 +1030,11 @@ Public Class MainHandler
             If ShutdownOpenForms() Then Authentication.Login.LogOutUser()
 
             My.Forms.Main.BeginInvoke(New MethodInvoker(AddressOf RedrawMain))
-            ' Any exception in this method is swallowed. A failure partway leaves all later steps
+            ' Any exception in this method is reported. A failure partway leaves all later steps
             ' undone.
             Application.OpenForms("Main").Activate()
         Catch ex As Exception
+            ExceptionHandler.ShowMessage(ex)
         End Try
 
     End Sub
@@ -1261,6 +1276,7 @@ Public Class MainHandler
 
         For Each aForm As Form In OpenFormsToSaveState
 
+            LastDataMode = Nothing
             Try
 
                 ' Only MDI children of Main are recorded, and only when RestoreFormsOnStart is
@@ -1369,9 +1385,10 @@ Public Class MainHandler
 
                         If aForm Is Nothing Then
                             ' The last argument asks for suspended layout, so the child's Load
-                            ' handler leaves layout suspended. The ResumeLayout on the next line
-                            ' is what finishes it.
+                            ' handler leaves layout suspended. The ResumeLayout below is what
+                            ' finishes it.
                             aForm = OpenSingleInstance(aFormType, "", False, False, True)
+                            If aForm Is Nothing Then Continue For
                             aForm.ResumeLayout()
                         End If
 
