@@ -54,7 +54,7 @@ Namespace My
         Private m_SuppressExceptionDlg As Boolean = True
         ''' <summary>
         ''' Set for transaction and POS failures so the report goes out without a dialog. It is
-        ''' cleared right after that silent submission.
+        ''' cleared as that silent submission starts.
         ''' </summary>
         Private m_SilentExceptionReport As Boolean = False
 
@@ -240,9 +240,10 @@ Namespace My
         ''' </summary>
         Public Sub LogException(ByVal pException As Exception)
             Try
-                Dim lImage = CaptureImage()
-                Dim ex As New Microsoft.VisualBasic.ApplicationServices.UnhandledExceptionEventArgs(False, pException)
-                SubmitDetailedErrorReport(ex, lImage, "", False)
+                Using lImage = CaptureImage()
+                    Dim ex As New Microsoft.VisualBasic.ApplicationServices.UnhandledExceptionEventArgs(False, pException)
+                    SubmitDetailedErrorReport(ex, lImage, "", False)
+                End Using
             Catch ex As Exception
                 'ignore
             End Try
@@ -283,7 +284,7 @@ Namespace My
                     Exit Try
                 End If
 
-                ' Matched on control names in the message text. Other ObjectDisposedExceptions
+                ' Matched on control names in the message text or a CreateHandle target site. Other ObjectDisposedExceptions
                 ' fall through to logging and the report dialog.
                 If TypeOf (e.Exception) Is ObjectDisposedException Then
                     If e.Exception.Message.Contains("SimpleButton") OrElse e.Exception.Message.Contains("LookUpEdit") OrElse _
@@ -291,6 +292,9 @@ Namespace My
                         e.ExitApplication = False
                         Exit Try
                     ElseIf e.Exception.Message.Contains("RibbonControl") Then
+                        e.ExitApplication = False
+                        Exit Try
+                    ElseIf e.Exception.TargetSite IsNot Nothing AndAlso e.Exception.TargetSite.ToString.Contains("CreateHandle") Then
                         e.ExitApplication = False
                         Exit Try
                     End If
@@ -631,15 +635,16 @@ Namespace My
                         EventLog.CreateEventSource(source, source)
                     End If
                     'We write an error entry in the event log
-                    Dim eventLog1 As New EventLog()
-                    eventLog1.Source = source
-                    eventLog1.WriteEntry(CompileExceptionString(e.Exception), EventLogEntryType.Error)
+                    Using eventLog1 As New EventLog()
+                        eventLog1.Source = source
+                        eventLog1.WriteEntry(CompileExceptionString(e.Exception), EventLogEntryType.Error)
+                    End Using
                 Catch
                 End Try
 
                 ' Captured before the report dialog opens, so the image shows the screen at the
                 ' time of the failure.
-                Dim lImage = CaptureImage()
+                Using lImage = CaptureImage()
 
                 ' The first exception after a revision install is reported, the revision flag is
                 ' cleared and the revisions are restored, and then the application always exits.
@@ -654,8 +659,8 @@ Namespace My
 
                     e.ExitApplication = True
                 ElseIf m_SilentExceptionReport Then
-                    SubmitDetailedErrorReport(e, lImage, "Silent Exception Report", False)
                     m_SilentExceptionReport = False
+                    SubmitDetailedErrorReport(e, lImage, "Silent Exception Report", False)
                 Else
                     Using lErrorReporting As New ErrorReporting()
                         lErrorReporting.ErrorDetails = CompileExceptionString(e.Exception)
@@ -675,6 +680,7 @@ Namespace My
 
                     End Using
                 End If
+                End Using
 
             Catch
 
@@ -960,7 +966,7 @@ Namespace My
                 Else
                     Dim lGraphics As Graphics = Nothing
 
-                    If System.Windows.Forms.Application.OpenForms.Count > 0 Then
+                    If System.Windows.Forms.Application.OpenForms("Main") IsNot Nothing Then
                         System.Windows.Forms.Application.OpenForms("Main").TopMost = True
                     End If
 
@@ -972,11 +978,22 @@ Namespace My
                     Dim lImage As New Bitmap(Screen.PrimaryScreen.Bounds.Width, _
                                     Screen.PrimaryScreen.Bounds.Height)
 
-                    lGraphics = Graphics.FromImage(lImage)
+                    Try
+                        lGraphics = Graphics.FromImage(lImage)
 
-                    lGraphics.CopyFromScreen(0, 0, 0, 0, _
-                                    lImage.Size)
-                    System.Windows.Forms.Application.OpenForms("Main").TopMost = False
+                        lGraphics.CopyFromScreen(0, 0, 0, 0, _
+                                        lImage.Size)
+                    Catch
+                        lImage.Dispose()
+                        Throw
+                    Finally
+                        If lGraphics IsNot Nothing Then
+                            lGraphics.Dispose()
+                        End If
+                    End Try
+                    If System.Windows.Forms.Application.OpenForms("Main") IsNot Nothing Then
+                        System.Windows.Forms.Application.OpenForms("Main").TopMost = False
+                    End If
 
                     Return lImage
                 End If
