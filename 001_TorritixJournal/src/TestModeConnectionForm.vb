@@ -249,7 +249,8 @@ Public Class TestModeConnectionForm : Inherits BaseForm : Implements IPVForm
         ' The first entry matching the running Major.Minor wins. Nothing is returned when no entry
         ' matches.
         For Each loConnection As TestModeConnection In TestModeConnection.GetConnectionStringsForDatabase(pDatabase)
-            If loConnection.Version.Major = loCuurntVersion.Major AndAlso
+            If loConnection.Version IsNot Nothing AndAlso
+                loConnection.Version.Major = loCuurntVersion.Major AndAlso
                 loConnection.Version.Minor = loCuurntVersion.Minor Then
                 Return loConnection.ConnectionString
             End If
