@@ -24,6 +24,7 @@ Public Class AddressForm
     Private WithEvents m_ContactLogHelper As TorriTixXtraGridHelper
 
     Private m_AddressAdapter As RootAdapter(Of AddressView)
+    Private m_SaveFromButton As Boolean
 
     Private Sub AddressForm_Load(sender As System.Object, e As System.EventArgs) Handles MyBase.Load
         'Init Specialcontrols
@@ -160,7 +161,8 @@ Public Class AddressForm
                 m_AddressRepository.Save(m_CurrentModel)
             End If
         Catch ex As ContactDuplicateException
-            'Do nothing here, but push message when the user press the save button.
+            'Push message only when the user press the save button.
+            If m_SaveFromButton Then ShowError(ex.Message)
         Catch ex As Exception
             ShowError(ex.Message)
         End Try
@@ -219,7 +221,12 @@ Public Class AddressForm
         AddNew()
     End Sub
     Private Sub barSave_ItemClick(ByVal sender As Object, ByVal e As DevExpress.XtraBars.ItemClickEventArgs) Handles barSave.ItemClick
-        Save()
+        m_SaveFromButton = True
+        Try
+            Save()
+        Finally
+            m_SaveFromButton = False
+        End Try
     End Sub
     Private Sub barDelete_ItemClick(ByVal sender As Object, ByVal e As DevExpress.XtraBars.ItemClickEventArgs) Handles barDelete.ItemClick
         Delete()
