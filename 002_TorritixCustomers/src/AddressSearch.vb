@@ -6,6 +6,7 @@ Public Class AddressSearch
 	Private m_Items As List(Of AddressView)
 	Private m_SearchThread As Threading.Thread = Nothing
 	Private m_SyncLock As New Object
+	Private m_SearchId As Integer
 
 	Public Property SearchWasStopped As Boolean
 
@@ -39,12 +40,15 @@ Public Class AddressSearch
 		' Signals any running search to exit. The new thread waits on m_SyncLock until that
 		' search finishes, so searches never overlap.
 		StopSearch()
+		Dim searchId As Integer = Threading.Interlocked.Increment(m_SearchId)
 		m_SearchThread = New Threading.Thread(Sub()
 			SyncLock m_SyncLock
-				Result = Search(pText)
-				If OnCompleted IsNot Nothing Then
-					' Runs on the background thread while the lock is held.
-					OnCompleted.Invoke()
+				If searchId = m_SearchId Then
+					Result = Search(pText)
+					If OnCompleted IsNot Nothing Then
+						' Runs on the background thread while the lock is held.
+						OnCompleted.Invoke()
+					End If
 				End If
 			End SyncLock
 		End Sub)
