@@ -22,11 +22,12 @@ Partial Class CustomerConsentSearchForm
     'Do not modify it using the code editor.
     <System.Diagnostics.DebuggerStepThrough()> _
     Private Sub InitializeComponent()
+        Me.components = New System.ComponentModel.Container()
         Dim resources As System.ComponentModel.ComponentResourceManager = New System.ComponentModel.ComponentResourceManager(GetType(CustomerConsentSearchForm))
         Me.LayoutControl1 = New DevExpress.XtraLayout.LayoutControl()
         Me.LayoutControl2 = New DevExpress.XtraLayout.LayoutControl()
         Me.DateEditDateFrom = New DevExpress.XtraEditors.DateEdit()
-        Me.BarManager1 = New DevExpress.XtraBars.BarManager()
+        Me.BarManager1 = New DevExpress.XtraBars.BarManager(Me.components)
         Me.Bar2 = New DevExpress.XtraBars.Bar()
         Me.BarButtonItemSearch = New DevExpress.XtraBars.BarButtonItem()
         Me.BarButtonItemPrint = New DevExpress.XtraBars.BarButtonItem()
@@ -54,7 +55,7 @@ Partial Class CustomerConsentSearchForm
         Me.EmptySpaceItem1 = New DevExpress.XtraLayout.EmptySpaceItem()
         Me.EmptySpaceItem3 = New DevExpress.XtraLayout.EmptySpaceItem()
         Me.GridControlConsents = New DevExpress.XtraGrid.GridControl()
-        Me.SearchBindingSource = New System.Windows.Forms.BindingSource()
+        Me.SearchBindingSource = New System.Windows.Forms.BindingSource(Me.components)
         Me.GridViewConsents = New DevExpress.XtraGrid.Views.Grid.GridView()
         Me.GridColumnCustomerID = New DevExpress.XtraGrid.Columns.GridColumn()
         Me.GridColumnCustomerName = New DevExpress.XtraGrid.Columns.GridColumn()
