@@ -63,10 +63,9 @@ Public Class CustomerContactInfoDialogForm
                     ' If there is no contact by default in table craete it
                     Dim NewDefaultContactTypeForCustomer As New tbl_ContactCustomer
                     NewDefaultContactTypeForCustomer.col_CustomerID = m_CustomerID
-                    NewDefaultContactTypeForCustomer.tbl_Customer = m_Customer
                     NewDefaultContactTypeForCustomer.col_IsUsingSMS = 0
                     NewDefaultContactTypeForCustomer.col_IsSMSSendingError = 0
-                    NewDefaultContactTypeForCustomer.tbl_ContactType = CurrentDefaultContactType
+                    NewDefaultContactTypeForCustomer.col_ContactTypeID = CurrentDefaultContactType.col_ID
                     m_CustomerContactInfo.Add(NewDefaultContactTypeForCustomer)
                 End If
             Next
@@ -109,7 +108,7 @@ Public Class CustomerContactInfoDialogForm
                 ' rows.
                 If CurrentCustomerContact.col_ContactValue <> String.Empty Then
                     ' If we add SMS to recive protocol we will recognize that by adding one 
-                    If CurrentCustomerContact.tbl_ContactType.col_ContactTypeEnumID = 171 Then
+                    If m_DefaultContactTypes.First(Function(t) t.col_ID.Equals(CurrentCustomerContact.col_ContactTypeID)).col_ContactTypeEnumID = 171 Then
                         CurrentCustomerContact.col_IsUsingSMS = 1
                     End If
                     m_Context.tbl_ContactCustomers.InsertOnSubmit(CurrentCustomerContact)
@@ -133,7 +132,7 @@ Public Class CustomerContactInfoDialogForm
         Dim editMask As String = ""
         If contactInfo IsNot Nothing Then
             contactInfo.SkipValidation = True
-            Select Case contactInfo.tbl_ContactType.col_ContactTypeEnumID
+            Select Case m_DefaultContactTypes.First(Function(t) t.col_ID.Equals(contactInfo.col_ContactTypeID)).col_ContactTypeEnumID
                 ' The text editor is shared by all rows, so its mask is set again for the focused
                 ' row before each edit.
                 Case 171, 172, 173, 176
