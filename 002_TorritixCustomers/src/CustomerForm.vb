@@ -52,10 +52,8 @@ Partial Public Class CustomerForm
 
         If Torritix.AppConfig.Settings.Enterprise.CountryCode = "no" Then
             gcAnimalRegID.Visible = True
-            gcAnimalRegID.Visible = False
         Else
             gcAnimalRegID.Visible = False
-            gcAnimalRegID.Visible = True
         End If
 
     End Sub
@@ -452,7 +450,7 @@ Partial Public Class CustomerForm
             End If
         Else
             ' A non-empty grid always starts at the first shown column of row 0 (the animals' first
-            ' column, Reg ID, is shown last by SetVisibleFields).
+            ' column, Reg ID, is shown only for Norway by SetVisibleFields).
             view.FocusedColumn = view.VisibleColumns(0)
             view.SelectCell(0, view.FocusedColumn)
         End If
@@ -479,9 +477,11 @@ Partial Public Class CustomerForm
                     Dim curContactRow As tbl_ContactCustomer = GridViewContactDetails.GetRow(Me.GridViewContactDetails.FocusedRowHandle)
                     ' The row's properties are set before the delete is queued. Unlike animals, no
                     ' related-records check runs here.
-                    curContactRow.SetPropertiesOnDelete()
-                    Me.m_DataContext.tbl_ContactCustomers.DeleteOnSubmit(curContactRow)
-                    Me.GridViewContactDetails.DeleteRow(Me.GridViewContactDetails.FocusedRowHandle)
+                    If curContactRow IsNot Nothing Then
+                        curContactRow.SetPropertiesOnDelete()
+                        Me.m_DataContext.tbl_ContactCustomers.DeleteOnSubmit(curContactRow)
+                        Me.GridViewContactDetails.DeleteRow(Me.GridViewContactDetails.FocusedRowHandle)
+                    End If
 
                 End If
         End Select
