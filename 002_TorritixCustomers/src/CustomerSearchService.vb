@@ -236,6 +236,10 @@ Partial Class CustomerSearchRepository
 
 
 		For Each t In m_Customers
+			If StopSearch Then
+				Exit For
+			End If
+
 			' The same query object is reused for every customer, so matched flags from the
 			' previous customer must be cleared.
 			vAllQuery.ClearMatched()
@@ -246,8 +250,8 @@ Partial Class CustomerSearchRepository
 			Dim CustomerMatchesAnAnimal As Boolean = False
 
 			For Each a In t.Animals
-				' This leaves only the animal loop. Later customers are still matched on their own
-				' values, and may be added as customer-only hits.
+				' This leaves the animal loop. The customer loop then stops before the next customer,
+				' and the current customer may still be added as a customer-only hit.
 				If StopSearch Then
 					Exit For
 				End If
