@@ -88,6 +88,7 @@ Public Class CustomerSidePanelUC
 
 
     Public Sub LoadCustomer(ByVal pId As Integer)
+        BackgroundWorkerDisplayCustomerLoad = Nothing
         m_SelectedCustomer = GetDisplayCustomer(pId)
         PopulateSelectedCustomer()
 
@@ -134,7 +135,7 @@ Public Class CustomerSidePanelUC
 
     Private Sub BackgroundWorkerDisplayCustomerLoad_RunWorkerCompleted(sender As Object, e As System.ComponentModel.RunWorkerCompletedEventArgs)
 
-        If e.Cancelled Then
+        If e.Cancelled OrElse sender IsNot BackgroundWorkerDisplayCustomerLoad Then
             Return
         End If
 
@@ -734,7 +735,7 @@ Public Class CustomerSidePanelUC
             End If
 
         Catch Ex As Exception
-
+            XtraMessageBox.Show(Ex.Message, My.Application.Info.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Error)
         Finally
             Me.FindForm.Cursor = Cursors.Default
 
@@ -803,7 +804,7 @@ Public Class CustomerSidePanelUC
 
         End If
 
-        If String.IsNullOrEmpty(fromAddress) Then
+        If String.IsNullOrWhiteSpace(fromAddress.Trim(","c, " "c)) Then
             fromAddress = "Current Location"
         End If
 
@@ -846,13 +847,13 @@ Public Class CustomerSidePanelUC
 
 
     ''' <summary>
-    ''' When the listener is not running, it is rebuilt with the same table, row ID and poll
-    ''' interval (30000 ms = 30 s). Because the field is WithEvents, the Handles clause moves to the
+    ''' When the listener is not running, it is rebuilt with the same table and poll interval
+    ''' (30000 ms = 30 s) and pointed at the shown customer's row. Because the field is WithEvents, the Handles clause moves to the
     ''' new instance. When it is running, it is retargeted to the shown customer's row.
     ''' </summary>
     Private Sub StartChangeNotification()
         If Not SqlChangeNotificationService1.IsRunning Then
-            SqlChangeNotificationService1 = New SQLChangeNotificationServiceLib.SQLChangeNotificationService(SqlChangeNotificationService1.TableName, SqlChangeNotificationService1.RowID, SqlChangeNotificationService1.PollInterval)
+            SqlChangeNotificationService1 = New SQLChangeNotificationServiceLib.SQLChangeNotificationService(SqlChangeNotificationService1.TableName, If(m_SelectedCustomer IsNot Nothing, m_SelectedCustomer.ID, SqlChangeNotificationService1.RowID), SqlChangeNotificationService1.PollInterval)
 
         Else
             If m_SelectedCustomer IsNot Nothing Then
@@ -915,7 +916,7 @@ Public Class CustomerSidePanelUC
 
                 Dim oATH = Interop.Interfaces.Main.OyatelAuthorization
                 ' The request is sent synchronously on the UI thread while the wait cursor shows.
-                Net.WebRequest.Create("https://rest.oyatel.com/call/callback.json?oauth_token=" & oATH.access_token & "&destination=" & number).GetResponse()
+                Net.WebRequest.Create("https://rest.oyatel.com/call/callback.json?oauth_token=" & oATH.access_token & "&destination=" & number).GetResponse().Close()
 
             End If
 
@@ -942,7 +943,7 @@ Public Class CustomerSidePanelUC
                 End If
 
                 Dim oATH = Interop.Interfaces.Main.OyatelAuthorization
-                Net.WebRequest.Create("https://rest.oyatel.com/call/callback.json?oauth_token=" & oATH.access_token & "&destination=" & number).GetResponse()
+                Net.WebRequest.Create("https://rest.oyatel.com/call/callback.json?oauth_token=" & oATH.access_token & "&destination=" & number).GetResponse().Close()
 
             End If
 
@@ -1112,7 +1113,7 @@ Public Class CustomerSidePanelUC
         If view Is Nothing Then Exit Sub
         If e.Column.FieldName = "col_appointmentDate" Then
             If e.ListSourceRowIndex <> Integer.MinValue Then
-                Dim masterIndex As Integer = e.ListSourceRowIndex
+                Dim masterIndex As Integer = view.GetRowHandle(e.ListSourceRowIndex)
                 If TypeOf view.GetRow(masterIndex) Is AnimalFutureAppointments Then
                     Dim myrow As Integer = e.ListSourceRowIndex
                     If CType(view.GetRow(masterIndex), AnimalFutureAppointments).col_Id = -1 Then

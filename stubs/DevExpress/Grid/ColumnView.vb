@@ -337,6 +337,12 @@ Namespace DevExpress.XtraGrid.Views.Base
             Return _order(rowHandle)
         End Function
 
+        Public Function GetRowHandle(listSourceRowIndex As Integer) As Integer
+            If _list Is Nothing Then AttachList()
+            Dim h = _order.IndexOf(listSourceRowIndex)
+            Return If(h < 0, GridControl.InvalidRowHandle, h)
+        End Function
+
         Friend Function GetRowHandleOf(row As Object) As Integer
             If row Is Nothing Then Return GridControl.InvalidRowHandle
             If Object.ReferenceEquals(row, _pendingNew) Then Return GridControl.NewItemRowHandle
