@@ -294,7 +294,13 @@ Partial Public Class FormAnimalChangeOwner
 
                 ' The owner change is saved when the user leaves the second page. AllowBack is
                 ' then turned off so this page cannot be reached and committed a second time.
-                Combine()
+                Try
+                    Combine()
+                Catch ex As Exception
+                    DevExpress.XtraEditors.XtraMessageBox.Show(ex.Message)
+                    e.Handled = True
+                    Exit Sub
+                End Try
                 CompletionWizardPage.AllowBack = False
 
             Case CompletionWizardPage.Name
@@ -407,8 +413,11 @@ Partial Public Class FormAnimalChangeOwner
             Catch ex As Exception
 
                 ' Any failure undoes every step, including the UPDATEs already executed. The
-                ' exception is not rethrown, so NextClick still continues to the completion page.
-                context.Transaction.Rollback()
+                ' exception is rethrown so NextClick stays on the current page.
+                If context.Transaction IsNot Nothing Then
+                    context.Transaction.Rollback()
+                End If
+                Throw
 
             End Try
         End Using
