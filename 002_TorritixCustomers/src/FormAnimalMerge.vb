@@ -262,10 +262,18 @@ Public Class FormAnimalMerge
                     ' The progress bar is hidden in the designer and shown only once the merge
                     ' starts.
                     LayoutControlItemProgressBar.Visibility = DevExpress.XtraLayout.Utils.LayoutVisibility.Always
-                    Combine()
-                    ' After the merge the discarded animal no longer exists, so going back to
-                    ' pick again is blocked.
-                    CompletionWizardPage.AllowBack = False
+                    Try
+                        Combine()
+                        ' After the merge the discarded animal no longer exists, so going back to
+                        ' pick again is blocked.
+                        CompletionWizardPage.AllowBack = False
+                    Catch ex As Exception
+                        XtraMessageBox.Show(ex.Message,
+                                            My.Application.Info.ProductName,
+                                            Windows.Forms.MessageBoxButtons.OK,
+                                            Windows.Forms.MessageBoxIcon.Error)
+                        e.Handled = True
+                    End Try
                 End If
 
             Case CompletionWizardPage.Name
@@ -380,10 +388,11 @@ Public Class FormAnimalMerge
 
                         For Each rosterAppointment In CustomerRoasterAppointments
 
-                            ' When the discarded animal is listed, the whole field is replaced
-                            ' with a list that holds only the kept animal.
-                            If AnimalXMLDeserializeToList(rosterAppointment.col_AnimalID).Contains(tmpAnimal1ToCombine.col_ID) Then
-                                rosterAppointment.col_AnimalID = AnimalXMLSerialize(tmpAnimalToKeep.col_ID)
+                            ' When the discarded animal is listed, its entry is replaced with
+                            ' the kept animal and the other animals stay in the list.
+                            Dim tmpAppointmentAnimalIds As List(Of Integer) = AnimalXMLDeserializeToList(rosterAppointment.col_AnimalID)
+                            If tmpAppointmentAnimalIds.Contains(tmpAnimal1ToCombine.col_ID) Then
+                                rosterAppointment.col_AnimalID = Torritix.Utility.XmlHelper.Instance.AnimalXMLSerialize(tmpAppointmentAnimalIds.Select(Function(tmpId) If(tmpId = tmpAnimal1ToCombine.col_ID, tmpAnimalToKeep.col_ID, tmpId)).Distinct().ToList())
                             End If
 
                         Next
@@ -422,8 +431,9 @@ Public Class FormAnimalMerge
                 Threading.Thread.Sleep(1000)
 
             Catch ex As Exception
-                ' Undoes all updates and the delete; the exception is not rethrown.
+                ' Undoes all updates and the delete; the exception is then rethrown.
                 tmpContext.Transaction.Rollback()
+                Throw
             End Try
         End Using
     End Sub
