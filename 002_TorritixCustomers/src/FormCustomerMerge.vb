@@ -69,7 +69,18 @@ Public Class FormCustomerMerge
                     ' The progress bar is shown here because it is hidden by default.
                     Me.LayoutControlItemProgressBar.Visibility = DevExpress.XtraLayout.Utils.LayoutVisibility.Always
 
-                    Combine()
+                    Try
+
+                        Combine()
+
+                    Catch ex As Exception
+
+                        DevExpress.XtraEditors.XtraMessageBox.Show(ex.Message, My.Application.Info.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Error)
+                        e.Handled = True
+
+                        Exit Sub
+
+                    End Try
 
                     ' Back is disabled once the merge has run, so the wizard cannot return to a
                     ' customer that was deleted.
@@ -579,7 +590,10 @@ Public Class FormCustomerMerge
 
             Catch ex As Exception
 
-                lContext.Transaction.Rollback()
+                If lContext.Transaction IsNot Nothing Then
+                    lContext.Transaction.Rollback()
+                End If
+                Throw
 
             End Try
 
