@@ -442,7 +442,7 @@ Public Class tbl_LabOrderSub
                 Else
                     Me._col_ParentID = CType(Nothing, System.Nullable(Of Int32))
                 End If
-                Me.SendPropertyChanged("tbl_LabOrderSub")
+                Me.SendPropertyChanged("clx")
             End If
         End Set
     End Property
