@@ -50,7 +50,7 @@ Public Class Bill
             Me.AmountUnpaid = pAmountUnpaid
             ' The sort order does not follow the test order. Cash sale is the fallback but
             ' sorts as 3, between offer (2) and invoice (4).
-            Me.BillOrder = GetBillOrder(pBillPrefix, pInvoiceNumber, pAmountIncludingTax, pIsInsuranceBill, pRefBillID)
+            Me.BillOrder = GetBillOrder(pBillPrefix, pInvoiceNumber, pAmountExcludingTax, pIsInsuranceBill, pRefBillID)
             Me.BillType = GetBillType(pBillPrefix, pInvoiceNumber, pAmountExcludingTax, pIsInsuranceBill, pRefBillID)
             Me.RelatedBills = pRelatedBills
             Me.BillNumber = GetBillNumber(pBillNo, pBillPrefix, pBillYear)
