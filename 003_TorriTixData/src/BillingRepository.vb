@@ -17,6 +17,7 @@ Public Class BillingRepository
                                  Where j.col_ID = pJournalId).FirstOrDefault
             Dim PriceJournalRow = (From f In Context.tbl_PriceJournals
                                    Where f.col_ID = pPriceId).FirstOrDefault
+            If JournalRow Is Nothing OrElse PriceJournalRow Is Nothing Then Return
 
             LineBill = LineBill.GetLastOpenBill(JournalRow, Context)
             PriceTotal = PriceJournalRow.ClinicPriceTotal
