@@ -35,14 +35,18 @@ Public Class ChangeNotificationTable
 	Function GetChanges(pSince As Date, Optional pTable As String = "") As List(Of ChangeNotificationInfo)
 		SyncChanges()
 		' An empty pTable matches every table.
-		Return (From e In m_Items Where e.LastUpdatedAt >= pSince AndAlso
-									  (e.TableName = pTable OrElse pTable = "") Select e).ToList()
+		SyncLock Me
+			Return (From e In m_Items Where e.LastUpdatedAt >= pSince AndAlso
+										  (e.TableName = pTable OrElse pTable = "") Select e).ToList()
+		End SyncLock
 	End Function
 
 	Function GetChanges(pSince As Date, pTable() As String) As List(Of ChangeNotificationInfo)
 		SyncChanges()
-		Return (From e In m_Items Where e.LastUpdatedAt >= pSince AndAlso
-									  pTable.Contains(e.TableName) Select e).ToList()
+		SyncLock Me
+			Return (From e In m_Items Where e.LastUpdatedAt >= pSince AndAlso
+										  pTable.Contains(e.TableName) Select e).ToList()
+		End SyncLock
 	End Function
 
 	Private Sub SyncChanges()
