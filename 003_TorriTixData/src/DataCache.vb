@@ -377,11 +377,11 @@ Partial Public Class DataCache
                     If Not mRosterAppointments Is Nothing AndAlso mRosterAppointments.Any = True Then 'Eine Liste existiert
 
                         If mMoveStartDate Then 'The time window changed 
-                            ' Widening the window re-reads every non-deleted row from the new
+                            ' Widening the window re-reads every non-deleted, non-EOC row from the new
                             ' StartDate on and merges it by col_ID. Rows already cached are
                             ' replaced, not duplicated.
                             mAppointments = (From a In db.tbl_RosterAppointments
-                                             Where a.col_StartDate >= StartDate AndAlso a.col_Deleted = False).ToList
+                                             Where a.col_StartDate >= StartDate AndAlso a.col_Deleted = False AndAlso a.col_AppointmentTypeID <> Constants.Agenda.EOCType).ToList
                             If mAppointments.Any Then
                                 MergeChangedRecordsIntoCache(mAppointments)
                             End If
@@ -394,20 +394,20 @@ Partial Public Class DataCache
                             Timestamp = (From a In mRosterAppointments.OrderByDescending(Function(a) a.col_LastUpdateDate) Select a.col_LastUpdateDate).First
                             mAppointments = (From a In db.tbl_RosterAppointments Where a.col_LastUpdateDate >= Timestamp).ToList
                             MergeChangedRecordsIntoCache(mAppointments)
+                            mRosterAppointments.RemoveAll(Function(a) a.col_Deleted OrElse a.col_AppointmentTypeID = Constants.Agenda.EOCType)
                         End If
 
                     Else ' Eine Liste existiert nicht 
                         ' Full load. It takes non-deleted, non-EOC rows that start on or after
                         ' StartDate, every recurrent appointment and recurrent exception
-                        ' whatever their date, and recurrent masters whose col_RecurrenceEnd
-                        ' lies after StartDate. A master with no recurrence end is kept only
-                        ' if it also starts on or after StartDate.
+                        ' whatever their date, and recurrent masters that have no
+                        ' col_RecurrenceEnd or whose col_RecurrenceEnd lies after StartDate.
                         mRosterAppointments = (From a In db.tbl_RosterAppointments
                                                Where a.col_Deleted = False AndAlso a.col_AppointmentTypeID <> Constants.Agenda.EOCType _
                                                      AndAlso (a.col_StartDate >= StartDate _
                                                               OrElse a.col_Type = Constants.Agenda.RecurrentAppointment _
                                                               OrElse a.col_Type = Constants.Agenda.RecurrentException _
-                                                              OrElse (a.col_RecurrenceEnd.HasValue AndAlso a.col_RecurrenceEnd.Value > StartDate AndAlso a.col_Type = Constants.Agenda.RecurrentMaster))).ToList
+                                                              OrElse (a.col_Type = Constants.Agenda.RecurrentMaster AndAlso (Not a.col_RecurrenceEnd.HasValue OrElse a.col_RecurrenceEnd.Value > StartDate)))).ToList
                     End If
                 End Using
 
@@ -421,11 +421,13 @@ Partial Public Class DataCache
             Return mRosterAppointments
 
         Catch ex As Exception
-            ' With the subscription cancelled, no notification clears mRosterAppointments, so
-            ' the list is served as is until ResetRosterAppointments runs. The return is
+            ' The list is cleared, so the next call performs a full load and renews the
+            ' cancelled subscription. This call returns what was cached, which is
             ' Nothing if the first full load failed.
             If Not mSqlNotificationRosterAppointments Is Nothing Then mSqlNotificationRosterAppointments.CancelSubscription()
-            Return mRosterAppointments
+            Dim lAppointments As List(Of tbl_RosterAppointment) = mRosterAppointments
+            mRosterAppointments = Nothing
+            Return lAppointments
         End Try
     End Function
     ''' <summary>
@@ -755,7 +757,7 @@ Partial Public Class DataCache
     End Sub
 
     Private Shared Sub mSqlNotificationPriceFactors_SubscriptionHasChanged()
-        GetPriceFactors()
+        ResetPriceFactors()
     End Sub
 
 #End Region
@@ -824,7 +826,7 @@ Partial Public Class DataCache
     End Sub
 
     Private Shared Sub mSqlNotificationMedicineUnits_SubscriptionHasChanged()
-        GetMedicineUnits()
+        ResetMedicineUnits()
     End Sub
 
 #End Region
@@ -873,7 +875,7 @@ Partial Public Class DataCache
     End Sub
 
     Private Shared Sub mSqlNotificationMedicineAdmin_SubscriptionHasChanged()
-        GetMedicineAdmins()
+        ResetMedicineAdmins()
     End Sub
 
 #End Region
