@@ -416,7 +416,7 @@ Public Class tbl_KnowledgeBase
 				Else
 					Me._col_ParentID = CType(Nothing, Global.System.Nullable(Of Integer))
 				End If
-				Me.SendPropertyChanged("tbl_KnowledgeBase")
+				Me.SendPropertyChanged("cmh")
 			End If
 		End Set
 	End Property
