@@ -302,7 +302,7 @@ Public Class DiagnosisRepository
 
 		' Category and code together identify an existing row. Without a match a new row is
 		' inserted, and only then is col_RDate set to the current time.
-		Dim myDiagnosi = (From f In Context.tbl_Diagnosis Where f.col_Category = pDiagnosi.col_Category AndAlso f.col_Code = pDiagnosi.col_Code).FirstOrDefault
+		Dim myDiagnosi = (From f In Context.tbl_Diagnosis Where (f.col_Category = pDiagnosi.col_Category OrElse (pDiagnosi.col_Category Is Nothing AndAlso f.col_Category Is Nothing)) AndAlso f.col_Code = pDiagnosi.col_Code).FirstOrDefault
 
 		If myDiagnosi Is Nothing Then
 			myDiagnosi = New tbl_Diagnosi With {.col_RDate = Date.Now}
