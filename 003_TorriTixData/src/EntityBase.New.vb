@@ -322,7 +322,7 @@ Implements IEditableObject, IDataErrorInfo, INotifyPropertyChanged
                     ' Non-association properties and the foreign-key side of associations are
                     ' restored. Child collections and other non-foreign-key associations are left
                     ' as they are.
-                    If (aa Is Nothing OrElse aa.IsForeignKey) Then
+                    If (aa Is Nothing OrElse aa.IsForeignKey) AndAlso m_OriginalProperties.ContainsKey(pis(i).Name) Then
                         Dim originalValue As Object = m_OriginalProperties(pis(i).Name)
                         Try
                             ' A setter that throws is skipped, so the remaining properties are
