@@ -198,15 +198,15 @@ Public MustInherit Class EntityBase
     End Sub
 
     Public Sub AddNumericFieldValidationError(ByVal pFieldName As String)
-        Me.AddValidationError("Field Required: ", pFieldName)
+        Me.AddValidationError("Numeric value required: ", pFieldName)
     End Sub
 
     Public Sub AddMaxLengthValidationError(ByVal pFieldName As String, ByVal pMaxLength As Integer, ByVal pUserFriendlyFieldName As String)
-        Me.AddValidationError(String.Format("Value too long: ", pUserFriendlyFieldName, pMaxLength), pFieldName)
+        Me.AddValidationError(String.Format("Value too long: {0} (maximum {1} characters)", pUserFriendlyFieldName, pMaxLength), pFieldName)
     End Sub
 
     Public Sub AddMaxLengthValidationError(ByVal pFieldName As String, ByVal pMaxLength As Integer)
-        Me.AddValidationError(String.Format("Value too long: ", pMaxLength), pFieldName)
+        Me.AddValidationError(String.Format("Value too long: maximum {0} characters", pMaxLength), pFieldName)
     End Sub
 
     Public Sub AddMaxLengthValidationError(ByVal pFieldName As String)
