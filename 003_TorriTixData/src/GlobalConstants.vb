@@ -166,6 +166,7 @@ Public Class AnimalData
 
     Public Function GetAgeOrAnimalGroup(pSpecies As String, pID As Integer, pTypeID As Integer) As String
         ' Type ID 540 reads age groups. Every other type ID reads animal groups.
+        If pSpecies Is Nothing Then Return String.Empty
         If pTypeID = 540 Then
             Dim lAgeGroup = GetProductionGroupBySpecie(pSpecies).FirstOrDefault(Function(e) e.ID = pID)
             If Not lAgeGroup Is Nothing Then
