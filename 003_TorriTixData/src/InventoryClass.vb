@@ -17,7 +17,11 @@ Public Class tbl_InventoryNotification
             Return col_UnreadIncidences = False
         End Get
         Set(ByVal value As Boolean)
-            col_UnreadIncidences = 0
+            If value Then
+                col_UnreadIncidences = 0
+            ElseIf col_UnreadIncidences = 0 Then
+                col_UnreadIncidences = 1
+            End If
         End Set
     End Property
 
