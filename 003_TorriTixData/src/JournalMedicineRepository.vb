@@ -157,10 +157,10 @@ Public Class JournalMedicineRepository
         If (Not pMedicine.tbl_MedicineWithdrawalPeriods.Any) Then
             ClearWithDrawalPeriods(outJournalMedicine)
         Else
-            Dim lDefaultWithdrawalList = GetWithdrawalPeriods(pMedicine, pSpeciesID)
+            Dim lDefaultWithdrawalList = GetWithdrawalPeriods(pMedicine, pSpeciesID).OrderBy(Function(m) m.col_AnimalSpeciesID.HasValue)
             ' Several matching periods of one kind overwrite each other, so the last one in the
-            ' list wins. This covers the case where both a species-specific and a general period
-            ' exist.
+            ' list wins. Species-specific periods are ordered after general ones, so they win when
+            ' both exist.
             For Each lWithdrawalPeriod In lDefaultWithdrawalList
                 If (lWithdrawalPeriod.tbl_MedicineWithdrawalPeriodType IsNot Nothing) Then
                     Dim lEnumVal = FindEnumById(lWithdrawalPeriod.col_TimeSpanUnitEnumID, pContext)
