@@ -449,6 +449,8 @@ Public Class tbl_InsuranceClaimCertificateExported
         ' GetTempFileName creates an empty file with a .tmp extension. The overload below appends
         ' .pdf, so the report is written to a new path beside that file, not into it.
         tFileName = My.Computer.FileSystem.GetTempFileName()
+        ' Only the name is needed, so the empty file is removed again.
+        My.Computer.FileSystem.DeleteFile(tFileName)
         Return WriteExportedReportToTempFile(tFileName)
     End Function
 
