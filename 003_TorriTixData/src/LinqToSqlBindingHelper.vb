@@ -147,6 +147,7 @@ Public Class LinqToSqlBindingHelper
                     ' A row whose original state the context does not hold has never been
                     ' loaded from the database. Its edit is cancelled rather than deleted.
                     If m_DataContext.GetTable(m_BindingSource.Current.GetType).GetOriginalEntityState(m_BindingSource.Current) Is Nothing Then grid.CancelUpdateCurrentRow() : Exit Sub
+                    Dim deletedEntity As Object = m_BindingSource.Current
                     If DeleteFromBindingSourceInsteadOfGridView Then
                         If Not m_RemoveEntityOnDeleteCallback Is Nothing Then m_RemoveEntityOnDeleteCallback(DirectCast(m_BindingSource.Current, EntityBase))
                         m_BindingSource.EndEdit()
@@ -176,10 +177,8 @@ Public Class LinqToSqlBindingHelper
                         LanguageLib.ShowError(ex.Message)
                     Catch ex As SqlClient.SqlException
                         LanguageLib.ShowError(Common.Resources.ErrorsRes.CannotDeleteBecauseOfRelatedRecords)
-                        ' From here on, Save skips validation and submitting but still returns
-                        ' True and raises SaveFinished. Nothing in this class sets the flag
-                        ' back to False.
-                        IgnoreSave = True
+                        ' The pending delete is withdrawn so later submits do not retry it.
+                        If m_DataContext.GetChangeSet().Deletes.Contains(deletedEntity) Then m_DataContext.GetTable(deletedEntity.GetType).InsertOnSubmit(deletedEntity)
                     Catch ex As NullReferenceException
                         ' A null reference raised from inside the grid's own key-down dispatch
                         ' is swallowed. Any other null reference is rethrown.
@@ -212,6 +211,7 @@ Public Class LinqToSqlBindingHelper
 
                 End Try
 
+                Dim deletedEntity As Object = m_BindingSource.Current
                 Try
                     ' Returns False when related records block the delete. Other exceptions
                     ' propagate to the caller.
@@ -220,6 +220,7 @@ Public Class LinqToSqlBindingHelper
                     Return True
                 Catch ex As SqlClient.SqlException
                     LanguageLib.ShowError(Common.Resources.ErrorsRes.CannotDeleteBecauseOfRelatedRecords)
+                    If deletedEntity IsNot Nothing AndAlso m_DataContext.GetChangeSet().Deletes.Contains(deletedEntity) Then m_DataContext.GetTable(deletedEntity.GetType).InsertOnSubmit(deletedEntity)
                     Exit Function
 
                 End Try
@@ -235,6 +236,7 @@ Public Class LinqToSqlBindingHelper
     ''' </summary>
     Public Sub DeleteWithBindindgsource(sender As Object)
         If LanguageLib.ShowConfirm(Common.Resources.StringsRes.AskDelete) = DialogResult.Yes Then
+            Dim pendingDeletes As List(Of Object) = m_DataContext.GetChangeSet().Deletes.ToList()
             If DeleteFromBindingSourceInsteadOfGridView Then
                 If Not m_RemoveEntityOnDeleteCallback Is Nothing Then m_RemoveEntityOnDeleteCallback(DirectCast(m_BindingSource.Current, EntityBase))
                 m_BindingSource.EndEdit()
@@ -253,6 +255,9 @@ Public Class LinqToSqlBindingHelper
                 m_DataContext.SubmitChanges()
             Catch ex As SqlClient.SqlException
                 LanguageLib.ShowError(Common.Resources.ErrorsRes.CannotDeleteBecauseOfRelatedRecords)
+                For Each deletedEntity In m_DataContext.GetChangeSet().Deletes.Except(pendingDeletes).ToList()
+                    m_DataContext.GetTable(deletedEntity.GetType).InsertOnSubmit(deletedEntity)
+                Next
             End Try
         End If
     End Sub
@@ -290,6 +295,8 @@ Public Class LinqToSqlBindingHelper
                     Return False
 
                 Catch ex As Exception
+                    DevExpress.XtraEditors.XtraMessageBox.Show(Common.Resources.StringsRes.SaveError + vbCrLf + ex.Message, My.Application.Info.ProductName,
+                                          MessageBoxButtons.OK, MessageBoxIcon.Error)
                     Return False
 
                 End Try
