@@ -75,7 +75,7 @@ Public Class MedicalRecordTableViewItem
                 Dim trtm As tbl_JournalTreatment = m_Journal.tbl_JournalTreatments.FirstOrDefault
                 If trtm IsNot Nothing AndAlso trtm.col_Comment IsNot Nothing Then Treatment = trtm.col_Comment.Replace(Environment.NewLine, " ").Replace(vbCrLf, " ").Replace(vbLf, " ")
                 Dim attchm As tbl_JournalAttachment = m_Journal.tbl_JournalAttachments.Where(Function(ja) ja.col_JournalAttachmentTypeID.HasValue AndAlso ja.col_JournalAttachmentTypeID.Value = DevLib.rJournalAttachmentType.ReminderText).FirstOrDefault
-                If attchm IsNot Nothing Then Reminder = attchm.col_Text.Replace(Environment.NewLine, " ").Replace(vbCrLf, " ").Replace(vbLf, " ")
+                If attchm IsNot Nothing AndAlso attchm.col_Text IsNot Nothing Then Reminder = attchm.col_Text.Replace(Environment.NewLine, " ").Replace(vbCrLf, " ").Replace(vbLf, " ")
                 ' Only typed attachments count, and photos and reminder texts are excluded.
                 ' Attachments whose text is empty are skipped in this mode only.
                 attchm = m_Journal.tbl_JournalAttachments.Where(Function(ja) ja.col_JournalAttachmentTypeID.HasValue AndAlso ja.col_JournalAttachmentTypeID.Value <> DevLib.rJournalAttachmentType.ItemPhoto AndAlso ja.col_JournalAttachmentTypeID.Value <> DevLib.rJournalAttachmentType.ReminderText).FirstOrDefault
