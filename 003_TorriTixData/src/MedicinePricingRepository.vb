@@ -26,6 +26,7 @@ Public Class MedicinePricingRepository
         Dim rndC As New Random
         Dim eventVal As Integer = rndC.Next(1, 100000)
 
+        Try
         Using lContext As New TorriTixDataContext()
 
             lJournalMedicine = lContext.tbl_JournalMedicines.FirstOrDefault(Function(f) f.col_ID = pJournalMedicineId)
@@ -267,7 +268,9 @@ Public Class MedicinePricingRepository
                     ' One set of lines per collection price row. An empty collection adds no
                     ' package lines.
                     Dim lCollectionJournalPrices As List(Of tbl_CollectionJournalPrice) = lContext.tbl_CollectionJournalPrices.Where(Function(f) f.col_CollectionJournalID = CInt(lMedicinePackage.col_CollectionJournalID)).ToList
+                    Dim lDosageQuantity As Decimal = lBilledQuantity
                     For Each lCollectionJournalPrice As tbl_CollectionJournalPrice In lCollectionJournalPrices
+                        lBilledQuantity = lDosageQuantity
                         Dim lMedicineDiscountPercent As Decimal = 0
                         Dim lEquipmentDiscountPercent As Decimal = 0
                         Dim lCollectionDiscountPercent As Decimal = 0
@@ -315,9 +318,9 @@ Public Class MedicinePricingRepository
                                 Else
                                     vNewBillUnitPrice = vClinicPrice_MustBeCorrected
                                 End If
-                                ' The converted quantity replaces lBilledQuantity. Each later
-                                ' collection row in this loop starts from the value left by the
-                                ' row before.
+                                ' The converted quantity replaces lBilledQuantity. Each
+                                ' collection row in this loop starts again from the dosage
+                                ' quantity.
                                 lBilledQuantity = lMedicinePackage.GetBillQuantityBasedOnAppliedDosage(lBilledQuantity)
                                 vAmount = vNewBillUnitPrice * lBilledQuantity * vNumber
                             Else
@@ -459,10 +462,12 @@ Public Class MedicinePricingRepository
             ' saves none of them.
             lContext.SubmitChanges()
         End Using
-        ' Reset so the next call does not reuse this bill. An Exit Sub above skips these two
-        ' lines.
-        mLastBill = Nothing
-        mBillId = -1
+        Finally
+            ' Reset so the next call does not reuse this bill. This also runs after an Exit Sub
+            ' or an exception above.
+            mLastBill = Nothing
+            mBillId = -1
+        End Try
 
     End Sub
 
