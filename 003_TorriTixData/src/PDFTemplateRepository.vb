@@ -52,7 +52,7 @@ Public Class PDFTemplateRepository
 
   Public Function IsTemplateInUse(pId As Integer) As Boolean
     Using vDataContext = New TorriTixDataContext
-      Return vDataContext.tbl_AttachmentTemplates.Any(Function(f) f.col_ID = pId AndAlso CType(f.tbl_AttachmentDatas, Object) IsNot Nothing)
+      Return vDataContext.tbl_AttachmentTemplates.Any(Function(f) f.col_ID = pId AndAlso f.tbl_AttachmentDatas.Any())
     End Using
   End Function
 
