@@ -51,8 +51,8 @@ Public Class tbl_AnimalStatusTranslation
     End Sub
 
     Private Sub OnValidate(ByVal action As ChangeAction)
-        If Not tbl_AnimalStatus.col_StatusTypeEnumID.HasValue Then tbl_AnimalStatus.ValidateStatusType()
-        If Me.HasErrors OrElse tbl_AnimalStatus.HasErrors Then
+        If tbl_AnimalStatus IsNot Nothing AndAlso Not tbl_AnimalStatus.col_StatusTypeEnumID.HasValue Then tbl_AnimalStatus.ValidateStatusType()
+        If Me.HasErrors OrElse (tbl_AnimalStatus IsNot Nothing AndAlso tbl_AnimalStatus.HasErrors) Then
             Throw New Torritix.Common.Bll.ValidationException(Me.Error)
         End If
     End Sub
