@@ -70,7 +70,9 @@ Public MustInherit Class RepositoryBase(Of T As EntityBase)
     Public Overridable Sub Delete(ByVal entity As T)
         ' New entities were never stored, so nothing is deleted.
         If (Not entity.IsNew) Then
-            _context.GetTable(Of T).Attach(entity)
+            If _context.GetTable(Of T).GetOriginalEntityState(entity) Is Nothing Then
+                _context.GetTable(Of T).Attach(entity)
+            End If
             _context.GetTable(Of T)().DeleteOnSubmit(entity)
             _context.SubmitChanges()
         End If
@@ -86,7 +88,7 @@ Public MustInherit Class RepositoryBase(Of T As EntityBase)
 
             For i As Integer = 0 To cambios.Count - 1
                 ' A member set back to its original value does not count as a change.
-                If Not (cambios(i).OriginalValue.Equals(cambios(i).CurrentValue)) Then
+                If Not (Object.Equals(cambios(i).OriginalValue, cambios(i).CurrentValue)) Then
                     Return True
                 End If
             Next
