@@ -129,7 +129,7 @@ Partial Public Class TorriTixDataContext
                     Case Common.Bll.MergeCodes.ClinicContactInfo.Name
                         ' Only contacts whose visibility flag is 1 are listed, as "type: value"
                         ' paragraphs. No matches give an empty field.
-                        Dim contacts As IQueryable(Of tbl_ContactClinic) = (From c In Context.tbl_ContactClinics Where c.col_IsVisibleInReceipt = 1 Select c)
+                        Dim contacts As IQueryable(Of tbl_ContactClinic) = (From c In Context.tbl_ContactClinics Where c.col_IsVisibleInReceipt = 1 And c.col_ClinicID = pDocument.tbl_Department.col_ClinicID Select c)
                         Dim value As String = String.Empty
                         For Each c In contacts
                             value += "\f1" & "\par\pard\plain\ql\sa192{\f1\cf0" & Common.Bll.MergeFieldsCleaner.GetRtfString(c.tbl_ContactType.LocalizedContactTypeName) & ": " & Common.Bll.MergeFieldsCleaner.GetRtfString(c.col_ContactValue) & "}"
@@ -155,7 +155,7 @@ Partial Public Class TorriTixDataContext
                         Next
                         Return t
                     Case Common.Bll.MergeCodes.DepartmentContactInfo.Name
-                        Dim contacts As IQueryable(Of tbl_ContactDepartment) = (From c In Context.tbl_ContactDepartments Where c.col_IsVisibleInReceipt = 1 Select c)
+                        Dim contacts As IQueryable(Of tbl_ContactDepartment) = (From c In Context.tbl_ContactDepartments Where c.col_IsVisibleInReceipt = 1 And c.col_DepartmentID = pDocument.col_DepartmentId Select c)
                         Dim value As String = String.Empty
                         For Each c In contacts
                             value += "\f1" & "\par\pard\plain\ql\sa192{\f1\cf0" & Common.Bll.MergeFieldsCleaner.GetRtfString(c.tbl_ContactType.LocalizedContactTypeName) & ": " & Common.Bll.MergeFieldsCleaner.GetRtfString(c.col_ContactValue) & "}"
