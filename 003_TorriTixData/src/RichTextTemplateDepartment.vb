@@ -37,10 +37,10 @@ Partial Public Class TorriTixDataContext
     ' Holt direkt die ID einer Abteilung anhand des Abteilungsnamens
     Public Function GetDepartmentIdByDepartmentName(ByVal pDepartmentName As String) As Integer
 
-      ' Like becomes SQL LIKE, so % or _ in the name act as wildcards. SingleOrDefault gives 0
+      ' The name is compared exactly. SingleOrDefault gives 0
       ' when no department matches and throws when several do.
       Dim qry = From d In Context.tbl_Departments
-                Where d.col_Department Like pDepartmentName Select
+                Where d.col_Department = pDepartmentName Select
                   d.col_ID
 
       Return qry.SingleOrDefault()
