@@ -16,7 +16,14 @@ Partial Public Class TorriTixDataContext
           End If
           For Each vChild In pQuery.Where(Function(f) f.col_ParentRowID = vFilter.col_ID)
             vOutput.Add(vChild.col_ID)
-            FilterTemplates(vOutput, pQuery)
+            Dim vSavedList = vFilteredTemplateList
+            Dim vChildTemplates = FilterTemplates(vOutput, pQuery)
+            vFilteredTemplateList = vSavedList
+            For Each vChildTemplate In vChildTemplates
+              If Not vFilteredTemplateList.Contains(vChildTemplate) Then
+                vFilteredTemplateList.Add(vChildTemplate)
+              End If
+            Next
           Next
         End If
       Next
