@@ -110,11 +110,11 @@ Partial Public Class RosterAppointmentRepository
 
                 Select Case pDateComparation.Comparation
                     Case ComparativeOperators.Equals
-                        If pDateComparation.StartDate.HasValue Then procedures = procedures.Where(Function(t) t.col_StartDate > startDate AndAlso t.col_StartDate < startDate.AddDays(1))
+                        If pDateComparation.StartDate.HasValue Then procedures = procedures.Where(Function(t) t.col_StartDate >= startDate AndAlso t.col_StartDate < startDate.AddDays(1))
                     Case ComparativeOperators.LessOrEqualsThan
-                        If pDateComparation.StartDate.HasValue Then procedures = procedures.Where(Function(t) t.col_StartDate < startDate)
+                        If pDateComparation.StartDate.HasValue Then procedures = procedures.Where(Function(t) t.col_StartDate < startDate.AddDays(1))
                     Case ComparativeOperators.MoreOrEqualsThan
-                        If pDateComparation.StartDate.HasValue Then procedures = procedures.Where(Function(t) t.col_StartDate >= startDate.AddDays(1))
+                        If pDateComparation.StartDate.HasValue Then procedures = procedures.Where(Function(t) t.col_StartDate >= startDate)
                     Case ComparativeOperators.Between
                         ' The end bound reaches one day past endDate so the whole end day is
                         ' included. For example, 1 Mar to 3 Mar keeps starts from 1 Mar 00:00 up
@@ -418,7 +418,7 @@ Partial Public Class RosterAppointmentRepository
             End Try
 
         Catch ex As Exception
-
+            Throw
         End Try
     End Sub
 
