@@ -95,7 +95,7 @@ Public Class RosterFunctionRepository
         Dim Results = From e In Context.tbl_RosterEmployees _
                            From ef In e.tbl_RosterEmployeeFunctions
                            Where pFunctionList.Contains(ef.col_FunctionID) _
-                           And pDepartmentList.Intersect(Me.GetEmployeeDepartmentIds(e)).Any _
+                           And e.tbl_RosterEmployeeDepartments.Any(Function(d) pDepartmentList.Contains(d.col_DepartmentID)) _
                            Select e Distinct _
                            Order By e.col_FirstName, e.col_LastName
 
