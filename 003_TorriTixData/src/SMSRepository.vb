@@ -19,6 +19,9 @@ Public Class SMSRepository
         Using db As New TorriTixDataContext
             Dim _Message As tbl_SmsTemplate = (From f In db.tbl_SmsTemplates
                                               Where f.col_ID = templateID).FirstOrDefault
+            If _Message Is Nothing Then
+                Throw New ArgumentException("No SMS template exists with ID " & templateID & ".", "templateID")
+            End If
 
             _Message.col_Date = Now
             _Message.col_MessageText = msgText
