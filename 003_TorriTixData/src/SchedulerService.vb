@@ -180,10 +180,10 @@ Public Class SchedulerService
     Public Function GetEOCRateCurrent(pJournalID As Integer, pAnimalID As Integer) As Integer?
         Dim visit As tbl_AppointmentVisit = Nothing
         Using Db As New TorriTixDataContext
-            ' SingleOrDefault raises an exception when more than one visit matches.
+            ' The visit with the highest id is taken as the latest.
             visit = (From f In Db.tbl_AppointmentVisits
                      Where f.col_JournalID = pJournalID And f.col_AnimalID = pAnimalID
-                     Order By f.col_ID Descending).SingleOrDefault
+                     Order By f.col_ID Descending).FirstOrDefault
         End Using
 
         If visit Is Nothing Then Return Nothing
