@@ -141,14 +141,14 @@ Partial Public Class TorriTixDataContext
 
         ''' <summary>
         ''' New nodes get keys at or below zero, kept under every key already in the schema. Once
-        ''' m_LastId is below -1 it just counts down without reading the schema again. Example: with
+        ''' m_LastId is below -1 it counts down from the lower of m_LastId and the schema minimum. Example: with
         ''' stored ids 3, 5 and 7 the minimum is positive, so lId becomes -8 and -9 is returned.
         ''' With ids 0 and -1 the result is -2, then -3 on the next call. Min throws if the schema
         ''' holds no nodes.
         ''' </summary>
         Private Function GetTemporaryUniqueKey(ByVal pNode As tbl_JournalStructureNode) As Integer
             If m_LastId < -1 Then
-                m_LastId -= 1
+                m_LastId = Math.Min(m_LastId, (From id In pNode.tbl_JournalStructureSchema.tbl_JournalStructureNodes Select id.col_Id).Min) - 1
             Else
                 Dim lId As Integer = (From id In pNode.tbl_JournalStructureSchema.tbl_JournalStructureNodes Select id.col_Id).Min
                 If lId > 0 Then
