@@ -170,7 +170,7 @@ Partial Public Class TorriTixDataContext
             newFormRecord.RecordId = pFormRecordId
 
             If XtraMessageBox.Show(String.Format(LanguageLib.GetStringsResText(StringsResKeys._00093_Question_Create_NewDocument_From_StandardText), _
-                       [Enum].GetName(GetType(StandardLetterType), template_StandardLetterType), template_Caption), My.Application.Info.ProductName, MessageBoxButtons.YesNo, MessageBoxIcon.Question) = DialogResult.None Then
+                       [Enum].GetName(GetType(StandardLetterType), template_StandardLetterType), template_Caption), My.Application.Info.ProductName, MessageBoxButtons.YesNo, MessageBoxIcon.Question) = DialogResult.Yes Then
 
                 Dim newDocument = InsertDocument(template_Text, _
                                                  template_Caption, _
@@ -200,10 +200,12 @@ Partial Public Class TorriTixDataContext
             ' Get documents whose caption contains the template caption
             Dim documents = From d In Context.tbl_RTFDocumentMetaDatas _
                             Where d.col_Caption.Contains(template.col_Caption) _
+                            AndAlso d.col_FormID = pFormType _
+                            AndAlso d.col_RecID = pFormRecordId _
                             Select d
 
-            ' The query filters only on caption text. Every document whose caption contains the
-            ' template caption is offered, whatever its form or record.
+            ' The query filters on caption text, form and record. Every document of this form
+            ' record whose caption contains the template caption is offered.
             For Each document In documents
 
                 Dim documentCaption As String = document.col_Caption
@@ -211,7 +213,7 @@ Partial Public Class TorriTixDataContext
 
 
                 If XtraMessageBox.Show(String.Format(LanguageLib.GetStringsResText(StringsResKeys._00094_Question_Delete_Document_based_on_StandardText), _
-                                                   [Enum].GetName(GetType(StandardLetterType), documentStandardLetterType), documentCaption), My.Application.Info.ProductName, MessageBoxButtons.YesNo, MessageBoxIcon.Question) = DialogResult.None Then
+                                                   [Enum].GetName(GetType(StandardLetterType), documentStandardLetterType), documentCaption), My.Application.Info.ProductName, MessageBoxButtons.YesNo, MessageBoxIcon.Question) = DialogResult.Yes Then
 
                     ' A failed delete is reported to the user and the loop goes on to the next
                     ' document, with result still True.
