@@ -343,7 +343,7 @@ Inherits System.Data.Linq.DataContext
                         End If
                     Else
 
-                        Dim memberInfo As FieldInfo = metaMember.Type.GetField("updateCheck", BindingFlags.NonPublic Or BindingFlags.Instance)
+                        Dim memberInfo As FieldInfo = metaMember.GetType().GetField("updateCheck", BindingFlags.NonPublic Or BindingFlags.Instance)
                         If memberInfo IsNot Nothing Then
                             memberInfo.SetValue(metaMember, UpdateCheck.Never)
                         End If
