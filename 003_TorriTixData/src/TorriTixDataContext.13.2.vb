@@ -130,7 +130,7 @@ Partial Public Class TorriTixDataContext
                     Case Bll.MergeCodes.ClinicContactInfo.Name
                         ' Only contacts with col_IsVisibleInReceipt = 1 are listed, one "type:
                         ' value" paragraph each. When there are none, the result is empty.
-                        Dim lContactInfos As IQueryable(Of tbl_ContactClinic) = (From c In Context.tbl_ContactClinics Where c.col_IsVisibleInReceipt = 1 Select c)
+                        Dim lContactInfos As IQueryable(Of tbl_ContactClinic) = (From c In Context.tbl_ContactClinics Where c.col_ClinicID = pRecord.tbl_Department.col_ClinicID And c.col_IsVisibleInReceipt = 1 Select c)
                         Dim lResultString As String = String.Empty
                         For Each clinicContact As tbl_ContactClinic In lContactInfos
                             lResultString += "\f1\par\pard\plain\ql\sa192{\f1\cf0" + MergeFieldsCleaner.GetRtfString(clinicContact.tbl_ContactType.LocalizedContactTypeName) + ": " + MergeFieldsCleaner.GetRtfString(clinicContact.col_ContactValue) + "}"
@@ -166,7 +166,7 @@ Partial Public Class TorriTixDataContext
                         Return lOpeningHours
 
                     Case Bll.MergeCodes.DepartmentContactInfo.Name
-                        Dim lContactInfos As IQueryable(Of tbl_ContactDepartment) = (From c In Context.tbl_ContactDepartments Where c.col_IsVisibleInReceipt = 1 Select c)
+                        Dim lContactInfos As IQueryable(Of tbl_ContactDepartment) = (From c In Context.tbl_ContactDepartments Where c.col_DepartmentID = pRecord.col_DepartmentID And c.col_IsVisibleInReceipt = 1 Select c)
                         Dim lResultString As String = String.Empty
                         For Each clinicContact As tbl_ContactDepartment In lContactInfos
                             lResultString += "\f1\par\pard\plain\ql\sa192{\f1\cf0" + MergeFieldsCleaner.GetRtfString(clinicContact.tbl_ContactType.LocalizedContactTypeName) + ": " + MergeFieldsCleaner.GetRtfString(clinicContact.col_ContactValue) + "}"
