@@ -14,8 +14,8 @@ Partial Public Class TorriTixDataContext
         Public Function GetRandomMedicalRecord() As tbl_Journal
             'Get random journal to optimize the binding speed
 
-            Dim AnimalIdMin As Integer = Context.tbl_Journals.Select(Function(j) j.col_ID).Min
-            Dim AnimalIdMax As Integer = Context.tbl_Journals.Select(Function(j) j.col_ID).Max
+            Dim AnimalIdMin As Integer = Context.tbl_Journals.Select(Function(j) CType(j.col_ID, Integer?)).Min().GetValueOrDefault()
+            Dim AnimalIdMax As Integer = Context.tbl_Journals.Select(Function(j) CType(j.col_ID, Integer?)).Max().GetValueOrDefault()
             Dim outputJournalID As Integer = AnimalIdMin
 
             ' When min equals max there is one candidate id, which is used without drawing.
