@@ -122,7 +122,9 @@ Partial Public Class TorriTixDataContext
             ' Must run before the propagation below, because children copy the parent's links by
             ' querying the database, and unsaved changes would not be seen.
             Context.SubmitChanges()
-            SetChildTemplateDepartmentSettingsToParentsSettings(pTemplateId)
+            If Not SetChildTemplateDepartmentSettingsToParentsSettings(pTemplateId) Then
+                Throw New InvalidOperationException("Department settings could not be copied to the child templates.")
+            End If
         End Sub
         ''' <summary>
         ''' Variables in use:
@@ -235,7 +237,7 @@ Partial Public Class TorriTixDataContext
                     ' Create new children department settings based on Parent departments settings.
                     AddTemplateDepartmentSettingsFromOtherTemplate(FolderChildren.ElementAtOrDefault(i).col_ID, pTemplateParentId)
                     ' Pass child template Id as parent and iterate through Department settings
-                    SetChildTemplateDepartmentSettingsToParentsSettings(FolderChildren.ElementAtOrDefault(i).col_ID)
+                    If Not SetChildTemplateDepartmentSettingsToParentsSettings(FolderChildren.ElementAtOrDefault(i).col_ID) Then Return False
 
                 Next
                 Return True
