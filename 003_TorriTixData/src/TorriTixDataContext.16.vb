@@ -229,6 +229,8 @@ Partial Public Class TorriTixDataContext
                      (From f In cntx.tbl_Journals
                       Where f.col_ID = vJournalId).FirstOrDefault()
 
+                If vJournal Is Nothing Then Exit Sub
+
                 vAnimalId = vJournal.col_AnimalID
 
 
@@ -369,7 +371,7 @@ Partial Public Class TorriTixDataContext
                 If vJournal IsNot Nothing Then
                     ' The journal itself is deleted only after all rows that refer to it, then the
                     ' animal and the customer.
-                    cntx.tbl_Journals.DeleteOnSubmit(vJournal)
+                    cntx.ExecuteCommand(BuildDeleteQuery("dbo.tbl_Journal", "col_ID", vJournalId))
                 End If
 
                 cntx.SubmitChanges()
@@ -380,12 +382,12 @@ Partial Public Class TorriTixDataContext
                 Dim customerRepository As CustomerRepository = New CustomerRepository(cntx)
                 customerRepository.DeleteCustomer(vCustomerId)
 
-                ' A failed commit is rolled back and the exception is not rethrown, so the caller
-                ' sees no error.
+                ' A failed commit is rolled back and the exception is rethrown to the caller.
                 Try
                     cntx.Transaction.Commit()
                 Catch ex As Exception
                     cntx.Transaction.Rollback()
+                    Throw
                 End Try
 
             End Using
