@@ -30,11 +30,13 @@ Partial Public Class TorriTixDataContext
                        Select g
 
 
-      ' Count and each Single run separate queries. With no match, or more than one, a new unsaved
+      ' Count and Single run separate queries. With no match, or more than one, a new unsaved
       ' entity is returned, never Nothing.
       If (aTltResult.Count = 1) Then
-        AddHandler aTltResult.Single.PropertyChanged, AddressOf EntityPropertyChanged
-        Return aTltResult.Single
+        Dim aTemplate = aTltResult.Single
+        RemoveHandler aTemplate.PropertyChanged, AddressOf EntityPropertyChanged
+        AddHandler aTemplate.PropertyChanged, AddressOf EntityPropertyChanged
+        Return aTemplate
       Else
         Return New tbl_RTFTemplateMetaData
       End If
