@@ -83,7 +83,7 @@ Partial Public Class TorriTixDataContext
             ' A leave time earlier than col_RDate is rejected only when col_Date is missing or the
             ' time is also before col_Date. Example: col_RDate 10:00, col_Date 9:00, leave 9:30 is
             ' accepted.
-            If pLeaveDate < lJournal.col_RDate Then
+            If pLeaveDate < lJournal.col_RDate OrElse (lJournal.col_Date.HasValue AndAlso pLeaveDate < lJournal.col_Date.Value) Then
                 If lJournal.col_Date.HasValue AndAlso pLeaveDate < lJournal.col_Date.Value Then Throw New Exception(StringsRes.MedicalRecordEndTimeSmallerThanStartTime & ": " & lJournal.col_Date.Value.ToString)
                 If Not lJournal.col_Date.HasValue Then Throw New Exception(StringsRes.MedicalRecordEndTimeSmallerThanStartTime & ": " & lJournal.col_RDate.ToString)
             End If
@@ -103,10 +103,9 @@ Partial Public Class TorriTixDataContext
         Public Function DismissHospitalizedForAnimal(pAnimalId As Integer, pDismissionTime As Date, Optional pSubmitChanges As Boolean = False) As Boolean
             ' Any failure, including one on submit, is swallowed and reported as False.
             Try
-                Dim lHosps As IQueryable(Of tbl_Hospitalise) = (From h In Context.tbl_Hospitalises Where h.tbl_Journal.col_AnimalID = pAnimalId Select h)
+                Dim lHosps As IQueryable(Of tbl_Hospitalise) = (From h In Context.tbl_Hospitalises Where h.tbl_Journal.col_AnimalID = pAnimalId AndAlso Not h.col_EndDate.HasValue Order By h.col_ID Descending Select h)
                 If lHosps.Count > 0 Then
-                    ' Only the first stay returned gets the end time, in no set order and whether
-                    ' or not it is already closed.
+                    ' Only the newest open stay by ID gets the end time.
                     With lHosps.First
                         .col_EndDate = pDismissionTime
                     End With
@@ -156,7 +155,6 @@ Partial Public Class TorriTixDataContext
                 Dim lLeaveDate As Date = lJournal.col_UDate
 
                 Dim lMedicalRecordEndTime As Date = lJournal.col_UDate
-                Dim lLastBillTime As Date = lJournal.col_UDate
 
                 For Each lBill As tbl_Bill In (From b In Context.tbl_BillSubs Where b.col_RefID = pJournalId).Select(Function(b) b.tbl_Bill).Distinct
                     If lBill.col_CreatedDate > lLeaveDate Then lLeaveDate = lBill.col_CreatedDate
@@ -164,18 +162,18 @@ Partial Public Class TorriTixDataContext
 
                 Dim lRosters As IQueryable(Of tbl_RosterAppointment) = (From r In Context.tbl_AppointmentVisits Where r.col_JournalID = pJournalId Select r.tbl_RosterAppointment)
                 If lRosters.Count > 0 Then
-                    lMedicalRecordEndTime = lRosters.First.col_EndDate
+                    lMedicalRecordEndTime = lRosters.Max(Function(r) r.col_EndDate)
                 End If
-                Dim lHosps As IQueryable(Of tbl_Hospitalise) = (From h In Context.tbl_Hospitalises Where h.col_JournalID = pJournalId Select h)
+                Dim lHosps As IQueryable(Of tbl_Hospitalise) = (From h In Context.tbl_Hospitalises Where h.col_JournalID = pJournalId Order By h.col_ID Descending Select h)
                 If lHosps.Count > 0 Then
-                    ' Only the first stay returned is checked. If it is still open, the result is
+                    ' Only the newest stay by ID is checked. If it is still open, the result is
                     ' the latest bill time or col_UDate.
                     If Not lHosps.ToArray.First.col_EndDate.HasValue Then Return lLeaveDate
                     Return lHosps.First.col_EndDate.Value
                 Else
-                    ' With no hospital stay, the result is the earlier of the appointment end and
-                    ' col_UDate. Bill times do not affect this branch.
-                    If lMedicalRecordEndTime < lLastBillTime Then Return lMedicalRecordEndTime Else Return lLastBillTime
+                    ' With no hospital stay, the result is the later of the latest appointment end
+                    ' and the latest bill time or col_UDate.
+                    If lMedicalRecordEndTime > lLeaveDate Then Return lMedicalRecordEndTime Else Return lLeaveDate
 
                 End If
             Catch ex As Exception
