@@ -47,6 +47,7 @@ Partial Public Class TorriTixDataContext
                 Context.tbl_RTFTemplateSpecies.InsertOnSubmit(TemplateSpecy)
             Next
             Context.SubmitChanges()
+            Return True
         End Function
 
         ''' <summary>
@@ -113,10 +114,10 @@ Partial Public Class TorriTixDataContext
                 ' LoadXml throws on text that is not well-formed XML.
                 xAnimalList.LoadXml(AppVisit.tbl_RosterAppointment.col_AnimalID)
                 xNodeList = xAnimalList.GetElementsByTagName("Animal")
+                AllAnimalsEnded = False
 
                 ' Runs only when the appointment's XML lists no more animals than it has visit
-                ' rows. Otherwise AllAnimalsEnded keeps the value from the previous visit, which
-                ' is False for the first one.
+                ' rows. Otherwise AllAnimalsEnded stays False.
                 If xNodeList.Count <= (From v In m_DbContext.tbl_AppointmentVisits Where v.col_AppointmentID = col_AppVisitID).Count Then
                     Select Case CInt(AppVisit.tbl_Animal.tbl_AnimalStatus.col_StatusTypeEnumID)
                         ' Parted, ToBeParted and ToBeDead all count as ended. Any other status
