@@ -297,6 +297,8 @@ Partial Public Class TorriTixDataContext
                             Else
                                 Return String.Empty
                             End If
+                        Else
+                            Return String.Empty
                         End If
 
                     Case Common.Bll.MergeCodes.CustomerType.Name
@@ -362,7 +364,7 @@ Partial Public Class TorriTixDataContext
                             rt.Rtf = str
 
                             For Each line As String In rt.Lines
-                                outstr = outstr & "\f1\par\pard\plain\ql\sa192{\f1\cf0 " & line & "}"
+                                outstr = outstr & "\f1\par\pard\plain\ql\sa192{\f1\cf0 " & Common.Bll.MergeFieldsCleaner.GetRtfString(line) & "}"
                             Next
                         End Using
 
