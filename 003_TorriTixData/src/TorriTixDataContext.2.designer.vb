@@ -39,7 +39,12 @@ Partial Public Class TorriTixDataContext
 			If IsResponsibleUser() Then
 				responsibleUserID = Security.User.UserId
 			Else
-				responsibleUserID = (From j In Context.tbl_Journals Where j.col_ID = pMedicalRecordId).SingleOrDefault.col_ResponsibleUserID.Value
+				Dim journal As tbl_Journal = (From j In Context.tbl_Journals Where j.col_ID = pMedicalRecordId).SingleOrDefault
+				If Not journal Is Nothing AndAlso journal.col_ResponsibleUserID.HasValue Then
+					responsibleUserID = journal.col_ResponsibleUserID.Value
+				Else
+					responsibleUserID = Security.User.UserId
+				End If
 			End If
 			Dim test As Integer = Interop.Interfaces.Main.CreateNewTreatment(pMedicalRecordId, t, responsibleUserID, pCollectionJournal.col_CollectionName, pCollectionJournal.col_ID)
 			Dim ct As tbl_JournalTreatment = GetTreatmentById(test)
