@@ -51,6 +51,7 @@ Partial Public Class TorriTixDataContext
                         ' col_AnimalID holds XML, and only the first Animal element's AnimalID is
                         ' compared. Only appointments starting strictly after the database
                         ' server's current time count, and the earliest one wins.
+                        If pAnimal Is Nothing Then Return String.Empty
                         Dim objAppointment As tbl_RosterAppointment = Me.Context.ExecuteQuery(Of tbl_RosterAppointment)("SELECT TOP(1) * FROM tbl_RosterAppointments WHERE CAST(col_AnimalID " & _
                                        " AS XML).value('(/Animals/Animal/@AnimalID)[1]', 'int') = {0} AND col_Deleted = 0 AND col_StartDate > getdate() ORDER BY col_StartDate ASC", pAnimal.col_ID).FirstOrDefault()
                         If objAppointment IsNot Nothing Then
@@ -62,6 +63,7 @@ Partial Public Class TorriTixDataContext
                     Case MergeCodes.PreviousSummons.Name
                         ' Strictly before the server's current time, so an appointment starting at
                         ' exactly that moment matches neither this field nor NextTreatment.
+                        If pAnimal Is Nothing Then Return String.Empty
                         Dim objAppointment As tbl_RosterAppointment = Me.Context.ExecuteQuery(Of tbl_RosterAppointment)("SELECT TOP(1) * FROM tbl_RosterAppointments WHERE CAST(col_AnimalID " & _
                                        " AS XML).value('(/Animals/Animal/@AnimalID)[1]', 'int') = {0} AND col_Deleted = 0 AND col_StartDate < getdate() ORDER BY col_StartDate DESC", pAnimal.col_ID).FirstOrDefault()
                         If objAppointment IsNot Nothing Then
@@ -150,13 +152,18 @@ Partial Public Class TorriTixDataContext
                         ' col_ClinicID. No matching clinic gives an empty string.
                         Dim objClinic As tbl_Clinic = Context.tbl_Clinics.Where(Function(c) c.col_ID = pDepartment.col_ClinicID).Select(Function(c) c).SingleOrDefault()
                         If objClinic IsNot Nothing Then
-                            address = "{" & MergeFieldsCleaner.GetRtfString(objClinic.col_Address) & "}\line{" & objClinic.tbl_ZipCode.col_ZipCode & " " & MergeFieldsCleaner.GetRtfString(objClinic.tbl_ZipCode.col_City) & "}"
+                            address = "{" & MergeFieldsCleaner.GetRtfString(objClinic.col_Address)
+                            If objClinic.tbl_ZipCode IsNot Nothing Then
+                                address &= "}\line{" & objClinic.tbl_ZipCode.col_ZipCode & " " & MergeFieldsCleaner.GetRtfString(objClinic.tbl_ZipCode.col_City)
+                            End If
+                            address &= "}"
                         End If
                         Return address
 
                     Case MergeCodes.ClinicOpeningHours.Name
                         Dim strOpeningHours As String = String.Empty
                         Dim objClinic As tbl_Clinic = Context.tbl_Clinics.Where(Function(c) c.col_ID = pDepartment.col_ClinicID).Select(Function(c) c).SingleOrDefault()
+                        If objClinic Is Nothing OrElse objClinic.col_OpeningTime Is Nothing Then Return strOpeningHours
                         Dim openingTime As String = objClinic.col_OpeningTime
                         ' Lines are split on CR only. For example, "Mon-Fri 8-16" CR "Sat 10-14"
                         ' gives "{Mon-Fri 8-16}\line{Sat 10-14}". An empty value still yields
