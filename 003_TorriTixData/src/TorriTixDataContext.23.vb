@@ -38,9 +38,9 @@ Partial Public Class TorriTixDataContext
                     Return Date.Now.ToShortDateUsingCountryFormat(Settings.Enterprise.CountryCode)
                 Case MergeCodes.NextTreatment.Name
                     'Using standrardappointments instead of treatments
-                    Dim lNextAppointment = Context.ExecuteQuery(Of tbl_RosterAppointment)("SELECT  * FROM  tbl_RosterAppointments WHERE CAST(col_AnimalID  AS XML).value('(/Animals/Animal/@AnimalID)[1]', 'int') = {0} AND col_Deleted = 0 ORDER BY col_StartDate DESC", pRecord.col_AnimalID).FirstOrDefault
+                    Dim lNextAppointment = Context.ExecuteQuery(Of tbl_RosterAppointment)("SELECT  * FROM  tbl_RosterAppointments WHERE CAST(col_AnimalID  AS XML).value('(/Animals/Animal/@AnimalID)[1]', 'int') = {0} AND col_Deleted = 0 AND col_StartDate > {1} ORDER BY col_StartDate ASC", pRecord.col_AnimalID, Today).FirstOrDefault
 
-                    ' The query returns the latest non-deleted appointment whose first AnimalID
+                    ' The query returns the earliest non-deleted appointment after today whose first AnimalID
                     ' in the XML column matches. It is shown only when it starts after today.
                     If (Not lNextAppointment Is Nothing AndAlso lNextAppointment.col_StartDate > Today) Then
                         Return lNextAppointment.col_StartDate.ToString
@@ -104,9 +104,9 @@ Partial Public Class TorriTixDataContext
                     Return lContent
 
                 Case MergeCodes.ClinicContactInfo.Name
-                    ' This takes every clinic contact row flagged visible in receipt. Each row
+                    ' This takes the record's clinic contact rows flagged visible in receipt. Each row
                     ' becomes a "type: value" paragraph.
-                    Dim lContacts = From c In Context.tbl_ContactClinics Where c.col_IsVisibleInReceipt = 1 Select c
+                    Dim lContacts = From c In Context.tbl_ContactClinics Where c.col_ClinicID = pRecord.tbl_Department.col_ClinicID AndAlso c.col_IsVisibleInReceipt = 1 Select c
                     Dim lContent = String.Empty
                     For Each lContact In lContacts
                         lContent &= "\f1\par\pard\plain\ql\sa192{\f1\cf0" & MergeFieldsCleaner.GetRtfString(lContact.tbl_ContactType.col_LocalizedValue) & ": " & MergeFieldsCleaner.GetRtfString(lContact.col_ContactValue) & "}"
@@ -135,7 +135,7 @@ Partial Public Class TorriTixDataContext
                     Return lContent
 
                 Case MergeCodes.DepartmentContactInfo.Name
-                    Dim lContacts = From c In Context.tbl_ContactDepartments Where c.col_IsVisibleInReceipt = 1 Select c
+                    Dim lContacts = From c In Context.tbl_ContactDepartments Where c.col_DepartmentID = pRecord.col_DepartmentID AndAlso c.col_IsVisibleInReceipt = 1 Select c
                     Dim lContent = String.Empty
                     For Each lContact In lContacts
                         lContent &= "\f1\par\pard\plain\ql\sa192{\f1\cf0" & MergeFieldsCleaner.GetRtfString(lContact.tbl_ContactType.col_LocalizedValue) & ": " & MergeFieldsCleaner.GetRtfString(lContact.col_ContactValue) & "}"
@@ -241,7 +241,7 @@ Partial Public Class TorriTixDataContext
                         For Each lLine In lRichtTextBox.Lines
                             ' The space after \cf0 ends the control word, so text starting with
                             ' a letter or digit is not read as part of it.
-                            lReturn &= "\f1\par\pard\plain\ql\sa192{\f1\cf0 " & lLine & "}"
+                            lReturn &= "\f1\par\pard\plain\ql\sa192{\f1\cf0 " & MergeFieldsCleaner.GetRtfString(lLine) & "}"
                         Next
                     End Using
 
