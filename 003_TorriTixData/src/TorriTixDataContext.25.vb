@@ -52,13 +52,12 @@ Partial Public Class TorriTixDataContext
                         If pAnimal IsNot Nothing Then
                             ' col_AnimalID holds XML, and only the AnimalID attribute of the
                             ' first Animal element is compared, so an appointment where this
-                            ' animal is listed second is not found. ExecuteQuery sends {0} as
-                            ' a SQL parameter. Rows come newest start date first, and
-                            ' FirstOrDefault keeps only that one.
-                            Dim obj = Context.ExecuteQuery(Of tbl_RosterAppointment)("SELECT  * FROM  tbl_RosterAppointments WHERE CAST(col_AnimalID  AS XML).value('(/Animals/Animal/@AnimalID)[1]', 'int') = {0} AND col_Deleted = 0 ORDER BY col_StartDate DESC", pAnimal.col_ID).FirstOrDefault()
-                            ' Only the single newest appointment is checked. If it is not
-                            ' after midnight today, the text says none is scheduled, even when
-                            ' an earlier future appointment exists.
+                            ' animal is listed second is not found. ExecuteQuery sends {0} and
+                            ' {1} as SQL parameters. Only rows after midnight today are read,
+                            ' earliest start date first, and FirstOrDefault keeps only that one.
+                            Dim obj = Context.ExecuteQuery(Of tbl_RosterAppointment)("SELECT  * FROM  tbl_RosterAppointments WHERE CAST(col_AnimalID  AS XML).value('(/Animals/Animal/@AnimalID)[1]', 'int') = {0} AND col_Deleted = 0 AND col_StartDate > {1} ORDER BY col_StartDate ASC", pAnimal.col_ID, Today).FirstOrDefault()
+                            ' Only the single next appointment is checked. If none is after
+                            ' midnight today, the text says none is scheduled.
                             If obj IsNot Nothing AndAlso obj.col_StartDate > Today Then
                                 ' This uses the default ToString of the start date, not the
                                 ' country format used for CurrentDate.
@@ -72,7 +71,6 @@ Partial Public Class TorriTixDataContext
 
                     Case MergeCodes.PreviousSummons.Name
                         If pAnimal IsNot Nothing Then
-                        End If
                         Dim q As IEnumerable(Of tbl_AppointmentVisit) = (From t In Context.tbl_AppointmentVisits
                                                                          Where t.col_ID = pAnimal.col_ID And t.tbl_RosterAppointment.col_StartDate < Now
                                                                          Order By t.tbl_RosterAppointment.col_StartDate Descending)
@@ -81,6 +79,9 @@ Partial Public Class TorriTixDataContext
                             ' First gives the latest past one. Count and First each run the
                             ' query.
                             Return q.First.tbl_RosterAppointment.col_StartDate.ToString
+                        Else
+                            Return ErrorsRes.NoPreviousAppointments
+                        End If
                         Else
                             Return ErrorsRes.NoPreviousAppointments
                         End If
@@ -102,7 +103,10 @@ Partial Public Class TorriTixDataContext
                             ' Address, zip code and city each go on their own line, with a
                             ' leading break so the block starts below the field's label. The
                             ' city is put in proper case.
-                            resultAddress = vbCrLf + pCustomer.col_Address + vbCrLf + pCustomer.tbl_ZipCode.col_ZipCode + vbCrLf + pCustomer.tbl_ZipCode.col_City.Proper()
+                            resultAddress = vbCrLf + pCustomer.col_Address
+                            If pCustomer.tbl_ZipCode IsNot Nothing Then
+                                resultAddress += vbCrLf + pCustomer.tbl_ZipCode.col_ZipCode + vbCrLf + pCustomer.tbl_ZipCode.col_City.Proper()
+                            End If
                         End If
                         Return resultAddress
 
@@ -116,7 +120,10 @@ Partial Public Class TorriTixDataContext
                             If clinic IsNot Nothing Then
                                 ' Unlike the customer address, the city keeps its stored
                                 ' casing here.
-                                resultClinicAddress = vbCrLf + clinic.col_Address + vbCrLf + clinic.tbl_ZipCode.col_ZipCode + vbCrLf + clinic.tbl_ZipCode.col_City
+                                resultClinicAddress = vbCrLf + clinic.col_Address
+                                If clinic.tbl_ZipCode IsNot Nothing Then
+                                    resultClinicAddress += vbCrLf + clinic.tbl_ZipCode.col_ZipCode + vbCrLf + clinic.tbl_ZipCode.col_City
+                                End If
                             End If
                         End If
                         Return resultClinicAddress
@@ -131,10 +138,10 @@ Partial Public Class TorriTixDataContext
                         Return resultClinic
 
                     Case MergeCodes.ClinicContactInfo.Name
-                        ' Every clinic contact row flagged as visible in receipts is listed.
-                        ' This query does not filter by clinic.
+                        ' Every contact row of the user's clinic flagged as visible in
+                        ' receipts is listed.
                         Dim contactResult As IQueryable(Of tbl_ContactClinic) = (From c In Context.tbl_ContactClinics
-                                                                                Where c.col_IsVisibleInReceipt = 1
+                                                                                Where c.col_IsVisibleInReceipt = 1 And Context.tbl_Departments.Any(Function(d) d.col_ID = Security.User.DepartmentId AndAlso d.col_ClinicID = c.col_ClinicID)
                                                                                 Select c)
                         Dim resultContact = String.Empty
                         For Each c In contactResult
@@ -253,9 +260,10 @@ Partial Public Class TorriTixDataContext
 
                     Case MergeCodes.CustomerType.Name
                         Dim result = String.Empty
-                        If pCustomer.col_CustomerTypeID IsNot Nothing Then
+                        If pCustomer IsNot Nothing AndAlso pCustomer.col_CustomerTypeID IsNot Nothing Then
                             Return Translations.Instance.CustomerTypes.GetValue(pCustomer.col_CustomerTypeID).Proper
                         End If
+                        Return result
 
                     Case MergeCodes.Diagnosis.Name
                         If pJournal IsNot Nothing Then
@@ -363,14 +371,14 @@ Partial Public Class TorriTixDataContext
                         Return result.Replace("?", "")
 
                     Case MergeCodes.AnimalBreed.Name
-                        If pAnimal.col_AnimalBreedID IsNot Nothing Then
+                        If pAnimal IsNot Nothing AndAlso pAnimal.col_AnimalBreedID IsNot Nothing Then
                             Return Translations.Instance.Breeds.GetValue(pAnimal.col_AnimalBreedID)
                         Else
                             Return String.Empty
                         End If
 
                     Case MergeCodes.AnimalColor.Name
-                        If pAnimal.col_AnimalColorID IsNot Nothing Then
+                        If pAnimal IsNot Nothing AndAlso pAnimal.col_AnimalColorID IsNot Nothing Then
                             Return Translations.Instance.Colors.GetValue(pAnimal.col_AnimalColorID)
                         Else
                             Return String.Empty
