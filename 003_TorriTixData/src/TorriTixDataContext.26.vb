@@ -60,9 +60,9 @@ Partial Public Class TorriTixDataContext
             tmpDepartment = (From d In Context.tbl_Departments
                              Where d.col_ID = pDepartmentID).FirstOrDefault
 
-            ' The cached template for pHeaderType is dereferenced directly, so one must exist.
+            ' A missing cached template for pHeaderType yields Nothing.
             ' Only the empty or Nothing case is handled below.
-            mRTFBereich = DataCache.GetRTFTemplates.FirstOrDefault(Function(o) o.TemplateID = pHeaderType).TemplateRtf
+            mRTFBereich = DataCache.GetRTFTemplates.Where(Function(o) o.TemplateID = pHeaderType).Select(Function(o) o.TemplateRtf).FirstOrDefault
 
             If Not String.IsNullOrEmpty(mRTFBereich) Then
                 ' Only this overload passes the header type to the merge. The others pass Nothing.
@@ -80,7 +80,7 @@ Partial Public Class TorriTixDataContext
                                                  Optional ByVal pReportTitle As String = "", Optional ShowRecipient As Boolean = True, Optional pJournal As tbl_Journal = Nothing) As String
             Dim mErsetzterInhalt As String = String.Empty
             Dim mRTFBereich As String = String.Empty
-            mRTFBereich = DataCache.GetRTFTemplates.FirstOrDefault(Function(o) o.TemplateID = pHeaderType).TemplateRtf
+            mRTFBereich = DataCache.GetRTFTemplates.Where(Function(o) o.TemplateID = pHeaderType).Select(Function(o) o.TemplateRtf).FirstOrDefault
             If String.IsNullOrEmpty(mRTFBereich) Then Return String.Empty
 
             ' This overload fills no report number or accounting date, but does pass the journal.
@@ -94,7 +94,7 @@ Partial Public Class TorriTixDataContext
                                                             Optional ByVal pReportTitle As String = "", Optional ShowRecipient As Boolean = True) As String
             Dim mErsetzterInhalt As String = String.Empty
             Dim mRTFBereich As String = String.Empty
-            mRTFBereich = DataCache.GetRTFTemplates.FirstOrDefault(Function(o) o.TemplateID = pHeaderType).TemplateRtf
+            mRTFBereich = DataCache.GetRTFTemplates.Where(Function(o) o.TemplateID = pHeaderType).Select(Function(o) o.TemplateRtf).FirstOrDefault
             ' Only Nothing is checked here, so an empty template still goes through the merge.
             If mRTFBereich Is Nothing Then Return String.Empty
 
@@ -136,7 +136,7 @@ Partial Public Class TorriTixDataContext
                            Where u.col_ID = pUserID).SingleOrDefault
             End If
 
-            mRTFBereich = DataCache.GetRTFTemplates.FirstOrDefault(Function(o) o.TemplateID = pFooterType).TemplateRtf
+            mRTFBereich = DataCache.GetRTFTemplates.Where(Function(o) o.TemplateID = pFooterType).Select(Function(o) o.TemplateRtf).FirstOrDefault
 
             tmpDepartment = (From d In Context.tbl_Departments
                              Where d.col_ID = pDepartmentID).FirstOrDefault
@@ -158,7 +158,7 @@ Partial Public Class TorriTixDataContext
             Dim mErsetzterInhalt As String = String.Empty
             Dim mRTFBereich As String = String.Empty
             Dim TmpRTFTemplates As RTFTemplate = Nothing
-            ' Unlike the other overloads, a missing cached template returns an empty string.
+            ' A missing cached template returns an empty string.
             TmpRTFTemplates = DataCache.GetRTFTemplates.FirstOrDefault(Function(o) o.TemplateID = pFooterType)
             If TmpRTFTemplates Is Nothing Then
                 Return String.Empty
