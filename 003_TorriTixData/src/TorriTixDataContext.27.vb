@@ -60,7 +60,7 @@ Partial Public Class TorriTixDataContext
         ''' the field order.
         ''' </summary>
         Private Function CheckMergeCodesForCashSale(pTemplate As String) As String
-            Dim richEdit As New RichEditControl
+            Using richEdit As New RichEditControl
             richEdit.RtfText = pTemplate
             Dim doc As Document = richEdit.Document
             Dim position As DocumentPosition = richEdit.Document.CreatePosition(doc.Range.Start.ToInt)
@@ -78,23 +78,22 @@ Partial Public Class TorriTixDataContext
                     mergeCode = "{" & mergeCode & "}"
                     If mergeCode = "{23}" Then
                         insertedRange = doc.InsertText(position, mergeCode)
-                        ' The formatted span is a fixed four characters, the length of a two-digit
-                        ' code in braces such as "{23}".
-                        Dim largeProperties As CharacterProperties = doc.BeginUpdateCharacters(richEdit.Document.CreatePosition(position.ToInt - 4), 4)
+                        ' The formatted span is the inserted code, such as "{23}".
+                        Dim largeProperties As CharacterProperties = doc.BeginUpdateCharacters(insertedRange)
                         ' If the base size is Nothing, the doubled size is Nothing as well.
                         largeProperties.FontSize = baseFontSize * 2
                         largeProperties.FontName = baseFontName
                         doc.EndUpdateCharacters(largeProperties)
                         insertedRange = doc.InsertText(position, Environment.NewLine)
                     Else
-                        ' The newline goes in first and the code at the same position, so the code
+                        ' The code goes in first and the newline right after it, so the code
                         ' sits in front of its own line break.
-                        insertedRange = doc.InsertText(position, Environment.NewLine)
                         insertedRange = doc.InsertText(position, mergeCode)
-                        Dim codeProperties As CharacterProperties = doc.BeginUpdateCharacters(richEdit.Document.CreatePosition(position.ToInt - 4), 4)
+                        Dim codeProperties As CharacterProperties = doc.BeginUpdateCharacters(insertedRange)
                         codeProperties.FontSize = baseFontSize
                         codeProperties.FontName = baseFontName
                         doc.EndUpdateCharacters(codeProperties)
+                        insertedRange = doc.InsertText(insertedRange.End, Environment.NewLine)
                         position = insertedRange.End
                     End If
                 Else
@@ -108,6 +107,7 @@ Partial Public Class TorriTixDataContext
             insertedRange = doc.InsertText(position, Environment.NewLine)
             pTemplate = richEdit.RtfText
             Return pTemplate
+            End Using
         End Function
 
 #End Region 'Methods for PreRenderReportViewer
