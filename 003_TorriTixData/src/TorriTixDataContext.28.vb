@@ -104,8 +104,10 @@ Partial Public Class TorriTixDataContext
                     Context.SubmitChanges()
                 Case "col_StandardLetterTypeEnumID"
                     With Context.RichText.RichTextTemplateMetaData
-                        ' Setting the type to Nothing makes .Value throw here.
-                        .SetChildTemplateTypeToParentType(touchedTemplate.col_ID, touchedTemplate.col_StandardLetterTypeEnumID.Value)
+                        ' Children are only updated when a type is set.
+                        If touchedTemplate.col_StandardLetterTypeEnumID.HasValue Then
+                            .SetChildTemplateTypeToParentType(touchedTemplate.col_ID, touchedTemplate.col_StandardLetterTypeEnumID.Value)
+                        End If
                     End With
                     Context.SubmitChanges()
             End Select
@@ -116,8 +118,10 @@ Partial Public Class TorriTixDataContext
                 ' Take the parent's type first, so the children below receive the inherited
                 ' value and not the old one.
                 pTemplate.col_StandardLetterTypeEnumID = .GetParentsLetterTypeId(pTemplate)
-                ' Throws if the parent has no type, because .Value is read on Nothing.
-                .SetChildTemplateTypeToParentType(pTemplate.col_ID, pTemplate.col_StandardLetterTypeEnumID.Value)
+                ' If the parent has no type, the children are left as they are.
+                If pTemplate.col_StandardLetterTypeEnumID.HasValue Then
+                    .SetChildTemplateTypeToParentType(pTemplate.col_ID, pTemplate.col_StandardLetterTypeEnumID.Value)
+                End If
                 Context.SubmitChanges()
             End With
         End Sub
