@@ -96,13 +96,13 @@ Partial Public Class TorriTixDataContext
         Public Sub InvokeDocumentDeletedEvent(pId As Int32)
             'Wenn das gelöschte Objekt anzeigt wird, das unmittelbar vorhergehende oder nachfolgende holen wenn eines existiert.
             'Das nachfolgende Dokument hat eine höhere ID als das vorhergehende.
-            Dim qry As IEnumerable(Of tbl_RTFDocumentMetaData) = From s In Context.tbl_RTFDocumentMetaDatas Where s.col_ID < pId Select s
+            Dim qry As IEnumerable(Of tbl_RTFDocumentMetaData) = From s In Context.tbl_RTFDocumentMetaDatas Where s.col_ID < pId Order By s.col_ID Select s
             Dim entry As tbl_RTFDocumentMetaData = Nothing
 
             If qry.Count = 0 Then
-                qry = From s In Context.tbl_RTFDocumentMetaDatas Where s.col_ID > pId Select s
+                qry = From s In Context.tbl_RTFDocumentMetaDatas Where s.col_ID > pId Order By s.col_ID Select s
                 If qry.Count() > 0 Then
-                    entry = qry.Last
+                    entry = qry.First
                 Else
                     'Leer nichts auswählen
                 End If
