@@ -30,6 +30,7 @@ Partial Public Class TorriTixDataContext
             For Each ap As tbl_AppointmentVisit In m_DbContext.tbl_AppointmentVisits.Where(Function(a) a.col_AnimalID = pAnimalID)
                 appointmentID = ap.col_AppointmentID
                 animalId = ap.col_AnimalID
+                statusOK = False
 
                 'Updates the status of the roster appointment
                 'dependent on the animal status
@@ -54,9 +55,10 @@ Partial Public Class TorriTixDataContext
                                 statusOK = False
                         End Select
                     Else
-                        ' Only the other animals on the same appointment are checked here. If it
-                        ' has no other visits, the loop does not run and statusOK keeps its
-                        ' previous value.
+                        ' The other animals on the same appointment are checked here, then the
+                        ' current visit's animal. If it has no other visits, the loop does not run
+                        ' and only the current animal decides.
+                        statusOK = True
                         For Each a As tbl_AppointmentVisit In m_DbContext.tbl_AppointmentVisits.Where(Function(w) w.col_AppointmentID = appointmentID AndAlso w.col_AnimalID <> animalId)
                             'For each appointmentvisit -> if an animal status differs -> statusOK = false
                             Select Case CType(a.tbl_Animal.tbl_AnimalStatus.col_StatusTypeEnumID.Value, AnimalStatusID)
@@ -69,6 +71,8 @@ Partial Public Class TorriTixDataContext
                                     Exit For
                             End Select
                         Next
+                        Dim ownStatus As AnimalStatusID = CType(ap.tbl_Animal.tbl_AnimalStatus.col_StatusTypeEnumID.Value, AnimalStatusID)
+                        If ownStatus <> AnimalStatusID.Dead AndAlso ownStatus <> AnimalStatusID.Disappeared Then statusOK = False
                     End If
                 End If
 
