@@ -45,7 +45,7 @@ Partial Public Class TorriTixDataContext
                                .col_PersonalNumber = c.col_PersonalNumber,
                                .col_BirthDate = c.col_BirthDate,
                                .col_Phones = String.Join(", ", (From t In c.tbl_ContactCustomers Select t.col_ContactValue).ToArray)
-                           }).Distinct
+                           }).AsEnumerable.Distinct
 
                 Return cc2.ToList
             End Using
