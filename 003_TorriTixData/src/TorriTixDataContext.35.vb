@@ -38,10 +38,10 @@ Partial Public Class TorriTixDataContext
 		End Enum
 
 		Public Function GetBatchWithConsuptions(ByVal pBatchID As Integer, ByVal pClinicID As Integer) As List(Of tbl_InventoryMovement)
-			' Only rows with no col_BatchID match. A clinic without permission on the top location
-			' gets an empty list.
+			' The batch row (no col_BatchID) and the rows whose col_BatchID points to it match. A clinic
+			' without permission on the top location gets an empty list.
 			Return (From e In Context.tbl_InventoryMovements
-					Where e.col_ID = pBatchID And Not e.col_BatchID.HasValue And e.tbl_InventoryLocation.tbl_InventoryLocationTop.tbl_InventoryClinicPermissions.Any(Function(p) p.col_ClinicID = pClinicID)
+					Where ((e.col_ID = pBatchID And Not e.col_BatchID.HasValue) Or (e.col_BatchID.HasValue AndAlso e.col_BatchID.Value = pBatchID)) And e.tbl_InventoryLocation.tbl_InventoryLocationTop.tbl_InventoryClinicPermissions.Any(Function(p) p.col_ClinicID = pClinicID)
 					Order By e.col_ID Descending).ToList
 		End Function
 
