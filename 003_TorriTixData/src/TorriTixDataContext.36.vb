@@ -66,7 +66,7 @@ Partial Class TorriTixDataContext
       ' A count is open while it has no completion date.
       Return (From sc In Context.tbl_InventoryStockCounts _
               Where sc.col_InventoryLocationID = pLocationId _
-              AndAlso sc.col_DateCompleted = Nothing).Any
+              AndAlso sc.col_DateCompleted Is Nothing).Any
     End Function
 
   End Class
