@@ -101,10 +101,10 @@ Public Class EOCRate
                 Return True
             End If
 
-            ' Start and End must both hold values here. 'Or' evaluates both sides, so a
-            ' missing End throws even when Start is today. The result is true only when either
-            ' date falls on today.
-            If Start.Value.Date = DateTime.Now.Date Or [End].Value.Date = DateTime.Now.Date Then
+            ' Start and End must both hold values here. 'And' evaluates both sides, so a
+            ' missing End throws even when Start is today. The result is true only when today
+            ' falls on or between the start date and the end date.
+            If Start.Value.Date <= DateTime.Now.Date And [End].Value.Date >= DateTime.Now.Date Then
                 Return True
             End If
             Return False
