@@ -79,7 +79,9 @@ Partial Public Class TorriTixDataContext
                 Me.m_Transaction.Commit()
             Catch ex As Exception
                 'In case of error rollback changes
-                Me.m_Transaction.Rollback()
+                If Me.m_Transaction IsNot Nothing Then
+                    Me.m_Transaction.Rollback()
+                End If
                 ' Exit Sub still runs Finally, which raises SubmitRollback. The caller gets no
                 ' exception and learns of the failure only through that event.
                 Me.m_RollbackDone = True
@@ -91,9 +93,11 @@ Partial Public Class TorriTixDataContext
                 ' m_Transaction and Transaction hold the same object set above.
                 If Me.m_Transaction IsNot Nothing Then
                     Me.m_Transaction.Dispose()
+                    Me.m_Transaction = Nothing
                 End If
                 If Me.Transaction IsNot Nothing Then
                     Me.Transaction.Dispose()
+                    Me.Transaction = Nothing
                 End If
                 ' Raised after the connection is closed. The flag is reset so the next call starts
                 ' with no pending rollback.
