@@ -74,7 +74,7 @@ Partial Public Class TorriTixDataContext
 
                     Else
 
-                        If lLeaveDefaultDate < lAdmissionDate Then
+                        If lLeaveDefaultDate > lAdmissionDate Then
                             Return lLeaveDefaultDate
                         Else
                             Return lAdmissionDate
