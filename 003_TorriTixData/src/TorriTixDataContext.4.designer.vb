@@ -44,7 +44,8 @@ Partial Public Class TorriTixDataContext
                         Return System.DateTime.Now.ToShortDateUsingCountryFormat(Settings.Enterprise.CountryCode)
                         
                     Case MergeCodes.NextTreatment.Name
-                        Dim lAppointment As tbl_RosterAppointment = Context.ExecuteQuery(Of tbl_RosterAppointment)("SELECT  * FROM  tbl_RosterAppointments WHERE CAST(col_AnimalID  AS XML).value('(/Animals/Animal/@AnimalID)[1]', 'int') = {0} AND col_Deleted = 0 ORDER BY col_StartDate DESC", pAnimal.col_ID).FirstOrDefault()
+                        If pAnimal Is Nothing Then Return String.Empty
+                        Dim lAppointment As tbl_RosterAppointment = Context.ExecuteQuery(Of tbl_RosterAppointment)("SELECT  * FROM  tbl_RosterAppointments WHERE CAST(col_AnimalID  AS XML).value('(/Animals/Animal/@AnimalID)[1]', 'int') = {0} AND col_Deleted = 0 AND col_StartDate > {1} ORDER BY col_StartDate ASC", pAnimal.col_ID, Today).FirstOrDefault()
                         
                         If Not lAppointment Is Nothing AndAlso lAppointment.col_StartDate > Today Then
                             Return lAppointment.col_StartDate.ToString()
@@ -99,7 +100,11 @@ Partial Public Class TorriTixDataContext
                     Case MergeCodes.ClinicAddress.Name
                         Dim sRet As String = String.Empty
                         Dim lClinic As tbl_Clinic = (From c As tbl_Clinic In Context.tbl_Clinics Where c.col_ID = pDepartment.col_ClinicID).SingleOrDefault()
-                        If Not lClinic Is Nothing Then sRet = "{" + MergeFieldsCleaner.GetRtfString(lClinic.col_Address) + "}\line{" + lClinic.tbl_ZipCode.col_ZipCode + " " + MergeFieldsCleaner.GetRtfString(lClinic.tbl_ZipCode.col_City) + "}"
+                        If Not lClinic Is Nothing Then
+                            sRet = "{" + MergeFieldsCleaner.GetRtfString(lClinic.col_Address)
+                            If lClinic.tbl_ZipCode IsNot Nothing Then sRet = sRet + "}\line{" + lClinic.tbl_ZipCode.col_ZipCode + " " + MergeFieldsCleaner.GetRtfString(lClinic.tbl_ZipCode.col_City)
+                            sRet = sRet + "}"
+                        End If
                         
                         Return sRet
                         
