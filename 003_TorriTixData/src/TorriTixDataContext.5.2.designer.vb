@@ -50,7 +50,7 @@ Partial Public Class TorriTixDataContext
         End Function
 
         Public Function DeleteAnamnesis(ByVal pAnamnesisId As Integer) As Boolean
-            Dim lAnamnesisToDelete As tbl_JournalAnamnesi = (From a In Context.tbl_JournalAnamnesis Where a.col_ID = pAnamnesisId).Single
+            Dim lAnamnesisToDelete As tbl_JournalAnamnesi = (From a In Context.tbl_JournalAnamnesis Where a.col_ID = pAnamnesisId).SingleOrDefault
             
             If Not (lAnamnesisToDelete Is Nothing) Then
                 Try
@@ -73,17 +73,19 @@ Partial Public Class TorriTixDataContext
             Try
                 Context.tbl_JournalAttachments.DeleteOnSubmit(pAttachment)
                 Dim lTableName As String = pAttachment.tbl_JournalAttachmentType.col_TableName
+                Dim lCommandText As String = "DELETE FROM " & lTableName & " WHERE col_ID = {0}"
                 If Not (pAttachment.col_RefID Is Nothing) Then
                     Dim lRefID As Integer = CInt(pAttachment.col_RefID)
-                    Dim lCommandText As String = "DELETE FROM " & lTableName & " WHERE col_ID = {0}"
                     Context.MedicalRecords.ChangeLogHelp.InsertChangeLogHelp(lRefID, lTableName, User.UserId, Now)
-                    Context.ExecuteCommand(lCommandText, lRefID)
                 End If
                 
                 pAttachment.tbl_Journal.col_UDate = Now
                 pAttachment.tbl_Journal.tbl_User = (From w In Context.tbl_Users Where w.col_ID = User.UserId).SingleOrDefault
                 Context.MedicalRecords.ChangeLogHelp.InsertChangeLogHelp(pAttachment.col_ID, "tbl_JournalAttachment", User.UserId, Now)
                 Context.SubmitChanges()
+                If Not (pAttachment.col_RefID Is Nothing) Then
+                    Context.ExecuteCommand(lCommandText, CInt(pAttachment.col_RefID))
+                End If
                 Return True
             Catch ex As Exception
                 Dim lErrorMessage As String
