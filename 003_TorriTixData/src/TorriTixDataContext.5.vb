@@ -67,9 +67,9 @@ Partial Public Class TorriTixDataContext
 
                 Dim lDayFromChange As Date = Torritix.AppConfig.Settings.Enterprise.LastMedicineRegistryUpdate
 
-                ' A package match only counts when the medicine itself also has a discontinued
-                ' date, because HasValue is checked on the medicine before the Or.
-                lMedicines = tbl_Medicines.Where(Function(m) m.col_DiscontinuedDate.HasValue AndAlso ((m.col_DiscontinuedDate.Value > lDayFromChange.AddDays(-30) AndAlso m.col_DiscontinuedDate.Value < lDayFromChange.AddDays(30)) OrElse m.tbl_MedicinePackages.Any(Function(p) p.col_DiscontinuedDate.Value > lDayFromChange.AddDays(-30) AndAlso p.col_DiscontinuedDate.Value < lDayFromChange.AddDays(30))))
+                ' A medicine counts when its own discontinued date or that of one of its
+                ' packages falls within the window.
+                lMedicines = tbl_Medicines.Where(Function(m) (m.col_DiscontinuedDate.HasValue AndAlso m.col_DiscontinuedDate.Value > lDayFromChange.AddDays(-30) AndAlso m.col_DiscontinuedDate.Value < lDayFromChange.AddDays(30)) OrElse m.tbl_MedicinePackages.Any(Function(p) p.col_DiscontinuedDate.HasValue AndAlso p.col_DiscontinuedDate.Value > lDayFromChange.AddDays(-30) AndAlso p.col_DiscontinuedDate.Value < lDayFromChange.AddDays(30)))
 
             Case Else
 
@@ -79,7 +79,7 @@ Partial Public Class TorriTixDataContext
 
         If Not String.IsNullOrEmpty(pMedicineName) Then
 
-            lMedicines = lMedicines.Where(Function(m) m.col_Medicine.contains(pMedicineName))
+            lMedicines = lMedicines.Where(Function(m) m.col_Medicine IsNot Nothing AndAlso m.col_Medicine.ToUpper.Contains(pMedicineName.ToUpper))
 
         End If
 
