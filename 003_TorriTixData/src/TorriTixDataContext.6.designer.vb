@@ -50,7 +50,7 @@ Partial Public Class TorriTixDataContext
             Dim newFreeText As tbl_JournalFreeText
             Dim journal As tbl_Journal = (From j In Context.tbl_Journals Where j.col_ID = pMedicalRecordId Select j).Single
             Dim structureNode As tbl_JournalStructureNode = (From v In Context.tbl_JournalStructureNodes Where v.col_Id = pNodeId Select v).Single
-            Dim templateContent As String = (From t In Context.tbl_RTFTemplateContents Where t.tbl_RTFTemplateMetaDatas.Contains(pTemplate) Select t).FirstOrDefault.col_Text
+            Dim templateContent As String = (From t In Context.tbl_RTFTemplateContents Where t.tbl_RTFTemplateMetaDatas.Contains(pTemplate) Select t.col_Text).FirstOrDefault
 
             newFreeText = New tbl_JournalFreeText
             With newFreeText
@@ -86,8 +86,8 @@ Partial Public Class TorriTixDataContext
             Dim result As Boolean
             Dim r As tbl_User = (From u As tbl_User In Context.tbl_Users _
             Where u.col_ID = User.UserId Select u).SingleOrDefault
-            Context.Refresh(RefreshMode.OverwriteCurrentValues, r)
             If Not r Is Nothing Then
+                Context.Refresh(RefreshMode.OverwriteCurrentValues, r)
                 result = (r.col_IsResponsiblePersonal <> 0)
             Else
                 result = False
@@ -148,7 +148,7 @@ Partial Public Class TorriTixDataContext
 
         End Function
         Public Function DeleteTreatment(ByVal pTreatmentId As Integer) As Boolean
-            Dim treatment As tbl_JournalTreatment = (From t In Context.tbl_JournalTreatments Where t.col_ID = pTreatmentId Select t).Single
+            Dim treatment As tbl_JournalTreatment = (From t In Context.tbl_JournalTreatments Where t.col_ID = pTreatmentId Select t).SingleOrDefault
             If Not treatment Is Nothing Then
                 Context.tbl_JournalTreatments.DeleteOnSubmit(treatment)
                 treatment.tbl_Journal.tbl_User = (From w As tbl_User In Context.tbl_Users Where w.col_ID = User.UserId).SingleOrDefault
