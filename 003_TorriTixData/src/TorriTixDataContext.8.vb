@@ -94,6 +94,7 @@ Partial Public Class TorriTixDataContext
       Dim dEnumValue As tbl_EnumValue
       Dim v As tbl_EnumValueTranslation
       dEnumValue = vDbc.tbl_EnumValues.Where(Function(e) e.col_EnumType = pEnumType And e.col_ID = pEnumValueID).FirstOrDefault
+      If dEnumValue Is Nothing Then Return ret
       Dim vLanguageCode = Torritix.AppConfig.Settings.Enterprise.LanguageCode
       ' Translations come from DataCache, not from vDbc. The context is only used to find the enum
       ' value row.
