@@ -12,12 +12,13 @@ Partial Public Class TorriTixDataContext
 #Region " Journal "
 
         ''' <summary>
-        ''' Returns -1 when no row matches. There is no end-date filter and no Order By, so with
-        ''' several stays First takes whichever journal the database returns first.
+        ''' Returns -1 when no row matches. Only stays without an end date count. There is no Order
+        ''' By, so with several open stays First takes whichever journal the database returns first.
         ''' </summary>
         Public Function GetJournalIdUnderWhichTheAnimalIsHospitalized(pAnimalId As Integer) As Integer
             Dim tmp = (From h In Context.tbl_Hospitalises
-                       Where h.tbl_Journal.col_AnimalID = pAnimalId
+                       Where h.tbl_Journal.col_AnimalID = pAnimalId AndAlso
+                             h.col_EndDate Is Nothing
                        Select h.tbl_Journal)
             If tmp.Count > 0 Then
                 Return tmp.First.col_ID
@@ -161,8 +162,8 @@ Partial Public Class TorriTixDataContext
 
         ''' <summary>
         ''' An animal counts as having open records when any journal lacks a leave date or has a
-        ''' status other than ClosedAsRecovered. The Refresh call runs the query and overwrites
-        ''' cached journals in the shared Context with database values, discarding unsaved edits to
+        ''' status other than ClosedAsRecovered. The Refresh call runs the query and reloads
+        ''' cached journals in the shared Context from the database, keeping unsaved edits to
         ''' them. Count then queries again.
         ''' </summary>
         Public Function AnimalHasOpenRecords(ByVal pAnimalId As Integer) As Boolean
@@ -177,7 +178,7 @@ Partial Public Class TorriTixDataContext
 
             ' reload the data
 
-            Context.Refresh(Linq.RefreshMode.OverwriteCurrentValues, openRecords)
+            Context.Refresh(Linq.RefreshMode.KeepChanges, openRecords)
 
             If openRecords.Count > 0 Then
                 Return True
