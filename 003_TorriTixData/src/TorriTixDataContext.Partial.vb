@@ -59,7 +59,7 @@ Partial Public Class TorriTixDataContext
                 ApplyReadOnlyBusinessRules(r)
             Next
 
-            result.OrderByDescending(Function(w) w.col_FormID)
+            result = result.OrderByDescending(Function(w) w.col_FormID)
             ' The last ordering is the primary key: newest col_RDate first, with ties ordered
             ' by col_RecID descending.
             result = result.OrderByDescending(Function(w) w.col_RecID)
@@ -178,7 +178,7 @@ Partial Public Class TorriTixDataContext
                 .RecordId = pFormRecordId
             }
             ' Integer.MinValue tells the caller the user declined and nothing was inserted.
-            If DevExpress.XtraEditors.XtraMessageBox.Show(String.Format(StringsRes.ConfirmAddingXOfTypeY, [Enum].GetName(GetType(StandardLetterType), srt), rt.col_Caption), My.Application.Info.ProductName, MessageBoxButtons.YesNo, MessageBoxIcon.Question) <> DialogResult.Yes Then Return Integer.MinValue
+            If DevExpress.XtraEditors.XtraMessageBox.Show(String.Format(StringsRes.ConfirmAddingXOfTypeY, [Enum].GetName(GetType(RichTextTemplate), srt), rt.col_Caption), My.Application.Info.ProductName, MessageBoxButtons.YesNo, MessageBoxIcon.Question) <> DialogResult.Yes Then Return Integer.MinValue
             Dim result = InsertDocument(rtfTemplateText, headerText, srt, fr)
             Return result.col_ID
         End Function
