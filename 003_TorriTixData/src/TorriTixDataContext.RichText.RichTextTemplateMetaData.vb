@@ -129,6 +129,7 @@ Partial Public Class TorriTixDataContext
                     'We need to update it after creation per id of the new folder
                     .col_ParentRowID = lParentFolder.col_ID
                 End With
+                Me.Context.SubmitChanges()
                 Return CInt(newFolder.col_ID)
             Catch ex As Exception
                 Throw New Common.TorriTixException(Common.Bll.LanguageLib.GetErrorResText(Common.Bll.ErrorsResKeys.error_inserting_into_database) + ": " + vbCrLf + ex.Message)
@@ -198,7 +199,7 @@ Partial Public Class TorriTixDataContext
                     End If
                 Else
                     If Not lNodeFolder Is Nothing Then
-                        Context.RichText.ChangeLogHelp.InsertChangeLogHelp(lNodeFolder.col_ID, "tbl_RTFTemplateSpecies", Security.User.UserId, Now)
+                        Context.RichText.ChangeLogHelp.InsertChangeLogHelp(lNodeFolder.col_ID, "tbl_JournalStructureNodeRTFTemplateFolder", Security.User.UserId, Now)
                         Context.tbl_JournalStructureNodeRTFTemplateFolders.DeleteOnSubmit(lNodeFolder)
                     End If
                 End If
