@@ -193,7 +193,7 @@ Partial Public Class TorriTixDataContext
                 ApplyReadOnlyBusinessRules(pItem)
             Next pItem
 
-            Result.OrderByDescending(Function(s) s.col_RecID)
+            Result = Result.OrderByDescending(Function(s) s.col_RecID)
             ' Each OrderByDescending becomes the new primary key and sorts stably. The final order
             ' is letter date descending, with ties kept in form id order.
             Result = Result.OrderByDescending(Function(s) s.col_FormID)
