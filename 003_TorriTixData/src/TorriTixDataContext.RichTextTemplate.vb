@@ -14,7 +14,7 @@ Partial Public Class TorriTixDataContext
 
         ''' <summary>
         ''' Removes every row below pTemplateFolderId but not the folder row itself. Returns False
-        ''' only when this level's SubmitChanges throws, and the exception is swallowed.
+        ''' only when a SubmitChanges at this level or below throws, and the exception is swallowed.
         ''' </summary>
         Public Function DeleteTemplateFolderChildrenById(pTemplateFolderId As Integer) As Boolean
 
@@ -28,7 +28,9 @@ Partial Public Class TorriTixDataContext
             ' first.
             For Each vItemToDelete In vItemsToDelete
                 Me.Context.RichText.ChangeLogHelp.InsertChangeLogHelp(vItemToDelete.col_ID, "tbl_RTFTemplateMetaData", Security.User.UserId, Now)
-                DeleteTemplateFolderChildrenById(vItemToDelete.col_ID)
+                If Not DeleteTemplateFolderChildrenById(vItemToDelete.col_ID) Then
+                    Return False
+                End If
             Next
 
             ' The deferred query runs again here, so it picks up the rows still linked to this
