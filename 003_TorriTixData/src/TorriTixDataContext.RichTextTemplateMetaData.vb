@@ -182,9 +182,9 @@ Partial Public Class TorriTixDataContext
                     .col_SortIndex = CountItemsInTemplateFolder(pParentTemplateFolderId)
                     .col_StandardLetterTypeEnumID = parent.col_StandardLetterTypeEnumID
                     .col_UserID = User.UserId
-                    Me.Context.SubmitChanges()
                     .col_ParentRowID = parent.col_ID
                 End With
+                Me.Context.SubmitChanges()
 
                 Return newTemplate.col_ID
             Catch ex As Exception
