@@ -53,7 +53,7 @@ Partial Public Class TorriTixDataContext
                         Dim lTimeReservation = Context.tbl_TimeReservations.Where(Function(t) t.tbl_Animal Is pAnimal And t.col_Start < Now).OrderBy(Function(t) t.col_Start).Select(Function(t) t)
 
                         If lTimeReservation.Count > 0 Then
-                            value = lTimeReservation.Last.col_Start.ToString
+                            value = lTimeReservation.AsEnumerable().Last.col_Start.ToString
 
                         Else
                             value = "[" & LanguageLib.GetErrorResText(ErrorsResKeys.NoPreviousTreatments) & "]"
@@ -131,23 +131,25 @@ Partial Public Class TorriTixDataContext
                     Case MergeCodes.ClinicOpeningHours.Name
                         Dim lClinicOpeningHours As String = String.Empty
                         Dim lClinic = (From c In Context.tbl_Clinics Where c.col_ID = pDepartment.col_ClinicID Select c).SingleOrDefault
-                        Dim lTmpOpeningHours = lClinic.col_OpeningTime
-                        ' The text is split on carriage return only, so a line feed after it stays
-                        ' at the start of the next piece. Two lines "Mon 8-16" and "Tue 8-12"
-                        ' become "{Mon 8-16}\line{Tue 8-12}".
-                        Dim lOpeningHours As String() = lTmpOpeningHours.Split(ControlChars.Cr)
+                        If lClinic IsNot Nothing Then
+                            Dim lTmpOpeningHours = lClinic.col_OpeningTime
+                            ' The text is split on carriage return only, so a line feed after it stays
+                            ' at the start of the next piece. Two lines "Mon 8-16" and "Tue 8-12"
+                            ' become "{Mon 8-16}\line{Tue 8-12}".
+                            Dim lOpeningHours As String() = lTmpOpeningHours.Split(ControlChars.Cr)
 
-                        For i As Integer = 0 To lOpeningHours.Count - 1
-                            ' No break before the first piece, so the block does not start with an
-                            ' empty line.
-                            If i > 0 Then
-                                lClinicOpeningHours = lClinicOpeningHours & "\line{"
-                            Else
-                                lClinicOpeningHours = lClinicOpeningHours & "{"
-                            End If
+                            For i As Integer = 0 To lOpeningHours.Count - 1
+                                ' No break before the first piece, so the block does not start with an
+                                ' empty line.
+                                If i > 0 Then
+                                    lClinicOpeningHours = lClinicOpeningHours & "\line{"
+                                Else
+                                    lClinicOpeningHours = lClinicOpeningHours & "{"
+                                End If
 
-                            lClinicOpeningHours = lClinicOpeningHours & MergeFieldsCleaner.GetRtfString(lOpeningHours(i)) & "}"
-                        Next
+                                lClinicOpeningHours = lClinicOpeningHours & MergeFieldsCleaner.GetRtfString(lOpeningHours(i)) & "}"
+                            Next
+                        End If
 
                         value = lClinicOpeningHours
 
@@ -157,9 +159,9 @@ Partial Public Class TorriTixDataContext
                         Dim lClinicContacts = (From c In Context.tbl_ContactClinics Where c.col_IsVisibleInReceipt = 1 AndAlso c.col_ClinicID = pDepartment.col_ClinicID Select c)
 
                         Dim lClinicContactInfo As String = String.Empty
-                        ' Entries come from the department's own contact list, and each one, the
+                        ' Entries come from the clinic's contacts visible in receipts, and each one, the
                         ' first included, is preceded by a line break.
-                        For Each cc In pDepartment.tbl_ContactDepartments
+                        For Each cc In lClinicContacts
                             lClinicContactInfo = lClinicContactInfo & "\line{"
                             lClinicContactInfo = lClinicContactInfo & MergeFieldsCleaner.GetRtfString(cc.tbl_ContactType.LocalizedContactTypeName) & ": " & MergeFieldsCleaner.GetRtfString(cc.col_ContactValue) & "}"
 
