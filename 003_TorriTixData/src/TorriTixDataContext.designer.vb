@@ -172,7 +172,7 @@ Partial Public Class TorriTixDataContext
                     }
 
 
-                    myAnimals = animals.Union(customerAnimals)
+                    myAnimals = animals.AsEnumerable().Union(customerAnimals.AsEnumerable()).AsQueryable()
                 Case Else
                     myAnimals = From p In m_DbContext.tbl_Animals
                         Select New ShortAnimal() With
