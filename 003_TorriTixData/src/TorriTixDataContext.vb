@@ -36,6 +36,7 @@ Partial Public Class TorriTixDataContext
 
         If Not vModalityType Is Nothing Then
 
+            vResult = vModalityType.col_ModalityTypeName
             Return vResult
 
         End If
