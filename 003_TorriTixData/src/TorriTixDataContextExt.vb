@@ -163,7 +163,7 @@ Partial Public Class TorriTixDataContext
                 ' With a transaction, any failure is rolled back and the method returns
                 ' instead of throwing. Callers learn of it only through SubmitRollback, and
                 ' OnSaved and SubmitChangesLeave are not run.
-                m_Transaction.Rollback()
+                If m_Transaction IsNot Nothing Then m_Transaction.Rollback()
                 m_RollbackDone = True
                 Exit Sub
 
@@ -172,6 +172,8 @@ Partial Public Class TorriTixDataContext
                 If Connection IsNot Nothing Then Connection.Close()
                 If m_Transaction IsNot Nothing Then m_Transaction.Dispose()
                 If Transaction IsNot Nothing Then Transaction.Dispose()
+                Transaction = Nothing
+                m_Transaction = Nothing
 
                 ' SubmitRollback is raised after the connection and transaction are closed and
                 ' disposed. The flag is cleared so the next submit starts clean.
