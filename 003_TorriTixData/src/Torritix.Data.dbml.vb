@@ -285,6 +285,7 @@ Partial Public Class TorriTixDataContext
 
         StableList = From m In Me.tbl_HospitaliseStables _
                       Where m.col_ClinicID = currentClinicID _
+                      Order By m.col_SortOrder _
                       Select m
 
         Return StableList
