@@ -53,7 +53,7 @@ Partial Public Class TorriTixDataContext
                 String.Format(Resources.StringsRes.ConfirmRemoveXNamedY, System.Enum.GetName(GetType(Common.DevTypes.StandardLetterType), type), letter_name),
                 My.Application.Info.ProductName, MessageBoxButtons.YesNo, MessageBoxIcon.Question)
 
-                If user_answer = DialogResult.None Then
+                If user_answer = DialogResult.Yes Then
                     Try
                         Me.DeleteDocument(document_meta_data.col_ID)
                     Catch ex As Exception
