@@ -111,7 +111,7 @@ Public Class Translations
 
       Dim map As Tuple(Of String, TranslationTable) = Tuple.Create(lng.Name, pTable)
       ' Each language list is sorted by the translated name.
-      Dim dataList = (From e In pData Where e.Lang = lng.Name Order By e.Name Select New TranslationItem With {.ID = e.ID, .Name = e.Name})
+      Dim dataList = (From e In pData Where e.Lang.ToLower = lng.Name Order By e.Name Select New TranslationItem With {.ID = e.ID, .Name = e.Name})
       Dim newList As TranslationListMap = New TranslationListMap(pTable, True)
       newList.AddRange(dataList)
       m_Translations.Item(map) = newList
