@@ -29,7 +29,7 @@ Public Class UpdateStatusTable
 	Private m_LastCheck As Date
 	Private m_TableStatus As New List(Of UpdateStatusInfo)
 
-	Public Shared ReadOnly Property Instance() As UpdateStatusInfo = New UpdateStatusInfo
+	Public Shared ReadOnly Property Instance() As UpdateStatusTable = New UpdateStatusTable
 
 	Private Sub New()
 		m_LastCheck = Date.Now.Subtract(TimeSpan.FromDays(1))
