@@ -21,9 +21,10 @@ Public Class UserRepository
     Friend Sub SetUserSettings(ByVal pKey As String, ByVal pValue As XElement)
         Using lDbContext As New TorriTixDataContext
             Dim lSetting = (From f In lDbContext.tbl_UserSettings
-                            Where f.col_UserID = User.UserId
+                            Where f.col_UserID = User.UserId AndAlso
+                                  f.col_Key = pKey
                             ).FirstOrDefault
-            ' Creates a row only when the current user has none. SubmitChanges then inserts or
+            ' Creates a row only when the current user has none for this key. SubmitChanges then inserts or
             ' updates it in one call.
             If lSetting Is Nothing Then
                 lSetting = New tbl_UserSetting()
