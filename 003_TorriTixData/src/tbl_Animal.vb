@@ -771,10 +771,9 @@ Partial Public Class tbl_Animal
             Dim tDate As New Date(tYear, tMonth, tDay)
             Dim tMonthsDiff As Integer = DateDiff(DateInterval.Month, tDate, Now)
 
-            ' Convert.ToInt32 rounds rather than truncates, with halves going to the even number.
-            ' 20 months gives 1.67, shown as "2"; 30 months gives 2.5, shown as "2"; 18 months
-            ' gives 1.5, also "2".
-            Dim tYears As Integer = Convert.ToInt32((tMonthsDiff / 12D))
+            ' Integer division truncates, so only whole years count. 20 months gives "1"; 30
+            ' months gives "2"; 18 months gives "1".
+            Dim tYears As Integer = tMonthsDiff \ 12
             Return tYears.ToString()
         End Get
     End Property
