@@ -31,9 +31,10 @@ Public Class tbl_AnimalColor
                                t.col_LanguageCode = AppConfig.Settings.Application.LanguageCode _
                          Select t).FirstOrDefault
             If result Is Nothing Then
-                ' Single needs exactly one such row, so none or more than one throws instead of
-                ' returning a fallback text.
-                Return (From t In Me.tbl_AnimalColorTranslations Where t.col_refID = Me.col_ID AndAlso t.col_LanguageCode = "no" Select t).Single.col_Color
+                ' The first such row is used, and an empty text is returned when there is none.
+                Dim fallback = (From t In Me.tbl_AnimalColorTranslations Where t.col_refID = Me.col_ID AndAlso t.col_LanguageCode = "no" Select t).FirstOrDefault
+                If fallback Is Nothing Then Return String.Empty
+                Return fallback.col_Color
             End If
             Return result.col_Color
         End Get
