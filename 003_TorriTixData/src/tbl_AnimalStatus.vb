@@ -129,9 +129,11 @@ Public Class tbl_AnimalStatus
         Dim MaxLength As Integer = 50
         ' With MaxLength 50, a 51-character name gets a length error, while "" gets a
         ' required-field error instead.
-        If col_LocalizedStatus.Length > MaxLength Then
+        Dim Status As String = (From t In tbl_AnimalStatusTranslations Where t.col_refID = col_ID AndAlso t.col_LanguageCode = Settings.Enterprise.LanguageCode Select t.col_Status).FirstOrDefault()
+        If Status Is Nothing Then Status = ""
+        If Status.Length > MaxLength Then
             AddMaxLengthValidationError("col_LocalizedStatus", MaxLength)
-        ElseIf col_LocalizedStatus.Length = 0 Then
+        ElseIf Status.Length = 0 Then
             AddRequiredField("col_LocalizedStatus")
         End If
     End Sub
