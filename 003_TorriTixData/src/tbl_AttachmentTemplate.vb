@@ -422,7 +422,7 @@ Public Class tbl_AttachmentTemplate
                 Else
                     Me._col_ParentID = New Nullable(Of Integer)()
                 End If
-                Me.SendPropertyChanged("tbl_AttachmentTemplate")
+                Me.SendPropertyChanged("tbl_AttachmentTemplate1")
             End If
         End Set
     End Property
