@@ -86,6 +86,7 @@ Partial Public Class tbl_Bill
                 db.ExecuteCommand("SET TRANSACTION ISOLATION LEVEL READ UNCOMMITTED")
                 ' The conditions on Me do not depend on the row. The result is Nothing unless
                 ' this bill has a reference and belongs to the payment provider's customer.
+                If Not Me.col_RefBillID.HasValue Then Return Nothing
                 Return db.tbl_Bills.Where(Function(b) Me.col_RefBillID.HasValue AndAlso Me.col_RefBillID.Value = b.col_ID AndAlso Me.col_CustomerID = User.PaymentServiceSettings.Svea.PaymentServiceProviderCustomerID).FirstOrDefault
             End Using
         End Get
