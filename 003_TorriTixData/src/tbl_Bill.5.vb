@@ -135,12 +135,12 @@ Partial Public Class tbl_Bill
     End Property
     Public ReadOnly Property TotalMedicine As Decimal
         Get
-            ' Here the quantity-times-price branch has no debit/credit sign, and a zero price is
-            ' not excluded. Example: 2 × 5 with 10% discount gives 9 for either sign. A quantity
+            ' Here a zero price is not excluded. Example: 2 × 5 with 10% discount gives 9 with
+            ' ID 2, or -9 otherwise. A quantity
             ' of 1 with amount 9 and ID not 2 gives -9.
             Return Aggregate s In tbl_BillSubs Where s.col_AccountKeyEnumID = 21 _
             Into Sum(If(s.col_Number IsNot Nothing AndAlso s.col_Number <> 1 AndAlso s.col_UnitPrice IsNot Nothing, _
-            Convert.ToDecimal(s.col_Number) * Convert.ToDecimal(s.col_UnitPrice) * (1 - If(s.col_DiscountPercent IsNot Nothing, Convert.ToDecimal(s.col_DiscountPercent), 0) / 100), _
+            Convert.ToDecimal(s.col_Number) * Convert.ToDecimal(s.col_UnitPrice) * If(s.col_DebitCreditEnumID = 2, 1, -1) * (1 - If(s.col_DiscountPercent IsNot Nothing, Convert.ToDecimal(s.col_DiscountPercent), 0) / 100), _
             If(s.col_DebitCreditEnumID = 2, 1, -1) * s.col_Amount))
         End Get
     End Property
@@ -149,7 +149,7 @@ Partial Public Class tbl_Bill
         Get
             Return Aggregate s In tbl_BillSubs Where s.col_AccountKeyEnumID = 97 _
             Into Sum(If(s.col_Number IsNot Nothing AndAlso s.col_Number <> 1 AndAlso s.col_UnitPrice IsNot Nothing, _
-            Convert.ToDecimal(s.col_Number) * Convert.ToDecimal(s.col_UnitPrice) * (1 - If(s.col_DiscountPercent IsNot Nothing, Convert.ToDecimal(s.col_DiscountPercent), 0) / 100), _
+            Convert.ToDecimal(s.col_Number) * Convert.ToDecimal(s.col_UnitPrice) * If(s.col_DebitCreditEnumID = 2, 1, -1) * (1 - If(s.col_DiscountPercent IsNot Nothing, Convert.ToDecimal(s.col_DiscountPercent), 0) / 100), _
             If(s.col_DebitCreditEnumID = 2, 1, -1) * s.col_Amount))
         End Get
     End Property
@@ -157,7 +157,7 @@ Partial Public Class tbl_Bill
         Get
             Return Aggregate s In tbl_BillSubs Where s.col_AccountKeyEnumID = 96 _
             Into Sum(If(s.col_Number IsNot Nothing AndAlso s.col_Number <> 1 AndAlso s.col_UnitPrice IsNot Nothing, _
-            Convert.ToDecimal(s.col_Number) * Convert.ToDecimal(s.col_UnitPrice) * (1 - If(s.col_DiscountPercent IsNot Nothing, Convert.ToDecimal(s.col_DiscountPercent), 0) / 100), _
+            Convert.ToDecimal(s.col_Number) * Convert.ToDecimal(s.col_UnitPrice) * If(s.col_DebitCreditEnumID = 2, 1, -1) * (1 - If(s.col_DiscountPercent IsNot Nothing, Convert.ToDecimal(s.col_DiscountPercent), 0) / 100), _
             If(s.col_DebitCreditEnumID = 2, 1, -1) * s.col_Amount))
         End Get
     End Property
@@ -180,7 +180,7 @@ Partial Public Class tbl_Bill
             s.col_AccountKeyEnumID <> 456 AndAlso _
             s.col_AccountKeyEnumID <> 24 _
             Into Sum(If(s.col_Number IsNot Nothing AndAlso s.col_Number <> 1 AndAlso s.col_UnitPrice IsNot Nothing, _
-            Convert.ToDecimal(s.col_Number) * Convert.ToDecimal(s.col_UnitPrice) * (1 - If(s.col_DiscountPercent IsNot Nothing, Convert.ToDecimal(s.col_DiscountPercent), 0) / 100), _
+            Convert.ToDecimal(s.col_Number) * Convert.ToDecimal(s.col_UnitPrice) * If(s.col_DebitCreditEnumID = 2, 1, -1) * (1 - If(s.col_DiscountPercent IsNot Nothing, Convert.ToDecimal(s.col_DiscountPercent), 0) / 100), _
             If(s.col_DebitCreditEnumID = 2, 1, -1) * s.col_Amount))
         End Get
     End Property
