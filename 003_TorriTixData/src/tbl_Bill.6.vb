@@ -165,15 +165,18 @@ Partial Public Class tbl_Bill
             dFiscalYearStartDate = ParseDate(sFiscalYearStartDate, dFiscalYearStartDate)
         End If
         
-        ' Shifts the bill date back by the days between Jan 1 and the fiscal year start, so
-        ' its month becomes a month number counted from the fiscal start. Example: start 1
-        ' April 2023 gives an offset of -90 days, so 15 May 2023 moves to 14 February and
-        ' counts as fiscal month 2.
-        iBlZMonthNo = pBillSubRDate.AddDays(DateDiff(DateInterval.Day, dFiscalYearStartDate, dBillSubRDate)).Month
-        
-        ' Always uses the bill's calendar year. A month or day outside the calendar range,
-        ' such as "1332", throws here.
+        ' Uses the bill's calendar year, or the year before when the bill date lies before
+        ' the fiscal start. A month or day outside the calendar range, such as "1332",
+        ' throws here.
         oFiscalStart = New Date(pBillSubRDate.Year, iStartMonthNo, iStartDayNo)
+        If pBillSubRDate.Date < oFiscalStart Then oFiscalStart = oFiscalStart.AddYears(-1)
+        
+        ' Counts the month number from the fiscal start in the same month steps as the
+        ' periods below. Example: start 1 April 2023 makes 15 May 2023 fiscal month 2.
+        iBlZMonthNo = 1
+        While iBlZMonthNo < 12 AndAlso oFiscalStart.AddMonths(iBlZMonthNo) <= pBillSubRDate.Date
+            iBlZMonthNo += 1
+        End While
         
         Select Case iMonthNo
             Case 1
