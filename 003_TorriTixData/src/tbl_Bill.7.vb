@@ -82,7 +82,7 @@ Partial Public Class tbl_Bill
     ''' </summary>
     Private Function ParseDate(ByVal pDate1 As String, pDate2 As Date) As Date
         Dim _dummy = pDate2
-        Date.TryParseExact(pDate1, "dd.MM.yyyy", Nothing, Globalization.DateTimeStyles.None, _dummy)
+        If Not Date.TryParseExact(pDate1, "dd.MM.yyyy", Nothing, Globalization.DateTimeStyles.None, _dummy) Then Return pDate2
         Return _dummy
     End Function
 
