@@ -52,7 +52,7 @@ Partial Public Class tbl_Bill
                 End If
                 Dim l_BillSubItemAmount As Decimal = l_BillSubAmount / l_BillSubNumber
                 l_BillSubAmount = l_RemainingBillSubsNumber * l_BillSubItemAmount
-                l_BillSubItemAmount = bs.col_Amount / l_BillSubNumber
+                l_BillSubItemAmount = l_BillSubAmountNoVAT / l_BillSubNumber
                 l_BillSubAmountNoVAT = l_RemainingBillSubsNumber * l_BillSubItemAmount
                 l_result.Add(New BillItem(bs.col_ID, bs.col_RDate, bs.col_Text, bs.col_Number.GetValueOrDefault(0), l_BillSubAmount, l_BillSubAmountNoVAT, l_BillSubAmount, l_RemainingBillSubsNumber, bs.col_AccountName, bs.AdditionalInfo, bs.col_AccountUserID, bs.col_PriceCode, bs.col_UnitPrice))
                 If String.IsNullOrEmpty(l_result.Last.BillSubIds) Then
@@ -66,7 +66,6 @@ Partial Public Class tbl_Bill
                 l_result.Last.BillItemAccounts.Add(New BillItemAccount(bs.col_ID, bs.col_AccountNo, bs.col_AccountName, l_BillSubAmountNoVAT, l_BillSubAmount))
                 line = bs.col_PriceRunningNumber.GetValueOrDefault(0)
             Next
-            l_result = l_result.OrderBy(Function(s) s.BillSubIds).ToList
             Return l_result
         End Get
         Set(value As List(Of BillItem))
@@ -272,7 +271,7 @@ Partial Public Class tbl_Bill
         Get
             Dim l_minBalance As Decimal = 0.0001
             Dim l_balance As Decimal = BillBalance
-            If l_balance > l_minBalance Then
+            If Math.Abs(l_balance) > l_minBalance Then
                 Return False
             End If
             Return True
