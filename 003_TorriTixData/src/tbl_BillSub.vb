@@ -346,7 +346,7 @@ Partial Public Class tbl_BillSub
             Else
                 Me.col_DebitCreditEnumID = 2
             End If
-            Me.col_Amount = value.Value
+            Me.col_Amount = value.GetValueOrDefault(0)
         End Set
 
 
@@ -374,7 +374,7 @@ Partial Public Class tbl_BillSub
             Else
                 Me.col_DebitCreditEnumID = 1
             End If
-            Me.col_Amount = value.Value
+            Me.col_Amount = value.GetValueOrDefault(0)
         End Set
 
     End Property
@@ -659,7 +659,7 @@ Partial Public Class tbl_BillSub
     Public Overrides Sub ContextOnSubmit(ByRef pContext As System.Data.Linq.DataContext, ByVal changeAction As System.Data.Linq.ChangeAction)
         ' Only an explicit True bypasses the export lock; Nothing and False both enforce it. The
         ' check runs for every change action, deletes included.
-        If Not (Me.OverrideExportRule = True) Then
+        If Not Me.OverrideExportRule.GetValueOrDefault(False) Then
             If Me.IsExported Then
                 Throw New Exception("This bill item is exported to an accounting system and cannot be changed.")
             End If
@@ -971,7 +971,7 @@ Partial Public Class tbl_BillSub
     ''' </summary>
     ReadOnly Property GetJournalReference() As String
         Get
-            Dim pDatacontext As New TorriTixDataContext
+            Using pDatacontext As New TorriTixDataContext
             pDatacontext.ObjectTrackingEnabled = False
             If Me.col_RefID IsNot Nothing Then
                 Select Case col_CollectionTypeEnumID
@@ -995,6 +995,7 @@ Partial Public Class tbl_BillSub
                         End If
                 End Select
             End If
+            End Using
             Return String.Empty
         End Get
     End Property
@@ -1005,7 +1006,7 @@ Partial Public Class tbl_BillSub
     ReadOnly Property GetSaleReference() As String
         Get
 
-            Dim pDatacontext As New TorriTixDataContext
+            Using pDatacontext As New TorriTixDataContext
             pDatacontext.ObjectTrackingEnabled = False
 
             If Me.col_RefID IsNot Nothing Then
@@ -1021,6 +1022,7 @@ Partial Public Class tbl_BillSub
                         End If
                 End Select
             End If
+            End Using
             Return String.Empty
         End Get
     End Property
