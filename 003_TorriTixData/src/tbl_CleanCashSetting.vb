@@ -18,9 +18,9 @@ Partial Public Class tbl_CleanCashSetting : Inherits EntityBase
         ' Any stored format value not matched by one of these four branches ends in the exception
         ' below.
         If PosIDFormat = PosIDFormat.organizationNrAndRegisterNumber Then
-            Return col_RegisterNumber + orgNr
-        ElseIf PosIDFormat = PosIDFormat.registerNumberAndOrganizationNr Then
             Return orgNr + col_RegisterNumber
+        ElseIf PosIDFormat = PosIDFormat.registerNumberAndOrganizationNr Then
+            Return col_RegisterNumber + orgNr
         ElseIf PosIDFormat = PosIDFormat.registerNumber Then
             Return col_RegisterNumber
         ElseIf PosIDFormat = PosIDFormat.registerNumberEx Then
