@@ -791,7 +791,7 @@ Public Class tbl_Clinic
 				Else
 					Me._col_ID = CType(Nothing,Integer)
 				End If
-				Me.SendPropertyChanged("tbl_Clinic")
+				Me.SendPropertyChanged("cmd")
 			End If
 		End Set
 	End Property
