@@ -112,7 +112,7 @@ Public Class tbl_ContactCustomer
         End If
         Select Case col_ContactTypeID
             Case DevTypes.ContactType.Email
-                Dim pattern As String = "^[a-zA-Z0-9._%+-]+@[a-zA-Z0-9.-]+\.[a-zA-Z]{2,4}$"
+                Dim pattern As String = "^[a-zA-Z0-9._%+-]+@[a-zA-Z0-9.-]+\.[a-zA-Z]{2,}$"
 
                 Dim match As System.Text.RegularExpressions.Match = System.Text.RegularExpressions.Regex.Match(value, pattern)
                 If Not match.Success Then
@@ -167,7 +167,7 @@ Public Class tbl_ContactCustomer
 
                     'Check Addresses
 
-                    Dim addresses = db.tbl_ContactAddresses.Where(Function(w) w.col_ContactValue = value AndAlso w.col_ID <> col_ID)
+                    Dim addresses = db.tbl_ContactAddresses.Where(Function(w) w.col_ContactValue = value)
                     If addresses.Any Then
                         m_DuplicatesAddress = New List(Of Integer)
                         For Each c In addresses
@@ -283,7 +283,7 @@ Public Class tbl_ContactCustomer
         ' updates the customer's SMS flag.
         If col_ContactTypeID <> 0 AndAlso col_ContactTypeID = DevTypes.ContactType.SMS Then
             col_IsUsingSMS = 1
-        ElseIf col_ContactTypeID <> 0 AndAlso col_ContactTypeID = DevTypes.ContactType.Email Then
+        ElseIf col_ContactTypeID <> 0 AndAlso col_ContactTypeID = DevTypes.ContactType.Email AndAlso tbl_Customer IsNot Nothing Then
             tbl_Customer.col_IsUsingEmailAsCommunication = 1
         End If
 
