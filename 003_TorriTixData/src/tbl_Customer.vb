@@ -352,6 +352,8 @@ Partial Public Class tbl_Customer
                 ' deposited stores 200.
                 If (ssum.Value - dep) > 0 Then
                     m_Overdue = ssum.Value - dep
+                Else
+                    m_Overdue = 0
                 End If
             Else
                 m_Overdue = 0
@@ -592,11 +594,8 @@ Partial Public Class tbl_Customer
     Private Sub CheckDateOfBirth(ByVal value As Nullable(Of Date))
         RemoveValidationError(New String() {"col_BirthDate"})
         If value.HasValue Then
-            ' DateDiff with DateInterval.Year counts calendar-year boundaries between the
-            ' dates, not completed years. Every customer therefore passes from the first day
-            ' of the calendar year in which they turn 18, and someone born late in a year is
-            ' accepted almost a year early.
-            If DateDiff(DateInterval.Year, value.Value, Now) < 18 Then
+            ' Counts completed years, so a customer passes from their 18th birthday onward.
+            If value.Value.Date > Now.Date.AddYears(-18) Then
                 AddValidationError(String.Format(Common.Resources.StringsRes.CustomerAgeMustBeEighteen, "18"), New String() {"col_BirthDate"})
             End If
         End If
@@ -701,7 +700,7 @@ Partial Public Class tbl_Customer
                             Dim firstPart As String
                             For i As Integer = 0 To parts.Length - 3
                                 lastPart += parts(i)
-                                If i < parts.Length - 1 Then
+                                If i < parts.Length - 3 Then
                                     lastPart += " "
                                 End If
                             Next
