@@ -92,10 +92,13 @@ Public Class tbl_EnumValue
             If obj Is Nothing Then
                 ' Fallback to the "no" translation, matched on the lowercased stored code, so "NO"
                 ' and "No" also match. Example: rows (12, "NO", "Hund") and (12, "en", "Dog") with
-                ' the setting "de" give "Hund". This branch reads col_EnumText straight from the
-                ' SingleOrDefault result, so it needs exactly one "no" row for this value. More
-                ' than one makes SingleOrDefault throw.
-                Return (From t As tbl_EnumValueTranslation In DataCache.GetEnumTranslations() Where t.col_RefEnumValueID = col_ID AndAlso t.col_Languagecode.ToLower = "no").SingleOrDefault.col_EnumText
+                ' the setting "de" give "Hund". With no "no" row for this value the result is
+                ' Nothing. More than one makes SingleOrDefault throw.
+                Dim fallback = (From t As tbl_EnumValueTranslation In DataCache.GetEnumTranslations() Where t.col_RefEnumValueID = col_ID AndAlso t.col_Languagecode.ToLower = "no").SingleOrDefault
+                If fallback Is Nothing Then
+                    Return Nothing
+                End If
+                Return fallback.col_EnumText
             Else
                 ' A matching translation with a Nothing col_EnumText is returned as Nothing; it
                 ' does not fall back to "no".
