@@ -170,7 +170,7 @@ Public Class tbl_GroupJournalHelp
                     ' No parent means a Nothing key, making this entry a root.
                     Me._col_ParentGroupJournalHelpID = New Nullable(Of Integer)()
                 End If
-                Me.SendPropertyChanged("tbl_GroupJournalHelp")
+                Me.SendPropertyChanged("ParentGroupJournalHelp")
             End If
         End Set
     End Property
