@@ -65,9 +65,9 @@ Public Class tbl_HospitaliseDailyNote
                 ' col_ID is database-generated and synced on insert, so for a new note it holds
                 ' the real key only once the note's insert has gone through.
                 .col_RefID = col_ID
-                ' The attachment keeps a trimmed copy of the text as it was at save time. col_Text
-                ' must be set, since Trim is called on it.
-                .col_Text = Me.col_Text.Trim
+                ' The attachment keeps a trimmed copy of the text as it was at save time. A note
+                ' without text gives an attachment without text.
+                .col_Text = If(Me.col_Text IsNot Nothing, Me.col_Text.Trim, Nothing)
                 .col_UserID = Security.User.UserId
                 .col_EventName = "Hospitalise dailynote"
             End With
