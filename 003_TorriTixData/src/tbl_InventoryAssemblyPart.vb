@@ -93,9 +93,9 @@ Public Class tbl_InventoryAssemblyPart
         End Get
         Set(ByVal value As tbl_MetricSystemDerivedUnit)
             m_DerivedUnit = value
-            ' This uses the cached field rather than Quantity. Read or set Quantity before
-            ' assigning a unit, or col_Quantity is written as 0.
-            If m_DerivedUnit IsNot Nothing Then col_Quantity = m_Quantity * m_DerivedUnit.col_Ratio
+            ' This uses Quantity, so a stored amount not yet read is first converted into the
+            ' new unit before col_Quantity is written.
+            If m_DerivedUnit IsNot Nothing Then col_Quantity = Quantity * m_DerivedUnit.col_Ratio
         End Set
     End Property
 
