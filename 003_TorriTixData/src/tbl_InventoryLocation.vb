@@ -600,7 +600,7 @@ Partial Public Class tbl_InventoryLocation : Inherits EntityBase : Implements Sy
 					' Clearing the parent makes this location a root.
 					Me._col_ParentID = CType(Nothing,Global.System.Nullable(Of Integer))
 				End If
-				Me.SendPropertyChanged("tbl_InventoryLocation")
+				Me.SendPropertyChanged("cmb")
 			End If
 		End Set
 	End Property
