@@ -660,7 +660,7 @@ Partial Public Class tbl_InventoryMovement
 				Else
 					Me._col_ReversalOfMovementID = CType(Nothing,System.Nullable(Of Integer))
 				End If
-				Me.SendPropertyChanged("tbl_InventoryMovement")
+				Me.SendPropertyChanged("cme")
 			End If
 		End Set
 	End Property
