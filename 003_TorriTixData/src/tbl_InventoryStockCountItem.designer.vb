@@ -104,7 +104,7 @@ Public Class tbl_InventoryStockCountItem
     Public ReadOnly Property DifferenceDisplay As String
         Get
             If Me.col_RealCount.HasValue Then
-                Return tbl_InventoryUnit.tbl_MetricSystemUnit.GetDisplayValue(Me.col_RealCount.Value - Me.col_TheoreticalCount, Me.MetricSystemDerivedUnit, "###,###,###,###,##0.###############")
+                Return tbl_InventoryUnit.tbl_MetricSystemUnit.GetDisplayValue(Me.col_TheoreticalCount - Me.col_RealCount.Value, Me.MetricSystemDerivedUnit, "###,###,###,###,##0.###############")
             Else
                 Return tbl_InventoryUnit.tbl_MetricSystemUnit.GetDisplayValue(Me.col_TheoreticalCount, Me.MetricSystemDerivedUnit, "###,###,###,###,##0.###############")
             End If
