@@ -4,11 +4,11 @@ Partial Public Class tbl_InventoryWarehouseShelf
 
 #Region "Extensibility Method Definitions"
 
-    Partial Private Sub OnLoaded()
+    Private Sub OnLoaded()
     End Sub
     Private Sub OnValidate(action As System.Data.Linq.ChangeAction)
     End Sub
-    Partial Private Sub OnCreated()
+    Private Sub OnCreated()
     End Sub
 
     ''' <summary>
