@@ -270,7 +270,7 @@ Partial Public Class tbl_Journal
     Private m_JournalStatus As String = "Not Defined"
     Public ReadOnly Property JournalStatus As String
         Get
-            Dim status As String = Translations.Instance.JournalStatus.GetValue(col_ID)
+            Dim status As String = Translations.Instance.JournalStatus.GetValue(col_StatusID)
 
             If Not String.IsNullOrEmpty(status) Then
                 m_JournalStatus = status
@@ -304,7 +304,7 @@ Partial Public Class tbl_Journal
     Public Function GetLatestOpenBill(ByVal pJournalID As Integer) As tbl_Bill
         Using context As New TorriTixDataContext
             'Take out all open bills and select the latest one
-            GetLatestOpenBill = (From b As tbl_Bill In context.usp_GetBillByJournalID(Me.col_ID)
+            GetLatestOpenBill = (From b As tbl_Bill In context.usp_GetBillByJournalID(pJournalID)
                                  Order By b.col_ID Descending
                                  Where b.col_BillStatusEnumID = enumBillStatus.BillStatusOpen Select b).FirstOrDefault
 
@@ -677,6 +677,7 @@ Partial Public Class tbl_Journal
             If (Me._col_LeaveDate.Equals(value) = False) Then
                 Me.SendPropertyChanging
                 Me._col_LeaveDate = value
+                Me.LeaveDateSet = value.HasValue
                 Me.SendPropertyChanged("col_LeaveDate")
                 Me.Oncol_LeaveDateChanged()
             End If
