@@ -73,11 +73,11 @@ Public Class tbl_JournalAnamnesi
                 ' all is left unchanged. col_Comment must not be Nothing here, because
                 ' Regex.Replace throws ArgumentNullException on a null input. Only col_Comment
                 ' is rewritten; col_CommentRTF is saved as given.
-                Me.col_Comment = Regex.Replace(Me.col_Comment, "\\sectd\\pard\\plain\\ql{\\f1\\fs22\\cf0\\chcbpat2\\ulc1\\cs3(\s+)}}", "\\sectd\\pard\\plain\\ql{\\f1\\fs22\\cf0\\chcbpat2\\ulc1\\cs3Empty Record}}")
+                Me.col_Comment = Regex.Replace(Me.col_Comment, "\\sectd\\pard\\plain\\ql{\\f1\\fs22\\cf0\\chcbpat2\\ulc1\\cs3(\s+)}}", "\sectd\pard\plain\ql{\f1\fs22\cf0\chcbpat2\ulc1\cs3Empty Record}}")
             Case System.Data.Linq.ChangeAction.Update
                 ' The same rewrite runs on update, so a note cleared while editing is filled
                 ' in again.
-                Me.col_Comment = Regex.Replace(Me.col_Comment, "\\sectd\\pard\\plain\\ql{\\f1\\fs22\\cf0\\chcbpat2\\ulc1\\cs3(\s+)}}", "\\sectd\\pard\\plain\\ql{\\f1\\fs22\\cf0\\chcbpat2\\ulc1\\cs3Empty Record}}")
+                Me.col_Comment = Regex.Replace(Me.col_Comment, "\\sectd\\pard\\plain\\ql{\\f1\\fs22\\cf0\\chcbpat2\\ulc1\\cs3(\s+)}}", "\sectd\pard\plain\ql{\f1\fs22\cf0\chcbpat2\ulc1\cs3Empty Record}}")
             Case System.Data.Linq.ChangeAction.Delete
         End Select
         ' Runs for insert, update and delete alike, so tbl_Journal must be set or loaded for
