@@ -62,10 +62,12 @@ Public Class tbl_JournalInvestigate
                 End If
         End Select
         ' This runs for every change action, not only Insert, so any insert, update or delete of
-        ' an entry stamps the parent journal's update time and user. The parent journal must be
-        ' attached at that point.
-        Me.tbl_Journal.col_UDate = Now
-        Me.tbl_Journal.col_UserID = Security.User.UserId
+        ' an entry stamps the parent journal's update time and user. Nothing is stamped when no
+        ' parent journal is attached.
+        If (Me.tbl_Journal IsNot Nothing) Then
+            Me.tbl_Journal.col_UDate = Now
+            Me.tbl_Journal.col_UserID = Security.User.UserId
+        End If
     End Sub
 
     Public Sub New()
