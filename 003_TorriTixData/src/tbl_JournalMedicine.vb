@@ -1142,7 +1142,7 @@ Partial Public Class tbl_JournalMedicine
             If Not String.IsNullOrEmpty(col_ProductNumber) Then
 
                 'Kolla för which package of the product the Jmed represents
-                Dim db As New TorriTixDataContext
+                Using db As New TorriTixDataContext
                 ' This looks up the package by product number. When several packages match,
                 ' the first one the query returns is used.
                 Dim packages = (
@@ -1162,6 +1162,7 @@ Select mp
                         txt = col_ProductNumber
                     End If
                 End If
+                End Using
 
 
             End If
