@@ -271,7 +271,7 @@ Public Class tbl_LabOrderSubW
                     ' Nothing makes this a top-level line with a NULL parent key.
                     Me._col_ParentID = CType(Nothing,Integer?)
                 End If
-                Me.SendPropertyChanged("tbl_LabOrderSubW")
+                Me.SendPropertyChanged("ParentLabOrderSubW")
             End If
         End Set
     End Property
