@@ -109,7 +109,8 @@ Public Class tbl_Macro
 
             If Not String.IsNullOrEmpty(col_SharedWithUsers) Then
                 If ListContainsId(col_SharedWithUsers, Security.User.UserId.ToString) Then Return True
-            ElseIf Not String.IsNullOrEmpty(col_SharedWithDepartments) Then
+            End If
+            If Not String.IsNullOrEmpty(col_SharedWithDepartments) Then
                 If ListContainsId(col_SharedWithDepartments, Security.User.DepartmentId.ToString) Then Return True
             End If
 
