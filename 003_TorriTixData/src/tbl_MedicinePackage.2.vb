@@ -241,6 +241,7 @@ Partial Public Class tbl_MedicinePackage
             End Try
 
             prj.col_AccountIDMedicine = accID
+            Me.tbl_PriceJournal = prj
 
         End If
 
