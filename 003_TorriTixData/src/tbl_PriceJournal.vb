@@ -144,10 +144,10 @@ Public Class tbl_PriceJournal
                     Dim account As tbl_Account = Nothing
 
                     equipmentPrice = col_PriceEquipment.Value
-                    If Me.tbl_Account Is Nothing Then
+                    If Me.tbl_Account2 Is Nothing Then
                         account = (From a As tbl_Account In dbContext.tbl_Accounts Where Math.Abs(a.col_AccountKeyEnumID) = DevTypes.AccountKey.Equipment AndAlso Math.Abs(a.col_IsDefaultAccount) = 1).FirstOrDefault
                     Else
-                        account = Me.tbl_Account
+                        account = Me.tbl_Account2
                     End If
                     If account IsNot Nothing Then
                         If account.tbl_TaxGroup IsNot Nothing Then
@@ -162,10 +162,10 @@ Public Class tbl_PriceJournal
                     Dim account As tbl_Account = Nothing
 
                     medicinePrice = col_PriceMedicine.Value
-                    If Me.tbl_Account Is Nothing Then
+                    If Me.tbl_Account1 Is Nothing Then
                         account = (From a As tbl_Account In dbContext.tbl_Accounts Where Math.Abs(a.col_AccountKeyEnumID) = DevTypes.AccountKey.Medicine AndAlso Math.Abs(a.col_IsDefaultAccount) = 1).FirstOrDefault
                     Else
-                        account = Me.tbl_Account
+                        account = Me.tbl_Account1
                     End If
 
                     If account IsNot Nothing Then
@@ -202,10 +202,10 @@ Public Class tbl_PriceJournal
                 ' rate stays 0 and the stored gross price is returned unchanged.
                 If col_AccountIDEquipment.HasValue Then
                     Dim account As tbl_Account = Nothing
-                    If Me.tbl_Account Is Nothing Then
+                    If Me.tbl_Account2 Is Nothing Then
                         account = (From a As tbl_Account In dbContext.tbl_Accounts Where Math.Abs(a.col_AccountKeyEnumID) = DevTypes.AccountKey.Equipment AndAlso Math.Abs(a.col_IsDefaultAccount) = 1).FirstOrDefault
                     Else
-                        account = Me.tbl_Account
+                        account = Me.tbl_Account2
                     End If
 
                     If account IsNot Nothing Then
