@@ -82,8 +82,8 @@ Public Class tbl_RTFDocumentMetaData
                 If [ReadOnly] = True Then
                     ' Rolls back pending edits on the linked content before the error is
                     ' raised, so a refused save leaves no half-applied content change behind.
-                    ' It relies on tbl_RTFDocumentContent being assigned.
-                    tbl_RTFDocumentContent.CancelEdit()
+                    ' It is skipped when no tbl_RTFDocumentContent is linked.
+                    If tbl_RTFDocumentContent IsNot Nothing Then tbl_RTFDocumentContent.CancelEdit()
                     SetReadOnlyReasonError()
 
                     ' The message is attached to col_RecID, so a bound form shows the error
@@ -106,7 +106,7 @@ Public Class tbl_RTFDocumentMetaData
             Case ChangeAction.Delete
 
                 If [ReadOnly] = True Then
-                    tbl_RTFDocumentContent.CancelEdit()
+                    If tbl_RTFDocumentContent IsNot Nothing Then tbl_RTFDocumentContent.CancelEdit()
                     SetReadOnlyReasonError()
                     AddValidationError(m_ReadOnlyErrorMessage, NameOf(col_RecID))
                     IsDirty = True
@@ -162,7 +162,7 @@ Public Class tbl_RTFDocumentMetaData
     ''' writes the backing field directly.
     ''' </summary>
     Private Sub Oncol_ContentIdChanged()
-        If col_Caption.Length > 250 Then col_Caption = col_Caption.Substring(0, 249)
+        If col_Caption IsNot Nothing AndAlso col_Caption.Length > 250 Then col_Caption = col_Caption.Substring(0, 249)
     End Sub
 
 #Region "Mapping"
