@@ -74,10 +74,6 @@ Partial Public Class tbl_RadModality
                 ' disposed.
                 scope.Complete()
 
-                'success.. now notify anybody
-                'if they are interessted (form needs to reload)
-                Torritix.AppConfig.Events.RaiseRadiologyStructureUpdatedNotification(Me, Nothing)
-
             Catch ex As Exception
 
                 ' Rethrowing leaves the scope without Complete, so all structure and attachment
@@ -85,6 +81,10 @@ Partial Public Class tbl_RadModality
                 Throw
             End Try
         End Using
+
+        'success.. now notify anybody
+        'if they are interessted (form needs to reload)
+        Torritix.AppConfig.Events.RaiseRadiologyStructureUpdatedNotification(Me, Nothing)
 
     End Sub
 
@@ -248,12 +248,13 @@ Partial Public Class tbl_RadModality
 
                         If lNewModJstr IsNot Nothing Then
 
-                            pContext.DeleteJournalStructureNode(pContext, lJStNode)
                             pContext.CreateRadJournalStructureAttachmentType(pContext, col_JournalAttachmentTypeID, lNewModJstr.col_Id)
                             ' The new link is written before the old one is removed, so the
                             ' attachment type always has a structure link.
                             pContext.SubmitChanges()
                             pContext.DeleteJournalStructureAttachmentType(pContext, lJStTy)
+                            pContext.SubmitChanges()
+                            pContext.DeleteJournalStructureNode(pContext, lJStNode)
                         End If
 
                     ' The current node is shared, so it stays. A new node is made for the name and
