@@ -549,9 +549,16 @@ Partial Public Class tbl_Referral
 		End Get
 		Set
 			Dim previousValue As tbl_User = Me._tbl_User.Entity
-			If (Object.Equals(previousValue, value) = false) Then
+			If ((Object.Equals(previousValue, value) = false)  _
+						OrElse (Me._tbl_User.HasLoadedOrAssignedValue = false)) Then
 				Me.SendPropertyChanging
 				Me._tbl_User.Entity = value
+				If ((value Is Nothing) _
+							= false) Then
+					Me._col_ResponsibleUserID = value.col_ID
+				Else
+					Me._col_ResponsibleUserID = CType(Nothing,Integer)
+				End If
 				Me.SendPropertyChanged("tbl_User")
 			End If
 		End Set
