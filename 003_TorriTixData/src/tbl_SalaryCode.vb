@@ -340,7 +340,7 @@ Partial Public Class tbl_SalaryCode
                     ' top-level code.
                     Me._col_ParentID = New Nullable(Of Integer)()
                 End If
-                Me.SendPropertyChanged("tbl_SalaryCode")
+                Me.SendPropertyChanged("cmm")
             End If
         End Set
     End Property
