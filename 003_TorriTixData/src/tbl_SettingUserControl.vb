@@ -273,7 +273,7 @@ Public Class tbl_SettingUserControl
 				Else
 					Me._col_ParentControlID = Nothing
 				End If
-				Me.SendPropertyChanged("tbl_SettingUserControl")
+				Me.SendPropertyChanged("cml")
 			End If
 		End Set
 	End Property
