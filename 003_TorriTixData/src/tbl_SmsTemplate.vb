@@ -29,6 +29,7 @@ Public Class tbl_SmsTemplate
 	
 
 	Public Sub New(ByVal tbl_SmsTemplate As tbl_SmsTemplate)
+		Me.New()
 		ca = tbl_SmsTemplate
     End Sub
 	
