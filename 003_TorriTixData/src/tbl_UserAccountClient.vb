@@ -115,7 +115,7 @@ Public Class tbl_UserAccountClient
            ' col_ID 0.
            Using context As New TorriTixDataContext()
                Dim query = From a As tbl_UserAccountClient In context.tbl_UserAccountClients
-                           Where a.col_SpeedLogin.Contains(col_SpeedLogin) AndAlso a.col_ID <> col_ID
+                           Where a.col_SpeedLogin = col_SpeedLogin AndAlso a.col_ID <> col_ID
 
                If query.Any() Then
                    AddValidationError(StringsRes.SpeedloginNotUnique, "DecryptedSpeedLogin")
