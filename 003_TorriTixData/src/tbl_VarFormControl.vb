@@ -357,7 +357,7 @@ Public Class tbl_VarFormControl
                     Me._col_VarFormLabelVarFormID = New System.Nullable(Of Integer)()
                     Me._col_VarFormLabelControlName = Nothing
                 End If
-                Me.SendPropertyChanged("tbl_VarFormControl")
+                Me.SendPropertyChanged("cmk")
             End If
         End Set
     End Property
