@@ -306,7 +306,7 @@ Public Class tbl_XrReport
                 Else
                     Me._col_ParentID = CType(Nothing, Integer?)
                 End If
-                Me.SendPropertyChanged("tbl_XrReport")
+                Me.SendPropertyChanged("cma")
             End If
         End Set
     End Property
