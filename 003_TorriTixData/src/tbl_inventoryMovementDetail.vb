@@ -36,11 +36,11 @@ Partial Public Class tbl_inventoryMovementDetail
 
     ''' <summary>
     ''' These are Shared, not per instance. They carry the layer index and the unallocated quantity
-    ''' from one recursive call of GetPriceForQuantity to the next. Every instance and thread sees
-    ''' the same values.
+    ''' from one recursive call of GetPriceForQuantity to the next. Each thread has its own values;
+    ''' every instance on that thread sees the same values.
     ''' </summary>
-    Private Shared m_PriceUsedIndex As Integer = 0
-    Private Shared m_AllocateQuantityToPrice As Double = 0
+    <System.ThreadStatic()> Private Shared m_PriceUsedIndex As Integer
+    <System.ThreadStatic()> Private Shared m_AllocateQuantityToPrice As Double
 
 #Region "Override"
 
@@ -282,10 +282,17 @@ Partial Public Class tbl_inventoryMovementDetail
             weightedStockPrices = GetAggregatedStockPrices(pContext)
         End If
 
+        ' With no cost layers, the line keeps the cost it was given.
+        If weightedStockPrices.Count = 0 Then
+            SetCalculatedFields(pMovement, pContext)
+            m_PriceUsedIndex = 0
+            m_AllocateQuantityToPrice = 0
+            Return
+        End If
+
         Dim currentPrice As AggreagatedPriceMovement
 
-        ' Once the index passes the end of the list, the last layer is reused. An empty list gives
-        ' index -1, and the access throws.
+        ' The last layer takes the whole remaining quantity, so it is never split again.
         If weightedStockPrices.Count >= m_PriceUsedIndex + 1 Then
             currentPrice = weightedStockPrices(m_PriceUsedIndex)
         Else
@@ -294,7 +301,7 @@ Partial Public Class tbl_inventoryMovementDetail
 
         ' The quantity is compared as a magnitude, so negative and positive lines are both checked
         ' against the layer's stock.
-        If Math.Abs(m_AllocateQuantityToPrice) <= currentPrice.Stock Then
+        If Math.Abs(m_AllocateQuantityToPrice) <= currentPrice.Stock OrElse weightedStockPrices.Count <= m_PriceUsedIndex + 1 Then
 
             'the price to go in the movement
             pMovement.col_MovementUnitCost = currentPrice.Cost
