@@ -268,10 +268,12 @@ Public Class tbl_MedicineWithdrawalPeriod
 
         End If 'action = System.Data.Linq.ChangeAction.Insert or action = System.Data.Linq.ChangeAction.Update)) = true
 
-        ' This runs outside the insert/update check, so it also runs on delete. A row with
-        ' invalid fields therefore cannot be deleted through SubmitChanges either.
-        Validate()
-        ThrowExceptionOnValidationError()
+        ' This runs outside the insert/update check but is skipped on delete. A row with
+        ' invalid fields can therefore still be deleted through SubmitChanges.
+        If action <> System.Data.Linq.ChangeAction.Delete Then
+            Validate()
+            ThrowExceptionOnValidationError()
+        End If
     End Sub
 
     Public Sub New()
