@@ -155,7 +155,7 @@ Partial Class LogOutUserWarningForm
         resources.ApplyResources(Me, "$this")
         Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Font
         Me.Controls.Add(Me.LayoutControlLogOut)
-        Me.Cursor = System.Windows.Forms.Cursors.WaitCursor
+        Me.Cursor = System.Windows.Forms.Cursors.Default
         Me.ForceWindowState = Torritix.Journal.BaseForm.OpenFormMethod.ShowInteractive
         Me.FormBorderStyle = System.Windows.Forms.FormBorderStyle.FixedDialog
         Me.MaximizeBox = False
