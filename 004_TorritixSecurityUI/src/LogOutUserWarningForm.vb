@@ -66,7 +66,13 @@ Public Class LogOutUserWarningForm
                 m_Timer.Stop()
                 m_Timer.Dispose()
             End If
-
+        Else
+            ' The form is gone, so stop the timer that raised this tick.
+            Dim elapsedTimer As Timers.Timer = TryCast(sender, Timers.Timer)
+            If elapsedTimer IsNot Nothing Then
+                elapsedTimer.Stop()
+                elapsedTimer.Dispose()
+            End If
         End If
     End Sub
 
