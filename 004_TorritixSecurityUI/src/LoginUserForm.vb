@@ -157,7 +157,8 @@ Public Class LoginUserForm
                 ' No bound department list means the single-step path.
                 If LookUpEditAccountClient.Properties.DataSource Is Nothing Then
                     'altrimenti e solo diretta
-                    If m_UserLoginID <> Integer.MinValue Then
+                    If m_UserLoginID = Integer.MinValue Then AuthenticateUser()
+                    If m_UserLoginID <> Integer.MinValue AndAlso LookUpEditAccountClient.Properties.DataSource Is Nothing Then
                         Login.CompleteFormAuthenticationAndSetDepartment(Me.MdiParent, m_UserLoginID, m_UserAccountClientID)
 
                         m_Close = True
@@ -165,9 +166,7 @@ Public Class LoginUserForm
 
                     Else
                         ' The session is not completed on this click, and m_Close stays False.
-                        ' With one or no department the next OK completes it; with several, the
-                        ' department lookup appears first.
-                        AuthenticateUser()
+                        ' With several departments, the department lookup appears first.
                         TextEditPassword.Focus()
                         TextEditPassword.SelectAll()
                     End If
@@ -397,7 +396,7 @@ Public Class LoginUserForm
         If m_SpeedLoginName IsNot Nothing Then
             Dim userAndAccountclient As Torritix.Security.Authentication.Login.AuthenticatedUserAndAccountClients = Login.AuthenticateUserBySpeedLogin(m_SpeedLoginName)
             If userAndAccountclient.AccountClients IsNot Nothing Then
-                m_UserAccountClientID = userAndAccountclient.AccountClients.First
+                m_UserAccountClientID = userAndAccountclient.AccountClients.FirstOrDefault
                 m_UserLoginID = userAndAccountclient.UserID
                 m_HasLoggedIn = True
                 Login.CompleteFormAuthenticationAndSetDepartment(Me.MdiParent, m_UserLoginID, m_UserAccountClientID)
