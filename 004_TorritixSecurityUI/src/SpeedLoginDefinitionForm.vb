@@ -50,7 +50,11 @@ Public Class SpeedLoginDefinitionForm
     Private Sub GridViewUserAccountClient_RowUpdated(sender As Object, e As DevExpress.XtraGrid.Views.Base.RowObjectEventArgs) Handles GridViewUserAccountClient.RowUpdated
         Me.Validate()
         GridViewUserAccountClient.CloseEditor()
-        m_Context.SubmitChanges()
+        Try
+            m_Context.SubmitChanges()
+        Catch ex As Common.Bll.ValidationException
+            DevEx.XtraMessageBox.Show(ex.Message, My.Application.Info.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Error)
+        End Try
     End Sub
 
     ''' <summary>
