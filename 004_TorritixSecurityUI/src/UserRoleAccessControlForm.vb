@@ -276,7 +276,9 @@ Public Class UserRoleAccessControlForm
             m_Context.SubmitChanges()
             Me.BindControls()
             LookUpEditUserRoleName.Text = newUserRoleName.col_UserRoleName
-            LookUpEditUserRoleName.EditValue = newUserRoleName
+            LookUpEditUserRoleName.EditValue =
+                (From r As tbl_UserRoleName In m_Context.tbl_UserRoleNames
+                 Where r.col_ID = newUserRoleName.col_ID).FirstOrDefault
             m_IsAddNew = False
         End If
 
@@ -394,7 +396,7 @@ Public Class UserRoleAccessControlForm
                     End If
 
                     'Let [Parent] control know that we want to focus on the next control
-                    Me.SelectNextControl(m_grid, False, True, True, True)
+                    Me.SelectNextControl(m_grid, True, True, True, True)
                     e.Handled = True
                 ElseIf e.Modifiers = Keys.Shift AndAlso m_view.IsFirstRow AndAlso m_view.FocusedColumn.VisibleIndex = 0 Then
                     'Tabbing backwards past first row...so don't allow it
@@ -489,7 +491,7 @@ Public Class UserRoleAccessControlForm
                 Dim r As tbl_UserRoleName = CType(bsUserRoleNames(ii), tbl_UserRoleName)
                 If r.col_ID = UserRoleName.col_ID Then
                     bsUserRoleNames.Position = ii
-                    Exit Sub
+                    Exit For
                 End If
             Next
         End If
@@ -532,6 +534,7 @@ Public Class UserRoleAccessControlForm
             UserRoleName = CType(LookUpEditUserRoleName.EditValue, tbl_UserRoleName)
 
             For Each menuItem As MenuItem In MenuProvider.GetMenuGroupsInMainMenu
+                If UserRoleName.tbl_UserRolesFormAccessRights.Any(Function(r) r.col_MenuGroupName = menuItem.Name) Then Continue For
                 Dim permissions As New tbl_UserRolesFormAccessRight
                 With permissions
                     .col_MenuGroupName = menuItem.Name
