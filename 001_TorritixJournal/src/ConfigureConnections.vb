@@ -76,6 +76,7 @@ Public Class ConfigureConnections
         Else
             ConfigureConnections.UseBinariesConnectionString(CStr(lRegKey.GetValue(strBinariesKey)))
         End If
+        lRegKey.Close()
 
     End Sub
 
