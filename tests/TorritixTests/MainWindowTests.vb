@@ -640,4 +640,19 @@ Public Class MainWindowTests
         End Try
     End Sub
 
+    <Fact>
+    Public Sub ServiceCheckWithoutAClinicLeavesTheNextCheckFreeToRun()
+        WithMain(Sub(main)
+                     ' Nobody signed in, so no clinic: the check's worker cancels itself.
+                     Run(main, "RunBackgroundServiceCheck", main, EventArgs.Empty)
+                     Dim worker = CType(Member(main, "BackgroundWorkerMain"), System.ComponentModel.BackgroundWorker)
+                     Dim until = Date.Now.AddSeconds(20)
+                     While worker.IsBusy AndAlso Date.Now < until
+                         Application.DoEvents()
+                         Threading.Thread.Sleep(50)
+                     End While
+                     Assert.Equal(DevExpress.XtraBars.BarItemVisibility.Never, CType(Member(main, "BarStaticItemWebServiceActivity"), DevExpress.XtraBars.BarItem).Visibility)
+                 End Sub)
+    End Sub
+
 End Class
