@@ -655,4 +655,21 @@ Public Class MainWindowTests
                  End Sub)
     End Sub
 
+    <Fact>
+    Public Sub ScreenOfAFormOutsideBaseFormIsNotShownWithoutAccess()
+        Dim seen As New List(Of String)
+        Dim answering = AnswerDialogs("SimpleButtonCancel", seen)
+        Try
+            WithMain(Sub(main)
+                         ' Reception (user) has no group with a plain form: the enterprise default, no access.
+                         Login.CompleteFormAuthenticationAndSetDepartment(Nothing, 2, Nothing)
+                         Assert.Null(main.MainHandler.OpenSingleInstance(GetType(Form), Nothing, CType(Nothing, Form)))
+                         Assert.Null(main.MainHandler.OpenSingleInstance(GetType(Form)))
+                         Assert.Empty(main.MdiChildren.Where(Function(f) f.GetType() Is GetType(Form)))
+                     End Sub)
+        Finally
+            answering.Dispose()
+        End Try
+    End Sub
+
 End Class
