@@ -759,4 +759,29 @@ Public Class CustomersTests
         Assert.Equal(Torritix.Interop.EnumFormType.Animal, Torritix.Interop.EnumFormType.AnimalForm)
     End Sub
 
+    <Fact>
+    Public Sub ContactInfoDialogSavesOnlyTheFilledContacts()
+        Dim id = NewCustomer("Zqinfo", "Zqnone")
+        Using db As New TorriTixDataContext
+            db.ExecuteCommand("DELETE FROM tbl_ContactCustomer WHERE col_CustomerID = {0}", id)
+        End Using
+        Dim seen As New List(Of String)
+        Dim answering = SecurityUITests.AnswerBoxes(DialogResult.OK, seen)
+        Try
+            Using f As New CustomerContactInfoDialogForm With {.m_CustomerID = id}
+                f.Show()
+                Dim view = CType(Member(f, "GridViewContactInfo"), DevExpress.XtraGrid.Views.Grid.GridView)
+                Assert.Equal(2, view.RowCount)
+                CType(view.GetRow(0), tbl_ContactCustomer).col_ContactValue = "zqinfo@example.se"
+                CType(Member(f, "SimpleButtonOK"), DevExpress.XtraEditors.SimpleButton).PerformClick()
+            End Using
+        Finally
+            answering.Stop()
+        End Try
+        Assert.Empty(seen)
+        Using db As New TorriTixDataContext
+            Assert.Equal("zqinfo@example.se", db.tbl_ContactCustomers.Single(Function(c) c.col_CustomerID = id).col_ContactValue)
+        End Using
+    End Sub
+
 End Class
