@@ -784,4 +784,27 @@ Public Class CustomersTests
         End Using
     End Sub
 
+    <Fact>
+    Public Sub AnimalMergeKeepsTheOtherAnimalsOfASharedAppointment()
+        Dim owner = NewCustomer("Zqshared", "Zqvisit", "Zqkeeper", "Zqgoner", "Zqother")
+        Using f As New FormAnimalMerge(owner)
+            Dim ctx = CType(Member(f, "m_Context"), TorriTixDataContext)
+            Dim keep = ctx.tbl_Animals.Single(Function(a) a.col_CustomerID = owner AndAlso a.col_Name = "Zqkeeper")
+            Dim gone = ctx.tbl_Animals.Single(Function(a) a.col_CustomerID = owner AndAlso a.col_Name = "Zqgoner")
+            Dim other = ctx.tbl_Animals.Single(Function(a) a.col_CustomerID = owner AndAlso a.col_Name = "Zqother")
+            ctx.ExecuteCommand("INSERT INTO tbl_RosterAppointments (col_Type, col_StartDate, col_EndDate, col_AllDay, col_Status, col_Label, col_AppointmentTypeID, col_CustomerID, col_AnimalID, col_SmsIsSent, col_LastUpdateDate, col_CreatedByID, col_Date, col_Deleted) VALUES (0, {0}, {0}, 0, 0, 0, 0, {1}, {2}, 0, {0}, 1, {0}, 0)",
+                               Date.Today, owner, "<Animals><Animal AnimalID=""" & gone.col_ID & """/><Animal AnimalID=""" & other.col_ID & """/></Animals>")
+            SetMember(f, "m_Animal1", keep)
+            SetMember(f, "m_Animal2", gone)
+            Invoke(f, "LoadSelectedAnimals")
+            CType(Member(f, "RadioGroupCombineTo"), DevExpress.XtraEditors.RadioGroup).EditValue = keep
+            Invoke(f, "Combine")
+            Using db As New TorriTixDataContext
+                Dim listed = FormAnimalMerge.AnimalXMLDeserializeToList(db.tbl_RosterAppointments.Single(Function(a) a.col_CustomerID = owner).col_AnimalID)
+                db.ExecuteCommand("DELETE FROM tbl_RosterAppointments WHERE col_CustomerID = {0}", owner)
+                Assert.Equal({keep.col_ID, other.col_ID}, listed)
+            End Using
+        End Using
+    End Sub
+
 End Class
