@@ -807,4 +807,25 @@ Public Class CustomersTests
         End Using
     End Sub
 
+    <Fact>
+    Public Sub DeleteConfirmedOnTheNewContactRowDeletesNothing()
+        Dim id = NewCustomer("Zqdelete", "Zqnewrow")
+        Dim seen As New List(Of String)
+        Dim answering = SecurityUITests.AnswerBoxes(DialogResult.OK, seen)
+        Try
+            Using f As New CustomerForm
+                f.GotoRec(id)
+                f.Show()
+                Dim view = CType(Member(f, "GridViewContactDetails"), DevExpress.XtraGrid.Views.Grid.GridView)
+                Dim grid = JournalTests.Descendants(CType(Member(f, "GridControlContactsCustomer"), Control)).OfType(Of DataGridView).Single(Function(g) g.Visible)
+                grid.Focus()
+                view.FocusedRowHandle = DevExpress.XtraGrid.GridControl.NewItemRowHandle
+                Invoke(grid, "OnKeyUp", New KeyEventArgs(Keys.Delete))
+            End Using
+        Finally
+            answering.Stop()
+        End Try
+        Assert.Single(seen)
+    End Sub
+
 End Class
