@@ -338,4 +338,26 @@ Public Class SecurityUITests
         End Using
     End Sub
 
+    <Fact>
+    Public Sub ForeignSpeedLoginPinPostedWithTheRowIsRefused()
+        Login.CompleteFormAuthenticationAndSetDepartment(Nothing, 2, Nothing)
+        Dim seen As New List(Of String)
+        Dim answering = AnswerBoxes(DialogResult.OK, seen)
+        Try
+            Using f As New SpeedLoginDefinitionForm
+                f.Show()
+                Dim view = CType(Ctl(f, "GridViewUserAccountClient"), DevExpress.XtraGrid.Views.Grid.GridView)
+                view.SetRowCellValue(0, "DecryptedSpeedLogin", "12399")
+                Assert.True(view.UpdateCurrentRow())
+                Assert.Contains(seen, Function(t) t.Contains(String.Format(Torritix.Common.Resources.StringsRes.SpeedloginsMustStartWithUserID, 2)))
+            End Using
+            Using db As New TorriTixDataContext
+                Assert.Equal("22345", db.tbl_UserAccountClients.First(Function(u) u.col_RefUserID = 2).DecryptedSpeedLogin)
+            End Using
+        Finally
+            answering.Stop()
+            Login.LogOutUser()
+        End Try
+    End Sub
+
 End Class
