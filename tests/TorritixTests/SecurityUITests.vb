@@ -360,4 +360,23 @@ Public Class SecurityUITests
         End Try
     End Sub
 
+    <Fact>
+    Public Sub RightAddedToADuplicatedRoleIsSaved()
+        WithNewRole("Test copied", DialogResult.OK,
+                    Sub(f, seen)
+                        Ctl(f, "BarButtonItemDuplicate").PerformClick()
+                        Dim view = CType(Ctl(f, "GridViewRolePermissions"), DevExpress.XtraGrid.Views.Grid.GridView)
+                        view.AddNewRow()
+                        view.SetRowCellValue(view.FocusedRowHandle, "col_MenuGroupName", "RibbonPageGroupBackup")
+                        view.SetRowCellValue(view.FocusedRowHandle, "col_AccessPermissionID", CInt(Authorization.FormAccessEnum.NoAccess))
+                        Assert.True(view.UpdateCurrentRow())
+                        Ctl(f, "BarButtonItemSave").PerformClick()
+                        Using db As New TorriTixDataContext
+                            Dim copy = db.tbl_UserRoleNames.Single(Function(r) r.col_UserRoleName = "Test copied (" & Torritix.Common.Resources.GlossaryRes.Copy & ")")
+                            Assert.Equal("RibbonPageGroupBackup", copy.tbl_UserRolesFormAccessRights.Single().col_MenuGroupName)
+                        End Using
+                        Assert.Empty(seen)
+                    End Sub)
+    End Sub
+
 End Class
