@@ -163,11 +163,11 @@ Partial Public Class TorriTixDataContext
                         Return str
 
                     Case Common.Bll.MergeCodes.ClinicContactInfo.Name
-                        ' Every contact row with col_IsVisibleInReceipt = 1 is listed. The
-                        ' query does not filter on clinic.
+                        ' Every contact row of the document's clinic with
+                        ' col_IsVisibleInReceipt = 1 is listed.
                         Dim lst As IQueryable(Of tbl_ContactClinic) =
                             Context.tbl_ContactClinics.
-                            Where(Function(c) c.col_IsVisibleInReceipt = 1).
+                            Where(Function(c) c.col_IsVisibleInReceipt = 1 AndAlso c.col_ClinicID = pDocument.tbl_Department.col_ClinicID).
                             Select(Function(c) c)
                         Dim str As String = String.Empty
 
@@ -212,10 +212,10 @@ Partial Public Class TorriTixDataContext
                         Return str
 
                     Case Common.Bll.MergeCodes.DepartmentContactInfo.Name
-                        ' As with clinic contacts, the filter is only on receipt visibility.
+                        ' As with clinic contacts, only the document's department is listed.
                         Dim lst As IQueryable(Of tbl_ContactDepartment) =
                             Context.tbl_ContactDepartments.
-                            Where(Function(c) c.col_IsVisibleInReceipt = 1).
+                            Where(Function(c) c.col_IsVisibleInReceipt = 1 AndAlso c.col_DepartmentID = pDocument.col_DepartmentId).
                             Select(Function(c) c)
                         Dim str As String = String.Empty
 
