@@ -208,7 +208,7 @@ Partial Public Class TorriTixDataContext
                 Context.tbl_RTFTemplateSpecies.InsertOnSubmit(e)
             Next
             Context.SubmitChanges()
-            Return False
+            Return True
         End Function
 
         Public Function SetChildTemplateSpeciesSettingsToParentsSettings(ByVal pTemplateParentId As Integer) As Boolean
