@@ -146,4 +146,21 @@ Public Class DatabaseTests
         End Using
     End Sub
 
+    <Fact>
+    Public Sub NextAppointmentMergesTheSoonestOfSeveral()
+        ' Seeded Fido (animal 1) has one appointment to come, on 2078-05-04; a sooner one is added.
+        Dim sooner As New Date(2077, 1, 10, 9, 0, 0)
+        Using db As New TorriTixDataContext
+            db.ExecuteCommand("INSERT INTO tbl_RosterAppointments (col_Type, col_StartDate, col_EndDate, col_Subject, col_CustomerID, col_AnimalID, col_UserID, col_CreatedByID, col_LastUpdateDate, col_Date, col_Deleted, col_AllDay, col_Status, col_Label, col_AppointmentTypeID, col_SmsIsSent) VALUES (0, {0}, {1}, {2}, 1, {3}, 1, 1, {4}, {4}, 0, 0, 0, 0, 0, 0)",
+                              sooner, sooner.AddMinutes(30), "Zq Sooner", "<Animals><Animal AnimalID=""1""/></Animals>", Date.Now)
+            Try
+                Dim merge As New TorriTixDataContext.RichTextTemplateContent(db)
+                Dim fido = db.tbl_Animals.Single(Function(a) a.col_ID = 1)
+                Assert.Equal(sooner.ToString(), merge.ChangeMergeCodesIntoActualValuesMail(Torritix.Common.Bll.MergeCodes.NextTreatment.Id, fido, Nothing, Nothing, Nothing))
+            Finally
+                db.ExecuteCommand("DELETE FROM tbl_RosterAppointments WHERE col_Subject = {0}", "Zq Sooner")
+            End Try
+        End Using
+    End Sub
+
 End Class
