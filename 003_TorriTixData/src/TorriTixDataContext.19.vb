@@ -131,7 +131,10 @@ Partial Public Class TorriTixDataContext
                             ' The field starts with \par so the address begins on a new line.
                             ' \line keeps zip code and city in the same paragraph. Address and
                             ' city are escaped, but the zip code is inserted as stored.
-                            str = "\f1\par\pard\plain\ql\sa192{\f1\cf0" + Common.Bll.MergeFieldsCleaner.GetRtfString(cust.col_Address) + "}\line{" + cust.tbl_ZipCode.col_ZipCode + " " + Common.Bll.MergeFieldsCleaner.GetRtfString(cust.tbl_ZipCode.col_City.Proper()) + "}"
+                            str = "\f1\par\pard\plain\ql\sa192{\f1\cf0" + Common.Bll.MergeFieldsCleaner.GetRtfString(cust.col_Address) + "}"
+                            If cust.tbl_ZipCode IsNot Nothing Then
+                                str += "\line{" + cust.tbl_ZipCode.col_ZipCode + " " + Common.Bll.MergeFieldsCleaner.GetRtfString(cust.tbl_ZipCode.col_City.Proper()) + "}"
+                            End If
                         End If
                         Return str
 
@@ -143,7 +146,10 @@ Partial Public Class TorriTixDataContext
                         If cli IsNot Nothing Then
                             ' Unlike CustomerAddress, the zip code and city go in a second
                             ' paragraph instead of after \line.
-                            str = String.Concat("\f1\par\pard\plain\ql\sa192{\f1\cf0", Common.Bll.MergeFieldsCleaner.GetRtfString(cli.col_Address), "}", "\f1\par\pard\plain\ql\sa192{\f1\cf0", cli.tbl_ZipCode.col_ZipCode, " ", Common.Bll.MergeFieldsCleaner.GetRtfString(cli.tbl_ZipCode.col_City), "}")
+                            str = String.Concat("\f1\par\pard\plain\ql\sa192{\f1\cf0", Common.Bll.MergeFieldsCleaner.GetRtfString(cli.col_Address), "}")
+                            If cli.tbl_ZipCode IsNot Nothing Then
+                                str = String.Concat(str, "\f1\par\pard\plain\ql\sa192{\f1\cf0", cli.tbl_ZipCode.col_ZipCode, " ", Common.Bll.MergeFieldsCleaner.GetRtfString(cli.tbl_ZipCode.col_City), "}")
+                            End If
                         End If
                         Return str
 
