@@ -80,11 +80,12 @@ Public Class tbl_JournalAnamnesi
                 Me.col_Comment = Regex.Replace(Me.col_Comment, "\\sectd\\pard\\plain\\ql{\\f1\\fs22\\cf0\\chcbpat2\\ulc1\\cs3(\s+)}}", "\sectd\pard\plain\ql{\f1\fs22\cf0\chcbpat2\ulc1\cs3Empty Record}}")
             Case System.Data.Linq.ChangeAction.Delete
         End Select
-        ' Runs for insert, update and delete alike, so tbl_Journal must be set or loaded for
-        ' every change. Any change to an anamnesis row moves the journal's update stamp and
-        ' user.
-        Me.tbl_Journal.col_UDate = Now
-        Me.tbl_Journal.col_UserID = User.UserId
+        ' Runs for insert, update and delete alike. Any change to an anamnesis row moves the
+        ' journal's update stamp and user; nothing is stamped when no journal is attached.
+        If Me.tbl_Journal IsNot Nothing Then
+            Me.tbl_Journal.col_UDate = Now
+            Me.tbl_Journal.col_UserID = User.UserId
+        End If
     End Sub
     ''' <summary>
     ''' Returns 0 for an entity not yet inserted.
