@@ -66,10 +66,12 @@ Public Class tbl_JournalDiagnosi
         End Select
 
         '' same for journal
-        Me.tbl_Journal.col_UDate = Now
-        ' This runs for every change action, so any save of a diagnosis also stamps its journal
-        ' with the current time and user.
-        Me.tbl_Journal.col_UserID = Security.User.UserId
+        If Me.tbl_Journal IsNot Nothing Then
+            Me.tbl_Journal.col_UDate = Now
+            ' This runs for every change action, so any save of a diagnosis also stamps its journal
+            ' with the current time and user.
+            Me.tbl_Journal.col_UserID = Security.User.UserId
+        End If
     End Sub
 
     Private mTaxonomy As DiagnosisLocation = Nothing
