@@ -108,7 +108,9 @@ Partial Public Class TorriTixDataContext
       Context.SubmitChanges()
 
       ' load the child nodes and set them to the new parent settings
-      Me.SetChildTemplateDepartmentSettingsToParentsSettings(pTemplateId)
+      If Not Me.SetChildTemplateDepartmentSettingsToParentsSettings(pTemplateId) Then
+        Throw New InvalidOperationException("Department settings could not be copied to the child templates.")
+      End If
 
     End Sub
 
@@ -217,7 +219,7 @@ Partial Public Class TorriTixDataContext
           AddTemplateDepartmentSettingsFromOtherTemplate(qryTemplates.ElementAtOrDefault(idx).col_ID, pTemplateParentId)
           ' Runs after the copy so that this child's new settings are the source for its own
           ' children.
-          SetChildTemplateDepartmentSettingsToParentsSettings(qryTemplates.ElementAtOrDefault(idx).col_ID)
+          If Not SetChildTemplateDepartmentSettingsToParentsSettings(qryTemplates.ElementAtOrDefault(idx).col_ID) Then Return False
 
         Next
         Return True
