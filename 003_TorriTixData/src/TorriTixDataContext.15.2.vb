@@ -61,9 +61,9 @@ Partial Public Class TorriTixDataContext
         End Function
 
         Function GetDepartmentIdByDepartmentName(ByVal pDepartmentName As String) As Integer
-            ' Like matches a pattern, not exact equality. SingleOrDefault gives 0 when no
+            ' The name is compared exactly. SingleOrDefault gives 0 when no
             ' department matches and throws when more than one does.
-            Return (From d In Context.tbl_Departments Where d.col_Department Like pDepartmentName Select d.col_ID).SingleOrDefault
+            Return (From d In Context.tbl_Departments Where d.col_Department = pDepartmentName Select d.col_ID).SingleOrDefault
         End Function
 
         ''' <summary>
