@@ -95,7 +95,10 @@ Partial Public Class TorriTixDataContext
                 Me.Context.SubmitChanges()
             ElseIf e.PropertyName = "col_StandardLetterTypeEnumID" Then
                 Dim vMetaData = Context.RichText.RichTextTemplateMetaData
-                vMetaData.SetChildTemplateTypeToParentType(vRTFTemplateMetaData.col_ID, CType(vRTFTemplateMetaData.col_StandardLetterTypeEnumID, StandardLetterType))
+                ' Children are only updated when a type is set.
+                If vRTFTemplateMetaData.col_StandardLetterTypeEnumID.HasValue Then
+                    vMetaData.SetChildTemplateTypeToParentType(vRTFTemplateMetaData.col_ID, CType(vRTFTemplateMetaData.col_StandardLetterTypeEnumID, StandardLetterType))
+                End If
                 Me.Context.SubmitChanges()
             End If
 
@@ -108,7 +111,10 @@ Partial Public Class TorriTixDataContext
             ' The moved template takes its new parent's letter type first, and its direct children
             ' then take that same type.
             pTemplate.col_StandardLetterTypeEnumID = vMetaData.GetParentsLetterTypeId(pTemplate)
-            vMetaData.SetChildTemplateTypeToParentType(pTemplate.col_ID, CType(pTemplate.col_StandardLetterTypeEnumID, StandardLetterType))
+            ' If the parent has no type, the children are left as they are.
+            If pTemplate.col_StandardLetterTypeEnumID.HasValue Then
+                vMetaData.SetChildTemplateTypeToParentType(pTemplate.col_ID, CType(pTemplate.col_StandardLetterTypeEnumID, StandardLetterType))
+            End If
             Me.Context.SubmitChanges()
 
         End Sub
