@@ -93,7 +93,8 @@ Partial Public Class TorriTixDataContext
 
                 Case MergeCodes.ClinicOpeningHours.Name
                     Dim lContent = String.Empty
-                    Dim lOpeningHours = (From c In Context.tbl_Clinics Where c.col_ID = pRecord.tbl_Department.col_ClinicID Select c).SingleOrDefault.col_OpeningTime
+                    Dim lOpeningHours = (From c In Context.tbl_Clinics Where c.col_ID = pRecord.tbl_Department.col_ClinicID Select c.col_OpeningTime).SingleOrDefault
+                    If lOpeningHours Is Nothing Then Return lContent
                     ' The split is on CR alone, so each line becomes its own paragraph. For
                     ' example, "Mon-Fri 8-16" CR "Sat 9-12" gives two paragraphs. With CR LF
                     ' line ends, each later line starts with the LF.
