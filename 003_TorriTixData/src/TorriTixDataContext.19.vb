@@ -156,6 +156,7 @@ Partial Public Class TorriTixDataContext
                     Case Common.Bll.MergeCodes.ClinicOpeningHours.Name
                         Dim str As String = String.Empty
                         Dim cli As tbl_Clinic = Context.tbl_Clinics.SingleOrDefault(Function(c) c.col_ID = pDocument.tbl_Department.col_ClinicID)
+                        If cli Is Nothing OrElse cli.col_OpeningTime Is Nothing Then Return str
                         ' vbCrLf is converted to a single Char here, so the text is split on
                         ' the carriage return only. For example, "Mon 8-16" CR LF "Tue 8-16"
                         ' gives "Mon 8-16" and LF + "Tue 8-16".
