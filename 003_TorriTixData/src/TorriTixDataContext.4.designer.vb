@@ -111,7 +111,8 @@ Partial Public Class TorriTixDataContext
                         
                     Case MergeCodes.ClinicOpeningHours.Name
                         Dim sRet As String = String.Empty
-                        Dim sValue As String = (From c As tbl_Clinic In Context.tbl_Clinics Where c.col_ID = pDepartment.col_ClinicID).SingleOrDefault().col_OpeningTime
+                        Dim sValue As String = (From c As tbl_Clinic In Context.tbl_Clinics Where c.col_ID = pDepartment.col_ClinicID Select c.col_OpeningTime).SingleOrDefault()
+                        If sValue Is Nothing Then Return sRet
                         
                         Dim sSeparators() As Char = {ControlChars.Cr}
                         
