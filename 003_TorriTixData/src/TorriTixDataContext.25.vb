@@ -133,7 +133,7 @@ Partial Public Class TorriTixDataContext
                         Dim department = Context.tbl_Departments.SingleOrDefault(Function(d) d.col_ID = Security.User.DepartmentId)
                         If department IsNot Nothing Then
                             Dim clinic = Context.tbl_Clinics.SingleOrDefault(Function(c) c.col_ID = department.col_ClinicID)
-                            resultClinic = vbCrLf + clinic.col_OpeningTime
+                            If clinic IsNot Nothing Then resultClinic = vbCrLf + clinic.col_OpeningTime
                         End If
                         Return resultClinic
 
