@@ -120,6 +120,7 @@ Partial Public Class TorriTixDataContext
                     Case Bll.MergeCodes.ClinicOpeningHours.Name
                         Dim lOpeningHours As String = String.Empty
                         Dim lClinic As tbl_Clinic = (From c In Context.tbl_Clinics Where c.col_ID = pRecord.tbl_Department.col_ClinicID Select c).SingleOrDefault
+                        If lClinic Is Nothing OrElse lClinic.col_OpeningTime Is Nothing Then Return lOpeningHours
                         Dim lOpeningHoursArray() As String = lClinic.col_OpeningTime.Split(vbCrLf)
                         For Each lRow As String In lOpeningHoursArray
                             ' Each line of the opening time text becomes its own RTF paragraph.
