@@ -118,9 +118,9 @@ Partial Public Class TorriTixDataContext
                         Return temp
                     Case Common.Bll.MergeCodes.ClinicOpeningHours.Name
                         Dim t As String = String.Empty
-                        ' Unlike the address case, a missing clinic is not checked here. The
-                        ' Nothing result throws and the exception message becomes the field text.
-                        Dim c = (From cl In Context.tbl_Clinics Where cl.col_ID = pDocument.tbl_Department.col_ClinicID).SingleOrDefault.col_OpeningTime
+                        ' A missing clinic or opening time gives an empty field.
+                        Dim c = (From cl In Context.tbl_Clinics Where cl.col_ID = pDocument.tbl_Department.col_ClinicID Select cl.col_OpeningTime).SingleOrDefault
+                        If c Is Nothing Then Return t
                         ' Each piece of the stored opening time becomes a separate RTF paragraph.
                         For Each s In c.Split(vbCrLf)
                             t += "\f1" & "\par\pard\plain\ql\sa192{\f1\cf0" & Common.Bll.MergeFieldsCleaner.GetRtfString(s) & "}"
