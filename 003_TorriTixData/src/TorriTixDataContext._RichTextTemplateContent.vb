@@ -131,7 +131,7 @@ Partial Public Class TorriTixDataContext
                     Case MergeCodes.ClinicOpeningHours.Name
                         Dim lClinicOpeningHours As String = String.Empty
                         Dim lClinic = (From c In Context.tbl_Clinics Where c.col_ID = pDepartment.col_ClinicID Select c).SingleOrDefault
-                        If lClinic IsNot Nothing Then
+                        If lClinic IsNot Nothing AndAlso lClinic.col_OpeningTime IsNot Nothing Then
                             Dim lTmpOpeningHours = lClinic.col_OpeningTime
                             ' The text is split on carriage return only, so a line feed after it stays
                             ' at the start of the next piece. Two lines "Mon 8-16" and "Tue 8-12"
