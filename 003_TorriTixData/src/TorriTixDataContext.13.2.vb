@@ -98,8 +98,8 @@ Partial Public Class TorriTixDataContext
                             ' Each line is a separate RTF paragraph: the address first, then the
                             ' zip code, a space and the city. A missing customer gives an empty
                             ' string.
-                            lAddress = "\f1\par\pard\plain\ql\sa192{\f1\cf0" + MergeFieldsCleaner.GetRtfString(lCustomer.col_Address) + "}" _
-                                        + "\f1\par\pard\plain\ql\sa192{\f1\cf0" + lCustomer.tbl_ZipCode.col_ZipCode + " " + MergeFieldsCleaner.GetRtfString(lCustomer.tbl_ZipCode.col_City) + "}"
+                            lAddress = "\f1\par\pard\plain\ql\sa192{\f1\cf0" + MergeFieldsCleaner.GetRtfString(lCustomer.col_Address) + "}"
+                            If lCustomer.tbl_ZipCode IsNot Nothing Then lAddress += "\f1\par\pard\plain\ql\sa192{\f1\cf0" + lCustomer.tbl_ZipCode.col_ZipCode + " " + MergeFieldsCleaner.GetRtfString(lCustomer.tbl_ZipCode.col_City) + "}"
 
                         End If
                         Return lAddress
@@ -111,8 +111,8 @@ Partial Public Class TorriTixDataContext
                         Dim lClinic As tbl_Clinic = (From c In Context.tbl_Clinics Where c.col_ID = pRecord.tbl_Department.col_ClinicID Select c).SingleOrDefault
 
                         If lClinic IsNot Nothing Then
-                            lAddress = "\f1\par\pard\plain\ql\sa192{\f1\cf0" + MergeFieldsCleaner.GetRtfString(lClinic.col_Address) + "}" _
-                                        + "\f1\par\pard\plain\ql\sa192{\f1\cf0" + lClinic.tbl_ZipCode.col_ZipCode + " " + MergeFieldsCleaner.GetRtfString(lClinic.tbl_ZipCode.col_City) + "}"
+                            lAddress = "\f1\par\pard\plain\ql\sa192{\f1\cf0" + MergeFieldsCleaner.GetRtfString(lClinic.col_Address) + "}"
+                            If lClinic.tbl_ZipCode IsNot Nothing Then lAddress += "\f1\par\pard\plain\ql\sa192{\f1\cf0" + lClinic.tbl_ZipCode.col_ZipCode + " " + MergeFieldsCleaner.GetRtfString(lClinic.tbl_ZipCode.col_City) + "}"
 
                         End If
                         Return lAddress
