@@ -76,7 +76,8 @@ Partial Public Class TorriTixDataContext
                         ' paragraph as the address. Data goes through GetRtfString so
                         ' backslashes and braces can't break the RTF, but the zip code is
                         ' inserted as stored.
-                        lContent = "\f1\par\pard\plain\ql\sa192{\f1\cf0" & MergeFieldsCleaner.GetRtfString(l.col_Address) & "}\line{" & l.tbl_ZipCode.col_ZipCode & " " & MergeFieldsCleaner.GetRtfString(l.tbl_ZipCode.col_City.Proper) & "}"
+                        lContent = "\f1\par\pard\plain\ql\sa192{\f1\cf0" & MergeFieldsCleaner.GetRtfString(l.col_Address) & "}"
+                        If Not l.tbl_ZipCode Is Nothing Then lContent &= "\line{" & l.tbl_ZipCode.col_ZipCode & " " & MergeFieldsCleaner.GetRtfString(l.tbl_ZipCode.col_City.Proper) & "}"
                     End If
                     Return lContent
 
@@ -86,7 +87,8 @@ Partial Public Class TorriTixDataContext
                     If (Not l Is Nothing) Then
                         ' Unlike the customer address, zip code and city form a second paragraph
                         ' here.
-                        lContent = "\f1\par\pard\plain\ql\sa192{\f1\cf0" & MergeFieldsCleaner.GetRtfString(l.col_Address) & "}" & "\f1\par\pard\plain\ql\sa192{\f1\cf0" & l.tbl_ZipCode.col_ZipCode & " " & MergeFieldsCleaner.GetRtfString(l.tbl_ZipCode.col_City) & "}"
+                        lContent = "\f1\par\pard\plain\ql\sa192{\f1\cf0" & MergeFieldsCleaner.GetRtfString(l.col_Address) & "}"
+                        If Not l.tbl_ZipCode Is Nothing Then lContent &= "\f1\par\pard\plain\ql\sa192{\f1\cf0" & l.tbl_ZipCode.col_ZipCode & " " & MergeFieldsCleaner.GetRtfString(l.tbl_ZipCode.col_City) & "}"
                     End If
 
                     Return lContent
