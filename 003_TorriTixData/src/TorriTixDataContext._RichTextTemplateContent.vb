@@ -92,16 +92,16 @@ Partial Public Class TorriTixDataContext
                                 ' Street and zip/city each go in their own group with a line break
                                 ' between, e.g. "{Main St 1}\line{1234 Town}". The zip code is
                                 ' inserted without escaping.
-                                lCustomerAddress = "{" & MergeFieldsCleaner.GetRtfString(pCustomer.col_Address) & "}\line{" & _
-                                         pCustomer.tbl_ZipCode.col_ZipCode & " " & MergeFieldsCleaner.GetRtfString(pCustomer.tbl_ZipCode.col_City) & "}"
+                                lCustomerAddress = "{" & MergeFieldsCleaner.GetRtfString(pCustomer.col_Address) & "}"
+                                If pCustomer.tbl_ZipCode IsNot Nothing Then lCustomerAddress = lCustomerAddress & "\line{" & pCustomer.tbl_ZipCode.col_ZipCode & " " & MergeFieldsCleaner.GetRtfString(pCustomer.tbl_ZipCode.col_City) & "}"
 
                                 value = lCustomerAddress
 
                             ElseIf pAnimal IsNot Nothing Then
                                 Dim lCustomerAddress As String = String.Empty
                                 Dim lCustomer = pAnimal.tbl_Customer
-                                lCustomerAddress = "{" & MergeFieldsCleaner.GetRtfString(lCustomer.col_Address) & "}\line{" & _
-                                                   lCustomer.tbl_ZipCode.col_ZipCode & " " & MergeFieldsCleaner.GetRtfString(lCustomer.tbl_ZipCode.col_City) & "}"
+                                lCustomerAddress = "{" & MergeFieldsCleaner.GetRtfString(lCustomer.col_Address) & "}"
+                                If lCustomer.tbl_ZipCode IsNot Nothing Then lCustomerAddress = lCustomerAddress & "\line{" & lCustomer.tbl_ZipCode.col_ZipCode & " " & MergeFieldsCleaner.GetRtfString(lCustomer.tbl_ZipCode.col_City) & "}"
 
                                 value = lCustomerAddress
 
@@ -122,8 +122,8 @@ Partial Public Class TorriTixDataContext
                         Dim lClinic = (From c In Context.tbl_Clinics Where c.col_ID = pDepartment.col_ClinicID Select c).SingleOrDefault
 
                         If lClinic IsNot Nothing Then
-                            lClinicAddress = "{" & MergeFieldsCleaner.GetRtfString(lClinic.col_Address) & "}\line{" & _
-                                             lClinic.tbl_ZipCode.col_ZipCode & " " & MergeFieldsCleaner.GetRtfString(lClinic.tbl_ZipCode.col_City) & "}"
+                            lClinicAddress = "{" & MergeFieldsCleaner.GetRtfString(lClinic.col_Address) & "}"
+                            If lClinic.tbl_ZipCode IsNot Nothing Then lClinicAddress = lClinicAddress & "\line{" & lClinic.tbl_ZipCode.col_ZipCode & " " & MergeFieldsCleaner.GetRtfString(lClinic.tbl_ZipCode.col_City) & "}"
                         End If
 
                         value = lClinicAddress
