@@ -94,8 +94,8 @@ Partial Public Class TorriTixDataContext
                     Case Common.Bll.MergeCodes.CustomerAddress.Name
                         Dim temp As String = String.Empty
                         ' SingleOrDefault makes a missing customer produce an empty field rather
-                        ' than an error. A customer without a zip code row still throws and ends
-                        ' in the catch.
+                        ' than an error. A customer without a zip code row gets only the address
+                        ' line.
                         Dim c = (From cus In Context.tbl_Customers Where cus.col_ID = pDocument.col_CustomerID).SingleOrDefault
                         If Not c Is Nothing Then
                             ' Each address line is emitted as its own RTF paragraph: plain,
@@ -103,7 +103,7 @@ Partial Public Class TorriTixDataContext
                             ' inserted without GetRtfString, while the address and city are
                             ' escaped.
                             temp += "\f1" & "\par\pard\plain\ql\sa192{\f1\cf0" & Common.Bll.MergeFieldsCleaner.GetRtfString(c.col_Address) & "}"
-                            temp += "\f1" & "\par\pard\plain\ql\sa192{\f1\cf0" & c.tbl_ZipCode.col_ZipCode & " " & Common.Bll.MergeFieldsCleaner.GetRtfString(c.tbl_ZipCode.col_City) & "}"
+                            If Not c.tbl_ZipCode Is Nothing Then temp += "\f1" & "\par\pard\plain\ql\sa192{\f1\cf0" & c.tbl_ZipCode.col_ZipCode & " " & Common.Bll.MergeFieldsCleaner.GetRtfString(c.tbl_ZipCode.col_City) & "}"
                         End If
                         Return temp
                     Case Common.Bll.MergeCodes.ClinicAddress.Name
@@ -113,7 +113,7 @@ Partial Public Class TorriTixDataContext
                         Dim c = (From cl In Context.tbl_Clinics Where cl.col_ID = pDocument.tbl_Department.col_ClinicID).SingleOrDefault
                         If Not c Is Nothing Then
                             temp += "\f1" & "\par\pard\plain\ql\sa192{\f1\cf0" & Common.Bll.MergeFieldsCleaner.GetRtfString(c.col_Address) & "}"
-                            temp += "\f1" & "\par\pard\plain\ql\sa192{\f1\cf0" & c.tbl_ZipCode.col_ZipCode & " " & Common.Bll.MergeFieldsCleaner.GetRtfString(c.tbl_ZipCode.col_City) & "}"
+                            If Not c.tbl_ZipCode Is Nothing Then temp += "\f1" & "\par\pard\plain\ql\sa192{\f1\cf0" & c.tbl_ZipCode.col_ZipCode & " " & Common.Bll.MergeFieldsCleaner.GetRtfString(c.tbl_ZipCode.col_City) & "}"
                         End If
                         Return temp
                     Case Common.Bll.MergeCodes.ClinicOpeningHours.Name
