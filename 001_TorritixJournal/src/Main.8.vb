@@ -211,7 +211,7 @@ Partial Public Class Main
 
     ''' <summary>
     ''' The visibility of BarStaticItemWebServiceActivity serves as the "check running" flag. It is
-    ''' set at the start of a run and cleared only by UpdateWebSerivceStatus or
+    ''' set at the start of a run and cleared only by UpdateWebServiceStatus or
     ''' HideWebServiceActivity. While it is shown, and while indexing is shown, timer ticks are
     ''' skipped rather than queued.
     ''' </summary>
@@ -451,14 +451,14 @@ Partial Public Class Main
         ' Only a run that ends without error or cancellation starts pending reindexing; any other
         ' run just clears the activity item. DoWork sets no Result, so pResult arrives as Nothing.
         If (e.Error Is Nothing) AndAlso (Not e.Cancelled) Then
-            Invoke(New UpdateWebServiceStatusCallback(AddressOf UpdateWebSerivceStatus), e.Result)
+            Invoke(New UpdateWebServiceStatusCallback(AddressOf UpdateWebServiceStatus), e.Result)
         Else
             m_MainHandler_HideWebServiceActivity()
         End If
     End Sub
 
     Private Delegate Sub UpdateWebServiceStatusCallback(ByVal pResult As Object)
-    Private Sub UpdateWebSerivceStatus(ByVal pResult As Object)
+    Private Sub UpdateWebServiceStatus(ByVal pResult As Object)
         Me.BarStaticItemWebServiceActivity.BeginUpdate()
         Me.BarStaticItemWebServiceActivity.Visibility = BarItemVisibility.Never
         Me.RibbonStatusBar.Refresh()
