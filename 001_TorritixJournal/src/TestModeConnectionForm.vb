@@ -160,10 +160,10 @@ Public Class TestModeConnectionForm : Inherits BaseForm : Implements IPVForm
         ' Minor. Build and revision are ignored, so a stored 4.6 entry matches a running
         ' 4.6.1200.0.
         If pTestModeConnection.Version IsNot Nothing AndAlso pTestModeConnection.Database.HasValue Then
-            Dim loCuurntVersion As Version = My.Application.Info.Version
+            Dim loCurrentVersion As Version = My.Application.Info.Version
 
-            If loCuurntVersion.Major = pTestModeConnection.Version.Major AndAlso _
-                loCuurntVersion.Minor = pTestModeConnection.Version.Minor Then
+            If loCurrentVersion.Major = pTestModeConnection.Version.Major AndAlso _
+                loCurrentVersion.Minor = pTestModeConnection.Version.Minor Then
 
                 ' A Clinic change also refreshes the version display, but only when this form was
                 ' shown with Main as owner.
@@ -245,13 +245,13 @@ Public Class TestModeConnectionForm : Inherits BaseForm : Implements IPVForm
     End Function
 
     Public Function GetConnectionStringForCurrentVersion(pDatabase As DatabaseEnum) As String
-        Dim loCuurntVersion As Version = My.Application.Info.Version
+        Dim loCurrentVersion As Version = My.Application.Info.Version
         ' The first entry matching the running Major.Minor wins. Nothing is returned when no entry
         ' matches.
         For Each loConnection As TestModeConnection In TestModeConnection.GetConnectionStringsForDatabase(pDatabase)
             If loConnection.Version IsNot Nothing AndAlso
-                loConnection.Version.Major = loCuurntVersion.Major AndAlso
-                loConnection.Version.Minor = loCuurntVersion.Minor Then
+                loConnection.Version.Major = loCurrentVersion.Major AndAlso
+                loConnection.Version.Minor = loCurrentVersion.Minor Then
                 Return loConnection.ConnectionString
             End If
         Next
