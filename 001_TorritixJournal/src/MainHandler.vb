@@ -1195,11 +1195,11 @@ Public Class MainHandler
         Using New Utility.PerformanceCounter("UserLoggedIn")
 
             Dim oMain As Main = CType(Application.OpenForms("Main"), Main)
-            Dim aLoginFroUserm As Form = GetFormInstance(GetType(LoginUserForm))
-            If aLoginFroUserm IsNot Nothing Then
+            Dim aLoginUserForm As Form = GetFormInstance(GetType(LoginUserForm))
+            If aLoginUserForm IsNot Nothing Then
                 ' Events of the login form are suspended while the main window is reconfigured,
                 ' and re-enabled in the Finally.
-                CType(aLoginFroUserm, LoginUserForm).m_SuspendEvents = True
+                CType(aLoginUserForm, LoginUserForm).m_SuspendEvents = True
             End If
             Try
                 Try
@@ -1243,8 +1243,8 @@ Public Class MainHandler
             Finally
                 oMain.ResumeLayout()
                 oMain.DockManager1.EndUpdate()
-                If aLoginFroUserm IsNot Nothing Then
-                    CType(aLoginFroUserm, LoginUserForm).m_SuspendEvents = False
+                If aLoginUserForm IsNot Nothing Then
+                    CType(aLoginUserForm, LoginUserForm).m_SuspendEvents = False
                 End If
             End Try
         End Using
