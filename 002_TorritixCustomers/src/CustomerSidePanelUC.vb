@@ -1078,12 +1078,10 @@ Public Class CustomerSidePanelUC
     ''' </summary>
     Private Sub GridViewAnimals_MasterRowGetChildList(ByVal sender As Object, ByVal e As MasterRowGetChildListEventArgs) Handles GridViewAnimals.MasterRowGetChildList
 
-        Dim masterView As GridView = CType(sender, GridView)
-
-        Dim customer As SearchAnimal = Me.GridViewAnimals.GetRow(e.RowHandle)
+        Dim animal As SearchAnimal = Me.GridViewAnimals.GetRow(e.RowHandle)
 
         Dim myBindingList As New BindingList(Of AnimalFutureAppointments)()
-        For Each myappointment In customer.col_FutureAppointments
+        For Each myappointment In animal.col_FutureAppointments
             myBindingList.Add(myappointment)
         Next
 
@@ -1113,10 +1111,9 @@ Public Class CustomerSidePanelUC
         If view Is Nothing Then Exit Sub
         If e.Column.FieldName = "col_appointmentDate" Then
             If e.ListSourceRowIndex <> Integer.MinValue Then
-                Dim masterIndex As Integer = view.GetRowHandle(e.ListSourceRowIndex)
-                If TypeOf view.GetRow(masterIndex) Is AnimalFutureAppointments Then
-                    Dim myrow As Integer = e.ListSourceRowIndex
-                    If CType(view.GetRow(masterIndex), AnimalFutureAppointments).col_Id = -1 Then
+                Dim rowHandle As Integer = view.GetRowHandle(e.ListSourceRowIndex)
+                If TypeOf view.GetRow(rowHandle) Is AnimalFutureAppointments Then
+                    If CType(view.GetRow(rowHandle), AnimalFutureAppointments).col_Id = -1 Then
 
                         e.DisplayText = StringsRes.SearchMoreAppointments
                     End If
