@@ -312,25 +312,25 @@ Partial Public Class FormAnimalChangeOwner
 
     'Check if the form is valid
     Private Function IsValid() As Boolean
-        Dim isValdi As Boolean = True
+        Dim valid As Boolean = True
         Me.DxErrorProviderMain.ClearErrors()
 
         If m_Animal Is Nothing Then
             DxErrorProviderMain.SetError(SearchableGridLookUpEditCurrentOwner, Common.Resources.ErrorsRes.AnimalRequired, DevExpress.XtraEditors.DXErrorProvider.ErrorType.Critical)
-            isValdi = False
+            valid = False
         End If
         If m_NewOwnerId <= 0 Then
             DxErrorProviderMain.SetError(SearchableGridLookUpEditNewOwner, Common.Resources.ErrorsRes.CustomerNotSelected, DevExpress.XtraEditors.DXErrorProvider.ErrorType.Critical)
-            isValdi = False
+            valid = False
         End If
 
         ' Moving an animal to the customer who already owns it is rejected.
         If (m_Animal IsNot Nothing) AndAlso m_NewOwnerId.Equals(m_Animal.col_CustomerID) Then
             DxErrorProviderMain.SetError(SearchableGridLookUpEditNewOwner, String.Format(Common.Resources.ErrorsRes.SelectDifferent, Common.Resources.StringsRes.Customer), DevExpress.XtraEditors.DXErrorProvider.ErrorType.Critical)
-            isValdi = False
+            valid = False
         End If
 
-        Return isValdi
+        Return valid
     End Function
 
     Private Sub LoadSelectedAnimals()
