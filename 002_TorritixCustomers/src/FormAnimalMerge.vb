@@ -383,10 +383,10 @@ Public Class FormAnimalMerge
                     ' UPDATE below cannot handle it. Only appointments of the discarded
                     ' animal's customer are scanned.
                     If table.TableName = "dbo.tbl_RosterAppointments" Then
-                        Dim CustomerRoasterAppointments = (From f In tmpContext.tbl_RosterAppointments
+                        Dim CustomerRosterAppointments = (From f In tmpContext.tbl_RosterAppointments
                                                            Where f.col_CustomerID = CInt(tmpAnimal1ToCombine.tbl_Customer.col_ID)).ToList
 
-                        For Each rosterAppointment In CustomerRoasterAppointments
+                        For Each rosterAppointment In CustomerRosterAppointments
 
                             ' When the discarded animal is listed, its entry is replaced with
                             ' the kept animal and the other animals stay in the list.
