@@ -31,7 +31,7 @@ Public Class LoginUserForm
     ''' This stays Nothing when authentication returns no department, and DoLogin then passes
     ''' Nothing on as the department.
     ''' </summary>
-    Private m_UserAccountClientID As Login.AccountClientDepartments = Nothing
+    Private m_UserAccountClient As Login.AccountClientDepartments = Nothing
     Private m_SillentLogin As Boolean = False
     Public m_SuspendEvents As Boolean = False
     Private m_Close As Boolean = False
@@ -159,7 +159,7 @@ Public Class LoginUserForm
                     'altrimenti e solo diretta
                     If m_UserLoginID = Integer.MinValue Then AuthenticateUser()
                     If m_UserLoginID <> Integer.MinValue AndAlso LookUpEditAccountClient.Properties.DataSource Is Nothing Then
-                        Login.CompleteFormAuthenticationAndSetDepartment(Me.MdiParent, m_UserLoginID, m_UserAccountClientID)
+                        Login.CompleteFormAuthenticationAndSetDepartment(Me.MdiParent, m_UserLoginID, m_UserAccountClient)
 
                         m_Close = True
                         DialogResult = System.Windows.Forms.DialogResult.OK
@@ -271,7 +271,7 @@ Public Class LoginUserForm
     ''' Leave that follows an Enter login therefore does not log in a second time.
     ''' </summary>
     Private Sub AllowSingleEntryKeyPressLogin()
-        If m_UserAccountClientID IsNot Nothing OrElse LookUpEditAccountClient.EditValue IsNot Nothing Then
+        If m_UserAccountClient IsNot Nothing OrElse LookUpEditAccountClient.EditValue IsNot Nothing Then
             If m_EnterKeyUsedOnPassword Then
                 'ti prermette invece di dover uscire due volte, deve uscire una volta sola
                 If Not m_HasLoggedIn Then
@@ -300,7 +300,7 @@ Public Class LoginUserForm
                         Case 0
                         Case 1
                             'Direct access
-                            m_UserAccountClientID = userAndAccountClients.AccountClients.First
+                            m_UserAccountClient = userAndAccountClients.AccountClients.First
                         Case Else
                             PrepareFormForSelectingAccountClient(userAndAccountClients)
                     End Select
@@ -396,10 +396,10 @@ Public Class LoginUserForm
         If m_SpeedLoginName IsNot Nothing Then
             Dim userAndAccountclient As Torritix.Security.Authentication.Login.AuthenticatedUserAndAccountClients = Login.AuthenticateUserBySpeedLogin(m_SpeedLoginName)
             If userAndAccountclient.AccountClients IsNot Nothing Then
-                m_UserAccountClientID = userAndAccountclient.AccountClients.FirstOrDefault
+                m_UserAccountClient = userAndAccountclient.AccountClients.FirstOrDefault
                 m_UserLoginID = userAndAccountclient.UserID
                 m_HasLoggedIn = True
-                Login.CompleteFormAuthenticationAndSetDepartment(Me.MdiParent, m_UserLoginID, m_UserAccountClientID)
+                Login.CompleteFormAuthenticationAndSetDepartment(Me.MdiParent, m_UserLoginID, m_UserAccountClient)
 
                 m_Close = True
                 DialogResult = System.Windows.Forms.DialogResult.OK
