@@ -160,8 +160,8 @@ Public Class UserRoleAccessControlForm
     Private Sub GridViewRolePermissions_FocusedRowChanged(sender As Object, e As DevExpress.XtraGrid.Views.Base.FocusedRowChangedEventArgs) Handles GridViewRolePermissions.FocusedRowChanged
 
         If TypeOf GridViewRolePermissions.GetFocusedRow Is tbl_UserRolesFormAccessRight Then
-            Dim accesRightList As tbl_UserRolesFormAccessRight = CType(GridViewRolePermissions.GetFocusedRow, tbl_UserRolesFormAccessRight)
-            Main.FlashRibbonGroup(accesRightList.col_MenuGroupName)
+            Dim accessRight As tbl_UserRolesFormAccessRight = CType(GridViewRolePermissions.GetFocusedRow, tbl_UserRolesFormAccessRight)
+            Main.FlashRibbonGroup(accessRight.col_MenuGroupName)
         End If
 
     End Sub
