@@ -35,13 +35,13 @@ Public Class LogOutUserWarningForm
     'initialize and start the timer 
     Private Sub Start()
         m_Timer = New Timers.Timer(1000)
-        AddHandler m_Timer.Elapsed, AddressOf Handler
+        AddHandler m_Timer.Elapsed, AddressOf Timer_Elapsed
         m_Timer.Enabled = True
         m_Timer.Start()
     End Sub
 
     'handler for the Timers Elapsed event
-    Private Sub Handler(ByVal sender As Object, ByVal e As Timers.ElapsedEventArgs)
+    Private Sub Timer_Elapsed(ByVal sender As Object, ByVal e As Timers.ElapsedEventArgs)
 
         ' Elapsed runs on a pool thread, so label and close work is marshalled to the UI thread
         ' with Invoke.
