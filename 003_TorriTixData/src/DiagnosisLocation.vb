@@ -117,6 +117,6 @@ Public Class DiagnosisLocation
     End Function
 
     Public Overrides Function GetHashCode() As Integer
-        Return CType(System.Tuple.Create(Name, Code), Tuple(Of String, String)).GetHashCode()
+        Return System.Tuple.Create(Name, Code).GetHashCode()
     End Function
 End Class
