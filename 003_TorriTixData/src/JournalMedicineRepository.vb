@@ -140,7 +140,7 @@ Public Class JournalMedicineRepository
     ''' Non-Swedish data takes the medicine's default periods as they are.
     ''' </summary>
     Private Sub FillWithdrawalsForChosenMedicineNO(vJournalMedicine As tbl_JournalMedicine, pMedicine As tbl_Medicine, pSpecies As String, pSpeciesID As Integer, pContext As TorriTixDataContext)
-        'changed 05/08 for AN-494: default Karens should be used instead of automatically setting Karens from first withdrawal perioed which is bypassed.
+        'Default Karens should be used instead of automatically setting Karens from first withdrawal perioed which is bypassed.
         LoadDefaultWithdrawals(vJournalMedicine, pMedicine, pSpecies, pSpeciesID, pContext)
     End Sub
 
