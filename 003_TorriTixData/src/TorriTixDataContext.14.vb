@@ -14,18 +14,18 @@ Partial Public Class TorriTixDataContext
         Public Function GetRandomMedicalRecord() As tbl_Journal
             'Get random journal to optimize the binding speed
 
-            Dim AnimalIdMin As Integer = Context.tbl_Journals.Select(Function(j) CType(j.col_ID, Integer?)).Min().GetValueOrDefault()
-            Dim AnimalIdMax As Integer = Context.tbl_Journals.Select(Function(j) CType(j.col_ID, Integer?)).Max().GetValueOrDefault()
-            Dim outputJournalID As Integer = AnimalIdMin
+            Dim JournalIdMin As Integer = Context.tbl_Journals.Select(Function(j) CType(j.col_ID, Integer?)).Min().GetValueOrDefault()
+            Dim JournalIdMax As Integer = Context.tbl_Journals.Select(Function(j) CType(j.col_ID, Integer?)).Max().GetValueOrDefault()
+            Dim outputJournalID As Integer = JournalIdMin
 
             ' When min equals max there is one candidate id, which is used without drawing.
-            If AnimalIdMin <> AnimalIdMax Then
+            If JournalIdMin <> JournalIdMax Then
                 Dim random As New Random
                 ' Next excludes its upper bound, so with ids 5 and 9 the draw falls in 5 to 8.
-                outputJournalID = random.Next(AnimalIdMin, AnimalIdMax)
+                outputJournalID = random.Next(JournalIdMin, JournalIdMax)
             Else
                 ' A min and max of zero is taken to mean there is no journal to return.
-                If AnimalIdMin = 0 Then
+                If JournalIdMin = 0 Then
                     Return Nothing
                 End If
             End If
