@@ -46,8 +46,8 @@ Partial Public Class TorriTixDataContext
 					responsibleUserID = Security.User.UserId
 				End If
 			End If
-			Dim test As Integer = Interop.Interfaces.Main.CreateNewTreatment(pMedicalRecordId, t, responsibleUserID, pCollectionJournal.col_CollectionName, pCollectionJournal.col_ID)
-			Dim ct As tbl_JournalTreatment = GetTreatmentById(test)
+			Dim treatmentId As Integer = Interop.Interfaces.Main.CreateNewTreatment(pMedicalRecordId, t, responsibleUserID, pCollectionJournal.col_CollectionName, pCollectionJournal.col_ID)
+			Dim ct As tbl_JournalTreatment = GetTreatmentById(treatmentId)
 			Context.Refresh(System.Data.Linq.RefreshMode.OverwriteCurrentValues, ct)
 			Return ct
 		End Function
