@@ -31,9 +31,9 @@ Partial Public Class TorriTixDataContext
                         End If
 
                     Case Common.Bll.MergeCodes.AnimalBreed.Name
-                        Dim breadId As Integer? = Context.tbl_Animals.Single(Function(a) a.col_ID = pDocument.col_AnimalID).col_AnimalBreedID
-                        If breadId.HasValue Then
-                            Return Translations.Instance.Breeds.GetValue(breadId)
+                        Dim breedId As Integer? = Context.tbl_Animals.Single(Function(a) a.col_ID = pDocument.col_AnimalID).col_AnimalBreedID
+                        If breedId.HasValue Then
+                            Return Translations.Instance.Breeds.GetValue(breedId)
                         Else
                             Return "N/A"
                         End If
@@ -76,12 +76,12 @@ Partial Public Class TorriTixDataContext
                         End If
 
                     Case Common.Bll.MergeCodes.AnimalWeight.Name
-                        Dim weight As tbl_Animal = Context.tbl_Animals.Single(Function(a) a.col_ID = pDocument.col_AnimalID)
+                        Dim animal As tbl_Animal = Context.tbl_Animals.Single(Function(a) a.col_ID = pDocument.col_AnimalID)
                         ' The Count check means LastOrDefault cannot return Nothing here.
                         ' "Last" follows the collection's order, and no ordering by date is
                         ' applied.
-                        If weight.tbl_AnimalWeights.Count > 0 Then
-                            Return weight.tbl_AnimalWeights.LastOrDefault().col_Weight.ToString()
+                        If animal.tbl_AnimalWeights.Count > 0 Then
+                            Return animal.tbl_AnimalWeights.LastOrDefault().col_Weight.ToString()
                         Else
                             Return "N/A"
                         End If
@@ -192,9 +192,9 @@ Partial Public Class TorriTixDataContext
                         Dim str As String = String.Empty
                         ' The department is fetched again by the ID of the document's loaded
                         ' department. A missing row gives an empty string.
-                        Dim cli As tbl_Department = Context.tbl_Departments.SingleOrDefault(Function(d) d.col_ID = pDocument.tbl_Department.col_ID)
-                        If cli IsNot Nothing Then
-                            str = String.Concat("\f1\par\pard\plain\ql\sa192{\f1\cf0", Common.Bll.MergeFieldsCleaner.GetRtfString(cli.col_Address), "}", "\f1\par\pard\plain\ql\sa192{\f1\cf0", cli.tbl_ZipCode.col_ZipCode, " ", Common.Bll.MergeFieldsCleaner.GetRtfString(cli.tbl_ZipCode.col_City), "}")
+                        Dim department As tbl_Department = Context.tbl_Departments.SingleOrDefault(Function(d) d.col_ID = pDocument.tbl_Department.col_ID)
+                        If department IsNot Nothing Then
+                            str = String.Concat("\f1\par\pard\plain\ql\sa192{\f1\cf0", Common.Bll.MergeFieldsCleaner.GetRtfString(department.col_Address), "}", "\f1\par\pard\plain\ql\sa192{\f1\cf0", department.tbl_ZipCode.col_ZipCode, " ", Common.Bll.MergeFieldsCleaner.GetRtfString(department.tbl_ZipCode.col_City), "}")
                         End If
 
                         Return str
