@@ -23,12 +23,11 @@ Partial Public Class TorriTixDataContext
         ''' <returns>list of customers</returns>
         Public Function FindCustomersIncludingOnesWithoutContact(ByVal pSearchCriteria As String) As List(Of SearchCustomer)
             Using db As New TorriTixDataContext
-                Dim tbl = db.tbl_Customers
                 ' Any keeps one row per customer even when several contacts match, and the
                 ' other conditions still match customers with no contacts. An empty search
                 ' string matches every non-anonymized customer with any non-null searched
                 ' column.
-                Dim cc = From c In tbl
+                Dim matches = From c In db.tbl_Customers
                          Where c.col_Anonymized = False AndAlso
                                  (c.col_Address.Contains(pSearchCriteria) OrElse
                                  c.col_Customer.Contains(pSearchCriteria) OrElse
@@ -37,7 +36,7 @@ Partial Public Class TorriTixDataContext
                                  c.tbl_ContactCustomers.Any(Function(ct) (ct.col_ContactValue.Contains(pSearchCriteria))))
                 ' ToList must run inside the Using block because the query is deferred and the
                 ' context is disposed when the block ends.
-                Dim cc2 = (From c In cc
+                Dim searchCustomers = (From c In matches
                            Select New SearchCustomer With {
                                .col_ID = c.col_ID,
                                .col_Name = c.col_Customer,
@@ -47,7 +46,7 @@ Partial Public Class TorriTixDataContext
                                .col_Phones = String.Join(", ", (From t In c.tbl_ContactCustomers Select t.col_ContactValue).ToArray)
                            }).AsEnumerable.Distinct
 
-                Return cc2.ToList
+                Return searchCustomers.ToList
             End Using
         End Function
 
@@ -59,10 +58,9 @@ Partial Public Class TorriTixDataContext
         ''' <returns></returns>
         Public Function GetCustomerDetailsByID(ByVal pID As Integer) As List(Of SearchCustomer)
             Using db As New TorriTixDataContext
-                Dim tbl = db.tbl_Customers
                 ' The result has one element, or none when the ID does not exist or the
                 ' customer is anonymized.
-                Dim cc = From c In tbl
+                Dim matches = From c In db.tbl_Customers
                          Where c.col_Anonymized = False AndAlso
                              c.col_ID = pID
                          Select New SearchCustomer With {
@@ -74,7 +72,7 @@ Partial Public Class TorriTixDataContext
                              .col_Phones = String.Join(", ", (From t In c.tbl_ContactCustomers Select t.col_ContactValue).ToArray)
                         }
 
-                Return cc.ToList
+                Return matches.ToList
             End Using
         End Function
 
