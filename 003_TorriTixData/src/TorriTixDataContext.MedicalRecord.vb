@@ -16,30 +16,30 @@ Partial Public Class TorriTixDataContext
         ''' By, so with several open stays First takes whichever journal the database returns first.
         ''' </summary>
         Public Function GetJournalIdUnderWhichTheAnimalIsHospitalized(pAnimalId As Integer) As Integer
-            Dim tmp = (From h In Context.tbl_Hospitalises
+            Dim journals = (From h In Context.tbl_Hospitalises
                        Where h.tbl_Journal.col_AnimalID = pAnimalId AndAlso
                              h.col_EndDate Is Nothing
                        Select h.tbl_Journal)
-            If tmp.Count > 0 Then
-                Return tmp.First.col_ID
+            If journals.Count > 0 Then
+                Return journals.First.col_ID
             End If
             Return -1
         End Function
 
         Public Function GetRecordStatusEnum(pJournalStatusId As Integer) As JournalKeyStatus
-            Dim pStatusTypeEnum As JournalKeyStatus
-            Dim tmp = (From e In Context.tbl_JournalStatus
+            Dim statusTypeEnum As JournalKeyStatus
+            Dim statusTypeEnumId = (From e In Context.tbl_JournalStatus
                        Where e.col_ID = pJournalStatusId
                        Select e.col_StatusTypeEnumID).FirstOrDefault
             ' FirstOrDefault gives Nothing both for an unknown id and for a null column, so both
             ' map to Failure.
-            If tmp.HasValue Then
-                pStatusTypeEnum = tmp
+            If statusTypeEnumId.HasValue Then
+                statusTypeEnum = statusTypeEnumId
             Else
                 ' by default, if the journal status was not found, return the "failed" status
-                pStatusTypeEnum = JournalKeyStatus.Failure
+                statusTypeEnum = JournalKeyStatus.Failure
             End If
-            Return pStatusTypeEnum
+            Return statusTypeEnum
         End Function
 
         Public Function HasPendingRecordEdits(pJournalId As Integer) As Boolean
@@ -50,22 +50,22 @@ Partial Public Class TorriTixDataContext
             If journal IsNot Nothing Then ' jurnal found
 
                 ' check the anamneze
-                Dim t = (From a In journal.tbl_JournalAnamnesis
+                Dim pendingCount = (From a In journal.tbl_JournalAnamnesis
                          Where a.col_IsPending
                          Select a).Count
-                If t > 0 Then Return True ' there is at least one pending edit in the anamneze
+                If pendingCount > 0 Then Return True ' there is at least one pending edit in the anamneze
 
                 ' check the clinical investigations (if any)
-                t = (From i In journal.tbl_JournalInvestigates
+                pendingCount = (From i In journal.tbl_JournalInvestigates
                      Where i.col_IsPending
                      Select i).Count
-                If t > 0 Then Return True ' there is at least one pending edit in the clinical investigations
+                If pendingCount > 0 Then Return True ' there is at least one pending edit in the clinical investigations
 
                 ' check the treatment (if any)
-                t = (From tt In journal.tbl_JournalTreatments
+                pendingCount = (From tt In journal.tbl_JournalTreatments
                      Where tt.col_IsPending
                      Select tt).Count
-                If t > 0 Then Return True ' there is at least one pending edit in the treatment
+                If pendingCount > 0 Then Return True ' there is at least one pending edit in the treatment
             End If
 
             ' no pending edits found
