@@ -92,14 +92,14 @@ Partial Public Class TorriTixDataContext
     Dim ret As String = String.Empty
     Using vDbc As New TorriTixDataContext()
       Dim dEnumValue As tbl_EnumValue
-      Dim v As tbl_EnumValueTranslation
+      Dim translation As tbl_EnumValueTranslation
       dEnumValue = vDbc.tbl_EnumValues.Where(Function(e) e.col_EnumType = pEnumType And e.col_ID = pEnumValueID).FirstOrDefault
       If dEnumValue Is Nothing Then Return ret
       Dim vLanguageCode = Torritix.AppConfig.Settings.Enterprise.LanguageCode
       ' Translations come from DataCache, not from vDbc. The context is only used to find the enum
       ' value row.
-      v = DataCache.GetEnumTranslations().Where(Function(n) n.col_RefEnumValueID = dEnumValue.col_ID AndAlso n.col_Languagecode = vLanguageCode).FirstOrDefault
-      If v IsNot Nothing Then ret = v.col_EnumText
+      translation = DataCache.GetEnumTranslations().Where(Function(n) n.col_RefEnumValueID = dEnumValue.col_ID AndAlso n.col_Languagecode = vLanguageCode).FirstOrDefault
+      If translation IsNot Nothing Then ret = translation.col_EnumText
     End Using
     Return ret
   End Function
