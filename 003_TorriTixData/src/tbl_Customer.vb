@@ -132,17 +132,17 @@ Partial Public Class tbl_Customer
     ''' </summary>
     Public ReadOnly Property col_CustomerMobileOrPhone() As String
         Get
-            Dim pho As String = String.Empty
+            Dim phone As String = String.Empty
             Dim query As IEnumerable(Of tbl_ContactCustomer) = Me.tbl_ContactCustomers.Where(Function(c) c.tbl_ContactType IsNot Nothing AndAlso c.col_ContactTypeID = 697)
             If query.Any Then
-                pho = query.First.col_ContactValue
+                phone = query.First.col_ContactValue
             Else
                 query = Me.tbl_ContactCustomers.Where(Function(c) c.tbl_ContactType IsNot Nothing AndAlso c.col_ContactTypeID = 701)
                 If query.Any Then
-                    pho = query.First.col_ContactValue
+                    phone = query.First.col_ContactValue
                 End If
             End If
-            Return pho
+            Return phone
         End Get
     End Property
 
@@ -409,14 +409,14 @@ Partial Public Class tbl_Customer
     ''' </summary>
     Public Function GetCreditCardBalances() As List(Of ChargableCard)
 
-        Dim ccc As New List(Of ChargableCard)
+        Dim cards As New List(Of ChargableCard)
 
         Dim creditAmt, debitAmt As Nullable(Of Decimal)
         Dim maxReimburseAmt As Decimal = 0
         ' Read once, before the loop, and shared by every card.
         Dim dep As Decimal = CustomerDeposits()
-        Dim ciscresults As IEnumerable(Of tbl_BillSub) = Nothing
-        Dim ciscresults1 As IEnumerable(Of tbl_BillSub) = Nothing
+        Dim debitRows As IEnumerable(Of tbl_BillSub) = Nothing
+        Dim creditRows As IEnumerable(Of tbl_BillSub) = Nothing
         Dim creditAccount As tbl_Account = Nothing
         Using db As New TorriTixDataContext
 
@@ -428,7 +428,7 @@ Partial Public Class tbl_Customer
                 creditAccount = Nothing
 
                 maxReimburseAmt = 0
-                ciscresults = Nothing
+                debitRows = Nothing
                 creditAmt = 0
                 debitAmt = 0
 
@@ -436,22 +436,22 @@ Partial Public Class tbl_Customer
                 ' methods in memory. Each call fetches the matching rows again, and Last takes
                 ' the final row returned. Only that one row's amount is used, not a total of
                 ' the card's debits.
-                ciscresults = (From bs In db.tbl_BillSubs
+                debitRows = (From bs In db.tbl_BillSubs
                                Where bs.tbl_Bill.col_CustomerID = Me.col_ID And
                                bs.col_DebitCreditEnumID = 1 And (bs.col_CardID.HasValue AndAlso bs.col_CardID.Value = creditCard.col_ID))
 
-                If ciscresults.Any Then
-                    debitAmt = ciscresults.Last.col_Amount
+                If debitRows.Any Then
+                    debitAmt = debitRows.Last.col_Amount
                 End If
 
                 ' Same lookup for credit rows (col_DebitCreditEnumID 2). The last credit row's
                 ' amount is taken off the last debit.
-                ciscresults1 = (From bs In db.tbl_BillSubs
+                creditRows = (From bs In db.tbl_BillSubs
                                 Where bs.tbl_Bill.col_CustomerID = Me.col_ID And
                                 bs.col_DebitCreditEnumID = 2 And (bs.col_CardID.HasValue AndAlso bs.col_CardID.Value = creditCard.col_ID))
 
-                If ciscresults1.Any Then
-                    creditAmt = ciscresults1.Last.col_Amount
+                If creditRows.Any Then
+                    creditAmt = creditRows.Last.col_Amount
                 End If
 
                 ' The headroom is the last debit minus the last credit: a last debit of 400
@@ -483,14 +483,14 @@ Partial Public Class tbl_Customer
                         End If
 
                     End With
-                    ccc.Add(chg)
+                    cards.Add(chg)
 
                 End If
 
             Next
 
         End Using
-        Return ccc
+        Return cards
     End Function
 
     ''' <summary>
