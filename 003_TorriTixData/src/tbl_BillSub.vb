@@ -1012,12 +1012,12 @@ Partial Public Class tbl_BillSub
             If Me.col_RefID IsNot Nothing Then
                 Select Case Me.col_CollectionTypeEnumID
                     Case DevTypes.CollectionType.Sale
-                        Dim pRegistrationCard = (From i In pDatacontext.tbl_Sales Where i.col_ID = Me.col_RefID.Value Select i).SingleOrDefault
-                        If Not (pRegistrationCard Is Nothing) AndAlso Not pRegistrationCard.col_SalePrefix Is Nothing AndAlso Not pRegistrationCard.col_SaleYear Is Nothing AndAlso Not pRegistrationCard.col_SaleNo Is Nothing Then
+                        Dim pSale = (From i In pDatacontext.tbl_Sales Where i.col_ID = Me.col_RefID.Value Select i).SingleOrDefault
+                        If Not (pSale Is Nothing) AndAlso Not pSale.col_SalePrefix Is Nothing AndAlso Not pSale.col_SaleYear Is Nothing AndAlso Not pSale.col_SaleNo Is Nothing Then
                             Dim arr(2) As String
-                            arr(0) = pRegistrationCard.col_SalePrefix
-                            arr(1) = pRegistrationCard.col_SaleYear.ToString
-                            arr(2) = pRegistrationCard.col_SaleNo.ToString
+                            arr(0) = pSale.col_SalePrefix
+                            arr(1) = pSale.col_SaleYear.ToString
+                            arr(2) = pSale.col_SaleNo.ToString
                             Return String.Join("-", arr)
                         End If
                 End Select
