@@ -81,9 +81,9 @@ Partial Public Class tbl_Bill
     ''' Expects a two-digit day, a two-digit month and a four-digit year, separated by dots.
     ''' </summary>
     Private Function ParseDate(ByVal pDate1 As String, pDate2 As Date) As Date
-        Dim _dummy = pDate2
-        If Not Date.TryParseExact(pDate1, "dd.MM.yyyy", Nothing, Globalization.DateTimeStyles.None, _dummy) Then Return pDate2
-        Return _dummy
+        Dim _parsedDate = pDate2
+        If Not Date.TryParseExact(pDate1, "dd.MM.yyyy", Nothing, Globalization.DateTimeStyles.None, _parsedDate) Then Return pDate2
+        Return _parsedDate
     End Function
 
     ''' <summary>
