@@ -127,9 +127,9 @@ Partial Public Class TorriTixDataContext
                     ' The table name comes from the first TableAttribute on the type or its
                     ' bases. The "dbo." prefix is removed, e.g. "dbo.tbl_Animal" becomes
                     ' "tbl_Animal".
-                    Dim tabas = CType(entitytype, Type).GetCustomAttributes(GetType(TableAttribute), True)
+                    Dim tableAttributes = entitytype.GetCustomAttributes(GetType(TableAttribute), True)
                     Dim tblName As String
-                    tblName = TryCast(tabas(0), TableAttribute).Name
+                    tblName = TryCast(tableAttributes(0), TableAttribute).Name
                     vchangeloghelp.InsertChangeLogHelp(iKeyID, tblName.Replace("dbo.", String.Empty), User.UserId, Now())
                 End If
 
