@@ -292,8 +292,6 @@ Partial Public Class TorriTixDataContext
     End Function
 
     Public Function GetClinic(Optional pClinicID As Integer = 0) As tbl_Clinic
-        Dim StableList As IEnumerable(Of tbl_Clinic) = From m In Me.tbl_Clinics _
-                                                       Select m
         Dim currentClinicID As Integer
         ' 0 means the current user's clinic.
         If pClinicID = 0 Then
