@@ -271,9 +271,7 @@ Partial Public Class TorriTixDataContext
     End Function
 
     Public Function GetStables(Optional pClinicID As Integer = 0) As IEnumerable(Of tbl_HospitaliseStable)
-        Dim StableList As IEnumerable(Of tbl_HospitaliseStable) = From m In Me.tbl_HospitaliseStables _
-                     Order By m.col_SortOrder _
-                     Select m
+        Dim StableList As IEnumerable(Of tbl_HospitaliseStable)
 
         Dim currentClinicID As Integer
         ' 0 means the current user's clinic.
