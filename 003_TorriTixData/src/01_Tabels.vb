@@ -217,7 +217,7 @@ Public Class tbl_LabOrderSub
     Public Event PropertyChanged As PropertyChangedEventHandler Implements INotifyPropertyChanged.PropertyChanged
 
     Public Sub New()
-        ' The attach and detach callbacks set each child's clx when it is added to or removed
+        ' The attach and detach callbacks set each child's tbl_LabOrderSub when it is added to or removed
         ' from this set. This keeps both sides of the parent link in step.
         Me._tbl_LabOrderSubs = New EntitySet(Of tbl_LabOrderSub)(AddressOf Me.attach_tbl_LabOrderSubs, AddressOf Me.detach_tbl_LabOrderSubs)
         Me._tbl_EnumValue = CType(Nothing, EntityRef(Of tbl_EnumValue))
@@ -297,7 +297,7 @@ Public Class tbl_LabOrderSub
     End Property
 
     ''' <summary>
-    ''' Nothing means a top-level line. This key is locked once clx is loaded or assigned.
+    ''' Nothing means a top-level line. This key is locked once tbl_LabOrderSub is loaded or assigned.
     ''' </summary>
     <Global.System.Data.Linq.Mapping.ColumnAttribute(Storage:="_col_ParentID", DbType:="Int")>
     Public Property col_ParentID() As System.Nullable(Of Int32)
@@ -415,7 +415,7 @@ Public Class tbl_LabOrderSub
     End Property
 
     <Global.System.Data.Linq.Mapping.AssociationAttribute(Name:="tbl_LabOrderSub_tbl_LabOrderSub", Storage:="_tbl_LabOrderSub", ThisKey:="col_ParentID", OtherKey:="col_ID", IsForeignKey:=True)>
-    Public Property clx() As tbl_LabOrderSub
+    Public Property tbl_LabOrderSub() As tbl_LabOrderSub
         Get
             Return Me._tbl_LabOrderSub.Entity
         End Get
@@ -424,7 +424,7 @@ Public Class tbl_LabOrderSub
             If ((Object.Equals(previousValue, value) = False) OrElse (Me._tbl_LabOrderSub.HasLoadedOrAssignedValue = False)) Then
                 Me.SendPropertyChanging()
                 ' Clearing the field before Remove matters here. Remove calls
-                ' detach_tbl_LabOrderSubs, which sets clx to Nothing again. Because the
+                ' detach_tbl_LabOrderSubs, which sets tbl_LabOrderSub to Nothing again. Because the
                 ' reference is already Nothing and assigned, that inner call changes nothing.
                 If (previousValue IsNot Nothing) Then
                     Me._tbl_LabOrderSub.Entity = Nothing
@@ -432,7 +432,7 @@ Public Class tbl_LabOrderSub
                 End If
                 Me._tbl_LabOrderSub.Entity = value
                 If (value IsNot Nothing) Then
-                    ' Add calls attach_tbl_LabOrderSubs on the parent, which sets clx to the
+                    ' Add calls attach_tbl_LabOrderSubs on the parent, which sets tbl_LabOrderSub to the
                     ' same value. That re-entry stops at the equality check because the field
                     ' already holds value.
                     value.tbl_LabOrderSubs.Add(Me)
@@ -442,7 +442,7 @@ Public Class tbl_LabOrderSub
                 Else
                     Me._col_ParentID = CType(Nothing, System.Nullable(Of Int32))
                 End If
-                Me.SendPropertyChanged("clx")
+                Me.SendPropertyChanged("tbl_LabOrderSub")
             End If
         End Set
     End Property
@@ -459,12 +459,12 @@ Public Class tbl_LabOrderSub
         ' Raising PropertyChanging on the parent marks it as changing too when its set of
         ' children changes.
         Me.SendPropertyChanging()
-        entity.clx = Me
+        entity.tbl_LabOrderSub = Me
     End Sub
 
     Private Sub detach_tbl_LabOrderSubs(ByVal entity As tbl_LabOrderSub)
         Me.SendPropertyChanging()
-        entity.clx = Nothing
+        entity.tbl_LabOrderSub = Nothing
     End Sub
 
 End Class

@@ -395,7 +395,7 @@ Public Class tbl_KnowledgeBase
 	End Property
 	
 	<Global.System.Data.Linq.Mapping.AssociationAttribute(Name:="tbl_KnowledgeBase_tbl_KnowledgeBase", Storage:="_tbl_KnowledgeBase", ThisKey:="col_ParentID", OtherKey:="col_ID", IsForeignKey:=true)>  _
-	Public Property cmh() As tbl_KnowledgeBase
+	Public Property tbl_KnowledgeBase() As tbl_KnowledgeBase
 		Get
 			Return Me._tbl_KnowledgeBase.Entity
 		End Get
@@ -416,7 +416,7 @@ Public Class tbl_KnowledgeBase
 				Else
 					Me._col_ParentID = CType(Nothing, Global.System.Nullable(Of Integer))
 				End If
-				Me.SendPropertyChanged("cmh")
+				Me.SendPropertyChanged("tbl_KnowledgeBase")
 			End If
 		End Set
 	End Property
@@ -437,12 +437,12 @@ Public Class tbl_KnowledgeBase
 	
 	Private Sub attach_tbl_KnowledgeBases(ByVal entity As tbl_KnowledgeBase)
 		Me.SendPropertyChanging
-		entity.cmh = Me
+		entity.tbl_KnowledgeBase = Me
 	End Sub
 	
 	Private Sub detach_tbl_KnowledgeBases(ByVal entity As tbl_KnowledgeBase)
 		Me.SendPropertyChanging
-		entity.cmh = Nothing
+		entity.tbl_KnowledgeBase = Nothing
 	End Sub
 	
    End Class

@@ -322,8 +322,8 @@ Public Class tbl_Clinic
 		Set
 			If ((Me._col_ID = value)  _
 						= false) Then
-				' col_ID is also the foreign key of the cmd association, so it cannot change
-				' once that reference is loaded or assigned. To move the link, assign cmd
+				' col_ID is also the foreign key of the tbl_Clinic association, so it cannot change
+				' once that reference is loaded or assigned. To move the link, assign tbl_Clinic
 				' instead.
 				If Me._tbl_Clinic.HasLoadedOrAssignedValue Then
 					Throw New ForeignKeyReferenceAlreadyHasValueException()
@@ -709,11 +709,11 @@ Public Class tbl_Clinic
 					Me._tbl_Clinic1.Entity = Nothing
 					' Clearing the old partner's back pointer keeps both ends paired. The new
 					' partner gets its pointer a few lines below.
-					previousValue.cmd = Nothing
+					previousValue.tbl_Clinic = Nothing
 				End If
 				Me._tbl_Clinic1.Entity = value
 				If (value IsNot Nothing) Then
-					value.cmd = Me
+					value.tbl_Clinic = Me
 				End If
 				Me.SendPropertyChanged("tbl_Clinic1")
 			End If
@@ -766,7 +766,7 @@ Public Class tbl_Clinic
 	''' partner.
 	''' </summary>
 	<Association(Name:="tbl_Clinic_tbl_Clinic", Storage:="_tbl_Clinic", ThisKey:="col_ID", OtherKey:="col_ID", IsForeignKey:=true)>  _
-	Public Property cmd() As tbl_Clinic
+	Public Property tbl_Clinic() As tbl_Clinic
 		Get
 			Return Me._tbl_Clinic.Entity
 		End Get
@@ -791,7 +791,7 @@ Public Class tbl_Clinic
 				Else
 					Me._col_ID = CType(Nothing,Integer)
 				End If
-				Me.SendPropertyChanged("cmd")
+				Me.SendPropertyChanged("tbl_Clinic")
 			End If
 		End Set
 	End Property

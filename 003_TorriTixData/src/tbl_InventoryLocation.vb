@@ -22,15 +22,15 @@ Partial Public Class tbl_InventoryLocation
     Public ReadOnly Property col_LocationPath As String
         Get
             Dim strPath As String = col_Name
-            ' Each step reads cmb, which LINQ to SQL may load from the database on first access.
-            Dim ParentLocation As tbl_InventoryLocation = Me.cmb
-            ' The walk ends only at a location whose cmb is Nothing.
+            ' Each step reads tbl_InventoryLocation, which LINQ to SQL may load from the database on first access.
+            Dim ParentLocation As tbl_InventoryLocation = Me.tbl_InventoryLocation
+            ' The walk ends only at a location whose tbl_InventoryLocation is Nothing.
             Do
                 If ParentLocation Is Nothing Then
                     Exit Do
                 End If
                 strPath = ParentLocation.col_Name & "/" & strPath
-                ParentLocation = ParentLocation.cmb
+                ParentLocation = ParentLocation.tbl_InventoryLocation
             Loop
             Return strPath
         End Get
@@ -43,13 +43,13 @@ Partial Public Class tbl_InventoryLocation
     Public ReadOnly Property col_LocationPathWithID As String
         Get
             Dim strPath As String = col_Name
-            Dim ParentLocation As tbl_InventoryLocation = Me.cmb
+            Dim ParentLocation As tbl_InventoryLocation = Me.tbl_InventoryLocation
             Do
                 If ParentLocation Is Nothing Then
                     Exit Do
                 End If
                 strPath = ParentLocation.col_Name & "/" & strPath
-                ParentLocation = ParentLocation.cmb
+                ParentLocation = ParentLocation.tbl_InventoryLocation
             Loop
             Return "ID: " & col_ID.ToString & " - " & strPath
         End Get
@@ -79,10 +79,10 @@ Partial Public Class tbl_InventoryLocation
     ''' </summary>
     Public ReadOnly Property TopParentLocationID() As Integer
         Get
-            If cmb Is Nothing Then
+            If tbl_InventoryLocation Is Nothing Then
                 Return col_ID
             Else
-                Return cmb.TopParentLocationID
+                Return tbl_InventoryLocation.TopParentLocationID
             End If
         End Get
     End Property
@@ -92,10 +92,10 @@ Partial Public Class tbl_InventoryLocation
     ''' </summary>
     Public ReadOnly Property TopParentLocationEntity() As tbl_InventoryLocation
         Get
-            If cmb Is Nothing Then
+            If tbl_InventoryLocation Is Nothing Then
                 Return Me
             Else
-                Return cmb.TopParentLocationEntity
+                Return tbl_InventoryLocation.TopParentLocationEntity
             End If
         End Get
     End Property
@@ -115,7 +115,7 @@ Partial Public Class tbl_InventoryLocation
 
         Select Case changeAction
             Case ChangeAction.Insert, ChangeAction.Update
-                If cmb IsNot Nothing Then
+                If tbl_InventoryLocation IsNot Nothing Then
                     ' Assigned through the entity reference rather than col_TopLevelLocationID,
                     ' whose setter throws once this reference has been loaded or assigned.
                     tbl_InventoryLocationTop = TopParentLocationEntity
@@ -139,13 +139,13 @@ Partial Public Class tbl_InventoryLocation
             Else
                 ' The storage flag is checked on the parent, not on this location, so the starting
                 ' location may itself be non-storage.
-                If cmb Is Nothing OrElse cmb.col_IsStorage = False Then
+                If tbl_InventoryLocation Is Nothing OrElse tbl_InventoryLocation.col_IsStorage = False Then
                     Return False
                 Else
-                    If cmb.col_ID = pParent Then
+                    If tbl_InventoryLocation.col_ID = pParent Then
                         Return True
                     Else
-                        Return cmb.IsPartOfBranchID(pParent)
+                        Return tbl_InventoryLocation.IsPartOfBranchID(pParent)
                     End If
                 End If
             End If
@@ -259,8 +259,8 @@ Partial Public Class tbl_InventoryLocation : Inherits EntityBase : Implements Sy
 	End Property
 	
 	''' <summary>
-	''' Foreign key behind cmb. Once cmb has been loaded or assigned this setter throws, so a parent
-	''' is changed through cmb.
+	''' Foreign key behind tbl_InventoryLocation. Once tbl_InventoryLocation has been loaded or assigned this setter throws, so a parent
+	''' is changed through tbl_InventoryLocation.
 	''' </summary>
 	<Global.System.Data.Linq.Mapping.ColumnAttribute(Storage:="_col_ParentID", DbType:="Int")>  _
 	Public Property col_ParentID() As Global.System.Nullable(Of Integer)
@@ -572,7 +572,7 @@ Partial Public Class tbl_InventoryLocation : Inherits EntityBase : Implements Sy
 	''' upward through it.
 	''' </summary>
 	<Global.System.Data.Linq.Mapping.AssociationAttribute(Name:="tbl_InventoryLocation_tbl_InventoryLocation", Storage:="_tbl_InventoryLocation", ThisKey:="col_ParentID", OtherKey:="col_ID", IsForeignKey:=true)>  _
-	Public Property cmb() As tbl_InventoryLocation
+	Public Property tbl_InventoryLocation() As tbl_InventoryLocation
 		Get
 			Return Me._tbl_InventoryLocation.Entity
 		End Get
@@ -600,7 +600,7 @@ Partial Public Class tbl_InventoryLocation : Inherits EntityBase : Implements Sy
 					' Clearing the parent makes this location a root.
 					Me._col_ParentID = CType(Nothing,Global.System.Nullable(Of Integer))
 				End If
-				Me.SendPropertyChanged("cmb")
+				Me.SendPropertyChanged("tbl_InventoryLocation")
 			End If
 		End Set
 	End Property
@@ -731,16 +731,16 @@ Partial Public Class tbl_InventoryLocation : Inherits EntityBase : Implements Sy
 	
 	
 	''' <summary>
-	''' Sets the child's cmb, whose setter also updates col_ParentID.
+	''' Sets the child's tbl_InventoryLocation, whose setter also updates col_ParentID.
 	''' </summary>
 	Private Sub attach_tbl_InventoryLocations(ByVal entity As tbl_InventoryLocation) 
 		Me.SendPropertyChanging
-		entity.cmb = Me
+		entity.tbl_InventoryLocation = Me
 	End Sub
 	
 	Private Sub detach_tbl_InventoryLocations(ByVal entity As tbl_InventoryLocation) 
 		Me.SendPropertyChanging
-		entity.cmb = Nothing
+		entity.tbl_InventoryLocation = Nothing
 	End Sub
 	
 	

@@ -458,7 +458,7 @@ Partial Public Class tbl_InventoryMovement
 		End Get
 		Set
 			If (Me._col_ReversalOfMovementID.Equals(value) = false) Then
-				' Once cme is loaded or assigned, this key can only change through cme.
+				' Once tbl_InventoryMovement is loaded or assigned, this key can only change through tbl_InventoryMovement.
 				If Me._tbl_InventoryMovement.HasLoadedOrAssignedValue Then
 					Throw New Global.System.Data.Linq.ForeignKeyReferenceAlreadyHasValueException
 				End If
@@ -635,7 +635,7 @@ Partial Public Class tbl_InventoryMovement
 	End Property
 	
 	<Global.System.Data.Linq.Mapping.AssociationAttribute(Name:="tbl_InventoryMovement_tbl_InventoryMovement", Storage:="_tbl_InventoryMovement", ThisKey:="col_ReversalOfMovementID", OtherKey:="col_ID", IsForeignKey:=true)>  _
-	Public Property cme() As tbl_InventoryMovement
+	Public Property tbl_InventoryMovement() As tbl_InventoryMovement
 		Get
 			Return Me._tbl_InventoryMovement.Entity
 		End Get
@@ -646,7 +646,7 @@ Partial Public Class tbl_InventoryMovement
 				Me.SendPropertyChanging
 				If (Not (previousValue) Is Nothing) Then
 					' The old reference is cleared before Remove, and the new one set before Add,
-					' so the detach and attach callbacks, which set cme back on this entity, find
+					' so the detach and attach callbacks, which set tbl_InventoryMovement back on this entity, find
 					' it already in place and do nothing instead of recursing.
 					Me._tbl_InventoryMovement.Entity = Nothing
 					previousValue.Reversals.Remove(Me)
@@ -660,7 +660,7 @@ Partial Public Class tbl_InventoryMovement
 				Else
 					Me._col_ReversalOfMovementID = CType(Nothing,System.Nullable(Of Integer))
 				End If
-				Me.SendPropertyChanged("cme")
+				Me.SendPropertyChanged("tbl_InventoryMovement")
 			End If
 		End Set
 	End Property
@@ -825,13 +825,13 @@ Partial Public Class tbl_InventoryMovement
 	
 	Private Sub attach_tbl_InventoryMovements(ByVal entity As tbl_InventoryMovement)
 		Me.SendPropertyChanging
-		' Setting cme also writes this movement's ID into the child's col_ReversalOfMovementID.
-		entity.cme = Me
+		' Setting tbl_InventoryMovement also writes this movement's ID into the child's col_ReversalOfMovementID.
+		entity.tbl_InventoryMovement = Me
 	End Sub
 	
 	Private Sub detach_tbl_InventoryMovements(ByVal entity As tbl_InventoryMovement)
 		Me.SendPropertyChanging
-		entity.cme = Nothing
+		entity.tbl_InventoryMovement = Nothing
 	End Sub
 	
 	Private Sub attach_tbl_InventoryMovements1(ByVal entity As tbl_InventoryMovement)

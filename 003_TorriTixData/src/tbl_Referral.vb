@@ -163,7 +163,7 @@ Partial Public Class tbl_Referral
 			' the entity unchanged for tracking.
 			If ((Me._col_ID = value)  _
 						= false) Then
-				' The key and the clz reference must not disagree. Once that reference is loaded
+				' The key and the tbl_Referral reference must not disagree. Once that reference is loaded
 				' or assigned, changing col_ID throws ForeignKeyReferenceAlreadyHasValueException.
 				If Me._tbl_Referral.HasLoadedOrAssignedValue Then
 					Throw New ForeignKeyReferenceAlreadyHasValueException
@@ -432,12 +432,12 @@ Partial Public Class tbl_Referral
 				If ((previousValue Is Nothing) _
 							= false) Then
 					Me._tbl_Referral1.Entity = Nothing
-					previousValue.clz = Nothing
+					previousValue.tbl_Referral = Nothing
 				End If
 				Me._tbl_Referral1.Entity = value
 				If ((value Is Nothing) _
 							= false) Then
-					value.clz = Me
+					value.tbl_Referral = Me
 				End If
 				Me.SendPropertyChanged("tbl_Referral1")
 			End If
@@ -483,7 +483,7 @@ Partial Public Class tbl_Referral
 	End Property
 	
 	<Global.System.Data.Linq.Mapping.AssociationAttribute(Name:="tbl_Referral_tbl_Referral", Storage:="_tbl_Referral", ThisKey:="col_ID", OtherKey:="col_ID", IsForeignKey:=true)>  _
-	Public Property clz() As tbl_Referral
+	Public Property tbl_Referral() As tbl_Referral
 		Get
 			Return Me._tbl_Referral.Entity
 		End Get

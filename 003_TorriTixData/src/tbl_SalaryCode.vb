@@ -42,10 +42,10 @@ Partial Public Class tbl_SalaryCode
         ' code.
         Me._tbl_InseminationSalaryCodes = New EntitySet(Of tbl_InseminationSalaryCode)(AddressOf Me.attach_tbl_InseminationSalaryCodes, AddressOf Me.detach_tbl_InseminationSalaryCodes)
         ' Child codes are kept in sync the same way: adding or removing one sets or clears its
-        ' cmm, and through that its col_ParentID.
+        ' tbl_SalaryCode, and through that its col_ParentID.
         Me._tbl_SalaryCodes = New EntitySet(Of tbl_SalaryCode)(AddressOf Me.attach_tbl_SalaryCodes, AddressOf Me.detach_tbl_SalaryCodes)
         ' A default EntityRef holds no loaded or assigned value, so HasLoadedOrAssignedValue
-        ' starts false and col_ParentID may be set directly until cmm is touched.
+        ' starts false and col_ParentID may be set directly until tbl_SalaryCode is touched.
         Me._tbl_SalaryCode = CType(Nothing, EntityRef(Of tbl_SalaryCode))
     End Sub
 
@@ -267,8 +267,8 @@ Partial Public Class tbl_SalaryCode
         Set(ByVal value As Nullable(Of Integer))
             If (Me._col_ParentID.Equals(value) = False) Then
                 ' Once the parent entity is loaded or assigned, changing the raw key would
-                ' leave cmm pointing at a different row. The exception forces the change
-                ' through cmm, which updates both together.
+                ' leave tbl_SalaryCode pointing at a different row. The exception forces the change
+                ' through tbl_SalaryCode, which updates both together.
                 If Me._tbl_SalaryCode.HasLoadedOrAssignedValue Then
                     Throw New ForeignKeyReferenceAlreadyHasValueException()
                 End If
@@ -306,7 +306,7 @@ Partial Public Class tbl_SalaryCode
     ''' name so they are treated as one relation.
     ''' </summary>
     <Association(Name:="tbl_SalaryCode_tbl_SalaryCode", Storage:="_tbl_SalaryCode", ThisKey:="col_ParentID", OtherKey:="col_ID", IsForeignKey:=True)>
-    Public Property cmm() As tbl_SalaryCode
+    Public Property tbl_SalaryCode() As tbl_SalaryCode
         Get
             Return Me._tbl_SalaryCode.Entity
         End Get
@@ -320,7 +320,7 @@ Partial Public Class tbl_SalaryCode
                 Me.SendPropertyChanging()
                 If ((previousValue Is Nothing) _
                             = False) Then
-                    ' Entity is cleared before Remove. Remove calls detach, which sets cmm =
+                    ' Entity is cleared before Remove. Remove calls detach, which sets tbl_SalaryCode =
                     ' Nothing again; that call now finds the values equal and already
                     ' assigned, so it stops instead of recursing.
                     Me._tbl_SalaryCode.Entity = Nothing
@@ -329,7 +329,7 @@ Partial Public Class tbl_SalaryCode
                 Me._tbl_SalaryCode.Entity = value
                 If ((value Is Nothing) _
                             = False) Then
-                    ' Add calls attach, which sets cmm = value; Entity already equals value,
+                    ' Add calls attach, which sets tbl_SalaryCode = value; Entity already equals value,
                     ' so that inner call does nothing.
                     value.tbl_SalaryCodes.Add(Me)
                     ' This copies the parent's current col_ID. For a parent not yet inserted,
@@ -340,7 +340,7 @@ Partial Public Class tbl_SalaryCode
                     ' top-level code.
                     Me._col_ParentID = New Nullable(Of Integer)()
                 End If
-                Me.SendPropertyChanged("cmm")
+                Me.SendPropertyChanged("tbl_SalaryCode")
             End If
         End Set
     End Property
@@ -369,13 +369,13 @@ Partial Public Class tbl_SalaryCode
 
     Private Sub attach_tbl_SalaryCodes(ByVal entity As tbl_SalaryCode)
         Me.SendPropertyChanging()
-        ' Setting cmm also writes the child's col_ParentID from this code's col_ID.
-        entity.cmm = Me
+        ' Setting tbl_SalaryCode also writes the child's col_ParentID from this code's col_ID.
+        entity.tbl_SalaryCode = Me
     End Sub
 
     Private Sub detach_tbl_SalaryCodes(ByVal entity As tbl_SalaryCode)
         Me.SendPropertyChanging()
-        ' Setting cmm to Nothing also clears the child's col_ParentID.
-        entity.cmm = Nothing
+        ' Setting tbl_SalaryCode to Nothing also clears the child's col_ParentID.
+        entity.tbl_SalaryCode = Nothing
     End Sub
 End Class

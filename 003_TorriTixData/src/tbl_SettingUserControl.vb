@@ -253,7 +253,7 @@ Public Class tbl_SettingUserControl
 	''' tbl_SettingUserControls, seen from the other side.
 	''' </summary>
 	<Global.System.Data.Linq.Mapping.AssociationAttribute(Name:="tbl_SettingUserControl_tbl_SettingUserControl", Storage:="_tbl_SettingUserControl", ThisKey:="col_ParentControlID", OtherKey:="col_ID", IsForeignKey:=true)>  _
-	Public Property cml() As tbl_SettingUserControl
+	Public Property tbl_SettingUserControl() As tbl_SettingUserControl
 		Get
 			Return Me._tbl_SettingUserControl.Entity
 		End Get
@@ -273,7 +273,7 @@ Public Class tbl_SettingUserControl
 				Else
 					Me._col_ParentControlID = Nothing
 				End If
-				Me.SendPropertyChanged("cml")
+				Me.SendPropertyChanged("tbl_SettingUserControl")
 			End If
 		End Set
 	End Property
@@ -325,17 +325,17 @@ Public Class tbl_SettingUserControl
 	End Sub
 	
 	''' <summary>
-	''' Marks this row as changing, then sets the item's cml. That setter removes the item from any
+	''' Marks this row as changing, then sets the item's tbl_SettingUserControl. That setter removes the item from any
 	''' previous row's tbl_SettingUserControls.
 	''' </summary>
 	Private Sub attach_tbl_SettingUserControls(ByVal entity As tbl_SettingUserControl) 
 		Me.SendPropertyChanging
-		entity.cml = Me
+		entity.tbl_SettingUserControl = Me
 	End Sub
 	
 	Private Sub detach_tbl_SettingUserControls(ByVal entity As tbl_SettingUserControl) 
 		Me.SendPropertyChanging
-		entity.cml = Nothing
+		entity.tbl_SettingUserControl = Nothing
 	End Sub
 	
 	Private Sub attach_tbl_SettingUserControlProperties(ByVal entity As tbl_SettingUserControlProperty) 

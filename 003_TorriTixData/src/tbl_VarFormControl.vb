@@ -149,7 +149,7 @@ Public Class tbl_VarFormControl
         Set(ByVal value As System.Nullable(Of Integer))
             If Equals(Me._col_VarFormLabelVarFormID, value) = False Then
                 ' Both parts of the composite label key are guarded by the same reference,
-                ' cmk.
+                ' tbl_VarFormControl.
                 If Me._tbl_VarFormControl.HasLoadedOrAssignedValue Then
                     Throw New ForeignKeyReferenceAlreadyHasValueException()
                 End If
@@ -330,7 +330,7 @@ Public Class tbl_VarFormControl
     ''' This is the child side of the self-link: the label control this control points to.
     ''' </summary>
     <Association(Name:="tbl_VarFormControl_tbl_VarFormControl", Storage:="_tbl_VarFormControl", ThisKey:="col_VarFormLabelVarFormID,col_VarFormLabelControlName", OtherKey:="col_VarFormID,col_ControlName", IsForeignKey:=True)>
-    Public Property cmk() As tbl_VarFormControl
+    Public Property tbl_VarFormControl() As tbl_VarFormControl
         Get
             Return Me._tbl_VarFormControl.Entity
         End Get
@@ -357,7 +357,7 @@ Public Class tbl_VarFormControl
                     Me._col_VarFormLabelVarFormID = New System.Nullable(Of Integer)()
                     Me._col_VarFormLabelControlName = Nothing
                 End If
-                Me.SendPropertyChanged("cmk")
+                Me.SendPropertyChanged("tbl_VarFormControl")
             End If
         End Set
     End Property
@@ -413,7 +413,7 @@ Public Class tbl_VarFormControl
     Private Sub attach_tbl_VarFormControls(ByVal entity As tbl_VarFormControl)
         ' This control is marked as changing before the child's keys are rewritten.
         Me.SendPropertyChanging()
-        entity.cmk = Me
+        entity.tbl_VarFormControl = Me
     End Sub
 
     ''' <summary>
@@ -422,7 +422,7 @@ Public Class tbl_VarFormControl
     ''' </summary>
     Private Sub detach_tbl_VarFormControls(ByVal entity As tbl_VarFormControl)
         Me.SendPropertyChanging()
-        entity.cmk = Nothing
+        entity.tbl_VarFormControl = Nothing
     End Sub
 
     ''' <summary>

@@ -95,7 +95,7 @@ Public Class tbl_XrReport
         End Get
         Set(ByVal value As System.Nullable(Of Integer))
             ' The key cannot be changed directly once the parent object has been loaded or
-            ' assigned; that throws. Change the parent through cma instead, which updates key
+            ' assigned; that throws. Change the parent through tbl_XrReport instead, which updates key
             ' and reference together.
             If Not Me._col_ParentID.Equals(value) Then
                 If Me._tbl_XrReport.HasLoadedOrAssignedValue Then
@@ -276,7 +276,7 @@ Public Class tbl_XrReport
     ''' Nothing here means a row at the top of the tree.
     ''' </summary>
     <Global.System.Data.Linq.Mapping.AssociationAttribute(Name:="tbl_XrReport_tbl_XrReport", Storage:="_tbl_XrReport", ThisKey:="col_ParentID", OtherKey:="col_ID", IsForeignKey:=True)> _
-    Public Property cma() As tbl_XrReport
+    Public Property tbl_XrReport() As tbl_XrReport
         Get
             Return Me._tbl_XrReport.Entity
         End Get
@@ -288,7 +288,7 @@ Public Class tbl_XrReport
                         OrElse (Me._tbl_XrReport.HasLoadedOrAssignedValue = False)) Then
                 Me.SendPropertyChanging()
                 ' Entity is cleared before Remove. Remove calls detach_tbl_XrReports, which
-                ' sets cma to Nothing again, and that nested call then finds nothing to change
+                ' sets tbl_XrReport to Nothing again, and that nested call then finds nothing to change
                 ' and does not recurse.
                 If (Not (previousValue) Is Nothing) Then
                     Me._tbl_XrReport.Entity = Nothing
@@ -296,7 +296,7 @@ Public Class tbl_XrReport
                 End If
                 Me._tbl_XrReport.Entity = value
                 If (Not (value) Is Nothing) Then
-                    ' Add calls attach_tbl_XrReports, which assigns cma = Me again. Entity
+                    ' Add calls attach_tbl_XrReports, which assigns tbl_XrReport = Me again. Entity
                     ' already equals value at this point, so that nested call does nothing.
                     value.tbl_XrReports.Add(Me)
                     ' The key is written to the backing field, not through col_ParentID, whose
@@ -306,7 +306,7 @@ Public Class tbl_XrReport
                 Else
                     Me._col_ParentID = CType(Nothing, Integer?)
                 End If
-                Me.SendPropertyChanged("cma")
+                Me.SendPropertyChanged("tbl_XrReport")
             End If
         End Set
     End Property
@@ -338,7 +338,7 @@ Public Class tbl_XrReport
     ''' </summary>
     Private Sub attach_tbl_XrReports(ByVal entity As tbl_XrReport)
         Me.SendPropertyChanging()
-        entity.cma = Me
+        entity.tbl_XrReport = Me
     End Sub
 
     ''' <summary>
@@ -347,7 +347,7 @@ Public Class tbl_XrReport
     ''' </summary>
     Private Sub detach_tbl_XrReports(ByVal entity As tbl_XrReport)
         Me.SendPropertyChanging()
-        entity.cma = Nothing
+        entity.tbl_XrReport = Nothing
     End Sub
 
 End Class
