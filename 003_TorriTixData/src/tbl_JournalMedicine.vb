@@ -97,16 +97,16 @@ Partial Public Class tbl_JournalMedicine
                     ' The comparison is case-sensitive and matches only lower-case "dk". Other
                     ' countries never get col_LastTreatmentDate from this code.
                     If AppConfig.Settings.Enterprise.CountryCode = "dk" Then
-                        Dim nod As Integer = 0
+                        Dim numberOfDays As Integer = 0
                         ' col_NumberOfDays1 is free text. When it parses as an integer, the
                         ' last treatment date is the journal date plus that many days. For
                         ' example "5" on a journal dated day D gives D + 5, and "0" gives D
                         ' itself. col_Date.Value throws InvalidOperationException when the
                         ' journal date is Nothing, so a numeric days value needs a dated
                         ' journal.
-                        If Integer.TryParse(col_NumberOfDays1, nod) Then
+                        If Integer.TryParse(col_NumberOfDays1, numberOfDays) Then
                             'only add datetime if new journal date is default
-                            col_LastTreatmentDate = Me.tbl_Journal.col_Date.Value.AddDays(CInt(col_NumberOfDays1))
+                            col_LastTreatmentDate = Me.tbl_Journal.col_Date.Value.AddDays(numberOfDays)
                         Else
                             ' Text that does not parse, such as an empty string or words,
                             ' falls back to the journal date with no offset. This may be
@@ -122,10 +122,10 @@ Partial Public Class tbl_JournalMedicine
             Case ChangeAction.Update
                 If Me.tbl_Journal IsNot Nothing Then
                     If AppConfig.Settings.Enterprise.CountryCode = "dk" Then
-                        Dim nod As Integer = 0
-                        If Integer.TryParse(col_NumberOfDays1, nod) Then
+                        Dim numberOfDays As Integer = 0
+                        If Integer.TryParse(col_NumberOfDays1, numberOfDays) Then
                             'only add datetime if new journal date is default
-                            col_LastTreatmentDate = Me.tbl_Journal.col_Date.Value.AddDays(CInt(col_NumberOfDays1))
+                            col_LastTreatmentDate = Me.tbl_Journal.col_Date.Value.AddDays(numberOfDays)
                         Else
                             col_LastTreatmentDate = Me.tbl_Journal.col_Date
                         End If
