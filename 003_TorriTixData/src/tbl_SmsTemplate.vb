@@ -10,7 +10,7 @@ Public Class tbl_SmsTemplate
 	Inherits EntityBase
 	Implements System.ComponentModel.INotifyPropertyChanging, System.ComponentModel.INotifyPropertyChanged
 
-	Private ca As tbl_SmsTemplate
+	Private m_SourceTemplate As tbl_SmsTemplate
 	
 	''' <summary>
 	''' One shared instance serves every changing notice, so no new args object is made per set.
@@ -30,7 +30,7 @@ Public Class tbl_SmsTemplate
 
 	Public Sub New(ByVal tbl_SmsTemplate As tbl_SmsTemplate)
 		Me.New()
-		ca = tbl_SmsTemplate
+		m_SourceTemplate = tbl_SmsTemplate
     End Sub
 	
     Public Overrides Function GetID() As Integer
