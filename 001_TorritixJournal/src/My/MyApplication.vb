@@ -964,13 +964,6 @@ Namespace My
 
                     Return lImage
                 Else
-                    Dim lGraphics As Graphics = Nothing
-
-                    If System.Windows.Forms.Application.OpenForms("Main") IsNot Nothing Then
-                        System.Windows.Forms.Application.OpenForms("Main").TopMost = True
-                    End If
-
-
                     ' DoEvents and the 200 ms sleep give windows time to repaint before the screen
                     ' copy.
                     System.Windows.Forms.Application.DoEvents()
@@ -979,21 +972,14 @@ Namespace My
                                     Screen.PrimaryScreen.Bounds.Height)
 
                     Try
-                        lGraphics = Graphics.FromImage(lImage)
-
-                        lGraphics.CopyFromScreen(0, 0, 0, 0, _
-                                        lImage.Size)
+                        Using lGraphics As Graphics = Graphics.FromImage(lImage)
+                            lGraphics.CopyFromScreen(0, 0, 0, 0, _
+                                            lImage.Size)
+                        End Using
                     Catch
                         lImage.Dispose()
                         Throw
-                    Finally
-                        If lGraphics IsNot Nothing Then
-                            lGraphics.Dispose()
-                        End If
                     End Try
-                    If System.Windows.Forms.Application.OpenForms("Main") IsNot Nothing Then
-                        System.Windows.Forms.Application.OpenForms("Main").TopMost = False
-                    End If
 
                     Return lImage
                 End If
