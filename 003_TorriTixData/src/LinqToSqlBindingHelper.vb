@@ -177,8 +177,7 @@ Public Class LinqToSqlBindingHelper
                         LanguageLib.ShowError(ex.Message)
                     Catch ex As SqlClient.SqlException
                         LanguageLib.ShowError(Common.Resources.ErrorsRes.CannotDeleteBecauseOfRelatedRecords)
-                        ' The pending delete is withdrawn so later submits do not retry it.
-                        If m_DataContext.GetChangeSet().Deletes.Contains(deletedEntity) Then m_DataContext.GetTable(deletedEntity.GetType).InsertOnSubmit(deletedEntity)
+                        WithdrawPendingDelete(deletedEntity)
                     Catch ex As NullReferenceException
                         ' A null reference raised from inside the grid's own key-down dispatch
                         ' is swallowed. Any other null reference is rethrown.
@@ -220,7 +219,7 @@ Public Class LinqToSqlBindingHelper
                     Return True
                 Catch ex As SqlClient.SqlException
                     LanguageLib.ShowError(Common.Resources.ErrorsRes.CannotDeleteBecauseOfRelatedRecords)
-                    If deletedEntity IsNot Nothing AndAlso m_DataContext.GetChangeSet().Deletes.Contains(deletedEntity) Then m_DataContext.GetTable(deletedEntity.GetType).InsertOnSubmit(deletedEntity)
+                    WithdrawPendingDelete(deletedEntity)
                     Exit Function
 
                 End Try
@@ -256,7 +255,7 @@ Public Class LinqToSqlBindingHelper
             Catch ex As SqlClient.SqlException
                 LanguageLib.ShowError(Common.Resources.ErrorsRes.CannotDeleteBecauseOfRelatedRecords)
                 For Each deletedEntity In m_DataContext.GetChangeSet().Deletes.Except(pendingDeletes).ToList()
-                    m_DataContext.GetTable(deletedEntity.GetType).InsertOnSubmit(deletedEntity)
+                    WithdrawPendingDelete(deletedEntity)
                 Next
             End Try
         End If
@@ -328,6 +327,13 @@ Public Class LinqToSqlBindingHelper
                 End If
             End If
         End If
+    End Sub
+
+    ''' <summary>
+    ''' Takes back a delete that failed to submit, so later submits do not retry it.
+    ''' </summary>
+    Private Sub WithdrawPendingDelete(pEntity As Object)
+        If m_DataContext.GetChangeSet().Deletes.Contains(pEntity) Then m_DataContext.GetTable(pEntity.GetType).InsertOnSubmit(pEntity)
     End Sub
 
     Private Function ContextHasChanges() As Boolean
