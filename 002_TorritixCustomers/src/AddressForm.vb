@@ -24,7 +24,6 @@ Public Class AddressForm
     Private WithEvents m_ContactLogHelper As TorriTixXtraGridHelper
 
     Private m_AddressAdapter As RootAdapter(Of AddressView)
-    Private m_SaveFromButton As Boolean
 
     Private Sub AddressForm_Load(sender As System.Object, e As System.EventArgs) Handles MyBase.Load
         'Init Specialcontrols
@@ -152,7 +151,7 @@ Public Class AddressForm
         m_AddressAdapter.Add(m_CurrentModel)
     End Sub
 
-    Private Sub Save()
+    Private Sub Save(Optional ByVal pFromSaveButton As Boolean = False)
         Try
             If m_CurrentModel IsNot Nothing Then
                 ' The editors are not bound, so their values must be copied into the model before
@@ -162,7 +161,7 @@ Public Class AddressForm
             End If
         Catch ex As ContactDuplicateException
             'Push message only when the user press the save button.
-            If m_SaveFromButton Then ShowError(ex.Message)
+            If pFromSaveButton Then ShowError(ex.Message)
         Catch ex As Exception
             ShowError(ex.Message)
         End Try
@@ -221,12 +220,7 @@ Public Class AddressForm
         AddNew()
     End Sub
     Private Sub barSave_ItemClick(ByVal sender As Object, ByVal e As DevExpress.XtraBars.ItemClickEventArgs) Handles barSave.ItemClick
-        m_SaveFromButton = True
-        Try
-            Save()
-        Finally
-            m_SaveFromButton = False
-        End Try
+        Save(True)
     End Sub
     Private Sub barDelete_ItemClick(ByVal sender As Object, ByVal e As DevExpress.XtraBars.ItemClickEventArgs) Handles barDelete.ItemClick
         Delete()
