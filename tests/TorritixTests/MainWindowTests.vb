@@ -332,9 +332,13 @@ Public Class MainWindowTests
         End If
         Dim ribbon = CType(Member(pMain, "RibbonControl"), DevExpress.XtraBars.Ribbon.RibbonControl)
         ribbon.Items.Cast(Of DevExpress.XtraBars.BarItem).First(Function(i) Equals(i.Tag, "ReceiptExportForm")).PerformClick()
-        Dim worker = CType(Member(pMain, "m_ExportWorker"), System.ComponentModel.BackgroundWorker)
+        WaitWhileBusy(CType(Member(pMain, "m_ExportWorker"), System.ComponentModel.BackgroundWorker))
+    End Sub
+
+    ''' <summary>Pumps messages until the worker has finished, for at most 20 seconds.</summary>
+    Private Shared Sub WaitWhileBusy(pWorker As System.ComponentModel.BackgroundWorker)
         Dim until = Date.Now.AddSeconds(20)
-        While worker.IsBusy AndAlso Date.Now < until
+        While pWorker.IsBusy AndAlso Date.Now < until
             Application.DoEvents()
             Threading.Thread.Sleep(50)
         End While
@@ -645,12 +649,7 @@ Public Class MainWindowTests
         WithMain(Sub(main)
                      ' Nobody signed in, so no clinic: the check's worker cancels itself.
                      Run(main, "RunBackgroundServiceCheck", main, EventArgs.Empty)
-                     Dim worker = CType(Member(main, "BackgroundWorkerMain"), System.ComponentModel.BackgroundWorker)
-                     Dim until = Date.Now.AddSeconds(20)
-                     While worker.IsBusy AndAlso Date.Now < until
-                         Application.DoEvents()
-                         Threading.Thread.Sleep(50)
-                     End While
+                     WaitWhileBusy(CType(Member(main, "BackgroundWorkerMain"), System.ComponentModel.BackgroundWorker))
                      Assert.Equal(DevExpress.XtraBars.BarItemVisibility.Never, CType(Member(main, "BarStaticItemWebServiceActivity"), DevExpress.XtraBars.BarItem).Visibility)
                  End Sub)
     End Sub
