@@ -72,7 +72,7 @@ Partial Public Class TorriTixDataContext
                     Case MergeCodes.PreviousSummons.Name
                         If pAnimal IsNot Nothing Then
                         Dim q As IEnumerable(Of tbl_AppointmentVisit) = (From t In Context.tbl_AppointmentVisits
-                                                                         Where t.col_ID = pAnimal.col_ID And t.tbl_RosterAppointment.col_StartDate < Now
+                                                                         Where t.col_AnimalID = pAnimal.col_ID And t.tbl_RosterAppointment.col_StartDate < Now
                                                                          Order By t.tbl_RosterAppointment.col_StartDate Descending)
                         If q.Count > 0 Then
                             ' The visits are ordered newest first among those before now, so
