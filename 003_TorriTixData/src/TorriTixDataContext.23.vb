@@ -51,7 +51,7 @@ Partial Public Class TorriTixDataContext
                     End If
 
                 Case MergeCodes.PreviousSummons.Name
-                    Dim lLastAppointment = From t In Context.tbl_AppointmentVisits Where t.col_ID = pRecord.col_AnimalID AndAlso t.tbl_RosterAppointment.col_StartDate < Now Order By t.tbl_RosterAppointment.col_StartDate Descending
+                    Dim lLastAppointment = From t In Context.tbl_AppointmentVisits Where t.col_AnimalID = pRecord.col_AnimalID AndAlso t.tbl_RosterAppointment.col_StartDate < Now Order By t.tbl_RosterAppointment.col_StartDate Descending
 
                     If (lLastAppointment.Count > 0) Then
                         Return lLastAppointment.First.tbl_RosterAppointment.col_StartDate.ToString
