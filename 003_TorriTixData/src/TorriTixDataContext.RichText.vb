@@ -166,7 +166,7 @@ Partial Public Class TorriTixDataContext
                 Result = Result.Where(Function(s) s.col_AnimalID = pFormRecord.AnimalId.Value)
             End If
             If pFilter.Customer AndAlso pFormRecord.CustomerId.HasValue Then
-                Result = Result.Where(Function(s) s.col_AnimalID = pFormRecord.AnimalId.Value)
+                Result = Result.Where(Function(s) s.col_CustomerID = pFormRecord.CustomerId.Value)
             End If
             If pFilter.Record AndAlso pFormRecord.RecordId.HasValue AndAlso pFormRecord.FormId.HasValue Then
                 Result = Result.Where(Function(s) s.col_RecID = pFormRecord.RecordId.Value)
