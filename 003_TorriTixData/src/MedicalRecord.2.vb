@@ -113,9 +113,9 @@ Partial Public Class TorriTixDataContext
         Public Function DismissHospitalizedForAnimal(ByVal pAnimalId As Integer, ByVal pDismissionTime As Date, Optional ByVal pSubmitChanges As Boolean = False) As Boolean
             Try
                 'pokud je zvire v hospitalizaci tak ho pusti
-                Dim hospitalizations As IQueryable(Of tbl_Hospitalise) = (From h In Context.tbl_Hospitalises Where h.tbl_Journal.col_AnimalID = pAnimalId Select h)
+                Dim hospitalizations As IQueryable(Of tbl_Hospitalise) = (From h In Context.tbl_Hospitalises Where h.tbl_Journal.col_AnimalID = pAnimalId AndAlso Not h.col_EndDate.HasValue Order By h.col_ID Descending Select h)
 
-                ' Only the first matching stay gets an end date. Any others stay unchanged.
+                ' Only the newest open stay gets an end date. Closed stays keep their end dates.
                 If (hospitalizations.Count > 0) Then
                     With hospitalizations.First
                         .col_EndDate = pDismissionTime
@@ -134,7 +134,7 @@ Partial Public Class TorriTixDataContext
         Public Function DismissHospitalizedForJournal(ByVal pJournalId As Integer, ByVal pDismissionTime As Date, Optional ByVal pSubmitChanges As Boolean = False) As Boolean
             Try
                 'pokud je zvire v hospitalizaci tak ho pusti
-                Dim hospitalizations As IQueryable(Of tbl_Hospitalise) = (From h In Context.tbl_Hospitalises Where h.col_JournalID = pJournalId Select h)
+                Dim hospitalizations As IQueryable(Of tbl_Hospitalise) = (From h In Context.tbl_Hospitalises Where h.col_JournalID = pJournalId AndAlso Not h.col_EndDate.HasValue Order By h.col_ID Descending Select h)
 
                 If (hospitalizations.Count > 0) Then
                     With hospitalizations.First
