@@ -59,7 +59,7 @@ Partial Public Class TorriTixDataContext
             Select Case pHistoryHorizon
                 Case DevTypes.JournalHistoryFilter.Latest
                     Select Case pSortOrder
-                        Case DevTypes.SortDirection.Desc
+                        Case DevTypes.SortDirection.Ascending
                             preRecords = From j In Context.tbl_Journals _
                                          Where j.col_AnimalID = pCurrentRecord.col_AnimalID _
                                          Order By j.col_Date Ascending _
@@ -74,7 +74,7 @@ Partial Public Class TorriTixDataContext
                 ' dated in years N-2, N-1 and N pass, whatever the month.
                 Case DevTypes.JournalHistoryFilter.Last3Years
                     Select Case pSortOrder
-                        Case DevTypes.SortDirection.Desc
+                        Case DevTypes.SortDirection.Ascending
                             preRecords = From j In Context.tbl_Journals _
                                          Where j.col_AnimalID = pCurrentRecord.col_AnimalID AndAlso _
                                                 j.col_RDate.Year > Now.Year - 3 _
@@ -92,7 +92,7 @@ Partial Public Class TorriTixDataContext
                 ' read.
                 Case DevTypes.JournalHistoryFilter.LastYear
                     Select Case pSortOrder
-                        Case DevTypes.SortDirection.Desc
+                        Case DevTypes.SortDirection.Ascending
                             preRecords = From j In Context.tbl_Journals _
                                          Where j.col_AnimalID = pCurrentRecord.col_AnimalID AndAlso _
                                                 j.col_RDate >= Now.AddMonths(-12) _
