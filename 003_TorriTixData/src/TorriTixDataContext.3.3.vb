@@ -28,7 +28,7 @@ Partial Public Class TorriTixDataContext
         Public Function GetRecentRecordsByDateAndUserId(ByVal pDate As Date, ByVal pUserId As Integer) As IQueryable(Of tbl_Journal)
             ''' Извлечение диагностическх записей.
             Return (From j In Context.tbl_Journals _
-                    Where j.col_UDate.Day >= pDate.Day AndAlso _
+                    Where j.col_UDate.Day = pDate.Day AndAlso _
                           j.col_UDate.Month = pDate.Month AndAlso _
                           j.col_UDate.Year = pDate.Year AndAlso _
                           (j.col_ResponsibleUserID = pUserId Or j.col_UserID = pUserId)) _

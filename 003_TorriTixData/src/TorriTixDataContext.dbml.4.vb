@@ -34,17 +34,15 @@ Partial Public Class TorriTixDataContext
         End Function
 
         ''' <summary>
-        ''' Counts the user's changes to journal rows from pDate's day through the end of that
-        ''' month, not only that day. For a pDate on the 15th, changes from the 15th to the month's
-        ''' last day count. Changes to col_LeaveDate are ignored, and Distinct returns each row ID
-        ''' once.
+        ''' Counts the user's changes to journal rows on pDate's day. Changes to col_LeaveDate are
+        ''' ignored, and Distinct returns each row ID once.
         ''' </summary>
         Private Function GetListOfUserChangedMedicalRecordsFromChangeLog(pDate As Date, pUserId As Integer) As List(Of Integer)
             Dim retList = ((From c As vie_ChangeLog In Context.vie_ChangeLogs _
                            Where c.col_UserID = pUserId _
                                  AndAlso c.col_TableName = "tbl_Journal" _
                                  AndAlso Not c.col_ColumnName = "col_LeaveDate" _
-                                 AndAlso c.col_Date.Day >= pDate.Day _
+                                 AndAlso c.col_Date.Day = pDate.Day _
                                  AndAlso c.col_Date.Month = pDate.Month _
                                  AndAlso c.col_Date.Year = pDate.Year).Select(Function(c) c.col_RowID)).Distinct.ToList()
 
