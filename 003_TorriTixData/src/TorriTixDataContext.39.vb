@@ -26,8 +26,8 @@ Partial Public Class TorriTixDataContext
 
     ''' <summary>
     ''' Runs OnSaving and ContextOnSubmit for every changed entity before anything is written. When
-    ''' UseTransaction is True and the save fails, the error is swallowed: the transaction is rolled
-    ''' back, SubmitRollback is raised, and OnSaved, ContextSubmitted and SubmitChangesLeave do not
+    ''' UseTransaction is True and the save fails, the transaction is rolled back, SubmitRollback is
+    ''' raised and the error is rethrown, and OnSaved, ContextSubmitted and SubmitChangesLeave do not
     ''' run. Without a transaction, every failure is rethrown with the logged SQL attached.
     ''' </summary>
     Public Overrides Sub SubmitChanges(ByVal failureMode As System.Data.Linq.ConflictMode)
@@ -82,10 +82,10 @@ Partial Public Class TorriTixDataContext
                 If Me.m_Transaction IsNot Nothing Then
                     Me.m_Transaction.Rollback()
                 End If
-                ' Exit Sub still runs Finally, which raises SubmitRollback. The caller gets no
-                ' exception and learns of the failure only through that event.
+                ' Throw still runs Finally, which raises SubmitRollback before the caller gets
+                ' the exception.
                 Me.m_RollbackDone = True
-                Exit Sub
+                Throw
             Finally
                 If Me.Connection IsNot Nothing Then
                     Me.Connection.Close()

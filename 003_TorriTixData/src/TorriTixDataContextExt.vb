@@ -160,12 +160,11 @@ Partial Public Class TorriTixDataContext
                 m_Transaction.Commit()
 
             Catch ex As Exception
-                ' With a transaction, any failure is rolled back and the method returns
-                ' instead of throwing. Callers learn of it only through SubmitRollback, and
-                ' OnSaved and SubmitChangesLeave are not run.
+                ' With a transaction, any failure is rolled back and thrown on to the caller
+                ' after SubmitRollback is raised, and OnSaved and SubmitChangesLeave are not run.
                 If m_Transaction IsNot Nothing Then m_Transaction.Rollback()
                 m_RollbackDone = True
-                Exit Sub
+                Throw
 
             Finally
                 ' The connection is closed here even if it was already open before this call.

@@ -163,4 +163,12 @@ Public Class DatabaseTests
         End Using
     End Sub
 
+    <Fact>
+    Public Sub FailedSaveInATransactionThrows()
+        Using db As New TorriTixDataContext With {.UseTransaction = True}
+            db.tbl_ContactCustomers.InsertOnSubmit(New tbl_ContactCustomer With {.SkipValidation = True, .col_CustomerID = 999999, .col_ContactTypeID = 3, .col_ContactValue = "+46310000023", .col_RDate = Date.Now})
+            Assert.Throws(Of System.Data.SqlClient.SqlException)(Sub() db.SubmitChanges())
+        End Using
+    End Sub
+
 End Class
