@@ -72,9 +72,9 @@ Partial Public Class TorriTixDataContext
     Public Function SetAccessionNumber(ByVal pRadOrderID As Integer, ByVal pRadOrderSubID As Integer) As String
         Dim accessionNumber As String = ""
         Dim seriaID As String = AppConfig.Settings.Clinic.RadiologyClinicSerieID
-        ' No separator is inserted: series ID followed by order 12 and sub-order 3 gives the
-        ' series ID plus "123".
-        accessionNumber = seriaID + pRadOrderID.ToString + pRadOrderSubID.ToString
+        ' A hyphen parts the order from the sub-order, so order 12 with sub-order 3 gives the
+        ' series ID plus "12-3" and order 1 with sub-order 23 the series ID plus "1-23".
+        accessionNumber = seriaID + pRadOrderID.ToString + "-" + pRadOrderSubID.ToString
         Return accessionNumber
     End Function
     
