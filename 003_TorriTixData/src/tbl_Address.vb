@@ -7,7 +7,7 @@ Imports System.Data.Linq.Mapping
 ''' Address row for a customer. The zip code link is held both as the col_ZipCodeID key and as the
 ''' tbl_ZipCode reference, and the setters keep the two in step.
 ''' </summary>
-<Table(Name:="")>
+<Table(Name:="dbo.tbl_Address")>
 Partial Public Class tbl_Address
     Inherits EntityBase
     Implements INotifyPropertyChanging, INotifyPropertyChanged

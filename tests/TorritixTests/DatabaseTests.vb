@@ -171,4 +171,21 @@ Public Class DatabaseTests
         End Using
     End Sub
 
+    <Fact>
+    Public Sub DeletedAddressIsLoggedUnderItsTable()
+        Dim address As New tbl_Address With {.col_Address = "Zqgatan 8", .col_CustomerID = 1}
+        Using db As New TorriTixDataContext
+            db.tbl_Addresses.InsertOnSubmit(address)
+            db.SubmitChanges()
+            Try
+                db.tbl_Addresses.DeleteOnSubmit(address)
+                db.SubmitChanges()
+                Assert.True(db.tbl_ChangeLogHelps.Any(Function(h) h.col_RowID = address.col_ID AndAlso h.col_TableName = "tbl_Address"))
+            Finally
+                db.ExecuteCommand("DELETE FROM tbl_ChangeLogHelp WHERE col_RowID = {0} AND col_TableName IN ({1}, {2})", address.col_ID, "", "tbl_Address")
+                db.ExecuteCommand("DELETE FROM tbl_Address WHERE col_Address = {0}", "Zqgatan 8")
+            End Try
+        End Using
+    End Sub
+
 End Class
