@@ -27,9 +27,9 @@ Public Class tbl_JournalFreeText
     Private _tbl_Journal As System.Data.Linq.EntityRef(Of tbl_Journal)
 
     ''' <summary>
-    ''' tbl_Journal must be set for every change action, Delete included, because the parent
-    ''' journal's update date and user are written after the Select. col_Content must not be Nothing
-    ''' on Insert or Update, since Regex.Replace throws on null input.
+    ''' For every change action, Delete included, the parent journal's update date and user are
+    ''' written after the Select when tbl_Journal is set. col_Content must not be Nothing on Insert
+    ''' or Update, since Regex.Replace throws on null input.
     ''' </summary>
     Public Overrides Sub OnSaving(pChangeAction As System.Data.Linq.ChangeAction)
         MyBase.OnSaving(pChangeAction)
@@ -56,8 +56,10 @@ Public Class tbl_JournalFreeText
                 'Do nothing
         End Select
         ' Whenever there is a change on the liston free text table, apply the changes on the Journal table
-        tbl_Journal.col_UDate = Now
-        tbl_Journal.col_UserID = Torritix.Security.User.UserId
+        If tbl_Journal IsNot Nothing Then
+            tbl_Journal.col_UDate = Now
+            tbl_Journal.col_UserID = Torritix.Security.User.UserId
+        End If
     End Sub
 
     ''' <summary>
