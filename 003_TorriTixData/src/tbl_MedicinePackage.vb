@@ -671,6 +671,13 @@ Public Class tbl_MedicinePackage
             End Using
 
             j.col_AccountIDMedicine = a
+            ' The submit has already gathered its rows when this runs, so the new price journal is
+            ' saved on its own and the package is inserted with its key.
+            Using dc As New Data.TorriTixDataContext
+                dc.tbl_PriceJournals.InsertOnSubmit(j)
+                dc.SubmitChanges()
+            End Using
+            col_PriceJournalID = j.col_ID
         End If
 
         ' A delete is also rejected if the stored row fails the required-field checks.
