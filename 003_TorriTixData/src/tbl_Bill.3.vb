@@ -240,9 +240,9 @@ Partial Public Class tbl_Bill
                              Where p.col_ID = pPriceItemID.Value).FirstOrDefault
         End If
 
-        ' When no unit price is given, the journal's ClinicPriceTotal is used. That value then
-        ' drives the discrete entry or the medicine entry.
-        If Not pUnitPrice.HasValue Then pUnitPrice = lPriceJournal.ClinicPriceTotal
+        ' When no unit price is given, the discrete entry takes the journal's ClinicPriceTotal and
+        ' the medicine entry its ClinicMedicinePrice.
+        If Not pUnitPrice.HasValue Then pUnitPrice = If(Settings.Enterprise.UseDiscretePrices, lPriceJournal.ClinicPriceTotal, lPriceJournal.ClinicMedicinePrice)
 
 
         Dim lPriceEntered As Decimal = 0D
@@ -286,8 +286,8 @@ Partial Public Class tbl_Bill
             'Medicine
             lClinicMaterialTotal = pUnitPrice.Value * pQuantity
 
-            ' The medicine entry is priced from pUnitPrice rather than from ClinicMedicinePrice,
-            ' and with no discount applied.
+            ' The medicine entry is priced from pUnitPrice (ClinicMedicinePrice when none was
+            ' given), and with no discount applied.
             If Not lPriceJournal.tbl_Account1 Is Nothing Then
                 If lPriceJournal.tbl_Account1.tbl_TaxGroup Is Nothing Then Throw New InvalidOperationException(ErrorsRes.TaxGroupMissing)
                 tbl_BillSubs.Add(New tbl_BillSub(lPriceJournal, Me.col_ID, pResponsibleUserID, pQuantity, lClinicMaterialTotal, pUnitPrice.Value, lPriceJournal.tbl_Account1, pDiscount,
