@@ -168,7 +168,8 @@ Partial Public Class tbl_Bill
                                           Where f.col_IsDefaultAccount = 1 AndAlso f.col_AccountKeyEnumID = AccountKeys.Medicine).FirstOrDefault
             End If
 
-            Dim lClinicFeePrice As Decimal = lPriceJournal.ClinicPriceTotal
+            ' Without a price item there is no price to take, so the entry carries 0.
+            Dim lClinicFeePrice As Decimal = If(lPriceJournal Is Nothing, 0D, lPriceJournal.ClinicPriceTotal)
             ' Example: price 200, discount 25, quantity 2 gives 200 * 75 / 100 * 2 = 300.
             Dim lTotalDiscountAmt As Decimal = (lClinicFeePrice * (100 - pDiscount) / 100) * pQuantity
             ' Both the account and its tax group are checked before the entry is added, so nothing
