@@ -63,8 +63,8 @@ Partial Public Class tbl_Bill
 
                     Dim lPaymentAccountPosted = (From f In Me.tbl_BillSubs
                                                  Where f.col_RefBillSubID = lBillSubID And
-                                                 f.col_AccountKeyEnumID = AccountKeys.Betlingskort Or
-                                                 f.col_AccountKeyEnumID = AccountKeys.Bank).Any()
+                                                 (f.col_AccountKeyEnumID = AccountKeys.Betlingskort Or
+                                                 f.col_AccountKeyEnumID = AccountKeys.Bank)).Any()
 
                     ' A payment entry becomes its own item only when the query above finds
                     ' nothing.
