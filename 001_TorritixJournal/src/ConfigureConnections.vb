@@ -192,17 +192,19 @@ Public Class ConfigureConnections
     ''' <returns></returns>
     ''' <remarks></remarks>
     Private Shared Function SetTCPConnection(ByVal pConnectionString As String) As String
-        ' Adds a prefix only when neither "tcp:" nor "lpc:" appears. "local" anywhere in the
-        ' string selects lpc:. Examples: "Data Source=(local)" becomes "Data Source=lpc:(local)";
-        ' "Data Source=dbserver.example" becomes "Data Source=tcp:dbserver.example".
-        If Not (pConnectionString.ToLower.IndexOf("tcp:") > -1 OrElse pConnectionString.ToLower.IndexOf("lpc:") > -1) Then
-            Const lCheckString As String = "Data Source="
+        ' Adds a prefix only when neither "tcp:" nor "lpc:" appears, right after the server keyword
+        ' (Data Source, Server, Address, Addr or Network Address, in any case); without one the
+        ' string is left as it is. "local" anywhere in the string selects lpc:. Examples:
+        ' "Data Source=(local)" becomes "Data Source=lpc:(local)"; "server=dbserver.example"
+        ' becomes "server=tcp:dbserver.example".
+        Dim lCheck As Text.RegularExpressions.Match = Text.RegularExpressions.Regex.Match(pConnectionString, "(^|;)\s*(Data Source|Server|Address|Addr|Network Address)\s*=\s*", Text.RegularExpressions.RegexOptions.IgnoreCase)
 
+        If lCheck.Success AndAlso Not (pConnectionString.ToLower.IndexOf("tcp:") > -1 OrElse pConnectionString.ToLower.IndexOf("lpc:") > -1) Then
             If pConnectionString.ToLower.IndexOf("local") > -1 Then
                 '  On utilise lpc comme préfix pour la connexion local (Shared memory ou Named Pipes à choix)
-                pConnectionString = pConnectionString.Insert(pConnectionString.IndexOf(lCheckString) + lCheckString.Length, "lpc:")
+                pConnectionString = pConnectionString.Insert(lCheck.Index + lCheck.Length, "lpc:")
             Else
-                pConnectionString = pConnectionString.Insert(pConnectionString.IndexOf(lCheckString) + lCheckString.Length, "tcp:")
+                pConnectionString = pConnectionString.Insert(lCheck.Index + lCheck.Length, "tcp:")
             End If
         End If
 

@@ -156,4 +156,19 @@ Public Class JournalTests
         End Try
     End Sub
 
+    <Fact>
+    Public Sub StoredConnectionWithTheServerKeywordKeepsConnecting()
+        Try
+            ' The server keyword in another spelling: the tcp: prefix goes after it, and what is saved back still connects.
+            Using key = Registry.CurrentUser.CreateSubKey("Software\TorriTix\Clinic")
+                key.SetValue("ClinicConnectionString", cClinic.Replace("Data Source=", "server="))
+            End Using
+            ConfigureConnections.SetFullConnection()
+            Assert.True(ConfigureConnections.CheckCurrentConnections())
+            Assert.StartsWith("server=tcp:127.0.0.1," & cPort & ";", Torritix.AppConfig.Database.GetClinicConnectionString())
+        Finally
+            UseStandIn()
+        End Try
+    End Sub
+
 End Class
