@@ -116,7 +116,9 @@ Public Class TestModeConnectionForm : Inherits BaseForm : Implements IPVForm
             loConnectionForm.ConnectionString = loCurrentItem.ConnectionString
         End If
 
-        If loConnectionForm.ShowDialog(Me) = DialogResult.OK Then
+        ' With no current row (the button of an empty list's new-item row) no dialog opens: no
+        ' row would take its string.
+        If loCurrentItem IsNot Nothing AndAlso loConnectionForm.ShowDialog(Me) = DialogResult.OK Then
             loCurrentItem.ConnectionString = loConnectionForm.ConnectionString
 
             If Not loCurrentItem.Save Then
@@ -142,7 +144,7 @@ Public Class TestModeConnectionForm : Inherits BaseForm : Implements IPVForm
             loConnectionForm.ConnectionString = loCurrentItem.ConnectionString
         End If
 
-        If loConnectionForm.ShowDialog(Me) = DialogResult.OK Then
+        If loCurrentItem IsNot Nothing AndAlso loConnectionForm.ShowDialog(Me) = DialogResult.OK Then
             loCurrentItem.ConnectionString = loConnectionForm.ConnectionString
 
             If Not loCurrentItem.Save Then

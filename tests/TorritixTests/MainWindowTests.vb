@@ -671,4 +671,28 @@ Public Class MainWindowTests
         End Try
     End Sub
 
+    <Fact>
+    Public Sub TestModeConnectionEditorOfAnEmptyListChangesNothing()
+        Dim answer As New Timer With {.Interval = 100}
+        AddHandler answer.Tick, Sub()
+                                    For Each f In Application.OpenForms.OfType(Of ConnectionDevExForm)().Where(Function(x) x.Visible).ToList()
+                                        f.DialogResult = DialogResult.OK
+                                    Next
+                                End Sub
+        Try
+            answer.Start()
+            Using f As New TestModeConnectionForm
+                f.Show()
+                ' No test connection is stored: the "..." pressed is that of the new-item row, with no current row.
+                Assert.Equal(0, CType(Member(f, "bsClinic"), BindingSource).Count + CType(Member(f, "bsBinaries"), BindingSource).Count)
+                Run(f, "ClinicConnectionStringRepositoryItemButtonEdit_ButtonClick", Nothing, Nothing)
+                Run(f, "BinariesConnectionStringRepositoryItemButtonEdit_ButtonClick", Nothing, Nothing)
+            End Using
+        Finally
+            answer.Dispose()
+            Dim forms = Program.GetType("Torritix.Journal.My.MyProject").GetProperty("Forms", All).GetValue(Nothing)
+            forms.GetType().GetProperty("Main", All).SetValue(forms, Nothing)
+        End Try
+    End Sub
+
 End Class
