@@ -197,7 +197,7 @@ End Class
 Partial Class CustomerSearchRepository
 
 	''' <summary>
-	''' Nothing until LoadDataIfNeeded has run. Search treats Nothing as "first search".
+	''' Nothing until LoadDataIfNeeded has run.
 	''' </summary>
 	Private m_Customers As List(Of CustomerViewModel)
 	Private m_SyncLock As New Object
@@ -217,15 +217,8 @@ Partial Class CustomerSearchRepository
 	End Function
 
 	Public Function Search(pText As String) As List(Of CustomerSearchResult)
-		Dim vNumberedCustomers As Boolean
 		Dim vSw As New Stopwatch
 		vSw.Start()
-
-		' Only the first search, which also loads the data, gets its results reordered by name
-		' below.
-		If m_Customers Is Nothing Then
-			vNumberedCustomers = True
-		End If
 
 		LoadDataIfNeeded()
 		' This is reset after loading, so a stop requested during the load is lost.
@@ -283,14 +276,10 @@ Partial Class CustomerSearchRepository
 		vSw.Stop()
 		SearchTimeInMs = vSw.ElapsedMilliseconds
 		SearchWasStopped = Me.StopSearch
-		' Highest score first. List.Sort is not stable, so equal scores may come out in any order.
-		vResult.Sort(Function(a As CustomerSearchResult, b As CustomerSearchResult) b.Score.CompareTo(a.Score))
-		If vNumberedCustomers Then
-			' OrderBy is stable, so customers with equal names keep their score order. The
-			' comparison ignores case under the enterprise country's culture.
-			Return vResult.OrderBy(Function(c) c.CustomerFullName, StringComparer.Create(CountryCultureInfo.GetCurrentCultureInfo(AppConfig.Settings.Enterprise.CountryCode), True)).ToList()
-		End If
-		Return vResult
+		' Highest score first, on every search; equal scores by name, ignoring case under the
+		' enterprise country's culture. The ordering is stable, so rows with equal scores and names
+		' keep the order they were found in.
+		Return vResult.OrderByDescending(Function(c) c.Score).ThenBy(Function(c) c.CustomerFullName, StringComparer.Create(CountryCultureInfo.GetCurrentCultureInfo(AppConfig.Settings.Enterprise.CountryCode), True)).ToList()
 	End Function
 
 	Public Function GetCustomerValues(vCustomer As CustomerViewModel) As ValueList

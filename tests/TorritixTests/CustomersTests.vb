@@ -828,4 +828,18 @@ Public Class CustomersTests
         Assert.Single(seen)
     End Sub
 
+    <Fact>
+    Public Sub FirstSearchRanksByScoreAsLaterOnesDo()
+        ' "zqrank" is Zqb's first name (score 3) but only inside Zqa's (score 1): by name Zqa would come first.
+        Dim partly = NewCustomer("Xzqrank", "Zqa")
+        Dim fully = NewCustomer("Zqrank", "Zqb")
+        Using f As New CustomerSearch
+            f.StartSearch("zqrank", Nothing)
+            f.Show()
+            Dim view = CType(Member(f, "SearchResultView"), DevExpress.XtraGrid.Views.Grid.GridView)
+            PumpUntil(Function() view.RowCount > 0)
+            Assert.Equal({fully, partly}, Enumerable.Range(0, view.RowCount).Select(Function(r) CInt(view.GetRow(r).Customer.ID)))
+        End Using
+    End Sub
+
 End Class
